@@ -1,0 +1,2607 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    'Windows フォーム デザイナーを使用して変更できます。 
+    'コード エディターを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(MainForm))
+        Me.StatusLabel = New GrapeCity.Win.Buttons.GcLabel()
+        Me.FileMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileSaveMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.FilePrintMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FilePrintPreviewMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileExportPdfMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.GroupMenuSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.FileGroupMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator22 = New System.Windows.Forms.ToolStripSeparator()
+        Me.FileNewMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileMoveMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileDownloadMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
+        Me.FileLoadMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileCancelMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileMaxMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileDeleteExtMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
+        Me.FileSaveAsMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileAmendMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileAmendNamesMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EditMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EditUndoMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator6 = New System.Windows.Forms.ToolStripSeparator()
+        Me.EditCutMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EditCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EditPasteMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuEDel = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator()
+        Me.MnuEAll = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
+        Me.EditFindMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EditFindNextMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PageSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.EditCopyPageMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EditPastePageMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EditClearMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ViewMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ViewSortMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator23 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ViewRefreshMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator24 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ViewGroupMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator25 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ViewSampleMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpMenu2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator42 = New System.Windows.Forms.ToolStripSeparator()
+        Me.HelpSiteMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpUpdateMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpUserRegistrationMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator43 = New System.Windows.Forms.ToolStripSeparator()
+        Me.HelpVersionMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpAboutMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator44 = New System.Windows.Forms.ToolStripSeparator()
+        Me.HelpFolderMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpExeFolderMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpNotifyMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator45 = New System.Windows.Forms.ToolStripSeparator()
+        Me.HelpDataCapacityMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MenuStrip = New System.Windows.Forms.MenuStrip()
+        Me.ToolsMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolsItem1MenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator9 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolsItem2MenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolsItem3MenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolsItem4MenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolsItem5MenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator15 = New System.Windows.Forms.ToolStripSeparator()
+        Me.MnuAEnd = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MenuUBipItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MenuUBiiItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MenuBilSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.UtilityScanMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityReadMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilitySearchMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.NumberSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.UtilityBookmarkMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityNotebookMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuSepZip = New System.Windows.Forms.ToolStripSeparator()
+        Me.UtilityZipAddMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityZipExtractMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator28 = New System.Windows.Forms.ToolStripSeparator()
+        Me.UtilityKeyCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityKeyRemoveMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityKeyEditMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator29 = New System.Windows.Forms.ToolStripSeparator()
+        Me.UtilityMailMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityMailExportMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityBrowseMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator30 = New System.Windows.Forms.ToolStripSeparator()
+        Me.UtilityDataSetMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityDataCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TankSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.UtilityTankMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MacroMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MarkFirstMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MarkJumpBackMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MarkPreviousMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator32 = New System.Windows.Forms.ToolStripSeparator()
+        Me.MarkNextMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MarkJumpAheadMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MarkLastMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SearchSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.MarkScanMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MarkScanUpMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RecordCountMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RecordCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportPrintMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportDeleteMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportCloseMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator34 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ReportOptionsMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportExportTextMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportExportCsvMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportExportDocMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportExportExcelMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator35 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ReportNotesMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportMailMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportSaveSnapshotMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportSaveMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportSaveLayoutMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportMergeMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportZipMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportKeepLinkMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator38 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ReportMaxMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator39 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ReportNextPageMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator37 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ReportNextRecordMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SettingsMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SettingsInitMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator36 = New System.Windows.Forms.ToolStripSeparator()
+        Me.SettingsHeaderMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator40 = New System.Windows.Forms.ToolStripSeparator()
+        Me.SettingsPrintMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MenuPwdSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.MenuPwdItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SettingsUclSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.SettingsUclMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator41 = New System.Windows.Forms.ToolStripSeparator()
+        Me.EsbMitMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EsbKakMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PnlTop1 = New System.Windows.Forms.Panel()
+        Me.GridContainer = New GrapeCity.Win.Containers.GcContainer()
+        Me.SheetGrid = New GrapeCity.Win.ElTabelleSheet.Sheet()
+        Me.XpnTop1 = New GrapeCity.Win.Containers.GcContainer()
+        Me.CheckPanel = New System.Windows.Forms.Panel()
+        Me.DelimitedCheckBox = New System.Windows.Forms.CheckBox()
+        Me.DelimiterSetCheckBox = New System.Windows.Forms.CheckBox()
+        Me.XtaNav1 = New GrapeCity.Win.ElTabelleSheet.Sheet()
+        Me.GroupPicture = New System.Windows.Forms.PictureBox()
+        Me.GroupLabel = New System.Windows.Forms.Label()
+        Me.SecondaryToolStrip = New System.Windows.Forms.ToolStrip()
+        Me.ToolbarBipButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarBiiButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarBilSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.RectangleButton = New System.Windows.Forms.ToolStripButton()
+        Me.RecapButton = New System.Windows.Forms.ToolStripButton()
+        Me.RepeatButton = New System.Windows.Forms.ToolStripButton()
+        Me.ReadLinesButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarCloseButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator11 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ExtraSplitButton = New System.Windows.Forms.ToolStripSplitButton()
+        Me.ToolbarTextMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolbarCutMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolbarDeleteMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolbarListMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator12 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolbarNewButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarMinimizeButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarSaveButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarReportSaveButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarReportSaveLayoutButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarMenuButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarZoomButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarKeyButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator13 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolbarReportMaxButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator14 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolbarNextPageButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator16 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolbarNextRecordButton = New System.Windows.Forms.ToolStripButton()
+        Me.TankSeparator2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolbarTankButton = New System.Windows.Forms.ToolStripButton()
+        Me.PageSeparator2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolbarCopyPageButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarPastePageButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarPclButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator17 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolBar = New System.Windows.Forms.ToolStrip()
+        Me.SaveToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator01 = New System.Windows.Forms.ToolStripSeparator()
+        Me.PrintToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.PrintPreviewToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.TolPdf = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator02 = New System.Windows.Forms.ToolStripSeparator()
+        Me.NewWindowToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator03 = New System.Windows.Forms.ToolStripSeparator()
+        Me.FileCopyToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.FileMoveToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.FileDownloadToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator04 = New System.Windows.Forms.ToolStripSeparator()
+        Me.FlexSplitButton = New System.Windows.Forms.ToolStripSplitButton()
+        Me.ExtraToolMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ExtraToolMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ExtraToolMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator05 = New System.Windows.Forms.ToolStripSeparator()
+        Me.CutToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.CopyToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.PasteToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.toolStripSeparator06 = New System.Windows.Forms.ToolStripSeparator()
+        Me.FindToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.FindNextToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator07 = New System.Windows.Forms.ToolStripSeparator()
+        Me.GroupButton = New System.Windows.Forms.ToolStripButton()
+        Me.SampleButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator08 = New System.Windows.Forms.ToolStripSeparator()
+        Me.MiscButton = New System.Windows.Forms.ToolStripButton()
+        Me.MeasureButton = New System.Windows.Forms.ToolStripButton()
+        Me.MouseButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator09 = New System.Windows.Forms.ToolStripSeparator()
+        Me.InitializeButton = New System.Windows.Forms.ToolStripButton()
+        Me.PrintButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator10 = New System.Windows.Forms.ToolStripSeparator()
+        Me.LeftExpandPanel = New GrapeCity.Win.Containers.GcContainer()
+        Me.BtnCst1 = New System.Windows.Forms.Button()
+        Me.PicExp1 = New System.Windows.Forms.PictureBox()
+        Me.MainSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
+        Me.BottomPanel = New System.Windows.Forms.Panel()
+        Me.MainToolStrip = New System.Windows.Forms.ToolStrip()
+        Me.ToolbarBipZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarBiiZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolbarRctZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRcpZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRpsZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRdlZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRclZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolbarRxxZSplitButton = New System.Windows.Forms.ToolStripSplitButton()
+        Me.MenuRxt2ZItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MenuRxc2ZItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MenuRxd2ZItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MenuRxl2ZItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator18 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolbarRnoZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRmiZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRssZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRsmZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRslZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRmeZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRzpZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRklZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator19 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolbarRmxZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator20 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolbarNxpZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator21 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolbarNxrZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator26 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolbarTnkZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator27 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolbarPcpZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarPpsZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarPclZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator31 = New System.Windows.Forms.ToolStripSeparator()
+        Me.TolRunZ = New System.Windows.Forms.ToolStripButton()
+        Me.RusToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator33 = New System.Windows.Forms.ToolStripSeparator()
+        Me.HiddenPanel = New System.Windows.Forms.Panel()
+        Me.Z141Sheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
+        Me.MenuStrip.SuspendLayout()
+        Me.PnlTop1.SuspendLayout()
+        Me.GridContainer.SuspendLayout()
+        CType(Me.SheetGrid, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.XpnTop1.SuspendLayout()
+        Me.CheckPanel.SuspendLayout()
+        CType(Me.XtaNav1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.GroupPicture, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SecondaryToolStrip.SuspendLayout()
+        Me.ToolBar.SuspendLayout()
+        Me.LeftExpandPanel.SuspendLayout()
+        CType(Me.PicExp1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.MainSheet, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.BottomPanel.SuspendLayout()
+        Me.MainToolStrip.SuspendLayout()
+        Me.HiddenPanel.SuspendLayout()
+        CType(Me.Z141Sheet, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'StatusLabel
+        '
+        Me.StatusLabel.BackColor = System.Drawing.Color.MidnightBlue
+        Me.StatusLabel.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.StatusLabel.Font = New System.Drawing.Font("メイリオ", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.StatusLabel.ForeColor = System.Drawing.Color.White
+        Me.StatusLabel.GradientEffect = New GrapeCity.Win.Common.GradientEffect(GrapeCity.Win.Common.GradientStyle.ToRight, GrapeCity.Win.Common.GradientDirection.Centered, System.Drawing.Color.RoyalBlue, System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
+        Me.StatusLabel.Location = New System.Drawing.Point(0, 703)
+        Me.StatusLabel.Name = "XlbBtm1"
+        Me.StatusLabel.Size = New System.Drawing.Size(1081, 26)
+        Me.StatusLabel.TabIndex = 11
+        Me.StatusLabel.TextHAlign = GrapeCity.Win.Common.TextHAlign.Right
+        Me.StatusLabel.TextVAlign = GrapeCity.Win.Common.TextVAlign.Middle
+        '
+        'FileMenu
+        '
+        Me.FileMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileSaveMenuItem, Me.ToolStripSeparator1, Me.FilePrintMenuItem, Me.FilePrintPreviewMenuItem, Me.FileExportPdfMenuItem, Me.GroupMenuSeparator, Me.FileGroupMenuItem, Me.ToolStripSeparator22, Me.FileNewMenuItem, Me.FileCopyMenuItem, Me.FileMoveMenuItem, Me.FileDownloadMenuItem, Me.ToolStripSeparator3, Me.FileLoadMenuItem, Me.ToolStripSeparator4, Me.FileSaveAsMenuItem, Me.FileAmendMenuItem, Me.FileAmendNamesMenuItem})
+        Me.FileMenu.ImageTransparentColor = System.Drawing.SystemColors.ActiveBorder
+        Me.FileMenu.Name = "MnuF"
+        Me.FileMenu.Size = New System.Drawing.Size(85, 22)
+        Me.FileMenu.Text = "ファイル(&F)"
+        '
+        'FileSaveMenuItem
+        '
+        Me.FileSaveMenuItem.Image = CType(resources.GetObject("MnuFSve.Image"), System.Drawing.Image)
+        Me.FileSaveMenuItem.ImageTransparentColor = System.Drawing.Color.Black
+        Me.FileSaveMenuItem.Name = "MnuFSve"
+        Me.FileSaveMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S), System.Windows.Forms.Keys)
+        Me.FileSaveMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileSaveMenuItem.Text = "保存(&S)"
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(260, 6)
+        '
+        'FilePrintMenuItem
+        '
+        Me.FilePrintMenuItem.Image = CType(resources.GetObject("MnuFPrt.Image"), System.Drawing.Image)
+        Me.FilePrintMenuItem.ImageTransparentColor = System.Drawing.Color.Black
+        Me.FilePrintMenuItem.Name = "MnuFPrt"
+        Me.FilePrintMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.P), System.Windows.Forms.Keys)
+        Me.FilePrintMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FilePrintMenuItem.Text = "印刷(&P)"
+        '
+        'FilePrintPreviewMenuItem
+        '
+        Me.FilePrintPreviewMenuItem.Image = CType(resources.GetObject("MnuFPrv.Image"), System.Drawing.Image)
+        Me.FilePrintPreviewMenuItem.ImageTransparentColor = System.Drawing.Color.Black
+        Me.FilePrintPreviewMenuItem.Name = "MnuFPrv"
+        Me.FilePrintPreviewMenuItem.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
+            Or System.Windows.Forms.Keys.P), System.Windows.Forms.Keys)
+        Me.FilePrintPreviewMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FilePrintPreviewMenuItem.Text = "印刷プレビュ(&V)"
+        '
+        'FileExportPdfMenuItem
+        '
+        Me.FileExportPdfMenuItem.Image = CType(resources.GetObject("MnuFPdf.Image"), System.Drawing.Image)
+        Me.FileExportPdfMenuItem.Name = "MnuFPdf"
+        Me.FileExportPdfMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileExportPdfMenuItem.Text = "ＰＤＦ出力(&F)"
+        '
+        'GroupMenuSeparator
+        '
+        Me.GroupMenuSeparator.Name = "MnuSepGrp"
+        Me.GroupMenuSeparator.Size = New System.Drawing.Size(260, 6)
+        '
+        'FileGroupMenuItem
+        '
+        Me.FileGroupMenuItem.Image = CType(resources.GetObject("MnuFGrp.Image"), System.Drawing.Image)
+        Me.FileGroupMenuItem.Name = "MnuFGrp"
+        Me.FileGroupMenuItem.ShortcutKeys = System.Windows.Forms.Keys.F2
+        Me.FileGroupMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileGroupMenuItem.Text = "グループ変更(&G)"
+        '
+        'ToolStripSeparator22
+        '
+        Me.ToolStripSeparator22.Name = "ToolStripSeparator22"
+        Me.ToolStripSeparator22.Size = New System.Drawing.Size(260, 6)
+        '
+        'FileNewMenuItem
+        '
+        Me.FileNewMenuItem.Image = CType(resources.GetObject("MnuFNew.Image"), System.Drawing.Image)
+        Me.FileNewMenuItem.ImageTransparentColor = System.Drawing.Color.Black
+        Me.FileNewMenuItem.Name = "MnuFNew"
+        Me.FileNewMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.N), System.Windows.Forms.Keys)
+        Me.FileNewMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileNewMenuItem.Text = "書類ファイル新規作成(&N)"
+        '
+        'FileCopyMenuItem
+        '
+        Me.FileCopyMenuItem.Image = CType(resources.GetObject("MnuFFcp.Image"), System.Drawing.Image)
+        Me.FileCopyMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileCopyMenuItem.Name = "MnuFFcp"
+        Me.FileCopyMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileCopyMenuItem.Text = "書類ファイルコピー(&C)"
+        '
+        'FileMoveMenuItem
+        '
+        Me.FileMoveMenuItem.Image = CType(resources.GetObject("MnuFFmv.Image"), System.Drawing.Image)
+        Me.FileMoveMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileMoveMenuItem.Name = "MnuFFmv"
+        Me.FileMoveMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileMoveMenuItem.Text = "書類ファイル移動(&M)"
+        '
+        'FileDownloadMenuItem
+        '
+        Me.FileDownloadMenuItem.Image = CType(resources.GetObject("MnuFFdl.Image"), System.Drawing.Image)
+        Me.FileDownloadMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileDownloadMenuItem.Name = "MnuFFdl"
+        Me.FileDownloadMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.L), System.Windows.Forms.Keys)
+        Me.FileDownloadMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileDownloadMenuItem.Text = "書類ファイル削除(&D)"
+        '
+        'ToolStripSeparator3
+        '
+        Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
+        Me.ToolStripSeparator3.Size = New System.Drawing.Size(260, 6)
+        '
+        'FileLoadMenuItem
+        '
+        Me.FileLoadMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileCancelMenuItem, Me.FileMaxMenuItem, Me.FileDeleteExtMenuItem})
+        Me.FileLoadMenuItem.Image = CType(resources.GetObject("MnuFFlx.Image"), System.Drawing.Image)
+        Me.FileLoadMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileLoadMenuItem.Name = "MnuFFlx"
+        Me.FileLoadMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileLoadMenuItem.Text = "複数書類ファイル処理(&X)"
+        '
+        'FileCancelMenuItem
+        '
+        Me.FileCancelMenuItem.Image = CType(resources.GetObject("MnuFFcx2.Image"), System.Drawing.Image)
+        Me.FileCancelMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileCancelMenuItem.Name = "MnuFFcx2"
+        Me.FileCancelMenuItem.Size = New System.Drawing.Size(226, 22)
+        Me.FileCancelMenuItem.Text = "複数書類ファイルコピー(&C)"
+        '
+        'FileMaxMenuItem
+        '
+        Me.FileMaxMenuItem.Image = CType(resources.GetObject("MnuFFmx2.Image"), System.Drawing.Image)
+        Me.FileMaxMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileMaxMenuItem.Name = "MnuFFmx2"
+        Me.FileMaxMenuItem.Size = New System.Drawing.Size(226, 22)
+        Me.FileMaxMenuItem.Text = "複数書類ファイル移動(&M)"
+        '
+        'FileDeleteExtMenuItem
+        '
+        Me.FileDeleteExtMenuItem.Image = CType(resources.GetObject("MnuFFdx2.Image"), System.Drawing.Image)
+        Me.FileDeleteExtMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileDeleteExtMenuItem.Name = "MnuFFdx2"
+        Me.FileDeleteExtMenuItem.Size = New System.Drawing.Size(226, 22)
+        Me.FileDeleteExtMenuItem.Text = "複数書類ファイル削除(&D)"
+        '
+        'ToolStripSeparator4
+        '
+        Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
+        Me.ToolStripSeparator4.Size = New System.Drawing.Size(260, 6)
+        '
+        'FileSaveAsMenuItem
+        '
+        Me.FileSaveAsMenuItem.Image = CType(resources.GetObject("MnuFAse.Image"), System.Drawing.Image)
+        Me.FileSaveAsMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileSaveAsMenuItem.Name = "MnuFAse"
+        Me.FileSaveAsMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileSaveAsMenuItem.Text = "「一覧選択」エクスポート(&E)"
+        '
+        'FileAmendMenuItem
+        '
+        Me.FileAmendMenuItem.Image = CType(resources.GetObject("MnuFAmi.Image"), System.Drawing.Image)
+        Me.FileAmendMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileAmendMenuItem.Name = "MnuFAmi"
+        Me.FileAmendMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileAmendMenuItem.Text = "「明細入力」インポート(&I)"
+        '
+        'FileAmendNamesMenuItem
+        '
+        Me.FileAmendNamesMenuItem.Image = CType(resources.GetObject("MnuFAme.Image"), System.Drawing.Image)
+        Me.FileAmendNamesMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileAmendNamesMenuItem.Name = "MnuFAme"
+        Me.FileAmendNamesMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileAmendNamesMenuItem.Text = "「明細入力」エクスポート(&O)"
+        '
+        'EditMenu
+        '
+        Me.EditMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EditUndoMenuItem, Me.ToolStripSeparator6, Me.EditCutMenuItem, Me.EditCopyMenuItem, Me.EditPasteMenuItem, Me.MnuEDel, Me.ToolStripSeparator7, Me.MnuEAll, Me.ToolStripSeparator5, Me.EditFindMenuItem, Me.EditFindNextMenuItem, Me.PageSeparator, Me.EditCopyPageMenu, Me.EditPastePageMenu, Me.EditClearMenu})
+        Me.EditMenu.Name = "MnuE"
+        Me.EditMenu.Size = New System.Drawing.Size(61, 22)
+        Me.EditMenu.Text = "編集(&E)"
+        '
+        'EditUndoMenuItem
+        '
+        Me.EditUndoMenuItem.Image = CType(resources.GetObject("MnuEUdo.Image"), System.Drawing.Image)
+        Me.EditUndoMenuItem.ImageTransparentColor = System.Drawing.Color.Black
+        Me.EditUndoMenuItem.Name = "MnuEUdo"
+        Me.EditUndoMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Z), System.Windows.Forms.Keys)
+        Me.EditUndoMenuItem.Size = New System.Drawing.Size(250, 22)
+        Me.EditUndoMenuItem.Text = "元に戻す(&U)"
+        '
+        'ToolStripSeparator6
+        '
+        Me.ToolStripSeparator6.Name = "ToolStripSeparator6"
+        Me.ToolStripSeparator6.Size = New System.Drawing.Size(247, 6)
+        '
+        'EditCutMenuItem
+        '
+        Me.EditCutMenuItem.Image = CType(resources.GetObject("MnuECut.Image"), System.Drawing.Image)
+        Me.EditCutMenuItem.ImageTransparentColor = System.Drawing.Color.Black
+        Me.EditCutMenuItem.Name = "MnuECut"
+        Me.EditCutMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.X), System.Windows.Forms.Keys)
+        Me.EditCutMenuItem.Size = New System.Drawing.Size(250, 22)
+        Me.EditCutMenuItem.Text = "切り取り(&T)"
+        '
+        'EditCopyMenuItem
+        '
+        Me.EditCopyMenuItem.Image = CType(resources.GetObject("MnuECpy.Image"), System.Drawing.Image)
+        Me.EditCopyMenuItem.ImageTransparentColor = System.Drawing.Color.Black
+        Me.EditCopyMenuItem.Name = "MnuECpy"
+        Me.EditCopyMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.C), System.Windows.Forms.Keys)
+        Me.EditCopyMenuItem.Size = New System.Drawing.Size(250, 22)
+        Me.EditCopyMenuItem.Text = "コピー(&C)"
+        '
+        'EditPasteMenuItem
+        '
+        Me.EditPasteMenuItem.Image = CType(resources.GetObject("MnuEPst.Image"), System.Drawing.Image)
+        Me.EditPasteMenuItem.ImageTransparentColor = System.Drawing.Color.Black
+        Me.EditPasteMenuItem.Name = "MnuEPst"
+        Me.EditPasteMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.V), System.Windows.Forms.Keys)
+        Me.EditPasteMenuItem.Size = New System.Drawing.Size(250, 22)
+        Me.EditPasteMenuItem.Text = "貼り付け(&P)"
+        '
+        'MnuEDel
+        '
+        Me.MnuEDel.Image = CType(resources.GetObject("MnuEDel.Image"), System.Drawing.Image)
+        Me.MnuEDel.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.MnuEDel.Name = "MnuEDel"
+        Me.MnuEDel.Size = New System.Drawing.Size(250, 22)
+        Me.MnuEDel.Text = "削除(&D)"
+        '
+        'ToolStripSeparator7
+        '
+        Me.ToolStripSeparator7.Name = "ToolStripSeparator7"
+        Me.ToolStripSeparator7.Size = New System.Drawing.Size(247, 6)
+        '
+        'MnuEAll
+        '
+        Me.MnuEAll.Image = CType(resources.GetObject("MnuEAll.Image"), System.Drawing.Image)
+        Me.MnuEAll.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.MnuEAll.Name = "MnuEAll"
+        Me.MnuEAll.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.A), System.Windows.Forms.Keys)
+        Me.MnuEAll.Size = New System.Drawing.Size(250, 22)
+        Me.MnuEAll.Text = "すべて選択(&A)"
+        '
+        'ToolStripSeparator5
+        '
+        Me.ToolStripSeparator5.Name = "ToolStripSeparator5"
+        Me.ToolStripSeparator5.Size = New System.Drawing.Size(247, 6)
+        '
+        'EditFindMenuItem
+        '
+        Me.EditFindMenuItem.Image = CType(resources.GetObject("MnuEFnd.Image"), System.Drawing.Image)
+        Me.EditFindMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.EditFindMenuItem.Name = "MnuEFnd"
+        Me.EditFindMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F), System.Windows.Forms.Keys)
+        Me.EditFindMenuItem.Size = New System.Drawing.Size(250, 22)
+        Me.EditFindMenuItem.Text = "検索(&F)"
+        '
+        'EditFindNextMenuItem
+        '
+        Me.EditFindNextMenuItem.Image = CType(resources.GetObject("MnuEFne.Image"), System.Drawing.Image)
+        Me.EditFindNextMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.EditFindNextMenuItem.Name = "MnuEFne"
+        Me.EditFindNextMenuItem.ShortcutKeys = System.Windows.Forms.Keys.F3
+        Me.EditFindNextMenuItem.Size = New System.Drawing.Size(250, 22)
+        Me.EditFindNextMenuItem.Text = "次を検索(&N)"
+        '
+        'PageSeparator
+        '
+        Me.PageSeparator.Name = "MnuSepPge"
+        Me.PageSeparator.Size = New System.Drawing.Size(247, 6)
+        '
+        'EditCopyPageMenu
+        '
+        Me.EditCopyPageMenu.Image = CType(resources.GetObject("MnuEPcp.Image"), System.Drawing.Image)
+        Me.EditCopyPageMenu.Name = "MnuEPcp"
+        Me.EditCopyPageMenu.Size = New System.Drawing.Size(250, 22)
+        Me.EditCopyPageMenu.Text = "「備考入力」ページコピー(&Y)"
+        '
+        'EditPastePageMenu
+        '
+        Me.EditPastePageMenu.Image = CType(resources.GetObject("MnuEPps.Image"), System.Drawing.Image)
+        Me.EditPastePageMenu.Name = "MnuEPps"
+        Me.EditPastePageMenu.Size = New System.Drawing.Size(250, 22)
+        Me.EditPastePageMenu.Text = "「備考入力」ページ貼り付け(&S)"
+        '
+        'EditClearMenu
+        '
+        Me.EditClearMenu.Image = CType(resources.GetObject("MnuEPcl.Image"), System.Drawing.Image)
+        Me.EditClearMenu.Name = "MnuEPcl"
+        Me.EditClearMenu.Size = New System.Drawing.Size(250, 22)
+        Me.EditClearMenu.Text = "「備考入力」ページクリア(&L)"
+        '
+        'ViewMenu
+        '
+        Me.ViewMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ViewSortMenuItem, Me.ToolStripSeparator23, Me.ViewRefreshMenuItem, Me.ToolStripSeparator24, Me.ViewGroupMenuItem, Me.ToolStripSeparator25, Me.ViewSampleMenuItem})
+        Me.ViewMenu.Name = "MnuV"
+        Me.ViewMenu.Size = New System.Drawing.Size(62, 22)
+        Me.ViewMenu.Text = "表示(&V)"
+        '
+        'ViewSortMenuItem
+        '
+        Me.ViewSortMenuItem.Image = CType(resources.GetObject("MnuVSrt.Image"), System.Drawing.Image)
+        Me.ViewSortMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ViewSortMenuItem.Name = "MnuVSrt"
+        Me.ViewSortMenuItem.Size = New System.Drawing.Size(212, 22)
+        Me.ViewSortMenuItem.Text = "並べ替え(&S)"
+        '
+        'ToolStripSeparator23
+        '
+        Me.ToolStripSeparator23.Name = "ToolStripSeparator23"
+        Me.ToolStripSeparator23.Size = New System.Drawing.Size(209, 6)
+        '
+        'ViewRefreshMenuItem
+        '
+        Me.ViewRefreshMenuItem.Image = CType(resources.GetObject("MnuVRfl.Image"), System.Drawing.Image)
+        Me.ViewRefreshMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ViewRefreshMenuItem.Name = "MnuVRfl"
+        Me.ViewRefreshMenuItem.ShortcutKeys = System.Windows.Forms.Keys.F5
+        Me.ViewRefreshMenuItem.Size = New System.Drawing.Size(212, 22)
+        Me.ViewRefreshMenuItem.Text = "最新の情報に更新(&R)"
+        '
+        'ToolStripSeparator24
+        '
+        Me.ToolStripSeparator24.Name = "ToolStripSeparator24"
+        Me.ToolStripSeparator24.Size = New System.Drawing.Size(209, 6)
+        '
+        'ViewGroupMenuItem
+        '
+        Me.ViewGroupMenuItem.Image = CType(resources.GetObject("MnuVGrj.Image"), System.Drawing.Image)
+        Me.ViewGroupMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ViewGroupMenuItem.Name = "MnuVGrj"
+        Me.ViewGroupMenuItem.Size = New System.Drawing.Size(212, 22)
+        Me.ViewGroupMenuItem.Text = "グループ情報表示(&G)"
+        '
+        'ToolStripSeparator25
+        '
+        Me.ToolStripSeparator25.Name = "ToolStripSeparator25"
+        Me.ToolStripSeparator25.Size = New System.Drawing.Size(209, 6)
+        '
+        'ViewSampleMenuItem
+        '
+        Me.ViewSampleMenuItem.Image = CType(resources.GetObject("MnuVSmp.Image"), System.Drawing.Image)
+        Me.ViewSampleMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ViewSampleMenuItem.Name = "MnuVSmp"
+        Me.ViewSampleMenuItem.Size = New System.Drawing.Size(212, 22)
+        Me.ViewSampleMenuItem.Text = "ページ合計額表示(&P)"
+        '
+        'HelpMenu2
+        '
+        Me.HelpMenu2.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.HelpMenu, Me.ToolStripSeparator42, Me.HelpSiteMenu, Me.HelpUpdateMenuItem, Me.HelpUserRegistrationMenuItem, Me.ToolStripSeparator43, Me.HelpVersionMenu, Me.HelpAboutMenu, Me.ToolStripSeparator44, Me.HelpFolderMenu, Me.HelpExeFolderMenuItem, Me.HelpNotifyMenu, Me.ToolStripSeparator45, Me.HelpDataCapacityMenuItem})
+        Me.HelpMenu2.Name = "MnuH"
+        Me.HelpMenu2.Size = New System.Drawing.Size(75, 22)
+        Me.HelpMenu2.Text = "ヘルプ(&H)"
+        '
+        'HelpMenu
+        '
+        Me.HelpMenu.Image = CType(resources.GetObject("MnuHHlp.Image"), System.Drawing.Image)
+        Me.HelpMenu.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.HelpMenu.Name = "MnuHHlp"
+        Me.HelpMenu.ShortcutKeys = System.Windows.Forms.Keys.F1
+        Me.HelpMenu.Size = New System.Drawing.Size(286, 22)
+        Me.HelpMenu.Text = "『見積番 6.0』ヘルプ(&H)"
+        '
+        'ToolStripSeparator42
+        '
+        Me.ToolStripSeparator42.Name = "ToolStripSeparator42"
+        Me.ToolStripSeparator42.Size = New System.Drawing.Size(283, 6)
+        '
+        'HelpSiteMenu
+        '
+        Me.HelpSiteMenu.Image = CType(resources.GetObject("MnuHSit.Image"), System.Drawing.Image)
+        Me.HelpSiteMenu.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.HelpSiteMenu.Name = "MnuHSit"
+        Me.HelpSiteMenu.Size = New System.Drawing.Size(286, 22)
+        Me.HelpSiteMenu.Text = "renlaria研究所サイト表示(&S)"
+        '
+        'HelpUpdateMenuItem
+        '
+        Me.HelpUpdateMenuItem.Image = CType(resources.GetObject("MnuHUpd.Image"), System.Drawing.Image)
+        Me.HelpUpdateMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.HelpUpdateMenuItem.Name = "MnuHUpd"
+        Me.HelpUpdateMenuItem.Size = New System.Drawing.Size(286, 22)
+        Me.HelpUpdateMenuItem.Text = "修正版／最新版情報ページ表示(&U)"
+        '
+        'HelpUserRegistrationMenuItem
+        '
+        Me.HelpUserRegistrationMenuItem.Image = CType(resources.GetObject("MnuHQsu.Image"), System.Drawing.Image)
+        Me.HelpUserRegistrationMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.HelpUserRegistrationMenuItem.Name = "MnuHQsu"
+        Me.HelpUserRegistrationMenuItem.Size = New System.Drawing.Size(286, 22)
+        Me.HelpUserRegistrationMenuItem.Text = "ユーザお問い合わせページ表示(&Q)"
+        '
+        'ToolStripSeparator43
+        '
+        Me.ToolStripSeparator43.Name = "ToolStripSeparator43"
+        Me.ToolStripSeparator43.Size = New System.Drawing.Size(283, 6)
+        '
+        'HelpVersionMenu
+        '
+        Me.HelpVersionMenu.Image = CType(resources.GetObject("MnuHVer.Image"), System.Drawing.Image)
+        Me.HelpVersionMenu.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.HelpVersionMenu.Name = "MnuHVer"
+        Me.HelpVersionMenu.Size = New System.Drawing.Size(286, 22)
+        Me.HelpVersionMenu.Text = "バージョン情報(&V)"
+        '
+        'HelpAboutMenu
+        '
+        Me.HelpAboutMenu.Image = CType(resources.GetObject("MnuHApn.Image"), System.Drawing.Image)
+        Me.HelpAboutMenu.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.HelpAboutMenu.Name = "MnuHApn"
+        Me.HelpAboutMenu.Size = New System.Drawing.Size(286, 22)
+        Me.HelpAboutMenu.Text = "製品番号(&A)"
+        '
+        'ToolStripSeparator44
+        '
+        Me.ToolStripSeparator44.Name = "ToolStripSeparator44"
+        Me.ToolStripSeparator44.Size = New System.Drawing.Size(283, 6)
+        '
+        'HelpFolderMenu
+        '
+        Me.HelpFolderMenu.Image = CType(resources.GetObject("MnuHFol.Image"), System.Drawing.Image)
+        Me.HelpFolderMenu.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.HelpFolderMenu.Name = "MnuHFol"
+        Me.HelpFolderMenu.Size = New System.Drawing.Size(286, 22)
+        Me.HelpFolderMenu.Text = "『見積番』フォルダを開く(&F)"
+        '
+        'HelpExeFolderMenuItem
+        '
+        Me.HelpExeFolderMenuItem.Image = CType(resources.GetObject("MnuHExe.Image"), System.Drawing.Image)
+        Me.HelpExeFolderMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.HelpExeFolderMenuItem.Name = "MnuHExe"
+        Me.HelpExeFolderMenuItem.Size = New System.Drawing.Size(286, 22)
+        Me.HelpExeFolderMenuItem.Text = "『見積番』選択でフォルダを開く(&M)"
+        '
+        'HelpNotifyMenu
+        '
+        Me.HelpNotifyMenu.Image = CType(resources.GetObject("MnuHNtf.Image"), System.Drawing.Image)
+        Me.HelpNotifyMenu.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.HelpNotifyMenu.Name = "MnuHNtf"
+        Me.HelpNotifyMenu.Size = New System.Drawing.Size(286, 22)
+        Me.HelpNotifyMenu.Text = "ネットワークフォルダを開く(&N)"
+        '
+        'ToolStripSeparator45
+        '
+        Me.ToolStripSeparator45.Name = "ToolStripSeparator45"
+        Me.ToolStripSeparator45.Size = New System.Drawing.Size(283, 6)
+        '
+        'HelpDataCapacityMenuItem
+        '
+        Me.HelpDataCapacityMenuItem.Image = CType(resources.GetObject("MnuHCpc.Image"), System.Drawing.Image)
+        Me.HelpDataCapacityMenuItem.Name = "MnuHCpc"
+        Me.HelpDataCapacityMenuItem.Size = New System.Drawing.Size(286, 22)
+        Me.HelpDataCapacityMenuItem.Text = "データ容量表示(&D)"
+        '
+        'MenuStrip
+        '
+        Me.MenuStrip.BackColor = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolsMenu, Me.FileMenu, Me.EditMenu, Me.ViewMenu, Me.UtilityMenu, Me.MacroMenu, Me.ReportMenu, Me.SettingsMenu, Me.HelpMenu2})
+        Me.MenuStrip.Location = New System.Drawing.Point(0, 0)
+        Me.MenuStrip.Name = "MenuStrip"
+        Me.MenuStrip.Padding = New System.Windows.Forms.Padding(7, 2, 0, 2)
+        Me.MenuStrip.Size = New System.Drawing.Size(1081, 26)
+        Me.MenuStrip.TabIndex = 5
+        Me.MenuStrip.Text = "MenuStrip"
+        '
+        'ToolsMenu
+        '
+        Me.ToolsMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolsItem1MenuItem, Me.ToolStripSeparator9, Me.ToolsItem2MenuItem, Me.ToolsItem3MenuItem, Me.ToolsItem4MenuItem, Me.ToolsItem5MenuItem, Me.ToolStripSeparator15, Me.MnuAEnd})
+        Me.ToolsMenu.Name = "MnuA"
+        Me.ToolsMenu.Size = New System.Drawing.Size(62, 22)
+        Me.ToolsMenu.Text = "画面(&A)"
+        '
+        'ToolsItem1MenuItem
+        '
+        Me.ToolsItem1MenuItem.Image = CType(resources.GetObject("MnuAAas.Image"), System.Drawing.Image)
+        Me.ToolsItem1MenuItem.Name = "MnuAAas"
+        Me.ToolsItem1MenuItem.ShortcutKeys = System.Windows.Forms.Keys.F11
+        Me.ToolsItem1MenuItem.Size = New System.Drawing.Size(239, 22)
+        Me.ToolsItem1MenuItem.Text = "一覧選択(&S)"
+        '
+        'ToolStripSeparator9
+        '
+        Me.ToolStripSeparator9.Name = "ToolStripSeparator9"
+        Me.ToolStripSeparator9.Size = New System.Drawing.Size(236, 6)
+        '
+        'ToolsItem2MenuItem
+        '
+        Me.ToolsItem2MenuItem.Image = CType(resources.GetObject("MnuAAaf.Image"), System.Drawing.Image)
+        Me.ToolsItem2MenuItem.Name = "MnuAAaf"
+        Me.ToolsItem2MenuItem.ShortcutKeys = System.Windows.Forms.Keys.F12
+        Me.ToolsItem2MenuItem.Size = New System.Drawing.Size(239, 22)
+        Me.ToolsItem2MenuItem.Text = "書式入力(&F)"
+        '
+        'ToolsItem3MenuItem
+        '
+        Me.ToolsItem3MenuItem.Image = CType(resources.GetObject("MnuAAao.Image"), System.Drawing.Image)
+        Me.ToolsItem3MenuItem.Name = "MnuAAao"
+        Me.ToolsItem3MenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.F12), System.Windows.Forms.Keys)
+        Me.ToolsItem3MenuItem.Size = New System.Drawing.Size(239, 22)
+        Me.ToolsItem3MenuItem.Text = "表書入力(&O)"
+        '
+        'ToolsItem4MenuItem
+        '
+        Me.ToolsItem4MenuItem.Image = CType(resources.GetObject("MnuAAam.Image"), System.Drawing.Image)
+        Me.ToolsItem4MenuItem.Name = "MnuAAam"
+        Me.ToolsItem4MenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F12), System.Windows.Forms.Keys)
+        Me.ToolsItem4MenuItem.Size = New System.Drawing.Size(239, 22)
+        Me.ToolsItem4MenuItem.Text = "明細入力(&M)"
+        '
+        'ToolsItem5MenuItem
+        '
+        Me.ToolsItem5MenuItem.Image = CType(resources.GetObject("MnuAAar.Image"), System.Drawing.Image)
+        Me.ToolsItem5MenuItem.Name = "MnuAAar"
+        Me.ToolsItem5MenuItem.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
+            Or System.Windows.Forms.Keys.F12), System.Windows.Forms.Keys)
+        Me.ToolsItem5MenuItem.Size = New System.Drawing.Size(239, 22)
+        Me.ToolsItem5MenuItem.Text = "備考入力(&R)"
+        '
+        'ToolStripSeparator15
+        '
+        Me.ToolStripSeparator15.Name = "ToolStripSeparator15"
+        Me.ToolStripSeparator15.Size = New System.Drawing.Size(236, 6)
+        '
+        'MnuAEnd
+        '
+        Me.MnuAEnd.Image = CType(resources.GetObject("MnuAEnd.Image"), System.Drawing.Image)
+        Me.MnuAEnd.Name = "MnuAEnd"
+        Me.MnuAEnd.Size = New System.Drawing.Size(239, 22)
+        Me.MnuAEnd.Text = "終了(&X)"
+        '
+        'UtilityMenu
+        '
+        Me.UtilityMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuUBipItem, Me.MenuUBiiItem, Me.MenuBilSeparator, Me.UtilityScanMenuItem, Me.UtilityReadMenuItem, Me.UtilitySearchMenuItem, Me.NumberSeparator, Me.UtilityBookmarkMenuItem, Me.UtilityNotebookMenuItem, Me.MnuSepZip, Me.UtilityZipAddMenuItem, Me.UtilityZipExtractMenuItem, Me.ToolStripSeparator28, Me.UtilityKeyCopyMenuItem, Me.UtilityKeyRemoveMenuItem, Me.UtilityKeyEditMenuItem, Me.ToolStripSeparator29, Me.UtilityMailMenuItem, Me.UtilityMailExportMenuItem, Me.UtilityBrowseMenuItem, Me.ToolStripSeparator30, Me.UtilityDataSetMenuItem, Me.UtilityDataCopyMenuItem, Me.TankSeparator, Me.UtilityTankMenuItem})
+        Me.UtilityMenu.Name = "MnuU"
+        Me.UtilityMenu.Size = New System.Drawing.Size(63, 22)
+        Me.UtilityMenu.Text = "機能(&U)"
+        '
+        'MenuUBipItem
+        '
+        Me.MenuUBipItem.Image = CType(resources.GetObject("MnuUBip.Image"), System.Drawing.Image)
+        Me.MenuUBipItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.MenuUBipItem.Name = "MnuUBip"
+        Me.MenuUBipItem.Size = New System.Drawing.Size(261, 22)
+        Me.MenuUBipItem.Text = "合計請求書印刷(&P)"
+        '
+        'MenuUBiiItem
+        '
+        Me.MenuUBiiItem.Image = CType(resources.GetObject("MnuUBii.Image"), System.Drawing.Image)
+        Me.MenuUBiiItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.MenuUBiiItem.Name = "MnuUBii"
+        Me.MenuUBiiItem.Size = New System.Drawing.Size(261, 22)
+        Me.MenuUBiiItem.Text = "合計請求書入力(&I)"
+        '
+        'MenuBilSeparator
+        '
+        Me.MenuBilSeparator.Name = "MnuSepBil"
+        Me.MenuBilSeparator.Size = New System.Drawing.Size(258, 6)
+        '
+        'UtilityScanMenuItem
+        '
+        Me.UtilityScanMenuItem.Image = CType(resources.GetObject("MnuUMsc.Image"), System.Drawing.Image)
+        Me.UtilityScanMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityScanMenuItem.Name = "MnuUMsc"
+        Me.UtilityScanMenuItem.ShortcutKeys = System.Windows.Forms.Keys.F4
+        Me.UtilityScanMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityScanMenuItem.Text = "マスタ呼出(&C)"
+        '
+        'UtilityReadMenuItem
+        '
+        Me.UtilityReadMenuItem.Image = CType(resources.GetObject("MnuUMsr.Image"), System.Drawing.Image)
+        Me.UtilityReadMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityReadMenuItem.Name = "MnuUMsr"
+        Me.UtilityReadMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.F4), System.Windows.Forms.Keys)
+        Me.UtilityReadMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityReadMenuItem.Text = "マスタ登録(&R)"
+        '
+        'UtilitySearchMenuItem
+        '
+        Me.UtilitySearchMenuItem.Image = CType(resources.GetObject("MnuUMse.Image"), System.Drawing.Image)
+        Me.UtilitySearchMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilitySearchMenuItem.Name = "MnuUMse"
+        Me.UtilitySearchMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.M), System.Windows.Forms.Keys)
+        Me.UtilitySearchMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilitySearchMenuItem.Text = "マスタ編集(&E)"
+        '
+        'NumberSeparator
+        '
+        Me.NumberSeparator.Name = "MnuSepNbr"
+        Me.NumberSeparator.Size = New System.Drawing.Size(258, 6)
+        '
+        'UtilityBookmarkMenuItem
+        '
+        Me.UtilityBookmarkMenuItem.Image = CType(resources.GetObject("MnuUNbk.Image"), System.Drawing.Image)
+        Me.UtilityBookmarkMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityBookmarkMenuItem.Name = "MnuUNbk"
+        Me.UtilityBookmarkMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityBookmarkMenuItem.Text = "簡易自動連番(&K)"
+        '
+        'UtilityNotebookMenuItem
+        '
+        Me.UtilityNotebookMenuItem.Image = CType(resources.GetObject("MnuUNbt.Image"), System.Drawing.Image)
+        Me.UtilityNotebookMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityNotebookMenuItem.Name = "MnuUNbt"
+        Me.UtilityNotebookMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityNotebookMenuItem.Text = "通し自動連番(&T)"
+        '
+        'MnuSepZip
+        '
+        Me.MnuSepZip.Name = "MnuSepZip"
+        Me.MnuSepZip.Size = New System.Drawing.Size(258, 6)
+        '
+        'UtilityZipAddMenuItem
+        '
+        Me.UtilityZipAddMenuItem.Image = CType(resources.GetObject("MnuUZpa.Image"), System.Drawing.Image)
+        Me.UtilityZipAddMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityZipAddMenuItem.Name = "MnuUZpa"
+        Me.UtilityZipAddMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F5), System.Windows.Forms.Keys)
+        Me.UtilityZipAddMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityZipAddMenuItem.Text = "郵便番号→住所変換(&Z)"
+        '
+        'UtilityZipExtractMenuItem
+        '
+        Me.UtilityZipExtractMenuItem.Image = CType(resources.GetObject("MnuUZpz.Image"), System.Drawing.Image)
+        Me.UtilityZipExtractMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityZipExtractMenuItem.Name = "MnuUZpz"
+        Me.UtilityZipExtractMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.F5), System.Windows.Forms.Keys)
+        Me.UtilityZipExtractMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityZipExtractMenuItem.Text = "住所→郵便番号変換(&A)"
+        '
+        'ToolStripSeparator28
+        '
+        Me.ToolStripSeparator28.Name = "ToolStripSeparator28"
+        Me.ToolStripSeparator28.Size = New System.Drawing.Size(258, 6)
+        '
+        'UtilityKeyCopyMenuItem
+        '
+        Me.UtilityKeyCopyMenuItem.Image = CType(resources.GetObject("MnuUKmc.Image"), System.Drawing.Image)
+        Me.UtilityKeyCopyMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityKeyCopyMenuItem.Name = "MnuUKmc"
+        Me.UtilityKeyCopyMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityKeyCopyMenuItem.Text = "顧客マスタ呼出(&F)"
+        '
+        'UtilityKeyRemoveMenuItem
+        '
+        Me.UtilityKeyRemoveMenuItem.Image = CType(resources.GetObject("MnuUKmr.Image"), System.Drawing.Image)
+        Me.UtilityKeyRemoveMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityKeyRemoveMenuItem.Name = "MnuUKmr"
+        Me.UtilityKeyRemoveMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityKeyRemoveMenuItem.Text = "顧客マスタ登録(&G)"
+        '
+        'UtilityKeyEditMenuItem
+        '
+        Me.UtilityKeyEditMenuItem.Image = CType(resources.GetObject("MnuUKme.Image"), System.Drawing.Image)
+        Me.UtilityKeyEditMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityKeyEditMenuItem.Name = "MnuUKme"
+        Me.UtilityKeyEditMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityKeyEditMenuItem.Text = "顧客マスタ編集(&H)"
+        '
+        'ToolStripSeparator29
+        '
+        Me.ToolStripSeparator29.Name = "ToolStripSeparator29"
+        Me.ToolStripSeparator29.Size = New System.Drawing.Size(258, 6)
+        '
+        'UtilityMailMenuItem
+        '
+        Me.UtilityMailMenuItem.Image = CType(resources.GetObject("MnuUMal.Image"), System.Drawing.Image)
+        Me.UtilityMailMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityMailMenuItem.Name = "MnuUMal"
+        Me.UtilityMailMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityMailMenuItem.Text = "メーラ起動(&M)"
+        '
+        'UtilityMailExportMenuItem
+        '
+        Me.UtilityMailExportMenuItem.Image = CType(resources.GetObject("MnuUMlx.Image"), System.Drawing.Image)
+        Me.UtilityMailExportMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityMailExportMenuItem.Name = "MnuUMlx"
+        Me.UtilityMailExportMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityMailExportMenuItem.Text = "独自メーラ起動(&U)"
+        '
+        'UtilityBrowseMenuItem
+        '
+        Me.UtilityBrowseMenuItem.Image = CType(resources.GetObject("MnuUBrw.Image"), System.Drawing.Image)
+        Me.UtilityBrowseMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityBrowseMenuItem.Name = "MnuUBrw"
+        Me.UtilityBrowseMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityBrowseMenuItem.Text = "ブラウザ起動(&B)"
+        '
+        'ToolStripSeparator30
+        '
+        Me.ToolStripSeparator30.Name = "ToolStripSeparator30"
+        Me.ToolStripSeparator30.Size = New System.Drawing.Size(258, 6)
+        '
+        'UtilityDataSetMenuItem
+        '
+        Me.UtilityDataSetMenuItem.Image = CType(resources.GetObject("MnuUDts.Image"), System.Drawing.Image)
+        Me.UtilityDataSetMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityDataSetMenuItem.Name = "MnuUDts"
+        Me.UtilityDataSetMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityDataSetMenuItem.Text = "日付全設定(&D)"
+        '
+        'UtilityDataCopyMenuItem
+        '
+        Me.UtilityDataCopyMenuItem.Image = CType(resources.GetObject("MnuUDtc.Image"), System.Drawing.Image)
+        Me.UtilityDataCopyMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityDataCopyMenuItem.Name = "MnuUDtc"
+        Me.UtilityDataCopyMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityDataCopyMenuItem.Text = "日付全消去(&L)"
+        '
+        'TankSeparator
+        '
+        Me.TankSeparator.Name = "MnuSepTnk"
+        Me.TankSeparator.Size = New System.Drawing.Size(258, 6)
+        '
+        'UtilityTankMenuItem
+        '
+        Me.UtilityTankMenuItem.Image = CType(resources.GetObject("MnuUTnk.Image"), System.Drawing.Image)
+        Me.UtilityTankMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityTankMenuItem.Name = "MnuUTnk"
+        Me.UtilityTankMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityTankMenuItem.Text = "単価反映(&N)"
+        '
+        'MacroMenu
+        '
+        Me.MacroMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MarkFirstMenuItem, Me.MarkJumpBackMenuItem, Me.MarkPreviousMenuItem, Me.ToolStripSeparator32, Me.MarkNextMenuItem, Me.MarkJumpAheadMenuItem, Me.MarkLastMenuItem, Me.SearchSeparator, Me.MarkScanMenuItem, Me.MarkScanUpMenuItem})
+        Me.MacroMenu.Name = "MnuM"
+        Me.MacroMenu.Size = New System.Drawing.Size(64, 22)
+        Me.MacroMenu.Text = "移動(&M)"
+        '
+        'MarkFirstMenuItem
+        '
+        Me.MarkFirstMenuItem.Image = CType(resources.GetObject("MnuMFst.Image"), System.Drawing.Image)
+        Me.MarkFirstMenuItem.Name = "MnuMFst"
+        Me.MarkFirstMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MarkFirstMenuItem.Text = "最初の書類に移動(&F)"
+        '
+        'MarkJumpBackMenuItem
+        '
+        Me.MarkJumpBackMenuItem.Image = CType(resources.GetObject("MnuMJpb.Image"), System.Drawing.Image)
+        Me.MarkJumpBackMenuItem.Name = "MnuMJpb"
+        Me.MarkJumpBackMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MarkJumpBackMenuItem.Text = "前の書類にジャンプ移動(&B)"
+        '
+        'MarkPreviousMenuItem
+        '
+        Me.MarkPreviousMenuItem.Image = CType(resources.GetObject("MnuMPre.Image"), System.Drawing.Image)
+        Me.MarkPreviousMenuItem.Name = "MnuMPre"
+        Me.MarkPreviousMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MarkPreviousMenuItem.Text = "前の書類に移動(&P)"
+        '
+        'ToolStripSeparator32
+        '
+        Me.ToolStripSeparator32.Name = "ToolStripSeparator32"
+        Me.ToolStripSeparator32.Size = New System.Drawing.Size(285, 6)
+        '
+        'MarkNextMenuItem
+        '
+        Me.MarkNextMenuItem.Image = CType(resources.GetObject("MnuMNxt.Image"), System.Drawing.Image)
+        Me.MarkNextMenuItem.Name = "MnuMNxt"
+        Me.MarkNextMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MarkNextMenuItem.Text = "後の書類に移動(&N)"
+        '
+        'MarkJumpAheadMenuItem
+        '
+        Me.MarkJumpAheadMenuItem.Image = CType(resources.GetObject("MnuMJpa.Image"), System.Drawing.Image)
+        Me.MarkJumpAheadMenuItem.Name = "MnuMJpa"
+        Me.MarkJumpAheadMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MarkJumpAheadMenuItem.Text = "後の書類にジャンプ移動(&A)"
+        '
+        'MarkLastMenuItem
+        '
+        Me.MarkLastMenuItem.Image = CType(resources.GetObject("MnuMLas.Image"), System.Drawing.Image)
+        Me.MarkLastMenuItem.Name = "MnuMLas"
+        Me.MarkLastMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MarkLastMenuItem.Text = "最後の書類に移動)&L)"
+        '
+        'SearchSeparator
+        '
+        Me.SearchSeparator.Name = "MnuSepSch"
+        Me.SearchSeparator.Size = New System.Drawing.Size(285, 6)
+        '
+        'MarkScanMenuItem
+        '
+        Me.MarkScanMenuItem.Image = CType(resources.GetObject("MnuMScm.Image"), System.Drawing.Image)
+        Me.MarkScanMenuItem.Name = "MnuMScm"
+        Me.MarkScanMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MarkScanMenuItem.Text = "前の条件検索に合致した書類に移動(&M)"
+        '
+        'MarkScanUpMenuItem
+        '
+        Me.MarkScanUpMenuItem.Image = CType(resources.GetObject("MnuMScu.Image"), System.Drawing.Image)
+        Me.MarkScanUpMenuItem.Name = "MnuMScu"
+        Me.MarkScanUpMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MarkScanUpMenuItem.Text = "後の条件検索に合致した書類に移動(&U)"
+        '
+        'ReportMenu
+        '
+        Me.ReportMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RecordCountMenuItem, Me.RecordCopyMenuItem, Me.ReportPrintMenu, Me.ReportDeleteMenu, Me.ReportCloseMenu, Me.ToolStripSeparator34, Me.ReportOptionsMenu, Me.ToolStripSeparator35, Me.ReportNotesMenu, Me.ReportMailMenu, Me.ReportSaveSnapshotMenu, Me.ReportSaveMenu, Me.ReportSaveLayoutMenu, Me.ReportMergeMenu, Me.ReportZipMenu, Me.ReportKeepLinkMenu, Me.ToolStripSeparator38, Me.ReportMaxMenu, Me.ToolStripSeparator39, Me.ReportNextPageMenu, Me.ToolStripSeparator37, Me.ReportNextRecordMenu})
+        Me.ReportMenu.Name = "MnuR"
+        Me.ReportMenu.Size = New System.Drawing.Size(74, 22)
+        Me.ReportMenu.Text = "行編集(&R)"
+        '
+        'RecordCountMenuItem
+        '
+        Me.RecordCountMenuItem.Image = CType(resources.GetObject("MnuRRct.Image"), System.Drawing.Image)
+        Me.RecordCountMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RecordCountMenuItem.Name = "MnuRRct"
+        Me.RecordCountMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RecordCountMenuItem.Text = "明細行切り取り(&T)"
+        '
+        'RecordCopyMenuItem
+        '
+        Me.RecordCopyMenuItem.Image = CType(resources.GetObject("MnuRRcp.Image"), System.Drawing.Image)
+        Me.RecordCopyMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RecordCopyMenuItem.Name = "MnuRRcp"
+        Me.RecordCopyMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RecordCopyMenuItem.Text = "明細行コピー(&C)"
+        '
+        'ReportPrintMenu
+        '
+        Me.ReportPrintMenu.Image = CType(resources.GetObject("MnuRRps.Image"), System.Drawing.Image)
+        Me.ReportPrintMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportPrintMenu.Name = "MnuRRps"
+        Me.ReportPrintMenu.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.E), System.Windows.Forms.Keys)
+        Me.ReportPrintMenu.Size = New System.Drawing.Size(223, 22)
+        Me.ReportPrintMenu.Text = "明細行貼り付け(&P)"
+        '
+        'ReportDeleteMenu
+        '
+        Me.ReportDeleteMenu.Image = CType(resources.GetObject("MnuRRdl.Image"), System.Drawing.Image)
+        Me.ReportDeleteMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportDeleteMenu.Name = "MnuRRdl"
+        Me.ReportDeleteMenu.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.L), System.Windows.Forms.Keys)
+        Me.ReportDeleteMenu.Size = New System.Drawing.Size(223, 22)
+        Me.ReportDeleteMenu.Text = "明細行削除(&D)"
+        '
+        'ReportCloseMenu
+        '
+        Me.ReportCloseMenu.Image = CType(resources.GetObject("MnuRRcl.Image"), System.Drawing.Image)
+        Me.ReportCloseMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportCloseMenu.Name = "MnuRRcl"
+        Me.ReportCloseMenu.Size = New System.Drawing.Size(223, 22)
+        Me.ReportCloseMenu.Text = "明細行クリア(&E)"
+        '
+        'ToolStripSeparator34
+        '
+        Me.ToolStripSeparator34.Name = "ToolStripSeparator34"
+        Me.ToolStripSeparator34.Size = New System.Drawing.Size(220, 6)
+        '
+        'ReportOptionsMenu
+        '
+        Me.ReportOptionsMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ReportExportTextMenu, Me.ReportExportCsvMenu, Me.ReportExportDocMenu, Me.ReportExportExcelMenu})
+        Me.ReportOptionsMenu.Image = CType(resources.GetObject("MnuRRxx.Image"), System.Drawing.Image)
+        Me.ReportOptionsMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportOptionsMenu.Name = "MnuRRxx"
+        Me.ReportOptionsMenu.Size = New System.Drawing.Size(223, 22)
+        Me.ReportOptionsMenu.Text = "複数明細行処理(&X)"
+        '
+        'ReportExportTextMenu
+        '
+        Me.ReportExportTextMenu.Image = CType(resources.GetObject("MnuRRxt2.Image"), System.Drawing.Image)
+        Me.ReportExportTextMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportExportTextMenu.Name = "MnuRRxt2"
+        Me.ReportExportTextMenu.Size = New System.Drawing.Size(202, 22)
+        Me.ReportExportTextMenu.Text = "複数明細行切り取り(&T)"
+        '
+        'ReportExportCsvMenu
+        '
+        Me.ReportExportCsvMenu.Image = CType(resources.GetObject("MnuRRxc2.Image"), System.Drawing.Image)
+        Me.ReportExportCsvMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportExportCsvMenu.Name = "MnuRRxc2"
+        Me.ReportExportCsvMenu.Size = New System.Drawing.Size(202, 22)
+        Me.ReportExportCsvMenu.Text = "複数明細行コピー(&C)"
+        '
+        'ReportExportDocMenu
+        '
+        Me.ReportExportDocMenu.Image = CType(resources.GetObject("MnuRRxd2.Image"), System.Drawing.Image)
+        Me.ReportExportDocMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportExportDocMenu.Name = "MnuRRxd2"
+        Me.ReportExportDocMenu.Size = New System.Drawing.Size(202, 22)
+        Me.ReportExportDocMenu.Text = "複数明細行削除(&D)"
+        '
+        'ReportExportExcelMenu
+        '
+        Me.ReportExportExcelMenu.Image = CType(resources.GetObject("MnuRRxl2.Image"), System.Drawing.Image)
+        Me.ReportExportExcelMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportExportExcelMenu.Name = "MnuRRxl2"
+        Me.ReportExportExcelMenu.Size = New System.Drawing.Size(202, 22)
+        Me.ReportExportExcelMenu.Text = "複数明細行クリア(&E)"
+        '
+        'ToolStripSeparator35
+        '
+        Me.ToolStripSeparator35.Name = "ToolStripSeparator35"
+        Me.ToolStripSeparator35.Size = New System.Drawing.Size(220, 6)
+        '
+        'ReportNotesMenu
+        '
+        Me.ReportNotesMenu.Image = CType(resources.GetObject("MnuRRno.Image"), System.Drawing.Image)
+        Me.ReportNotesMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportNotesMenu.Name = "MnuRRno"
+        Me.ReportNotesMenu.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.I), System.Windows.Forms.Keys)
+        Me.ReportNotesMenu.Size = New System.Drawing.Size(223, 22)
+        Me.ReportNotesMenu.Text = "通常行挿入(&I)"
+        '
+        'ReportMailMenu
+        '
+        Me.ReportMailMenu.Image = CType(resources.GetObject("MnuRRmi.Image"), System.Drawing.Image)
+        Me.ReportMailMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportMailMenu.Name = "MnuRRmi"
+        Me.ReportMailMenu.Size = New System.Drawing.Size(223, 22)
+        Me.ReportMailMenu.Text = "値引行挿入(&N)"
+        '
+        'ReportSaveSnapshotMenu
+        '
+        Me.ReportSaveSnapshotMenu.Image = CType(resources.GetObject("MnuRRss.Image"), System.Drawing.Image)
+        Me.ReportSaveSnapshotMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportSaveSnapshotMenu.Name = "MnuRRss"
+        Me.ReportSaveSnapshotMenu.Size = New System.Drawing.Size(223, 22)
+        Me.ReportSaveSnapshotMenu.Text = "小計行挿入(&S)"
+        '
+        'ReportSaveMenu
+        '
+        Me.ReportSaveMenu.Image = CType(resources.GetObject("MnuRRsm.Image"), System.Drawing.Image)
+        Me.ReportSaveMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportSaveMenu.Name = "MnuRRsm"
+        Me.ReportSaveMenu.Size = New System.Drawing.Size(223, 22)
+        Me.ReportSaveMenu.Text = "中計行挿入(&M)"
+        '
+        'ReportSaveLayoutMenu
+        '
+        Me.ReportSaveLayoutMenu.Image = CType(resources.GetObject("MnuRRsl.Image"), System.Drawing.Image)
+        Me.ReportSaveLayoutMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportSaveLayoutMenu.Name = "MnuRRsl"
+        Me.ReportSaveLayoutMenu.Size = New System.Drawing.Size(223, 22)
+        Me.ReportSaveLayoutMenu.Text = "大計行挿入(&L)"
+        '
+        'ReportMergeMenu
+        '
+        Me.ReportMergeMenu.Image = CType(resources.GetObject("MnuRRme.Image"), System.Drawing.Image)
+        Me.ReportMergeMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportMergeMenu.Name = "MnuRRme"
+        Me.ReportMergeMenu.Size = New System.Drawing.Size(223, 22)
+        Me.ReportMergeMenu.Text = "メモ行挿入(&O)"
+        '
+        'ReportZipMenu
+        '
+        Me.ReportZipMenu.Image = CType(resources.GetObject("MnuRRzp.Image"), System.Drawing.Image)
+        Me.ReportZipMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportZipMenu.Name = "MnuRRzp"
+        Me.ReportZipMenu.Size = New System.Drawing.Size(223, 22)
+        Me.ReportZipMenu.Text = "雑費行挿入(&Z)"
+        '
+        'ReportKeepLinkMenu
+        '
+        Me.ReportKeepLinkMenu.Image = CType(resources.GetObject("MnuRRkl.Image"), System.Drawing.Image)
+        Me.ReportKeepLinkMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportKeepLinkMenu.Name = "MnuRRkl"
+        Me.ReportKeepLinkMenu.Size = New System.Drawing.Size(223, 22)
+        Me.ReportKeepLinkMenu.Text = "相殺行挿入(&K)"
+        '
+        'ToolStripSeparator38
+        '
+        Me.ToolStripSeparator38.Name = "ToolStripSeparator38"
+        Me.ToolStripSeparator38.Size = New System.Drawing.Size(220, 6)
+        '
+        'ReportMaxMenu
+        '
+        Me.ReportMaxMenu.Image = CType(resources.GetObject("MnuRRmx.Image"), System.Drawing.Image)
+        Me.ReportMaxMenu.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ReportMaxMenu.Name = "MnuRRmx"
+        Me.ReportMaxMenu.Size = New System.Drawing.Size(223, 22)
+        Me.ReportMaxMenu.Text = "メモ行編集(&Q)"
+        '
+        'ToolStripSeparator39
+        '
+        Me.ToolStripSeparator39.Name = "ToolStripSeparator39"
+        Me.ToolStripSeparator39.Size = New System.Drawing.Size(220, 6)
+        '
+        'ReportNextPageMenu
+        '
+        Me.ReportNextPageMenu.Image = CType(resources.GetObject("MnuRNxp.Image"), System.Drawing.Image)
+        Me.ReportNextPageMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportNextPageMenu.Name = "MnuRNxp"
+        Me.ReportNextPageMenu.Size = New System.Drawing.Size(223, 22)
+        Me.ReportNextPageMenu.Text = "改ページ(&G)"
+        '
+        'ToolStripSeparator37
+        '
+        Me.ToolStripSeparator37.Name = "ToolStripSeparator37"
+        Me.ToolStripSeparator37.Size = New System.Drawing.Size(220, 6)
+        '
+        'ReportNextRecordMenu
+        '
+        Me.ReportNextRecordMenu.Image = CType(resources.GetObject("MnuRNxr.Image"), System.Drawing.Image)
+        Me.ReportNextRecordMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ReportNextRecordMenu.Name = "MnuRNxr"
+        Me.ReportNextRecordMenu.Size = New System.Drawing.Size(223, 22)
+        Me.ReportNextRecordMenu.Text = "最後の次行に移動(&V)"
+        '
+        'SettingsMenu
+        '
+        Me.SettingsMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SettingsInitMenu, Me.ToolStripSeparator36, Me.SettingsHeaderMenu, Me.ToolStripSeparator40, Me.SettingsPrintMenu, Me.MenuPwdSeparator, Me.MenuPwdItem, Me.SettingsUclSeparator, Me.SettingsUclMenu, Me.ToolStripSeparator41, Me.EsbMitMenuItem, Me.EsbKakMenuItem})
+        Me.SettingsMenu.Name = "MnuS"
+        Me.SettingsMenu.Size = New System.Drawing.Size(62, 22)
+        Me.SettingsMenu.Text = "設定(&S)"
+        '
+        'SettingsInitMenu
+        '
+        Me.SettingsInitMenu.Image = CType(resources.GetObject("MnuSIni.Image"), System.Drawing.Image)
+        Me.SettingsInitMenu.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.SettingsInitMenu.Name = "MnuSIni"
+        Me.SettingsInitMenu.Size = New System.Drawing.Size(208, 22)
+        Me.SettingsInitMenu.Text = "初期値設定(&I)"
+        '
+        'ToolStripSeparator36
+        '
+        Me.ToolStripSeparator36.Name = "ToolStripSeparator36"
+        Me.ToolStripSeparator36.Size = New System.Drawing.Size(205, 6)
+        '
+        'SettingsHeaderMenu
+        '
+        Me.SettingsHeaderMenu.Image = CType(resources.GetObject("MnuSHed.Image"), System.Drawing.Image)
+        Me.SettingsHeaderMenu.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.SettingsHeaderMenu.Name = "MnuSHed"
+        Me.SettingsHeaderMenu.Size = New System.Drawing.Size(208, 22)
+        Me.SettingsHeaderMenu.Text = "項目設定(&H)"
+        '
+        'ToolStripSeparator40
+        '
+        Me.ToolStripSeparator40.Name = "ToolStripSeparator40"
+        Me.ToolStripSeparator40.Size = New System.Drawing.Size(205, 6)
+        '
+        'SettingsPrintMenu
+        '
+        Me.SettingsPrintMenu.Image = CType(resources.GetObject("MnuSPrs.Image"), System.Drawing.Image)
+        Me.SettingsPrintMenu.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.SettingsPrintMenu.Name = "MnuSPrs"
+        Me.SettingsPrintMenu.Size = New System.Drawing.Size(208, 22)
+        Me.SettingsPrintMenu.Text = "印刷値設定(&P)"
+        '
+        'MenuPwdSeparator
+        '
+        Me.MenuPwdSeparator.Name = "MnuSepPwd"
+        Me.MenuPwdSeparator.Size = New System.Drawing.Size(205, 6)
+        '
+        'MenuPwdItem
+        '
+        Me.MenuPwdItem.Image = CType(resources.GetObject("MnuSPwd.Image"), System.Drawing.Image)
+        Me.MenuPwdItem.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.MenuPwdItem.Name = "MnuSPwd"
+        Me.MenuPwdItem.Size = New System.Drawing.Size(208, 22)
+        Me.MenuPwdItem.Text = "簡易パスワード設定(&W)"
+        '
+        'SettingsUclSeparator
+        '
+        Me.SettingsUclSeparator.Name = "MnuSepUcl"
+        Me.SettingsUclSeparator.Size = New System.Drawing.Size(205, 6)
+        '
+        'SettingsUclMenu
+        '
+        Me.SettingsUclMenu.Image = CType(resources.GetObject("MnuSUcl.Image"), System.Drawing.Image)
+        Me.SettingsUclMenu.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.SettingsUclMenu.Name = "MnuSUcl"
+        Me.SettingsUclMenu.Size = New System.Drawing.Size(208, 22)
+        Me.SettingsUclMenu.Text = "排他警告全クリア(&C)"
+        '
+        'ToolStripSeparator41
+        '
+        Me.ToolStripSeparator41.Name = "ToolStripSeparator41"
+        Me.ToolStripSeparator41.Size = New System.Drawing.Size(205, 6)
+        '
+        'EsbMitMenuItem
+        '
+        Me.EsbMitMenuItem.Image = CType(resources.GetObject("MnuSEsbM.Image"), System.Drawing.Image)
+        Me.EsbMitMenuItem.Name = "MnuSEsbM"
+        Me.EsbMitMenuItem.Size = New System.Drawing.Size(208, 22)
+        Me.EsbMitMenuItem.Text = "『電子印鑑番』認印作成"
+        '
+        'EsbKakMenuItem
+        '
+        Me.EsbKakMenuItem.Image = CType(resources.GetObject("MnuSEsbK.Image"), System.Drawing.Image)
+        Me.EsbKakMenuItem.Name = "MnuSEsbK"
+        Me.EsbKakMenuItem.Size = New System.Drawing.Size(208, 22)
+        Me.EsbKakMenuItem.Text = "『電子印鑑番』角印作成"
+        '
+        'PnlTop1
+        '
+        Me.PnlTop1.Controls.Add(Me.GridContainer)
+        Me.PnlTop1.Controls.Add(Me.XpnTop1)
+        Me.PnlTop1.Controls.Add(Me.SecondaryToolStrip)
+        Me.PnlTop1.Controls.Add(Me.ToolBar)
+        Me.PnlTop1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PnlTop1.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.PnlTop1.Location = New System.Drawing.Point(0, 26)
+        Me.PnlTop1.Name = "PnlTop1"
+        Me.PnlTop1.Size = New System.Drawing.Size(1081, 206)
+        Me.PnlTop1.TabIndex = 9
+        '
+        'GridContainer
+        '
+        Me.GridContainer.Controls.Add(Me.SheetGrid)
+        Me.GridContainer.Dock = System.Windows.Forms.DockStyle.Top
+        Me.GridContainer.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.GridContainer.GradientEffect = New GrapeCity.Win.Common.GradientEffect(GrapeCity.Win.Common.GradientStyle.ToBottomLeft, GrapeCity.Win.Common.GradientDirection.Horizontal, System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
+        Me.GridContainer.Location = New System.Drawing.Point(0, 136)
+        Me.GridContainer.Name = "XpnZ061"
+        Me.GridContainer.Size = New System.Drawing.Size(1081, 56)
+        Me.GridContainer.TabIndex = 6
+        Me.GridContainer.Visible = False
+        '
+        'SheetGrid
+        '
+        Me.SheetGrid.Data = CType(resources.GetObject("XtaZ061.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
+        Me.SheetGrid.Location = New System.Drawing.Point(8, 0)
+        Me.SheetGrid.Name = "XtaZ061"
+        Me.SheetGrid.Size = New System.Drawing.Size(530, 48)
+        Me.SheetGrid.TabIndex = 1
+        Me.SheetGrid.TabStop = False
+        '
+        'XpnTop1
+        '
+        Me.XpnTop1.Controls.Add(Me.CheckPanel)
+        Me.XpnTop1.Controls.Add(Me.XtaNav1)
+        Me.XpnTop1.Controls.Add(Me.GroupPicture)
+        Me.XpnTop1.Controls.Add(Me.GroupLabel)
+        Me.XpnTop1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.XpnTop1.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.XpnTop1.GradientEffect = New GrapeCity.Win.Common.GradientEffect(GrapeCity.Win.Common.GradientStyle.ToBottomLeft, GrapeCity.Win.Common.GradientDirection.Horizontal, System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
+        Me.XpnTop1.Location = New System.Drawing.Point(0, 86)
+        Me.XpnTop1.Name = "XpnTop1"
+        Me.XpnTop1.Size = New System.Drawing.Size(1081, 50)
+        Me.XpnTop1.TabIndex = 5
+        '
+        'CheckPanel
+        '
+        Me.CheckPanel.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.CheckPanel.BackColor = System.Drawing.Color.Transparent
+        Me.CheckPanel.Controls.Add(Me.DelimitedCheckBox)
+        Me.CheckPanel.Controls.Add(Me.DelimiterSetCheckBox)
+        Me.CheckPanel.Location = New System.Drawing.Point(921, 4)
+        Me.CheckPanel.Name = "PnlChk1"
+        Me.CheckPanel.Size = New System.Drawing.Size(160, 40)
+        Me.CheckPanel.TabIndex = 5
+        '
+        'DelimitedCheckBox
+        '
+        Me.DelimitedCheckBox.AutoSize = True
+        Me.DelimitedCheckBox.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.DelimitedCheckBox.ForeColor = System.Drawing.Color.White
+        Me.DelimitedCheckBox.Location = New System.Drawing.Point(2, 20)
+        Me.DelimitedCheckBox.Name = "ChkDlm1"
+        Me.DelimitedCheckBox.Size = New System.Drawing.Size(132, 16)
+        Me.DelimitedCheckBox.TabIndex = 1
+        Me.DelimitedCheckBox.TabStop = False
+        Me.DelimitedCheckBox.Text = "明細行入力削除確認"
+        Me.DelimitedCheckBox.UseVisualStyleBackColor = True
+        '
+        'DelimiterSetCheckBox
+        '
+        Me.DelimiterSetCheckBox.AutoSize = True
+        Me.DelimiterSetCheckBox.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.DelimiterSetCheckBox.ForeColor = System.Drawing.Color.White
+        Me.DelimiterSetCheckBox.Location = New System.Drawing.Point(2, 2)
+        Me.DelimiterSetCheckBox.Name = "ChkDls1"
+        Me.DelimiterSetCheckBox.Size = New System.Drawing.Size(144, 16)
+        Me.DelimiterSetCheckBox.TabIndex = 0
+        Me.DelimiterSetCheckBox.TabStop = False
+        Me.DelimiterSetCheckBox.Text = "一覧選択書類削除確認"
+        Me.DelimiterSetCheckBox.UseVisualStyleBackColor = True
+        '
+        'XtaNav1
+        '
+        Me.XtaNav1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.XtaNav1.Data = CType(resources.GetObject("XtaNav1.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
+        Me.XtaNav1.Location = New System.Drawing.Point(585, 8)
+        Me.XtaNav1.Name = "XtaNav1"
+        Me.XtaNav1.Size = New System.Drawing.Size(320, 32)
+        Me.XtaNav1.TabIndex = 4
+        Me.XtaNav1.TabStop = False
+        '
+        'GroupPicture
+        '
+        Me.GroupPicture.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.GroupPicture.Image = CType(resources.GetObject("PicGrp1.Image"), System.Drawing.Image)
+        Me.GroupPicture.Location = New System.Drawing.Point(8, 8)
+        Me.GroupPicture.Name = "PicGrp1"
+        Me.GroupPicture.Size = New System.Drawing.Size(32, 32)
+        Me.GroupPicture.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.GroupPicture.TabIndex = 3
+        Me.GroupPicture.TabStop = False
+        '
+        'GroupLabel
+        '
+        Me.GroupLabel.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GroupLabel.BackColor = System.Drawing.Color.Transparent
+        Me.GroupLabel.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.GroupLabel.ForeColor = System.Drawing.Color.White
+        Me.GroupLabel.Location = New System.Drawing.Point(40, 8)
+        Me.GroupLabel.Name = "LblGrp1"
+        Me.GroupLabel.Size = New System.Drawing.Size(529, 32)
+        Me.GroupLabel.TabIndex = 1
+        Me.GroupLabel.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'SecondaryToolStrip
+        '
+        Me.SecondaryToolStrip.AutoSize = False
+        Me.SecondaryToolStrip.BackColor = System.Drawing.Color.Lavender
+        Me.SecondaryToolStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
+        Me.SecondaryToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarBipButton, Me.ToolbarBiiButton, Me.ToolbarBilSeparator, Me.RectangleButton, Me.RecapButton, Me.RepeatButton, Me.ReadLinesButton, Me.ToolbarCloseButton, Me.ToolStripSeparator11, Me.ExtraSplitButton, Me.ToolStripSeparator12, Me.ToolbarNewButton, Me.ToolbarMinimizeButton, Me.ToolbarSaveButton, Me.ToolbarReportSaveButton, Me.ToolbarReportSaveLayoutButton, Me.ToolbarMenuButton, Me.ToolbarZoomButton, Me.ToolbarKeyButton, Me.ToolStripSeparator13, Me.ToolbarReportMaxButton, Me.ToolStripSeparator14, Me.ToolbarNextPageButton, Me.ToolStripSeparator16, Me.ToolbarNextRecordButton, Me.TankSeparator2, Me.ToolbarTankButton, Me.PageSeparator2, Me.ToolbarCopyPageButton, Me.ToolbarPastePageButton, Me.ToolbarPclButton, Me.ToolStripSeparator17})
+        Me.SecondaryToolStrip.Location = New System.Drawing.Point(0, 43)
+        Me.SecondaryToolStrip.Name = "TolAaa2"
+        Me.SecondaryToolStrip.Padding = New System.Windows.Forms.Padding(0)
+        Me.SecondaryToolStrip.Size = New System.Drawing.Size(1081, 43)
+        Me.SecondaryToolStrip.TabIndex = 4
+        '
+        'ToolbarBipButton
+        '
+        Me.ToolbarBipButton.Image = CType(resources.GetObject("TolBip.Image"), System.Drawing.Image)
+        Me.ToolbarBipButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarBipButton.Name = "TolBip"
+        Me.ToolbarBipButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarBipButton.Text = "合印"
+        Me.ToolbarBipButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarBipButton.ToolTipText = "合計請求書印刷"
+        '
+        'ToolbarBiiButton
+        '
+        Me.ToolbarBiiButton.Image = CType(resources.GetObject("TolBii.Image"), System.Drawing.Image)
+        Me.ToolbarBiiButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarBiiButton.Name = "TolBii"
+        Me.ToolbarBiiButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarBiiButton.Text = "合入"
+        Me.ToolbarBiiButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarBiiButton.ToolTipText = "合計請求書入力"
+        '
+        'ToolbarBilSeparator
+        '
+        Me.ToolbarBilSeparator.Name = "TolSepBil"
+        Me.ToolbarBilSeparator.Size = New System.Drawing.Size(6, 43)
+        '
+        'RectangleButton
+        '
+        Me.RectangleButton.Image = CType(resources.GetObject("TolRct.Image"), System.Drawing.Image)
+        Me.RectangleButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.RectangleButton.Name = "TolRct"
+        Me.RectangleButton.Size = New System.Drawing.Size(36, 40)
+        Me.RectangleButton.Text = "行切"
+        Me.RectangleButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.RectangleButton.ToolTipText = "明細行切り取り"
+        '
+        'RecapButton
+        '
+        Me.RecapButton.Image = CType(resources.GetObject("TolRcp.Image"), System.Drawing.Image)
+        Me.RecapButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.RecapButton.Name = "TolRcp"
+        Me.RecapButton.Size = New System.Drawing.Size(36, 40)
+        Me.RecapButton.Text = "行複"
+        Me.RecapButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.RecapButton.ToolTipText = "明細行コピー"
+        '
+        'RepeatButton
+        '
+        Me.RepeatButton.Image = CType(resources.GetObject("TolRps.Image"), System.Drawing.Image)
+        Me.RepeatButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.RepeatButton.Name = "TolRps"
+        Me.RepeatButton.Size = New System.Drawing.Size(36, 40)
+        Me.RepeatButton.Text = "行貼"
+        Me.RepeatButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.RepeatButton.ToolTipText = "明細行貼り付け (Ctrl+Ｅ)"
+        '
+        'ReadLinesButton
+        '
+        Me.ReadLinesButton.Image = CType(resources.GetObject("TolRdl.Image"), System.Drawing.Image)
+        Me.ReadLinesButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ReadLinesButton.Name = "TolRdl"
+        Me.ReadLinesButton.Size = New System.Drawing.Size(36, 40)
+        Me.ReadLinesButton.Text = "行削"
+        Me.ReadLinesButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ReadLinesButton.ToolTipText = "明細行削除"
+        '
+        'ToolbarCloseButton
+        '
+        Me.ToolbarCloseButton.Image = CType(resources.GetObject("TolRcl.Image"), System.Drawing.Image)
+        Me.ToolbarCloseButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarCloseButton.Name = "TolRcl"
+        Me.ToolbarCloseButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarCloseButton.Text = "行ク"
+        Me.ToolbarCloseButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarCloseButton.ToolTipText = "明細行クリア"
+        '
+        'ToolStripSeparator11
+        '
+        Me.ToolStripSeparator11.Name = "ToolStripSeparator11"
+        Me.ToolStripSeparator11.Size = New System.Drawing.Size(6, 43)
+        '
+        'ExtraSplitButton
+        '
+        Me.ExtraSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarTextMenuItem, Me.ToolbarCutMenuItem, Me.ToolbarDeleteMenuItem, Me.ToolbarListMenuItem})
+        Me.ExtraSplitButton.Image = CType(resources.GetObject("TolRxx.Image"), System.Drawing.Image)
+        Me.ExtraSplitButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ExtraSplitButton.Name = "TolRxx"
+        Me.ExtraSplitButton.Size = New System.Drawing.Size(48, 40)
+        Me.ExtraSplitButton.Text = "複行"
+        Me.ExtraSplitButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ExtraSplitButton.ToolTipText = "複数明細行処理"
+        '
+        'ToolbarTextMenuItem
+        '
+        Me.ToolbarTextMenuItem.BackColor = System.Drawing.Color.Lavender
+        Me.ToolbarTextMenuItem.Image = CType(resources.GetObject("TolRxt2.Image"), System.Drawing.Image)
+        Me.ToolbarTextMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ToolbarTextMenuItem.Name = "TolRxt2"
+        Me.ToolbarTextMenuItem.Size = New System.Drawing.Size(184, 22)
+        Me.ToolbarTextMenuItem.Text = "複数明細行切り取り"
+        '
+        'ToolbarCutMenuItem
+        '
+        Me.ToolbarCutMenuItem.BackColor = System.Drawing.Color.Lavender
+        Me.ToolbarCutMenuItem.Image = CType(resources.GetObject("TolRxc2.Image"), System.Drawing.Image)
+        Me.ToolbarCutMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ToolbarCutMenuItem.Name = "TolRxc2"
+        Me.ToolbarCutMenuItem.Size = New System.Drawing.Size(184, 22)
+        Me.ToolbarCutMenuItem.Text = "複数明細行コピー"
+        '
+        'ToolbarDeleteMenuItem
+        '
+        Me.ToolbarDeleteMenuItem.BackColor = System.Drawing.Color.Lavender
+        Me.ToolbarDeleteMenuItem.Image = CType(resources.GetObject("TolRxd2.Image"), System.Drawing.Image)
+        Me.ToolbarDeleteMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ToolbarDeleteMenuItem.Name = "TolRxd2"
+        Me.ToolbarDeleteMenuItem.Size = New System.Drawing.Size(184, 22)
+        Me.ToolbarDeleteMenuItem.Text = "複数明細行削除"
+        '
+        'ToolbarListMenuItem
+        '
+        Me.ToolbarListMenuItem.BackColor = System.Drawing.Color.Lavender
+        Me.ToolbarListMenuItem.Image = CType(resources.GetObject("TolRxl2.Image"), System.Drawing.Image)
+        Me.ToolbarListMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ToolbarListMenuItem.Name = "TolRxl2"
+        Me.ToolbarListMenuItem.Size = New System.Drawing.Size(184, 22)
+        Me.ToolbarListMenuItem.Text = "複数明細行クリア"
+        '
+        'ToolStripSeparator12
+        '
+        Me.ToolStripSeparator12.Name = "ToolStripSeparator12"
+        Me.ToolStripSeparator12.Size = New System.Drawing.Size(6, 43)
+        '
+        'ToolbarNewButton
+        '
+        Me.ToolbarNewButton.Image = CType(resources.GetObject("TolRno.Image"), System.Drawing.Image)
+        Me.ToolbarNewButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarNewButton.Name = "TolRno"
+        Me.ToolbarNewButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarNewButton.Text = "通常"
+        Me.ToolbarNewButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarNewButton.ToolTipText = "通常行挿入 (Ctrl+I)"
+        '
+        'ToolbarMinimizeButton
+        '
+        Me.ToolbarMinimizeButton.Image = CType(resources.GetObject("TolRmi.Image"), System.Drawing.Image)
+        Me.ToolbarMinimizeButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarMinimizeButton.Name = "TolRmi"
+        Me.ToolbarMinimizeButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarMinimizeButton.Text = "値引"
+        Me.ToolbarMinimizeButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarMinimizeButton.ToolTipText = "値引行挿入"
+        '
+        'ToolbarSaveButton
+        '
+        Me.ToolbarSaveButton.Image = CType(resources.GetObject("TolRss.Image"), System.Drawing.Image)
+        Me.ToolbarSaveButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarSaveButton.Name = "TolRss"
+        Me.ToolbarSaveButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarSaveButton.Text = "小計"
+        Me.ToolbarSaveButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarSaveButton.ToolTipText = "小計行挿入"
+        '
+        'ToolbarReportSaveButton
+        '
+        Me.ToolbarReportSaveButton.Image = CType(resources.GetObject("TolRsm.Image"), System.Drawing.Image)
+        Me.ToolbarReportSaveButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarReportSaveButton.Name = "TolRsm"
+        Me.ToolbarReportSaveButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarReportSaveButton.Text = "中計"
+        Me.ToolbarReportSaveButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarReportSaveButton.ToolTipText = "中計行挿入"
+        '
+        'ToolbarReportSaveLayoutButton
+        '
+        Me.ToolbarReportSaveLayoutButton.Image = CType(resources.GetObject("TolRsl.Image"), System.Drawing.Image)
+        Me.ToolbarReportSaveLayoutButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarReportSaveLayoutButton.Name = "TolRsl"
+        Me.ToolbarReportSaveLayoutButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarReportSaveLayoutButton.Text = "大計"
+        Me.ToolbarReportSaveLayoutButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarReportSaveLayoutButton.ToolTipText = "大計行挿入"
+        '
+        'ToolbarMenuButton
+        '
+        Me.ToolbarMenuButton.Image = CType(resources.GetObject("TolRme.Image"), System.Drawing.Image)
+        Me.ToolbarMenuButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarMenuButton.Name = "TolRme"
+        Me.ToolbarMenuButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarMenuButton.Text = "メモ"
+        Me.ToolbarMenuButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarMenuButton.ToolTipText = "メモ行挿入"
+        '
+        'ToolbarZoomButton
+        '
+        Me.ToolbarZoomButton.Image = CType(resources.GetObject("TolRzp.Image"), System.Drawing.Image)
+        Me.ToolbarZoomButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarZoomButton.Name = "TolRzp"
+        Me.ToolbarZoomButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarZoomButton.Text = "雑費"
+        Me.ToolbarZoomButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarZoomButton.ToolTipText = "雑費行挿入"
+        '
+        'ToolbarKeyButton
+        '
+        Me.ToolbarKeyButton.Image = CType(resources.GetObject("TolRkl.Image"), System.Drawing.Image)
+        Me.ToolbarKeyButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarKeyButton.Name = "TolRkl"
+        Me.ToolbarKeyButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarKeyButton.Text = "相殺"
+        Me.ToolbarKeyButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarKeyButton.ToolTipText = "相殺行挿入"
+        '
+        'ToolStripSeparator13
+        '
+        Me.ToolStripSeparator13.Name = "ToolStripSeparator13"
+        Me.ToolStripSeparator13.Size = New System.Drawing.Size(6, 43)
+        '
+        'ToolbarReportMaxButton
+        '
+        Me.ToolbarReportMaxButton.Image = CType(resources.GetObject("TolRmx.Image"), System.Drawing.Image)
+        Me.ToolbarReportMaxButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarReportMaxButton.Name = "TolRmx"
+        Me.ToolbarReportMaxButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarReportMaxButton.Text = "メ編"
+        Me.ToolbarReportMaxButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarReportMaxButton.ToolTipText = "メモ行編集"
+        '
+        'ToolStripSeparator14
+        '
+        Me.ToolStripSeparator14.Name = "ToolStripSeparator14"
+        Me.ToolStripSeparator14.Size = New System.Drawing.Size(6, 43)
+        '
+        'ToolbarNextPageButton
+        '
+        Me.ToolbarNextPageButton.Image = CType(resources.GetObject("TolNxp.Image"), System.Drawing.Image)
+        Me.ToolbarNextPageButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarNextPageButton.Name = "TolNxp"
+        Me.ToolbarNextPageButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarNextPageButton.Text = "改頁"
+        Me.ToolbarNextPageButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarNextPageButton.ToolTipText = "改ページ"
+        '
+        'ToolStripSeparator16
+        '
+        Me.ToolStripSeparator16.Name = "ToolStripSeparator16"
+        Me.ToolStripSeparator16.Size = New System.Drawing.Size(6, 43)
+        '
+        'ToolbarNextRecordButton
+        '
+        Me.ToolbarNextRecordButton.Image = CType(resources.GetObject("TolNxr.Image"), System.Drawing.Image)
+        Me.ToolbarNextRecordButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarNextRecordButton.Name = "TolNxr"
+        Me.ToolbarNextRecordButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarNextRecordButton.Text = "後移"
+        Me.ToolbarNextRecordButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarNextRecordButton.ToolTipText = "最後の次行に移動"
+        '
+        'TankSeparator2
+        '
+        Me.TankSeparator2.Name = "TolSepTnk"
+        Me.TankSeparator2.Size = New System.Drawing.Size(6, 43)
+        '
+        'ToolbarTankButton
+        '
+        Me.ToolbarTankButton.Image = CType(resources.GetObject("TolTnk.Image"), System.Drawing.Image)
+        Me.ToolbarTankButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarTankButton.Name = "TolTnk"
+        Me.ToolbarTankButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarTankButton.Text = "単価"
+        Me.ToolbarTankButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarTankButton.ToolTipText = "単価反映"
+        '
+        'PageSeparator2
+        '
+        Me.PageSeparator2.Name = "TolSepPge"
+        Me.PageSeparator2.Size = New System.Drawing.Size(6, 43)
+        '
+        'ToolbarCopyPageButton
+        '
+        Me.ToolbarCopyPageButton.Image = CType(resources.GetObject("TolPcp.Image"), System.Drawing.Image)
+        Me.ToolbarCopyPageButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarCopyPageButton.Name = "TolPcp"
+        Me.ToolbarCopyPageButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarCopyPageButton.Text = "頁複"
+        Me.ToolbarCopyPageButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarCopyPageButton.ToolTipText = "「備考入力」ページコピー"
+        '
+        'ToolbarPastePageButton
+        '
+        Me.ToolbarPastePageButton.Image = CType(resources.GetObject("TolPps.Image"), System.Drawing.Image)
+        Me.ToolbarPastePageButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarPastePageButton.Name = "TolPps"
+        Me.ToolbarPastePageButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarPastePageButton.Text = "頁貼"
+        Me.ToolbarPastePageButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarPastePageButton.ToolTipText = "「備考入力」ページ貼り付け"
+        '
+        'ToolbarPclButton
+        '
+        Me.ToolbarPclButton.Image = CType(resources.GetObject("TolPcl.Image"), System.Drawing.Image)
+        Me.ToolbarPclButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarPclButton.Name = "TolPcl"
+        Me.ToolbarPclButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarPclButton.Text = "頁ク"
+        Me.ToolbarPclButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarPclButton.ToolTipText = "「備考入力」ページクリア"
+        '
+        'ToolStripSeparator17
+        '
+        Me.ToolStripSeparator17.Name = "ToolStripSeparator17"
+        Me.ToolStripSeparator17.Size = New System.Drawing.Size(6, 43)
+        '
+        'ToolBar
+        '
+        Me.ToolBar.AutoSize = False
+        Me.ToolBar.BackColor = System.Drawing.Color.Lavender
+        Me.ToolBar.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
+        Me.ToolBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SaveToolButton, Me.ToolStripSeparator01, Me.PrintToolButton, Me.PrintPreviewToolButton, Me.TolPdf, Me.ToolStripSeparator02, Me.NewWindowToolButton, Me.ToolStripSeparator03, Me.FileCopyToolButton, Me.FileMoveToolButton, Me.FileDownloadToolButton, Me.ToolStripSeparator04, Me.FlexSplitButton, Me.ToolStripSeparator05, Me.CutToolButton, Me.CopyToolButton, Me.PasteToolButton, Me.toolStripSeparator06, Me.FindToolButton, Me.FindNextToolButton, Me.ToolStripSeparator07, Me.GroupButton, Me.SampleButton, Me.ToolStripSeparator08, Me.MiscButton, Me.MeasureButton, Me.MouseButton, Me.ToolStripSeparator09, Me.InitializeButton, Me.PrintButton, Me.ToolStripSeparator10})
+        Me.ToolBar.Location = New System.Drawing.Point(0, 0)
+        Me.ToolBar.Name = "TolAaa1"
+        Me.ToolBar.Padding = New System.Windows.Forms.Padding(0)
+        Me.ToolBar.Size = New System.Drawing.Size(1081, 43)
+        Me.ToolBar.TabIndex = 1
+        '
+        'SaveToolButton
+        '
+        Me.SaveToolButton.Image = CType(resources.GetObject("TolSve.Image"), System.Drawing.Image)
+        Me.SaveToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.SaveToolButton.Name = "TolSve"
+        Me.SaveToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.SaveToolButton.Text = "保存"
+        Me.SaveToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.SaveToolButton.ToolTipText = "保存 (Ctrl+S)"
+        '
+        'ToolStripSeparator01
+        '
+        Me.ToolStripSeparator01.Name = "ToolStripSeparator01"
+        Me.ToolStripSeparator01.Size = New System.Drawing.Size(6, 43)
+        '
+        'PrintToolButton
+        '
+        Me.PrintToolButton.Image = CType(resources.GetObject("TolPrt.Image"), System.Drawing.Image)
+        Me.PrintToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.PrintToolButton.Name = "TolPrt"
+        Me.PrintToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.PrintToolButton.Text = "印刷"
+        Me.PrintToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.PrintToolButton.ToolTipText = "印刷 (Ctrl+P)"
+        '
+        'PrintPreviewToolButton
+        '
+        Me.PrintPreviewToolButton.Image = CType(resources.GetObject("TolPrv.Image"), System.Drawing.Image)
+        Me.PrintPreviewToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.PrintPreviewToolButton.Name = "TolPrv"
+        Me.PrintPreviewToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.PrintPreviewToolButton.Text = "プレ"
+        Me.PrintPreviewToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.PrintPreviewToolButton.ToolTipText = "印刷プレビュ (Ctrl+Shift+P)"
+        '
+        'TolPdf
+        '
+        Me.TolPdf.Image = CType(resources.GetObject("TolPdf.Image"), System.Drawing.Image)
+        Me.TolPdf.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.TolPdf.Name = "TolPdf"
+        Me.TolPdf.Size = New System.Drawing.Size(35, 40)
+        Me.TolPdf.Text = "PDF"
+        Me.TolPdf.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.TolPdf.ToolTipText = "ＰＤＦ出力"
+        '
+        'ToolStripSeparator02
+        '
+        Me.ToolStripSeparator02.Name = "ToolStripSeparator02"
+        Me.ToolStripSeparator02.Size = New System.Drawing.Size(6, 43)
+        '
+        'NewWindowToolButton
+        '
+        Me.NewWindowToolButton.Image = CType(resources.GetObject("TolFnw.Image"), System.Drawing.Image)
+        Me.NewWindowToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.NewWindowToolButton.Name = "TolFnw"
+        Me.NewWindowToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.NewWindowToolButton.Text = "書新"
+        Me.NewWindowToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.NewWindowToolButton.ToolTipText = "書類ファイル新規作成 (Ctrl+N)"
+        '
+        'ToolStripSeparator03
+        '
+        Me.ToolStripSeparator03.Name = "ToolStripSeparator03"
+        Me.ToolStripSeparator03.Size = New System.Drawing.Size(6, 43)
+        '
+        'FileCopyToolButton
+        '
+        Me.FileCopyToolButton.Image = CType(resources.GetObject("TolFcp.Image"), System.Drawing.Image)
+        Me.FileCopyToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.FileCopyToolButton.Name = "TolFcp"
+        Me.FileCopyToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.FileCopyToolButton.Text = "書複"
+        Me.FileCopyToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.FileCopyToolButton.ToolTipText = "書類ファイルコピー"
+        '
+        'FileMoveToolButton
+        '
+        Me.FileMoveToolButton.Image = CType(resources.GetObject("TolFmv.Image"), System.Drawing.Image)
+        Me.FileMoveToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.FileMoveToolButton.Name = "TolFmv"
+        Me.FileMoveToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.FileMoveToolButton.Text = "書移"
+        Me.FileMoveToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.FileMoveToolButton.ToolTipText = "書類ファイル移動"
+        '
+        'FileDownloadToolButton
+        '
+        Me.FileDownloadToolButton.Image = CType(resources.GetObject("TolFdl.Image"), System.Drawing.Image)
+        Me.FileDownloadToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.FileDownloadToolButton.Name = "TolFdl"
+        Me.FileDownloadToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.FileDownloadToolButton.Text = "書削"
+        Me.FileDownloadToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.FileDownloadToolButton.ToolTipText = "書類ファイル削除 (Ctrl+L)"
+        '
+        'ToolStripSeparator04
+        '
+        Me.ToolStripSeparator04.Name = "ToolStripSeparator04"
+        Me.ToolStripSeparator04.Size = New System.Drawing.Size(6, 43)
+        '
+        'FlexSplitButton
+        '
+        Me.FlexSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExtraToolMenuItem1, Me.ExtraToolMenuItem2, Me.ExtraToolMenuItem3})
+        Me.FlexSplitButton.Image = CType(resources.GetObject("TolFlx.Image"), System.Drawing.Image)
+        Me.FlexSplitButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.FlexSplitButton.Name = "TolFlx"
+        Me.FlexSplitButton.Size = New System.Drawing.Size(48, 40)
+        Me.FlexSplitButton.Text = "複書"
+        Me.FlexSplitButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.FlexSplitButton.ToolTipText = "複数書類ファイル処理"
+        '
+        'ExtraToolMenuItem1
+        '
+        Me.ExtraToolMenuItem1.BackColor = System.Drawing.Color.Lavender
+        Me.ExtraToolMenuItem1.Image = CType(resources.GetObject("TolFcx2.Image"), System.Drawing.Image)
+        Me.ExtraToolMenuItem1.Name = "TolFcx2"
+        Me.ExtraToolMenuItem1.Size = New System.Drawing.Size(208, 22)
+        Me.ExtraToolMenuItem1.Text = "複数書類ファイルコピー"
+        '
+        'ExtraToolMenuItem2
+        '
+        Me.ExtraToolMenuItem2.BackColor = System.Drawing.Color.Lavender
+        Me.ExtraToolMenuItem2.Image = CType(resources.GetObject("TolFmx2.Image"), System.Drawing.Image)
+        Me.ExtraToolMenuItem2.Name = "TolFmx2"
+        Me.ExtraToolMenuItem2.Size = New System.Drawing.Size(208, 22)
+        Me.ExtraToolMenuItem2.Text = "複数書類ファイル移動"
+        '
+        'ExtraToolMenuItem3
+        '
+        Me.ExtraToolMenuItem3.BackColor = System.Drawing.Color.Lavender
+        Me.ExtraToolMenuItem3.Image = CType(resources.GetObject("TolFdx2.Image"), System.Drawing.Image)
+        Me.ExtraToolMenuItem3.Name = "TolFdx2"
+        Me.ExtraToolMenuItem3.Size = New System.Drawing.Size(208, 22)
+        Me.ExtraToolMenuItem3.Text = "複数書類ファイル削除"
+        '
+        'ToolStripSeparator05
+        '
+        Me.ToolStripSeparator05.Name = "ToolStripSeparator05"
+        Me.ToolStripSeparator05.Size = New System.Drawing.Size(6, 43)
+        '
+        'CutToolButton
+        '
+        Me.CutToolButton.Image = CType(resources.GetObject("TolCut.Image"), System.Drawing.Image)
+        Me.CutToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.CutToolButton.Name = "TolCut"
+        Me.CutToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.CutToolButton.Text = "切取"
+        Me.CutToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.CutToolButton.ToolTipText = "切り取り (Ctrl+X)"
+        '
+        'CopyToolButton
+        '
+        Me.CopyToolButton.Image = CType(resources.GetObject("TolCpy.Image"), System.Drawing.Image)
+        Me.CopyToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.CopyToolButton.Name = "TolCpy"
+        Me.CopyToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.CopyToolButton.Text = "複写"
+        Me.CopyToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.CopyToolButton.ToolTipText = "コピー (Ctrl+C)"
+        '
+        'PasteToolButton
+        '
+        Me.PasteToolButton.Image = CType(resources.GetObject("TolPst.Image"), System.Drawing.Image)
+        Me.PasteToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.PasteToolButton.Name = "TolPst"
+        Me.PasteToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.PasteToolButton.Text = "貼付"
+        Me.PasteToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.PasteToolButton.ToolTipText = "貼り付け (Ctrl+V)"
+        '
+        'toolStripSeparator06
+        '
+        Me.toolStripSeparator06.Name = "toolStripSeparator06"
+        Me.toolStripSeparator06.Size = New System.Drawing.Size(6, 43)
+        '
+        'FindToolButton
+        '
+        Me.FindToolButton.Image = CType(resources.GetObject("TolFnd.Image"), System.Drawing.Image)
+        Me.FindToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.FindToolButton.Name = "TolFnd"
+        Me.FindToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.FindToolButton.Text = "検索"
+        Me.FindToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.FindToolButton.ToolTipText = "検索 (Ctrl+F)"
+        '
+        'FindNextToolButton
+        '
+        Me.FindNextToolButton.Image = CType(resources.GetObject("TolFne.Image"), System.Drawing.Image)
+        Me.FindNextToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.FindNextToolButton.Name = "TolFne"
+        Me.FindNextToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.FindNextToolButton.Text = "次検"
+        Me.FindNextToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.FindNextToolButton.ToolTipText = "次を検索 (F3)"
+        '
+        'ToolStripSeparator07
+        '
+        Me.ToolStripSeparator07.Name = "ToolStripSeparator07"
+        Me.ToolStripSeparator07.Size = New System.Drawing.Size(6, 43)
+        '
+        'GroupButton
+        '
+        Me.GroupButton.Image = CType(resources.GetObject("TolGrj.Image"), System.Drawing.Image)
+        Me.GroupButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.GroupButton.Name = "TolGrj"
+        Me.GroupButton.Size = New System.Drawing.Size(36, 40)
+        Me.GroupButton.Text = "グ情"
+        Me.GroupButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.GroupButton.ToolTipText = "グループ情報表示"
+        '
+        'SampleButton
+        '
+        Me.SampleButton.Image = CType(resources.GetObject("TolSmp.Image"), System.Drawing.Image)
+        Me.SampleButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.SampleButton.Name = "TolSmp"
+        Me.SampleButton.Size = New System.Drawing.Size(36, 40)
+        Me.SampleButton.Text = "頁計"
+        Me.SampleButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.SampleButton.ToolTipText = "ページ合計額表示"
+        '
+        'ToolStripSeparator08
+        '
+        Me.ToolStripSeparator08.Name = "ToolStripSeparator08"
+        Me.ToolStripSeparator08.Size = New System.Drawing.Size(6, 43)
+        '
+        'MiscButton
+        '
+        Me.MiscButton.Image = CType(resources.GetObject("TolMsc.Image"), System.Drawing.Image)
+        Me.MiscButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.MiscButton.Name = "TolMsc"
+        Me.MiscButton.Size = New System.Drawing.Size(36, 40)
+        Me.MiscButton.Text = "マ呼"
+        Me.MiscButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.MiscButton.ToolTipText = "マスタ呼出 (F4)"
+        '
+        'MeasureButton
+        '
+        Me.MeasureButton.Image = CType(resources.GetObject("TolMsr.Image"), System.Drawing.Image)
+        Me.MeasureButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.MeasureButton.Name = "TolMsr"
+        Me.MeasureButton.Size = New System.Drawing.Size(36, 40)
+        Me.MeasureButton.Text = "マ登"
+        Me.MeasureButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.MeasureButton.ToolTipText = "マスタ登録 (Shift+F4)"
+        '
+        'MouseButton
+        '
+        Me.MouseButton.Image = CType(resources.GetObject("TolMse.Image"), System.Drawing.Image)
+        Me.MouseButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.MouseButton.Name = "TolMse"
+        Me.MouseButton.Size = New System.Drawing.Size(36, 40)
+        Me.MouseButton.Text = "マ編"
+        Me.MouseButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.MouseButton.ToolTipText = "マスタ編集 (Ctrl+M)"
+        '
+        'ToolStripSeparator09
+        '
+        Me.ToolStripSeparator09.Name = "ToolStripSeparator09"
+        Me.ToolStripSeparator09.Size = New System.Drawing.Size(6, 43)
+        '
+        'InitializeButton
+        '
+        Me.InitializeButton.Image = CType(resources.GetObject("TolIni.Image"), System.Drawing.Image)
+        Me.InitializeButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.InitializeButton.Name = "TolIni"
+        Me.InitializeButton.Size = New System.Drawing.Size(36, 40)
+        Me.InitializeButton.Text = "初設"
+        Me.InitializeButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.InitializeButton.ToolTipText = "初期値設定"
+        '
+        'PrintButton
+        '
+        Me.PrintButton.Image = CType(resources.GetObject("TolPrs.Image"), System.Drawing.Image)
+        Me.PrintButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.PrintButton.Name = "TolPrs"
+        Me.PrintButton.Size = New System.Drawing.Size(36, 40)
+        Me.PrintButton.Text = "印設"
+        Me.PrintButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.PrintButton.ToolTipText = "印刷値設定"
+        '
+        'ToolStripSeparator10
+        '
+        Me.ToolStripSeparator10.Name = "ToolStripSeparator10"
+        Me.ToolStripSeparator10.Size = New System.Drawing.Size(6, 43)
+        '
+        'LeftExpandPanel
+        '
+        Me.LeftExpandPanel.Controls.Add(Me.BtnCst1)
+        Me.LeftExpandPanel.Controls.Add(Me.PicExp1)
+        Me.LeftExpandPanel.Controls.Add(Me.MainSheet)
+        Me.LeftExpandPanel.Dock = System.Windows.Forms.DockStyle.Left
+        Me.LeftExpandPanel.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.LeftExpandPanel.GradientEffect = New GrapeCity.Win.Common.GradientEffect(GrapeCity.Win.Common.GradientStyle.ToBottomLeft, GrapeCity.Win.Common.GradientDirection.Horizontal, System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
+        Me.LeftExpandPanel.Location = New System.Drawing.Point(0, 232)
+        Me.LeftExpandPanel.Name = "XpnLft1"
+        Me.LeftExpandPanel.Size = New System.Drawing.Size(93, 471)
+        Me.LeftExpandPanel.TabIndex = 13
+        '
+        'BtnCst1
+        '
+        Me.BtnCst1.Image = CType(resources.GetObject("BtnCst1.Image"), System.Drawing.Image)
+        Me.BtnCst1.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.BtnCst1.Location = New System.Drawing.Point(8, 392)
+        Me.BtnCst1.Name = "BtnCst1"
+        Me.BtnCst1.Size = New System.Drawing.Size(76, 56)
+        Me.BtnCst1.TabIndex = 17
+        Me.BtnCst1.TabStop = False
+        Me.BtnCst1.Text = "特殊処理"
+        Me.BtnCst1.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.BtnCst1.UseVisualStyleBackColor = True
+        Me.BtnCst1.Visible = False
+        '
+        'PicExp1
+        '
+        Me.PicExp1.Image = CType(resources.GetObject("PicExp1.Image"), System.Drawing.Image)
+        Me.PicExp1.Location = New System.Drawing.Point(8, 360)
+        Me.PicExp1.Name = "PicExp1"
+        Me.PicExp1.Size = New System.Drawing.Size(76, 32)
+        Me.PicExp1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
+        Me.PicExp1.TabIndex = 16
+        Me.PicExp1.TabStop = False
+        Me.PicExp1.Visible = False
+        '
+        'MainSheet
+        '
+        Me.MainSheet.Data = CType(resources.GetObject("XtaAaa1.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
+        Me.MainSheet.Location = New System.Drawing.Point(15, 2)
+        Me.MainSheet.Name = "XtaAaa1"
+        Me.MainSheet.Size = New System.Drawing.Size(64, 345)
+        Me.MainSheet.TabIndex = 0
+        Me.MainSheet.TabStop = False
+        '
+        'BottomPanel
+        '
+        Me.BottomPanel.Controls.Add(Me.MainToolStrip)
+        Me.BottomPanel.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.BottomPanel.Location = New System.Drawing.Point(93, 640)
+        Me.BottomPanel.Name = "PnlBtm1"
+        Me.BottomPanel.Size = New System.Drawing.Size(988, 63)
+        Me.BottomPanel.TabIndex = 15
+        Me.BottomPanel.Visible = False
+        '
+        'MainToolStrip
+        '
+        Me.MainToolStrip.AutoSize = False
+        Me.MainToolStrip.BackColor = System.Drawing.Color.Lavender
+        Me.MainToolStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
+        Me.MainToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarBipZButton, Me.ToolbarBiiZButton, Me.ToolStripSeparator2, Me.ToolbarRctZButton, Me.ToolbarRcpZButton, Me.ToolbarRpsZButton, Me.ToolbarRdlZButton, Me.ToolbarRclZButton, Me.ToolStripSeparator8, Me.ToolbarRxxZSplitButton, Me.ToolStripSeparator18, Me.ToolbarRnoZButton, Me.ToolbarRmiZButton, Me.ToolbarRssZButton, Me.ToolbarRsmZButton, Me.ToolbarRslZButton, Me.ToolbarRmeZButton, Me.ToolbarRzpZButton, Me.ToolbarRklZButton, Me.ToolStripSeparator19, Me.ToolbarRmxZButton, Me.ToolStripSeparator20, Me.ToolbarNxpZButton, Me.ToolStripSeparator21, Me.ToolbarNxrZButton, Me.ToolStripSeparator26, Me.ToolbarTnkZButton, Me.ToolStripSeparator27, Me.ToolbarPcpZButton, Me.ToolbarPpsZButton, Me.ToolbarPclZButton, Me.ToolStripSeparator31, Me.TolRunZ, Me.RusToolButton, Me.ToolStripSeparator33})
+        Me.MainToolStrip.Location = New System.Drawing.Point(0, 0)
+        Me.MainToolStrip.Name = "TolZ061"
+        Me.MainToolStrip.Padding = New System.Windows.Forms.Padding(0)
+        Me.MainToolStrip.Size = New System.Drawing.Size(988, 43)
+        Me.MainToolStrip.TabIndex = 5
+        '
+        'ToolbarBipZButton
+        '
+        Me.ToolbarBipZButton.Image = CType(resources.GetObject("TolBipZ.Image"), System.Drawing.Image)
+        Me.ToolbarBipZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarBipZButton.Name = "TolBipZ"
+        Me.ToolbarBipZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarBipZButton.Text = "合印"
+        Me.ToolbarBipZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarBipZButton.ToolTipText = "合計請求書印刷"
+        '
+        'ToolbarBiiZButton
+        '
+        Me.ToolbarBiiZButton.Image = CType(resources.GetObject("TolBiiZ.Image"), System.Drawing.Image)
+        Me.ToolbarBiiZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarBiiZButton.Name = "TolBiiZ"
+        Me.ToolbarBiiZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarBiiZButton.Text = "合入"
+        Me.ToolbarBiiZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarBiiZButton.ToolTipText = "合計請求書入力"
+        '
+        'ToolStripSeparator2
+        '
+        Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
+        Me.ToolStripSeparator2.Size = New System.Drawing.Size(6, 43)
+        '
+        'ToolbarRctZButton
+        '
+        Me.ToolbarRctZButton.Image = CType(resources.GetObject("TolRctZ.Image"), System.Drawing.Image)
+        Me.ToolbarRctZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRctZButton.Name = "TolRctZ"
+        Me.ToolbarRctZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRctZButton.Text = "行切"
+        Me.ToolbarRctZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRctZButton.ToolTipText = "明細行切り取り"
+        '
+        'ToolbarRcpZButton
+        '
+        Me.ToolbarRcpZButton.Image = CType(resources.GetObject("TolRcpZ.Image"), System.Drawing.Image)
+        Me.ToolbarRcpZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRcpZButton.Name = "TolRcpZ"
+        Me.ToolbarRcpZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRcpZButton.Text = "行複"
+        Me.ToolbarRcpZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRcpZButton.ToolTipText = "明細行コピー"
+        '
+        'ToolbarRpsZButton
+        '
+        Me.ToolbarRpsZButton.Image = CType(resources.GetObject("TolRpsZ.Image"), System.Drawing.Image)
+        Me.ToolbarRpsZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRpsZButton.Name = "TolRpsZ"
+        Me.ToolbarRpsZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRpsZButton.Text = "行貼"
+        Me.ToolbarRpsZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRpsZButton.ToolTipText = "明細行貼り付け (Ctrl+Ｅ)"
+        '
+        'ToolbarRdlZButton
+        '
+        Me.ToolbarRdlZButton.Image = CType(resources.GetObject("TolRdlZ.Image"), System.Drawing.Image)
+        Me.ToolbarRdlZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRdlZButton.Name = "TolRdlZ"
+        Me.ToolbarRdlZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRdlZButton.Text = "行削"
+        Me.ToolbarRdlZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRdlZButton.ToolTipText = "明細行削除"
+        '
+        'ToolbarRclZButton
+        '
+        Me.ToolbarRclZButton.Image = CType(resources.GetObject("TolRclZ.Image"), System.Drawing.Image)
+        Me.ToolbarRclZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRclZButton.Name = "TolRclZ"
+        Me.ToolbarRclZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRclZButton.Text = "行ク"
+        Me.ToolbarRclZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRclZButton.ToolTipText = "明細行クリア"
+        '
+        'ToolStripSeparator8
+        '
+        Me.ToolStripSeparator8.Name = "ToolStripSeparator8"
+        Me.ToolStripSeparator8.Size = New System.Drawing.Size(6, 43)
+        '
+        'ToolbarRxxZSplitButton
+        '
+        Me.ToolbarRxxZSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuRxt2ZItem, Me.MenuRxc2ZItem, Me.MenuRxd2ZItem, Me.MenuRxl2ZItem})
+        Me.ToolbarRxxZSplitButton.Image = CType(resources.GetObject("TolRxxZ.Image"), System.Drawing.Image)
+        Me.ToolbarRxxZSplitButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRxxZSplitButton.Name = "TolRxxZ"
+        Me.ToolbarRxxZSplitButton.Size = New System.Drawing.Size(48, 40)
+        Me.ToolbarRxxZSplitButton.Text = "複行"
+        Me.ToolbarRxxZSplitButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRxxZSplitButton.ToolTipText = "複数明細行処理"
+        '
+        'MenuRxt2ZItem
+        '
+        Me.MenuRxt2ZItem.BackColor = System.Drawing.Color.Lavender
+        Me.MenuRxt2ZItem.Image = CType(resources.GetObject("TolRxt2Z.Image"), System.Drawing.Image)
+        Me.MenuRxt2ZItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.MenuRxt2ZItem.Name = "TolRxt2Z"
+        Me.MenuRxt2ZItem.Size = New System.Drawing.Size(184, 22)
+        Me.MenuRxt2ZItem.Text = "複数明細行切り取り"
+        '
+        'MenuRxc2ZItem
+        '
+        Me.MenuRxc2ZItem.BackColor = System.Drawing.Color.Lavender
+        Me.MenuRxc2ZItem.Image = CType(resources.GetObject("TolRxc2Z.Image"), System.Drawing.Image)
+        Me.MenuRxc2ZItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.MenuRxc2ZItem.Name = "TolRxc2Z"
+        Me.MenuRxc2ZItem.Size = New System.Drawing.Size(184, 22)
+        Me.MenuRxc2ZItem.Text = "複数明細行コピー"
+        '
+        'MenuRxd2ZItem
+        '
+        Me.MenuRxd2ZItem.BackColor = System.Drawing.Color.Lavender
+        Me.MenuRxd2ZItem.Image = CType(resources.GetObject("TolRxd2Z.Image"), System.Drawing.Image)
+        Me.MenuRxd2ZItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.MenuRxd2ZItem.Name = "TolRxd2Z"
+        Me.MenuRxd2ZItem.Size = New System.Drawing.Size(184, 22)
+        Me.MenuRxd2ZItem.Text = "複数明細行削除"
+        '
+        'MenuRxl2ZItem
+        '
+        Me.MenuRxl2ZItem.BackColor = System.Drawing.Color.Lavender
+        Me.MenuRxl2ZItem.Image = CType(resources.GetObject("TolRxl2Z.Image"), System.Drawing.Image)
+        Me.MenuRxl2ZItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.MenuRxl2ZItem.Name = "TolRxl2Z"
+        Me.MenuRxl2ZItem.Size = New System.Drawing.Size(184, 22)
+        Me.MenuRxl2ZItem.Text = "複数明細行クリア"
+        '
+        'ToolStripSeparator18
+        '
+        Me.ToolStripSeparator18.Name = "ToolStripSeparator18"
+        Me.ToolStripSeparator18.Size = New System.Drawing.Size(6, 43)
+        '
+        'ToolbarRnoZButton
+        '
+        Me.ToolbarRnoZButton.Image = CType(resources.GetObject("TolRnoZ.Image"), System.Drawing.Image)
+        Me.ToolbarRnoZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRnoZButton.Name = "TolRnoZ"
+        Me.ToolbarRnoZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRnoZButton.Text = "通常"
+        Me.ToolbarRnoZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRnoZButton.ToolTipText = "通常行挿入 (Ctrl+I)"
+        '
+        'ToolbarRmiZButton
+        '
+        Me.ToolbarRmiZButton.Image = CType(resources.GetObject("TolRmiZ.Image"), System.Drawing.Image)
+        Me.ToolbarRmiZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRmiZButton.Name = "TolRmiZ"
+        Me.ToolbarRmiZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRmiZButton.Text = "値引"
+        Me.ToolbarRmiZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRmiZButton.ToolTipText = "値引行挿入"
+        '
+        'ToolbarRssZButton
+        '
+        Me.ToolbarRssZButton.Image = CType(resources.GetObject("TolRssZ.Image"), System.Drawing.Image)
+        Me.ToolbarRssZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRssZButton.Name = "TolRssZ"
+        Me.ToolbarRssZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRssZButton.Text = "小計"
+        Me.ToolbarRssZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'ToolbarRsmZButton
+        '
+        Me.ToolbarRsmZButton.Image = CType(resources.GetObject("TolRsmZ.Image"), System.Drawing.Image)
+        Me.ToolbarRsmZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRsmZButton.Name = "TolRsmZ"
+        Me.ToolbarRsmZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRsmZButton.Text = "中計"
+        Me.ToolbarRsmZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRsmZButton.ToolTipText = "中計行挿入"
+        '
+        'ToolbarRslZButton
+        '
+        Me.ToolbarRslZButton.Image = CType(resources.GetObject("TolRslZ.Image"), System.Drawing.Image)
+        Me.ToolbarRslZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRslZButton.Name = "TolRslZ"
+        Me.ToolbarRslZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRslZButton.Text = "大計"
+        Me.ToolbarRslZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRslZButton.ToolTipText = "大計行挿入"
+        '
+        'ToolbarRmeZButton
+        '
+        Me.ToolbarRmeZButton.Image = CType(resources.GetObject("TolRmeZ.Image"), System.Drawing.Image)
+        Me.ToolbarRmeZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRmeZButton.Name = "TolRmeZ"
+        Me.ToolbarRmeZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRmeZButton.Text = "メモ"
+        Me.ToolbarRmeZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRmeZButton.ToolTipText = "メモ行挿入"
+        '
+        'ToolbarRzpZButton
+        '
+        Me.ToolbarRzpZButton.Image = CType(resources.GetObject("TolRzpZ.Image"), System.Drawing.Image)
+        Me.ToolbarRzpZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRzpZButton.Name = "TolRzpZ"
+        Me.ToolbarRzpZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRzpZButton.Text = "雑費"
+        Me.ToolbarRzpZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRzpZButton.ToolTipText = "雑費行挿入"
+        '
+        'ToolbarRklZButton
+        '
+        Me.ToolbarRklZButton.Image = CType(resources.GetObject("TolRklZ.Image"), System.Drawing.Image)
+        Me.ToolbarRklZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRklZButton.Name = "TolRklZ"
+        Me.ToolbarRklZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRklZButton.Text = "相殺"
+        Me.ToolbarRklZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRklZButton.ToolTipText = "相殺行挿入"
+        '
+        'ToolStripSeparator19
+        '
+        Me.ToolStripSeparator19.Name = "ToolStripSeparator19"
+        Me.ToolStripSeparator19.Size = New System.Drawing.Size(6, 43)
+        '
+        'ToolbarRmxZButton
+        '
+        Me.ToolbarRmxZButton.Image = CType(resources.GetObject("TolRmxZ.Image"), System.Drawing.Image)
+        Me.ToolbarRmxZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRmxZButton.Name = "TolRmxZ"
+        Me.ToolbarRmxZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRmxZButton.Text = "メ編"
+        Me.ToolbarRmxZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRmxZButton.ToolTipText = "メモ行編集"
+        '
+        'ToolStripSeparator20
+        '
+        Me.ToolStripSeparator20.Name = "ToolStripSeparator20"
+        Me.ToolStripSeparator20.Size = New System.Drawing.Size(6, 43)
+        '
+        'ToolbarNxpZButton
+        '
+        Me.ToolbarNxpZButton.Image = CType(resources.GetObject("TolNxpZ.Image"), System.Drawing.Image)
+        Me.ToolbarNxpZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarNxpZButton.Name = "TolNxpZ"
+        Me.ToolbarNxpZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarNxpZButton.Text = "改頁"
+        Me.ToolbarNxpZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarNxpZButton.ToolTipText = "改ページ"
+        '
+        'ToolStripSeparator21
+        '
+        Me.ToolStripSeparator21.Name = "ToolStripSeparator21"
+        Me.ToolStripSeparator21.Size = New System.Drawing.Size(6, 43)
+        '
+        'ToolbarNxrZButton
+        '
+        Me.ToolbarNxrZButton.Image = CType(resources.GetObject("TolNxrZ.Image"), System.Drawing.Image)
+        Me.ToolbarNxrZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarNxrZButton.Name = "TolNxrZ"
+        Me.ToolbarNxrZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarNxrZButton.Text = "後移"
+        Me.ToolbarNxrZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarNxrZButton.ToolTipText = "最後の次行に移動"
+        '
+        'ToolStripSeparator26
+        '
+        Me.ToolStripSeparator26.Name = "ToolStripSeparator26"
+        Me.ToolStripSeparator26.Size = New System.Drawing.Size(6, 43)
+        '
+        'ToolbarTnkZButton
+        '
+        Me.ToolbarTnkZButton.Image = CType(resources.GetObject("TolTnkZ.Image"), System.Drawing.Image)
+        Me.ToolbarTnkZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarTnkZButton.Name = "TolTnkZ"
+        Me.ToolbarTnkZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarTnkZButton.Text = "単価"
+        Me.ToolbarTnkZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarTnkZButton.ToolTipText = "単価反映"
+        '
+        'ToolStripSeparator27
+        '
+        Me.ToolStripSeparator27.Name = "ToolStripSeparator27"
+        Me.ToolStripSeparator27.Size = New System.Drawing.Size(6, 43)
+        '
+        'ToolbarPcpZButton
+        '
+        Me.ToolbarPcpZButton.Image = CType(resources.GetObject("TolPcpZ.Image"), System.Drawing.Image)
+        Me.ToolbarPcpZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarPcpZButton.Name = "TolPcpZ"
+        Me.ToolbarPcpZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarPcpZButton.Text = "頁複"
+        Me.ToolbarPcpZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarPcpZButton.ToolTipText = "「備考入力」ページコピー"
+        '
+        'ToolbarPpsZButton
+        '
+        Me.ToolbarPpsZButton.Image = CType(resources.GetObject("TolPpsZ.Image"), System.Drawing.Image)
+        Me.ToolbarPpsZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarPpsZButton.Name = "TolPpsZ"
+        Me.ToolbarPpsZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarPpsZButton.Text = "頁貼"
+        Me.ToolbarPpsZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarPpsZButton.ToolTipText = "「備考入力」ページ貼り付け"
+        '
+        'ToolbarPclZButton
+        '
+        Me.ToolbarPclZButton.Image = CType(resources.GetObject("TolPclZ.Image"), System.Drawing.Image)
+        Me.ToolbarPclZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarPclZButton.Name = "TolPclZ"
+        Me.ToolbarPclZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarPclZButton.Text = "頁ク"
+        Me.ToolbarPclZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarPclZButton.ToolTipText = "「備考入力」ページクリア"
+        '
+        'ToolStripSeparator31
+        '
+        Me.ToolStripSeparator31.Name = "ToolStripSeparator31"
+        Me.ToolStripSeparator31.Size = New System.Drawing.Size(6, 43)
+        '
+        'TolRunZ
+        '
+        Me.TolRunZ.Image = CType(resources.GetObject("TolRunZ.Image"), System.Drawing.Image)
+        Me.TolRunZ.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.TolRunZ.Name = "TolRunZ"
+        Me.TolRunZ.Size = New System.Drawing.Size(36, 40)
+        Me.TolRunZ.Text = "運交"
+        Me.TolRunZ.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.TolRunZ.ToolTipText = "運交行挿入"
+        '
+        'RusToolButton
+        '
+        Me.RusToolButton.Image = CType(resources.GetObject("TolRusZ.Image"), System.Drawing.Image)
+        Me.RusToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.RusToolButton.Name = "TolRusZ"
+        Me.RusToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.RusToolButton.Text = "運設"
+        Me.RusToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.RusToolButton.ToolTipText = "運交行設定"
+        '
+        'ToolStripSeparator33
+        '
+        Me.ToolStripSeparator33.Name = "ToolStripSeparator33"
+        Me.ToolStripSeparator33.Size = New System.Drawing.Size(6, 43)
+        '
+        'HiddenPanel
+        '
+        Me.HiddenPanel.BackColor = System.Drawing.Color.Gray
+        Me.HiddenPanel.Controls.Add(Me.Z141Sheet)
+        Me.HiddenPanel.Dock = System.Windows.Forms.DockStyle.Right
+        Me.HiddenPanel.Location = New System.Drawing.Point(880, 232)
+        Me.HiddenPanel.Name = "PnlHid1"
+        Me.HiddenPanel.Size = New System.Drawing.Size(201, 408)
+        Me.HiddenPanel.TabIndex = 17
+        Me.HiddenPanel.Visible = False
+        '
+        'Z141Sheet
+        '
+        Me.Z141Sheet.Data = CType(resources.GetObject("XtaZ141.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
+        Me.Z141Sheet.Location = New System.Drawing.Point(8, 8)
+        Me.Z141Sheet.Name = "XtaZ141"
+        Me.Z141Sheet.Size = New System.Drawing.Size(184, 272)
+        Me.Z141Sheet.TabIndex = 45
+        '
+        'MainForm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1081, 729)
+        Me.Controls.Add(Me.HiddenPanel)
+        Me.Controls.Add(Me.BottomPanel)
+        Me.Controls.Add(Me.LeftExpandPanel)
+        Me.Controls.Add(Me.StatusLabel)
+        Me.Controls.Add(Me.PnlTop1)
+        Me.Controls.Add(Me.MenuStrip)
+        Me.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.IsMdiContainer = True
+        Me.MainMenuStrip = Me.MenuStrip
+        Me.Name = "aaa1"
+        Me.MenuStrip.ResumeLayout(False)
+        Me.MenuStrip.PerformLayout()
+        Me.PnlTop1.ResumeLayout(False)
+        Me.GridContainer.ResumeLayout(False)
+        CType(Me.SheetGrid, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.XpnTop1.ResumeLayout(False)
+        Me.CheckPanel.ResumeLayout(False)
+        Me.CheckPanel.PerformLayout()
+        CType(Me.XtaNav1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.GroupPicture, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.SecondaryToolStrip.ResumeLayout(False)
+        Me.SecondaryToolStrip.PerformLayout()
+        Me.ToolBar.ResumeLayout(False)
+        Me.ToolBar.PerformLayout()
+        Me.LeftExpandPanel.ResumeLayout(False)
+        Me.LeftExpandPanel.PerformLayout()
+        CType(Me.PicExp1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.MainSheet, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.BottomPanel.ResumeLayout(False)
+        Me.MainToolStrip.ResumeLayout(False)
+        Me.MainToolStrip.PerformLayout()
+        Me.HiddenPanel.ResumeLayout(False)
+        CType(Me.Z141Sheet, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+End Class

@@ -1,0 +1,745 @@
+Imports GrapeCity.Win.ElTabelleSheet
+
+Partial Public Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    '一覧選択領域(Aas)－ボタン群_eventhandle呼出
+    Private Sub XtaNav1_CellNotify(sender As Object, e As CellNotifyEventArgs) Handles XtaNav1.CellNotify
+        ' o1Znl stays False unless aXta_CelNtf sets it. Only then is the click treated as
+        ' navigation.
+        Dim o1Znl As Boolean = False
+        Dim o1DlgClk As Boolean = False
+        Dim o1PrnTrm As Boolean = False
+        SheetHelper.aXta_CelNtf(XtaNav1, e, 1, o1DlgClk, o1Znl, o1PrnTrm)
+        If o1Znl = True Then
+            NavigateFromCell(e)
+        End If
+    End Sub
+
+    '明細(Aam)－表II クリック
+    Private Sub TolRxd2_Click(sender As Object, e As EventArgs) Handles TolRxd2.Click
+        ' The result is kept in b0Dmy and is not checked here.
+        MessageDialogs.b0Dmy = AppConfig.bZzc_AmxDel()
+        RestoreActiveFocus()
+    End Sub
+    '行攻─切取 クリック
+    Private Sub TolRct_Click(sender As Object, e As EventArgs) Handles RectangleButton.Click
+        AppConfig.aZzc_AamRowCut1()
+        RestoreActiveFocus()
+    End Sub
+    '行攻─複写 クリック
+    Private Sub TolRcp_Click(sender As Object, e As EventArgs) Handles RecapButton.Click
+        AppConfig.CopyActiveRow()
+        RestoreActiveFocus()
+    End Sub
+    '行攻─貼付 クリック
+    Private Sub TolRps_Click(sender As Object, e As EventArgs) Handles RepeatButton.Click
+        AppConfig.aZzc_AamRowPst()
+        RestoreActiveFocus()
+    End Sub
+    '行攻─削除 クリック
+    Private Sub TolRdl_Click(sender As Object, e As EventArgs) Handles ReadLinesButton.Click
+        AppConfig.aZzc_AamRowDel1()
+        RestoreActiveFocus()
+    End Sub
+    '行攻－クリア クリック
+    Private Sub TolRcl_Click(sender As Object, e As EventArgs) Handles ToolbarCloseButton.Click
+        AppConfig.aZzc_AamRowCls1()
+        RestoreActiveFocus()
+    End Sub
+    '行攻─空白上 クリック
+    Private Sub TolRxl2_Click(sender As Object, e As EventArgs) Handles TolRxl2.Click
+        MessageDialogs.b0Dmy = AppConfig.ClearSelectedRows()
+        RestoreActiveFocus()
+    End Sub
+    '行攻－複写 クリック
+    Private Sub TolRxc2_Click(sender As Object, e As EventArgs) Handles TolRxc2.Click
+        MessageDialogs.b0Dmy = AppConfig.CopySelectedRows()
+        RestoreActiveFocus()
+    End Sub
+    '行攻－切取 クリック
+    Private Sub TolRxt2_Click(sender As Object, e As EventArgs) Handles TolRxt2.Click
+        MessageDialogs.b0Dmy = AppConfig.CutSelectedRows()
+        RestoreActiveFocus()
+    End Sub
+    '行攻－空白行挿入 クリック
+    Private Sub TolRno_Click(sender As Object, e As EventArgs) Handles ToolbarNewButton.Click
+        ' The argument selects the kind of row that aZzc_AamRowIns1 works on. These buttons send 1
+        ' to 6, 8 and 9, matching the label above each handler.
+        AppConfig.aZzc_AamRowIns1(1)
+        RestoreActiveFocus()
+    End Sub
+    '行攻－コメント行追加 クリック
+    Private Sub TolRmi_Click(sender As Object, e As EventArgs) Handles ToolbarMinimizeButton.Click
+        AppConfig.aZzc_AamRowIns1(2)
+        RestoreActiveFocus()
+    End Sub
+    '行攻－小計行追加 クリック
+    Private Sub TolRss_Click(sender As Object, e As EventArgs) Handles ToolbarSaveButton.Click
+        AppConfig.aZzc_AamRowIns1(3)
+        RestoreActiveFocus()
+    End Sub
+    '行攻－小計空白行挿入 クリック
+    Private Sub TolRsm_Click(sender As Object, e As EventArgs) Handles ToolbarReportSaveButton.Click
+        AppConfig.aZzc_AamRowIns1(4)
+        RestoreActiveFocus()
+    End Sub
+    '行攻－小計行削除 クリック
+    Private Sub TolRsl_Click(sender As Object, e As EventArgs) Handles ToolbarReportSaveLayoutButton.Click
+        AppConfig.aZzc_AamRowIns1(5)
+        RestoreActiveFocus()
+    End Sub
+    '行攻－明細空白行挿入 クリック
+    Private Sub TolRme_Click(sender As Object, e As EventArgs) Handles ToolbarMenuButton.Click
+        AppConfig.aZzc_AamRowIns1(6)
+        RestoreActiveFocus()
+    End Sub
+    '行攻－小計改ページ 挿入 クリック
+    Private Sub TolRzp_Click(sender As Object, e As EventArgs) Handles ToolbarZoomButton.Click
+        AppConfig.aZzc_AamRowIns1(8)
+        RestoreActiveFocus()
+    End Sub
+    '行攻－行記号 挿入 クリック
+    Private Sub TolRkl_Click(sender As Object, e As EventArgs) Handles ToolbarKeyButton.Click
+        AppConfig.aZzc_AamRowIns1(9)
+        RestoreActiveFocus()
+    End Sub
+    '行攻－見出Ｈ（固定） 複写 クリック
+    Private Sub TolRmx_Click_1(sender As Object, e As EventArgs) Handles ToolbarReportMaxButton.Click
+        ' Unlike the row buttons, this goes through ScreenRouter.ShowScreen with the key "rmx1"
+        ' instead of a row code.
+        ScreenRouter.ShowScreen("rmx1", "")
+        RestoreActiveFocus()
+    End Sub
+
+    Private Sub TolSmp_Click(sender As Object, e As EventArgs) Handles SampleButton.Click
+        ScreenRouter.ShowScreen("smp1", "")
+        RestoreActiveFocus()
+    End Sub
+
+    ''' <summary>
+    ''' The wait message is shown before the save and removed after it. Changed is cleared only when
+    ''' SaveFile returns True, so a failed save leaves the document marked as changed.
+    ''' </summary>
+    Private Sub TolSve_Click(sender As Object, e As EventArgs) Handles SaveToolButton.Click
+        AppConfig.aZzc_Msg(True, "しばらくお待ちください…")
+        If BillingLoader.SaveFile("aax", "") Then AppStartup.Changed = False
+        AppConfig.aZzc_Msg(False, "しばらくお待ちください…")
+        RestoreActiveFocus()
+    End Sub
+
+    Private Sub TolTnk_Click_1(sender As Object, e As EventArgs) Handles ToolbarTankButton.Click
+        AppConfig.ApplyTaxToRows()
+        RestoreActiveFocus()
+    End Sub
+
+    Private Sub XtaAaa1_CellNotify(sender As Object, e As CellNotifyEventArgs) Handles MainSheet.CellNotify
+        Dim o1Znl As Boolean = False
+        Dim o1DlgClk As Boolean = False
+        Dim o1PrnTrm As Boolean = False
+        SheetHelper.aXta_CelNtf(MainSheet, e, 1, o1DlgClk, o1Znl, o1PrnTrm)
+        If o1Znl = True Then
+            Dim xCel As Position
+            xCel = e.Position
+            ' Rows 2, 4, 6, 8 and 10 (1-based) are the button cells that aAaa_DspBar enables.
+            ' Clicks on the colour cells in between match no case and do nothing.
+            Dim y As Integer = xCel.Row + 1
+            Select Case y
+                Case 2 '基幹データ(整理番号、顧客追加)
+                    ' Only returning to the list asks ConfirmDiscardChanges. The four entry
+                    ' screens switch without asking.
+                    If AppConfig.ConfirmDiscardChanges = True Then
+                        SwitchEditMode("aas")
+                    End If
+                Case 4 '書式定義
+                    SwitchEditMode("aaf")
+                Case 6 '表書定義
+                    SwitchEditMode("aao")
+                Case 8 '明細書定義
+                    SwitchEditMode("aam")
+                Case 10 '備考定義
+                    SwitchEditMode("aar")
+            End Select
+        End If
+    End Sub
+
+    Private Sub XtaAaa1_ColumnWidthChanged(sender As Object, e As ResizedEventArgs) Handles MainSheet.ColumnWidthChanged
+        SheetHelper.aXta_ColWid(MainSheet)
+    End Sub
+
+    Private Sub XtaAaa1_GotFocus(sender As Object, e As EventArgs) Handles MainSheet.GotFocus
+        SheetHelper.aXta_GotFoc(MainSheet)
+    End Sub
+
+    Private Sub XtaAaa1_KeyDown(sender As Object, e As KeyEventArgs) Handles MainSheet.KeyDown
+        Dim o1Znl As Boolean = False
+        Dim o1PrnTrm As Boolean = False
+        SheetHelper.aXta_KeyDwn(MainSheet, e, 11, o1Znl, o1PrnTrm)
+    End Sub
+
+    Private Sub XtaAaa1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MainSheet.KeyPress
+        Dim o1DlgClk As Boolean = False
+        SheetHelper.aXta_KeyPrs(e, o1DlgClk)
+    End Sub
+
+    Private Sub MainSheetKeyUp(sender As Object, e As KeyEventArgs) Handles MainSheet.KeyUp
+        SheetHelper.aXta_KeyUpp(MainSheet, e)
+    End Sub
+
+    Private Sub XtaAaa1_LeaveCell(sender As Object, e As LeaveCellEventArgs) Handles MainSheet.LeaveCell
+        SheetHelper.aXta_LeaveCel(MainSheet)
+    End Sub
+
+    Private Sub XtaNav1_ColumnWidthChanged(sender As Object, e As ResizedEventArgs) Handles XtaNav1.ColumnWidthChanged
+    End Sub
+
+    Private Sub XtaNav1_GotFocus(sender As Object, e As EventArgs) Handles XtaNav1.GotFocus
+        SheetHelper.aXta_GotFoc(XtaNav1)
+    End Sub
+
+    Private Sub XtaNav1_KeyDown(sender As Object, e As KeyEventArgs) Handles XtaNav1.KeyDown
+        Dim o1Znl As Boolean = False
+        Dim o1PrnTrm As Boolean = False
+        SheetHelper.aXta_KeyDwn(XtaNav1, e, 11, o1Znl, o1PrnTrm)
+    End Sub
+
+    Private Sub XtaNav1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles XtaNav1.KeyPress
+        Dim o1DlgClk As Boolean = False
+        SheetHelper.aXta_KeyPrs(e, o1DlgClk)
+    End Sub
+
+    Private Sub XtaNav1_KeyUp(sender As Object, e As KeyEventArgs) Handles XtaNav1.KeyUp
+        SheetHelper.aXta_KeyUpp(XtaNav1, e)
+    End Sub
+
+    Private Sub XtaNav1_LeaveCell(sender As Object, e As LeaveCellEventArgs) Handles XtaNav1.LeaveCell
+        SheetHelper.aXta_LeaveCel(XtaNav1)
+    End Sub
+
+    Private Sub XtaZ061_CellNotify(sender As Object, e As CellNotifyEventArgs) Handles SheetGrid.CellNotify
+        Dim o1Znl As Boolean = False
+        Dim o1DlgClk As Boolean = False
+        Dim o1PrnTrm As Boolean = False
+        SheetHelper.aXta_CelNtf(SheetGrid, e, 1, o1DlgClk, o1Znl, o1PrnTrm)
+        If o1Znl = True Then
+            Dim xCel As Position
+            xCel = e.Position
+            ' This is the same mapping as XtaAaa1_CellNotify, but read from the column, because
+            ' the bar on SheetGrid runs across.
+            Dim y As Integer = xCel.Column + 1
+            Select Case y
+                Case 2 '基幹データ(整理番号、顧客追加)
+                    If AppConfig.ConfirmDiscardChanges = True Then
+                        SwitchEditMode("aas")
+                    End If
+                Case 4 '書式定義
+                    SwitchEditMode("aaf")
+                Case 6 '表書定義
+                    SwitchEditMode("aao")
+                Case 8 '明細書定義
+                    SwitchEditMode("aam")
+                Case 10 '備考定義
+                    SwitchEditMode("aar")
+            End Select
+        End If
+    End Sub
+    Private Sub XtaZ061_GotFocus(sender As Object, e As EventArgs) Handles SheetGrid.GotFocus
+        SheetHelper.aXta_GotFoc(SheetGrid)
+    End Sub
+
+    Private Sub XtaZ061_KeyDown(sender As Object, e As KeyEventArgs) Handles SheetGrid.KeyDown
+        Dim o1Znl As Boolean = False
+        Dim o1PrnTrm As Boolean = False
+        SheetHelper.aXta_KeyDwn(SheetGrid, e, 11, o1Znl, o1PrnTrm)
+    End Sub
+
+    Private Sub XtaZ061_KeyPress(sender As Object, e As KeyPressEventArgs) Handles SheetGrid.KeyPress
+        Dim o1DlgClk As Boolean = False
+        SheetHelper.aXta_KeyPrs(e, o1DlgClk)
+    End Sub
+
+    Private Sub XtaZ061_KeyUp(sender As Object, e As KeyEventArgs) Handles SheetGrid.KeyUp
+        SheetHelper.aXta_KeyUpp(SheetGrid, e)
+    End Sub
+
+    Private Sub XtaZ061_LeaveCell(sender As Object, e As LeaveCellEventArgs) Handles SheetGrid.LeaveCell
+        SheetHelper.aXta_LeaveCel(SheetGrid)
+    End Sub
+
+    Private Sub XtaZ061_ColumnWidthChanged(sender As Object, e As ResizedEventArgs) Handles SheetGrid.ColumnWidthChanged
+        SheetHelper.aXta_ColWid(SheetGrid)
+    End Sub
+
+    ''' <summary>
+    ''' Switches the window to one of five kinds: "aas" list, "aaf" format, "aao" cover, "aam"
+    ''' detail and "aar" notes. In order, it may redirect to the list, repaints the bar, sets the
+    ''' menus and toolbar, shows the child form and records AaaKind.
+    ''' </summary>
+    Private Sub SwitchEditMode(ByVal qKnd As String)
+
+        Dim s1ClrStt As System.Drawing.Color
+        Dim s1ClrEnd As System.Drawing.Color
+        Dim o1Aaf As Boolean
+        Dim o1Aam As Boolean
+        Dim o1Aao As Boolean
+        Dim o1Aar As Boolean
+        Dim o1Aas As Boolean
+        Dim x1UpmAay As Integer
+        s1ClrStt = Color.Transparent
+        s1ClrEnd = Color.White
+        o1Aaf = False : o1Aam = False : o1Aao = False : o1Aar = False : o1Aas = False
+        x1UpmAay = 0
+        ' Static, so the value lasts for the life of the form. Only the first switch to "aao"
+        ' focuses DetailSheet. Later switches give focus back to the control that was active in
+        ' OptionsForm.
+        Static o0OpnOnce1 As Boolean = True
+        Select Case qKnd
+            ' Only an explicit request for the list calls ProcessUnique(3). A fallback to "aas"
+            ' from the branch below does not reach this call.
+            Case "aas" '指定の場合は前回分を消す
+                MessageDialogs.b0Dmy = BillingLoader.ProcessUnique(3, "aax", Nothing)
+            ' Leaving the list for any other screen is checked first. qKnd is forced back to "aas"
+            ' if ProcessUnique(1) returns False, if x1UpmAay comes back as 1, or if
+            ' LoadDocumentList fails. Everything below uses this final qKnd, so the bar, menus and
+            ' title follow the screen actually shown.
+            Case Else
+                Select Case AppStartup.AaaKind
+                    Case "aas"
+                        ' x1UpmAay starts at 0 on every call. A False result is treated the same
+                        ' as a returned 1.
+                        If BillingLoader.ProcessUnique(1, "aax", x1UpmAay) = False Then
+                            x1UpmAay = 1
+                        End If
+                        Select Case x1UpmAay
+                            Case 1 'すでに適用済（月が１つ）の場合
+                                qKnd = "aas"
+                            Case Else
+                                If AppConfig.LoadDocumentList() = False Then
+                                    qKnd = "aas"
+                                End If
+                        End Select
+                    Case Else
+                End Select
+
+        End Select
+
+        ' For one customer the group label is updated with the final kind before the bar is
+        ' repainted.
+        Select Case AppStartup.CustomerName
+            Case "山田太郎"
+                AppConfig.UpdateGroupLabel(qKnd)
+            Case Else
+        End Select
+
+        ' One customer uses SheetGrid as its bar, and MainSheet is not repainted for that
+        ' customer. All others use MainSheet.
+        Select Case AppStartup.CustomerName
+            Case "見本工業合同会社"
+                UpdateSecondBarSheet(qKnd)
+            Case Else
+                aAaa_DspBar(qKnd)
+        End Select
+
+        ' For the five known kinds exactly one flag is True. Any other qKnd leaves all five False.
+        ' The items set with Not then end up enabled and the rest disabled, no child form is
+        ' shown, and the title keeps its old text.
+        Select Case qKnd
+            Case "aas"
+                o1Aas = True
+            Case "aaf"
+                o1Aaf = True
+            Case "aao"
+                o1Aao = True
+            Case "aam"
+                o1Aam = True
+            Case "aar"
+                o1Aar = True
+        End Select
+
+        ' Items set with Not (...) belong to every entry screen and are off on the list. Items set
+        ' to a single flag belong only to that screen. The toolbar block below follows the same
+        ' rules and must be kept in step with this one.
+        ToolsItem1MenuItem.Enabled = Not (o1Aas)
+        ToolsItem2MenuItem.Enabled = Not (o1Aaf)
+        ToolsItem3MenuItem.Enabled = Not (o1Aao)
+        ToolsItem4MenuItem.Enabled = Not (o1Aam)
+        ToolsItem5MenuItem.Enabled = Not (o1Aar)
+        FileSaveMenuItem.Enabled = Not (o1Aas)
+        FileGroupMenuItem.Enabled = (o1Aas)
+        FileCopyMenuItem.Enabled = (o1Aas)
+        FileMoveMenuItem.Enabled = (o1Aas)
+        FileDownloadMenuItem.Enabled = (o1Aas)
+        FileLoadMenuItem.Enabled = (o1Aas)
+        FileSaveAsMenuItem.Enabled = (o1Aas)
+        FileAmendMenuItem.Enabled = (o1Aam)
+        FileAmendNamesMenuItem.Enabled = (o1Aam)
+
+        EditUndoMenuItem.Enabled = Not (o1Aas)
+        EditCutMenuItem.Enabled = Not (o1Aas)
+        EditCopyMenuItem.Enabled = Not (o1Aas)
+        EditPasteMenuItem.Enabled = Not (o1Aas)
+        MnuEDel.Enabled = Not (o1Aas)
+        MnuEAll.Enabled = Not (o1Aas)
+        EditFindMenuItem.Enabled = (o1Aas Or o1Aam Or o1Aar)
+        EditFindNextMenuItem.Enabled = (o1Aas Or o1Aam Or o1Aar)
+        EditCopyPageMenu.Enabled = (o1Aar)
+        EditPastePageMenu.Enabled = (o1Aar)
+        EditClearMenu.Enabled = (o1Aar)
+
+        ViewSortMenuItem.Enabled = (o1Aas)
+        ViewRefreshMenuItem.Enabled = (o1Aas)
+        ViewSampleMenuItem.Enabled = Not (o1Aas)
+
+        MenuUBipItem.Enabled = (o1Aas)
+        MenuUBiiItem.Enabled = (o1Aas)
+        UtilityScanMenuItem.Enabled = Not (o1Aas)
+        UtilityReadMenuItem.Enabled = Not (o1Aas)
+        UtilitySearchMenuItem.Enabled = Not (o1Aas)
+        UtilityBookmarkMenuItem.Enabled = (o1Aao)
+        UtilityNotebookMenuItem.Enabled = (o1Aao)
+        UtilityZipAddMenuItem.Enabled = (o1Aao)
+        UtilityZipExtractMenuItem.Enabled = (o1Aao)
+        UtilityKeyCopyMenuItem.Enabled = (o1Aao)
+        UtilityKeyRemoveMenuItem.Enabled = (o1Aao)
+        UtilityKeyEditMenuItem.Enabled = (o1Aao)
+        UtilityMailMenuItem.Enabled = (o1Aao)
+        UtilityMailExportMenuItem.Enabled = (o1Aao)
+        UtilityBrowseMenuItem.Enabled = (o1Aao)
+        UtilityDataSetMenuItem.Enabled = (o1Aao)
+        UtilityDataCopyMenuItem.Enabled = (o1Aao)
+        UtilityTankMenuItem.Enabled = (o1Aam)
+
+        ReportMenu.Enabled = (o1Aam Or o1Aar)
+        RecordCountMenuItem.Enabled = (o1Aam)
+        RecordCopyMenuItem.Enabled = (o1Aam)
+        ReportPrintMenu.Enabled = (o1Aam)
+        ReportDeleteMenu.Enabled = (o1Aam)
+        ReportCloseMenu.Enabled = (o1Aam)
+        ReportOptionsMenu.Enabled = (o1Aam)
+        ReportNotesMenu.Enabled = (o1Aam)
+        ReportMailMenu.Enabled = (o1Aam)
+        ReportSaveSnapshotMenu.Enabled = (o1Aam)
+        ReportSaveMenu.Enabled = (o1Aam)
+        ReportSaveLayoutMenu.Enabled = (o1Aam)
+        ReportMergeMenu.Enabled = (o1Aam)
+        ReportZipMenu.Enabled = (o1Aam)
+        ReportKeepLinkMenu.Enabled = (o1Aam)
+        ReportMaxMenu.Enabled = (o1Aam)
+        ReportNextPageMenu.Enabled = (o1Aam)
+        ReportNextRecordMenu.Enabled = (o1Aam Or o1Aar)
+
+        SettingsHeaderMenu.Enabled = (o1Aas)
+        MenuPwdItem.Enabled = (o1Aas)
+        SettingsUclMenu.Enabled = (o1Aas)
+        ' The About menu depends on the application kind, not the screen. It is on only when
+        ' nKndApp is 1 or 2.
+        Select Case AppConfig.o1App.nKndApp
+            Case 1
+                HelpAboutMenu.Enabled = True
+            Case 2
+                HelpAboutMenu.Enabled = True
+            Case Else
+                HelpAboutMenu.Enabled = False
+        End Select
+
+
+        SaveToolButton.Enabled = Not (o1Aas)
+        FileCopyToolButton.Enabled = (o1Aas)
+        FileMoveToolButton.Enabled = (o1Aas)
+        FileDownloadToolButton.Enabled = (o1Aas)
+        FlexSplitButton.Enabled = (o1Aas)
+        CutToolButton.Enabled = Not (o1Aas)
+        CopyToolButton.Enabled = Not (o1Aas)
+        PasteToolButton.Enabled = Not (o1Aas)
+        FindToolButton.Enabled = (o1Aas Or o1Aam Or o1Aar)
+        FindNextToolButton.Enabled = (o1Aas Or o1Aam Or o1Aar)
+        SampleButton.Enabled = Not (o1Aas)
+        MiscButton.Enabled = Not (o1Aas)
+        MeasureButton.Enabled = Not (o1Aas)
+        MouseButton.Enabled = Not (o1Aas)
+        ToolbarBipButton.Enabled = (o1Aas)
+        ToolbarBiiButton.Enabled = (o1Aas)
+        RectangleButton.Enabled = (o1Aam)
+        RecapButton.Enabled = (o1Aam)
+        RepeatButton.Enabled = (o1Aam)
+        ReadLinesButton.Enabled = (o1Aam)
+        ToolbarCloseButton.Enabled = (o1Aam)
+        ExtraSplitButton.Enabled = (o1Aam)
+        ToolbarNewButton.Enabled = (o1Aam)
+        ToolbarMinimizeButton.Enabled = (o1Aam)
+        ToolbarSaveButton.Enabled = (o1Aam)
+        ToolbarReportSaveButton.Enabled = (o1Aam)
+        ToolbarReportSaveLayoutButton.Enabled = (o1Aam)
+        ToolbarMenuButton.Enabled = (o1Aam)
+        ToolbarZoomButton.Enabled = (o1Aam)
+        ToolbarKeyButton.Enabled = (o1Aam)
+        ToolbarReportMaxButton.Enabled = (o1Aam)
+        ToolbarNextPageButton.Enabled = (o1Aam)
+        ToolbarNextRecordButton.Enabled = (o1Aam Or o1Aar)
+        ToolbarTankButton.Enabled = (o1Aam)
+        ToolbarCopyPageButton.Enabled = (o1Aar)
+        ToolbarPastePageButton.Enabled = (o1Aar)
+        ToolbarPclButton.Enabled = (o1Aar)
+
+        ' The Z buttons are set only for the customer that uses SheetGrid. For everyone else they
+        ' keep whatever state they had.
+        Select Case AppStartup.CustomerName
+            Case "見本工業合同会社"
+                ToolbarBipZButton.Enabled = (o1Aas)
+                ToolbarBiiZButton.Enabled = (o1Aas)
+                ToolbarRctZButton.Enabled = (o1Aam)
+                ToolbarRcpZButton.Enabled = (o1Aam)
+                ToolbarRpsZButton.Enabled = (o1Aam)
+                ToolbarRdlZButton.Enabled = (o1Aam)
+                ToolbarRclZButton.Enabled = (o1Aam)
+                ToolbarRxxZSplitButton.Enabled = (o1Aam)
+                ToolbarRnoZButton.Enabled = (o1Aam)
+                ToolbarRmiZButton.Enabled = (o1Aam)
+                ToolbarRssZButton.Enabled = (o1Aam)
+                ToolbarRsmZButton.Enabled = (o1Aam)
+                ToolbarRslZButton.Enabled = (o1Aam)
+                ToolbarRmeZButton.Enabled = (o1Aam)
+                ToolbarRzpZButton.Enabled = (o1Aam)
+                ToolbarRklZButton.Enabled = (o1Aam)
+                ToolbarRmxZButton.Enabled = (o1Aam)
+                ToolbarNxpZButton.Enabled = (o1Aam)
+                ToolbarNxrZButton.Enabled = (o1Aam Or o1Aar)
+                ToolbarTnkZButton.Enabled = (o1Aam)
+                ToolbarPcpZButton.Enabled = (o1Aar)
+                ToolbarPpsZButton.Enabled = (o1Aar)
+                ToolbarPclZButton.Enabled = (o1Aar)
+                TolRunZ.Enabled = (o1Aam)
+                RusToolButton.Enabled = (o1Aam)
+            Case Else
+        End Select
+
+        ' Each case hides the other four child forms before showing its own, so only one docked
+        ' form is visible at a time. The title is q1TtlBar plus the screen name.
+        Select Case qKnd
+            Case "aas"
+                Me.Text = AppStartup.q1TtlBar & "－「一覧選択」"
+                If ScreenRouter.FilterForm.Visible = True Then ScreenRouter.FilterForm.Visible = False
+                If ScreenRouter.OptionsForm.Visible = True Then ScreenRouter.OptionsForm.Visible = False
+                If ScreenRouter.MediaForm.Visible = True Then ScreenRouter.MediaForm.Visible = False
+                If ScreenRouter.RouteForm.Visible = True Then ScreenRouter.RouteForm.Visible = False
+                ScreenRouter.SearchForm.Visible = True
+            Case "aaf"
+                Me.Text = AppStartup.q1TtlBar & "－「書式入力」"
+                If ScreenRouter.SearchForm.Visible = True Then ScreenRouter.SearchForm.Visible = False
+                If ScreenRouter.OptionsForm.Visible = True Then ScreenRouter.OptionsForm.Visible = False
+                If ScreenRouter.MediaForm.Visible = True Then ScreenRouter.MediaForm.Visible = False
+                If ScreenRouter.RouteForm.Visible = True Then ScreenRouter.RouteForm.Visible = False
+                ScreenRouter.FilterForm.Visible = True
+
+            Case "aao"
+                Me.Text = AppStartup.q1TtlBar & "－「表書入力」"
+                If ScreenRouter.SearchForm.Visible = True Then ScreenRouter.SearchForm.Visible = False
+                If ScreenRouter.FilterForm.Visible = True Then ScreenRouter.FilterForm.Visible = False
+                If ScreenRouter.MediaForm.Visible = True Then ScreenRouter.MediaForm.Visible = False
+                If ScreenRouter.RouteForm.Visible = True Then ScreenRouter.RouteForm.Visible = False
+                With ScreenRouter.OptionsForm
+                    .DetailSheet.Visible = False
+                    .Visible = True
+                    .DetailSheet.Visible = True
+                    If o0OpnOnce1 = True Then
+                        o0OpnOnce1 = False
+                        .DetailSheet.Focus()
+                    Else
+                        .ActiveControl.Focus()
+                    End If
+                End With
+
+            Case "aam"
+                Me.Text = AppStartup.q1TtlBar & "－「明細入力」"
+                If ScreenRouter.SearchForm.Visible = True Then ScreenRouter.SearchForm.Visible = False
+                If ScreenRouter.FilterForm.Visible = True Then ScreenRouter.FilterForm.Visible = False
+                If ScreenRouter.OptionsForm.Visible = True Then ScreenRouter.OptionsForm.Visible = False
+                If ScreenRouter.RouteForm.Visible = True Then ScreenRouter.RouteForm.Visible = False
+                With ScreenRouter.MediaForm
+                    .DataSheet.Visible = False
+                    .Visible = True
+                    .DataSheet.Visible = True
+                    .DataSheet.Focus()
+                End With
+            Case "aar"
+                Me.Text = AppStartup.q1TtlBar & "－「備考入力」"
+                If ScreenRouter.SearchForm.Visible = True Then ScreenRouter.SearchForm.Visible = False
+                If ScreenRouter.FilterForm.Visible = True Then ScreenRouter.FilterForm.Visible = False
+                If ScreenRouter.OptionsForm.Visible = True Then ScreenRouter.OptionsForm.Visible = False
+                If ScreenRouter.MediaForm.Visible = True Then ScreenRouter.MediaForm.Visible = False
+                With ScreenRouter.RouteForm
+                    .ReportSheet.Visible = False
+                    .Visible = True
+                    .ReportSheet.Visible = True
+                    .ReportSheet.Focus()
+                End With
+        End Select
+        ' AaaKind is written only here, after everything else. It must still hold the screen being
+        ' left when the check near the top reads it; writing it earlier would skip the
+        ' ProcessUnique and LoadDocumentList checks on leaving the list.
+        AppStartup.AaaKind = qKnd
+        ' This runs on every switch. For one customer the sample menu item and button are hidden,
+        ' whatever Enabled state was set above. For another, BtnCst1 works on every screen except
+        ' the list.
+        Select Case AppStartup.CustomerName
+            Case "架空物産合同会社"
+                ViewSampleMenuItem.Visible = False
+                SampleButton.Visible = False
+            Case "例示建機センター"
+                BtnCst1.Enabled = Not (qKnd = "aas")
+            Case Else
+        End Select
+
+    End Sub
+
+    ''' <summary>
+    ''' Places the five screens under this form as hidden MDI children that fill its client area;
+    ''' SwitchEditMode then shows one at a time. Setting MdiParent requires this form to be an MDI
+    ''' container. This must run before the first SwitchEditMode.
+    ''' </summary>
+    Private Sub InitializeChildForms()
+        With ScreenRouter.SearchForm
+            .MdiParent = Me
+            .Visible = False
+            .BackColor = Color.Lavender
+            .Dock = DockStyle.Fill
+        End With
+        With ScreenRouter.FilterForm
+            .MdiParent = Me
+            .Visible = False
+            .BackColor = Color.Lavender
+            .Dock = DockStyle.Fill
+        End With
+        With ScreenRouter.OptionsForm
+            .MdiParent = Me
+            .Visible = False
+            .BackColor = Color.Lavender
+            .Dock = DockStyle.Fill
+        End With
+        With ScreenRouter.MediaForm
+            .MdiParent = Me
+            .Visible = False
+            .BackColor = Color.Lavender
+            .Dock = DockStyle.Fill
+        End With
+        With ScreenRouter.RouteForm
+            .MdiParent = Me
+            .Visible = False
+            .BackColor = Color.Lavender
+            .Dock = DockStyle.Fill
+        End With
+    End Sub
+
+    Private Sub NavigateFromCell(ByVal e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs)
+        Dim y As Integer = 0
+        '行・列
+        y = e.Position.Column + 1
+        ' Columns 4 and 8 (1-based), and anything past 10, have no case and only restore focus.
+        ' Codes 11 to 13 are list actions, and 21 to 23 and 31 to 32 are the year-month steps
+        ' named beside each case.
+        Select Case y
+            Case 1 '一覧選択
+                AppConfig.aZzc_NavMov(11)
+            Case 2 '一覧追加
+                AppConfig.aZzc_NavMov(12)
+            Case 3 '一覧削除
+                AppConfig.aZzc_NavMov(13)
+            Case 5 '前１年月
+                AppConfig.aZzc_NavMov(21)
+            Case 6 '前年月
+                AppConfig.aZzc_NavMov(22)
+            Case 7 '翌年月
+                AppConfig.aZzc_NavMov(23)
+            Case 9 '翌１年月
+                AppConfig.aZzc_NavMov(31)
+            Case 10 '翌２年月
+                AppConfig.aZzc_NavMov(32)
+        End Select
+        RestoreActiveFocus()
+    End Sub
+    ''' <summary>
+    ''' On MainSheet the second Position argument varies. This matches the Row read in
+    ''' XtaAaa1_CellNotify.
+    ''' </summary>
+    Private Sub aAaa_DspBar(ByVal qKnd As String)
+        '使用中のバーを表示する
+        Dim x As Integer = 0
+        Dim y1, y2 As Color
+        Dim s1Knd As String = ""
+        y1 = Color.SeaGreen
+        y2 = Color.Lime
+        With MainSheet
+            ' x runs 1, 3, 5, 7, 9, giving one pair of cells per kind. The colour cell is at index
+            ' x - 1 (0, 2, 4, 6, 8) and the button cell at index x (1, 3, 5, 7, 9).
+            ' XtaAaa1_CellNotify adds 1, so the buttons arrive there as 2, 4, 6, 8, 10. Both
+            ' mappings must change together.
+            For x = 1 To 9 Step 2
+                Select Case x
+                    Case 1
+                        s1Knd = "aas"
+                    Case 3
+                        s1Knd = "aaf"
+                    Case 5
+                        s1Knd = "aao"
+                    Case 7
+                        s1Knd = "aam"
+                    Case 9
+                        s1Knd = "aar"
+                End Select
+                ' The current kind gets Lime with its button cell disabled. Every other kind gets
+                ' SeaGreen with its button enabled.
+                .CellPosition = New GrapeCity.Win.ElTabelleSheet.Position(0, x - 1)
+                If qKnd = s1Knd Then
+                    .CellBackColor = y2
+                Else
+                    .CellBackColor = y1
+                End If
+                .CellPosition = New GrapeCity.Win.ElTabelleSheet.Position(0, x + 1 - 1)
+                If qKnd = s1Knd Then
+                    .CellEnabled = False
+                Else
+                    .CellEnabled = True
+                End If
+            Next
+        End With
+    End Sub
+    Private Sub UpdateSecondBarSheet(ByVal qKnd As String)
+        '使用中のバーを表示する
+        Dim x As Integer = 0
+        Dim y1, y2 As Color
+        Dim s1Knd As String = ""
+        y1 = Color.SeaGreen
+        y2 = Color.Lime
+        With SheetGrid
+            For x = 1 To 9 Step 2
+                Select Case x
+                    Case 1
+                        s1Knd = "aas"
+                    Case 3
+                        s1Knd = "aaf"
+                    Case 5
+                        s1Knd = "aao"
+                    Case 7
+                        s1Knd = "aam"
+                    Case 9
+                        s1Knd = "aar"
+                End Select
+                ' This is the same layout as aAaa_DspBar, but here the first Position argument
+                ' varies. That matches the Column read in XtaZ061_CellNotify.
+                .CellPosition = New GrapeCity.Win.ElTabelleSheet.Position((x - 1), 0)
+                If qKnd = s1Knd Then
+                    .CellBackColor = y2
+                Else
+                    .CellBackColor = y1
+                End If
+                .CellPosition = New GrapeCity.Win.ElTabelleSheet.Position((x + 1 - 1), 0)
+                If qKnd = s1Knd Then
+                    .CellEnabled = False
+                Else
+                    .CellEnabled = True
+                End If
+            Next
+        End With
+    End Sub
+
+End Class

@@ -1,0 +1,132 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class SpecialInputForm
+    Inherits System.Windows.Forms.Form
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    'Windows フォーム デザイナーを使用して変更できます。  
+    'コード エディターを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(SpecialInputForm))
+        Me.BackgroundContainer = New GrapeCity.Win.Containers.GcContainer
+        Me.EditSheet = New GrapeCity.Win.ElTabelleSheet.Sheet
+        Me.PnlTop1 = New System.Windows.Forms.Panel
+        Me.BtnEsc1 = New System.Windows.Forms.Button
+        Me.BtnEnt1 = New System.Windows.Forms.Button
+        Me.BottomLabel = New GrapeCity.Win.Buttons.GcLabel
+        Me.BackgroundContainer.SuspendLayout()
+        CType(Me.EditSheet, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.PnlTop1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'BackgroundContainer
+        '
+        Me.BackgroundContainer.Controls.Add(Me.EditSheet)
+        Me.BackgroundContainer.Controls.Add(Me.PnlTop1)
+        Me.BackgroundContainer.Controls.Add(Me.BottomLabel)
+        Me.BackgroundContainer.GradientEffect = New GrapeCity.Win.Common.GradientEffect(CType(2, GrapeCity.Win.Common.GradientStyle), CType(4, GrapeCity.Win.Common.GradientDirection), System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
+        Me.BackgroundContainer.Location = New System.Drawing.Point(8, 8)
+        Me.BackgroundContainer.Name = "BackgroundContainer"
+        Me.BackgroundContainer.Size = New System.Drawing.Size(688, 456)
+        Me.BackgroundContainer.TabIndex = 49
+        '
+        'EditSheet
+        '
+        Me.EditSheet.Data = CType(resources.GetObject("XtaEdt1.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
+        Me.EditSheet.Location = New System.Drawing.Point(8, 56)
+        Me.EditSheet.Name = "EditSheet"
+        Me.EditSheet.Size = New System.Drawing.Size(676, 368)
+        Me.EditSheet.TabIndex = 44
+        '
+        'PnlTop1
+        '
+        Me.PnlTop1.BackColor = System.Drawing.Color.Transparent
+        Me.PnlTop1.Controls.Add(Me.BtnEsc1)
+        Me.PnlTop1.Controls.Add(Me.BtnEnt1)
+        Me.PnlTop1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PnlTop1.Location = New System.Drawing.Point(0, 0)
+        Me.PnlTop1.Name = "PnlTop1"
+        Me.PnlTop1.Size = New System.Drawing.Size(688, 56)
+        Me.PnlTop1.TabIndex = 43
+        '
+        'BtnEsc1
+        '
+        Me.BtnEsc1.Image = CType(resources.GetObject("BtnEsc1.Image"), System.Drawing.Image)
+        Me.BtnEsc1.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtnEsc1.Location = New System.Drawing.Point(120, 8)
+        Me.BtnEsc1.Name = "BtnEsc1"
+        Me.BtnEsc1.Padding = New System.Windows.Forms.Padding(4)
+        Me.BtnEsc1.Size = New System.Drawing.Size(96, 40)
+        Me.BtnEsc1.TabIndex = 47
+        Me.BtnEsc1.Text = "取消"
+        Me.BtnEsc1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.BtnEsc1.UseVisualStyleBackColor = True
+        '
+        'BtnEnt1
+        '
+        Me.BtnEnt1.Image = CType(resources.GetObject("BtnEnt1.Image"), System.Drawing.Image)
+        Me.BtnEnt1.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.BtnEnt1.Location = New System.Drawing.Point(16, 8)
+        Me.BtnEnt1.Name = "BtnEnt1"
+        Me.BtnEnt1.Padding = New System.Windows.Forms.Padding(4)
+        Me.BtnEnt1.Size = New System.Drawing.Size(96, 40)
+        Me.BtnEnt1.TabIndex = 45
+        Me.BtnEnt1.Text = "決定"
+        Me.BtnEnt1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.BtnEnt1.UseVisualStyleBackColor = True
+        '
+        'BottomLabel
+        '
+        Me.BottomLabel.BackColor = System.Drawing.Color.MidnightBlue
+        Me.BottomLabel.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.BottomLabel.Font = New System.Drawing.Font("メイリオ", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.BottomLabel.ForeColor = System.Drawing.Color.White
+        Me.BottomLabel.GradientEffect = New GrapeCity.Win.Common.GradientEffect(CType(0, GrapeCity.Win.Common.GradientStyle), CType(1, GrapeCity.Win.Common.GradientDirection), System.Drawing.Color.RoyalBlue, System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
+        Me.BottomLabel.Location = New System.Drawing.Point(0, 432)
+        Me.BottomLabel.Name = "BottomLabel"
+        Me.BottomLabel.Size = New System.Drawing.Size(688, 24)
+        Me.BottomLabel.TabIndex = 0
+        Me.BottomLabel.TextHAlign = CType(3, GrapeCity.Win.Common.TextHAlign)
+        Me.BottomLabel.TextVAlign = CType(2, GrapeCity.Win.Common.TextVAlign)
+        '
+        'SpecialInputForm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(732, 514)
+        Me.Controls.Add(Me.BackgroundContainer)
+        Me.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "SpecialInputForm"
+        Me.ShowInTaskbar = False
+        Me.BackgroundContainer.ResumeLayout(False)
+        CType(Me.EditSheet, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.PnlTop1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents BackgroundContainer As GrapeCity.Win.Containers.GcContainer
+    Friend WithEvents PnlTop1 As System.Windows.Forms.Panel
+    Friend WithEvents BottomLabel As GrapeCity.Win.Buttons.GcLabel
+    Friend WithEvents EditSheet As GrapeCity.Win.ElTabelleSheet.Sheet
+    Friend WithEvents BtnEsc1 As System.Windows.Forms.Button
+    Friend WithEvents BtnEnt1 As System.Windows.Forms.Button
+End Class
