@@ -121,7 +121,7 @@ Public Class AboutForm
         '------------------------------
         '   Edition別のXls表示
         '------------------------------
-        Select Case AppConfig.o1App.qEdi
+        Select Case AppConfig.o1App.Edition
             ' Editions "hyp", "ace" and "lit" keep the full table. Any other value, including an
             ' empty string, gets the dashed rows below.
             Case "hyp", "ace"

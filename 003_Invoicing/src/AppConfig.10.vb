@@ -34,10 +34,10 @@ Partial Module AppConfig
         Dim qClpPst As String = ""
         Dim qClpCopAll As String = ""
 
-        BillingLoader.Master.nPrc = nPrc
+        BillingLoader.Master.Price = nPrc
 
         'クリップボードの文字列を退避
-        If BillingLoader.Master.nPrc = 2 Then
+        If BillingLoader.Master.Price = 2 Then
 
             With ScreenRouter.MediaForm
                 ' On cancel, the current row is saved as clipboard text before ConfigureMaster
@@ -55,7 +55,7 @@ Partial Module AppConfig
         ConfigureMaster("aam1", 0, nRow, 0, qClpPst, qClpCopAll)
         If BillingLoader.Master.bEnt = False Then GoTo aZzc_MasAam_Exit
 
-        If BillingLoader.Master.nPrc = 1 Then
+        If BillingLoader.Master.Price = 1 Then
 
             If CustomerName = "ハヤテ商店" Then
 
@@ -64,7 +64,7 @@ Partial Module AppConfig
                 nRowMax = nZzc_AamRowS(False)
                 ' Inserted rows push the existing rows down, so the count is checked against the
                 ' maximum first and the user is asked before the rows at the end are lost.
-                If nRowMax + BillingLoader.Master.nZSelS > o1Max.nAamRowS Then
+                If nRowMax + BillingLoader.Master.ZSelStart > o1Max.nAamRowS Then
 
                     q0Msg = "マスタデータを貼り付けると、最後の方の行が最大明細行数をオーバーして消失します。" & vbNewLine & vbNewLine & "マスタデータ貼り付けを実行しますか？"
                     q0Ttl = "■ マスタ ■"
@@ -80,13 +80,13 @@ Partial Module AppConfig
                     Case Else : nKnd = 1
                 End Select
 
-                ' Inserts nZSelS - 1 rows below nRow, so the pasted block fills nRow plus the new
+                ' Inserts ZSelStart - 1 rows below nRow, so the pasted block fills nRow plus the new
                 ' rows instead of overwriting the rows that follow.
-                aZzc_AamRowIns2(nKnd, nRow, BillingLoader.Master.nZSelS - 1, False)
+                aZzc_AamRowIns2(nKnd, nRow, BillingLoader.Master.ZSelStart - 1, False)
 
                 With ScreenRouter.MediaForm
                     .DataSheet.Redraw = False '再描画OFF
-                    .DataSheet.aXta_SetClpFlx(2, nRow, 16, nRow + BillingLoader.Master.nZSelS - 1 _
+                    .DataSheet.aXta_SetClpFlx(2, nRow, 16, nRow + BillingLoader.Master.ZSelStart - 1 _
                                                    , BillingLoader.Master.qSel, 1 _
                                                    , True)
 
@@ -135,10 +135,10 @@ aZzc_MasAam_Exit:
         Dim nRow2 As Integer
 
         '登録処理時
-        BillingLoader.Master.nPrc = nPrc
+        BillingLoader.Master.Price = nPrc
 
         '取消処理時にクリップボードの文字列を退避
-        If BillingLoader.Master.nPrc = 2 Then
+        If BillingLoader.Master.Price = 2 Then
 
             With ScreenRouter.OptionsForm
                 nRowMax = .DetailSheet.MaxRows
@@ -157,7 +157,7 @@ aZzc_MasAam_Exit:
         If BillingLoader.Master.bEnt = False Then GoTo aZzc_MasAao_Exit
 
         'クリップボードにコピーされている文字列を取得（配列へセット）
-        If BillingLoader.Master.nPrc = 1 Then
+        If BillingLoader.Master.Price = 1 Then
 
             '登録処理時
             MessageDialogs.a_ClpAryCol(BillingLoader.Master.qSel, nCol, qClpTxt)
@@ -317,10 +317,10 @@ aZzc_MasAao_Exit:
         ' Kinds 31 and 32 do nothing.
         Select Case nKnd
             Case 11 : nRowDst = 1                                  '最初の書類   へ移動
-            Case 12 : nRowDst = nRow - BillingLoader.Local.nJmpAas '10書類前     へ移動
+            Case 12 : nRowDst = nRow - BillingLoader.Local.JumpTargetAas '10書類前     へ移動
             Case 13 : nRowDst = nRow - 1                           '1書類前      へ移動
             Case 21 : nRowDst = nRow + 1                           '1書類後      へ移動
-            Case 22 : nRowDst = nRow + BillingLoader.Local.nJmpAas '10書類後     へ移動
+            Case 22 : nRowDst = nRow + BillingLoader.Local.JumpTargetAas '10書類後     へ移動
             Case 23 : nRowDst = nRowMax                            '最後の書類   へ移動
             Case 31 : GoTo aZzc_NavMov_End
             Case 32 : GoTo aZzc_NavMov_End
@@ -424,7 +424,7 @@ aZzc_NavMov_End:
         End If
 
         ' If no number could be derived, the configured initial number is used.
-        If qNbr = "" Then qNbr = BillingLoader.Local.qNbxIni
+        If qNbr = "" Then qNbr = BillingLoader.Local.NbxIniPath
 
         With ScreenRouter.OptionsForm
             .DetailSheet.aXta_SetTxt(1, 1, qNbr, 1)
@@ -467,7 +467,7 @@ aZzc_Nbx_Exit:
 
                     ' The printer is switched only when configured, and it is switched back after
                     ' printing only if the switch succeeded.
-                    If BillingLoader.Local.bPrnChg = True Then
+                    If BillingLoader.Local.PrintChanged = True Then
                         bPrnChg = ChangePrinter(1)
                         If bPrnChg = False Then Exit Sub
                     End If
@@ -489,12 +489,12 @@ aZzc_Nbx_Exit:
                         .DefaultPageSettings.Landscape = oXpd.PageLayout.PageSettings.Landscape
                         .DefaultPageSettings.Color = Not BillingLoader.Local.bPrnMono
                     End With
-                    ' PrinterSettings.Copies is a Short, so nCpyS must fit in that range.
-                    ps.Copies = CType(PrintComposer.Settings.nCpyS, Short)
+                    ' PrinterSettings.Copies is a Short, so CopyCount must fit in that range.
+                    ps.Copies = CType(PrintComposer.Settings.CopyCount, Short)
 
                     Call oXpd.Print(ps, True)
 
-                    If BillingLoader.Local.bPrnChg = True Then
+                    If BillingLoader.Local.PrintChanged = True Then
                         If bPrnChg = True Then bPrnChg = ChangePrinter(2)
                     End If
 
@@ -511,7 +511,7 @@ aZzc_Nbx_Exit:
                 End If
 
                 'PDF-ファイル保存１
-                If MessageDialogs.b_DiaFilSve(31, BillingLoader.Local.qFolDio, "書類.pdf", "", qDio) = False Then Exit Sub
+                If MessageDialogs.b_DiaFilSve(31, BillingLoader.Local.FolderPath, "書類.pdf", "", qDio) = False Then Exit Sub
 
                 'PDF-ファイル作成
                 Do
@@ -721,7 +721,7 @@ aZzc_SelGrp_End:
         qFil = q_AddYen(o1App.DbNotice)
 
         'メイングループ分の MDB ファイルを設定
-        For nGrp = 0 To o1Max.GroupLimit
+        For nGrp = 0 To o1Max.nGrpS
             qNum = q_StrRit("000" + nGrp.ToString(), 3, 0)
             AppStartup.FileNames(nGrp) = qFil & "mib6x" & qNum & ".mdb"
         Next

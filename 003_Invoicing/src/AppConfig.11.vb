@@ -119,7 +119,7 @@ Partial Module AppConfig
 		' 割合の計算をする
 		'***************************************
 		Try
-			Select Case BillingLoader.Local.bChkAraRte
+			Select Case BillingLoader.Local.AraRateEnabled
 				Case False		' ＳＴ売上
 					' Sales-based rate: sales 10,000 and cost 7,000 give (10,000 - 7,000) / 10,000
 					' * 100 = 30. A sales total of zero throws on the division, the Catch swallows
@@ -128,7 +128,7 @@ Partial Module AppConfig
 
 				Case bOk		' ＳＴ粗利
 					' Profit-based rate: profit 3,000 on sales 10,000 gives 30. bOk is always True
-					' here, so this branch is the True case of bChkAraRte.
+					' here, so this branch is the True case of AraRateEnabled.
 					nRate = ((nProfitTotal / nSalesTotal) * 100)
 
 			End Select
@@ -293,7 +293,7 @@ Partial Module AppConfig
 				ResetSelection()
 
 				Selection.Kind = "zip"
-				Selection.SelectionLimit = nHit
+				Selection.nSelS = nHit
 
 				For nIdx = 1 To nHit
 					Selection.ClipText = Selection.ClipText & MessageDialogs.q0LnkA(nIdx) & vbCrLf
@@ -429,8 +429,8 @@ ayEnd:
 		Next i
 		CopySelectedRows(nSelCount, nRows)
 
-		' The completion message appears only when the bDiaFin setting is on.
-		If (BillingLoader.Local.bDiaFin = True) Then
+		' The completion message appears only when the DialogFinished setting is on.
+		If (BillingLoader.Local.DialogFinished = True) Then
 			MessageDialogs.q0Msg = "明細行を選択分（" & VB.Format(nSelCount, "###,###,##0") & "行）、行クリップボードにコピーしました。"
 			MessageDialogs.q0Ttl = "■ 複数明細行コピー ■"
 
@@ -532,7 +532,7 @@ ayEnd:
 		Dim bResult As Boolean = False
 
 		'-------------
-		ScreenRouter.StartForm.XpnLft1.Focus()
+		ScreenRouter.StartForm.LeftExpandPanel.Focus()
 
 		'-------------
 		Select Case AppStartup.Changed
@@ -618,7 +618,7 @@ zstEnd:
 			sSrcFiles(1) = SheetHelper.qXta_Idz(.DataSheet, nRow)
 		End With
 		'------------------------------------------------------------------------------
-		Select Case o1Max.GroupLimit
+		Select Case o1Max.nGrpS
 			Case 1									'** １グループのみ
 				If (bZzc_AasRowPls(o1App.nGrpNow, 1, bRoomOk) = False) Then GoTo AusEnd
 
@@ -830,7 +830,7 @@ AumEnd:
 			sSrcFiles(1) = SheetHelper.qXta_Idz(.DataSheet, nRow)
 		End With
 		'------------------------------------------------------------------------------
-		Select Case o1Max.GroupLimit
+		Select Case o1Max.nGrpS
 			Case 1									'** １グループのみ
 				MessageDialogs.q0Msg = "現在の書類ファイル（" & nRow.ToString & "行目）を移動します。" & _
 								vbCrLf & vbCrLf & _

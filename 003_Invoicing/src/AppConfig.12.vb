@@ -135,7 +135,7 @@ Bye_1:
         LoadGroupDocuments = False
 
         aZzc_Msg(True, "しばらくお待ちください…")
-        ScreenRouter.StartForm.LblGrp1.Text = AppStartup.GroupNames(o1App.nGrpNow)
+        ScreenRouter.StartForm.GroupLabel.Text = AppStartup.GroupNames(o1App.nGrpNow)
         If BillingLoader.LoadFile("aas", "") = False Then GoTo Bye_1
 
         ' A group must never show an empty list, so one new document is created for it.
@@ -173,7 +173,7 @@ Bye_1:
             ' On failure the screen returns to the aas list. If that list is already showing, no
             ' message is given.
             If AppStartup.AaaKind <> "aas" Then
-                Call ScreenRouter.StartForm.aAaa_Aaa("aas")
+                Call ScreenRouter.StartForm.ChangeKindOrDefault("aas")
 
                 MessageDialogs.q0Msg = "ファイルエラーのため処理できません。" & vbCrLf _
                               & vbCrLf _
@@ -231,7 +231,7 @@ Bye_1:
         ReDim c(nRow + 1)
 
         'コピー先グループ決定
-        Select Case o1Max.GroupLimit
+        Select Case o1Max.nGrpS
             Case 1
                 '「グループにコピー」メニュ時
                 If bZzc_AasRowPls(o1App.nGrpNow, nRow, bRowS) = False Then GoTo Bye_1
@@ -425,7 +425,7 @@ Bye_1:
         ReDim c(nRow + 1)
 
         '移動先グループ決定
-        Select Case o1Max.GroupLimit
+        Select Case o1Max.nGrpS
             Case 1
                 '「グループに移動」メニュ時
                 '「現在のグループ○に移動します」処理開始MSGとする
@@ -503,8 +503,8 @@ Bye_1:
 
         ' All three Password fields are reset first, so a value from an earlier call cannot carry
         ' into this one.
-        Password.Kind = qKnd
-        Password.SavedPassword = ""
+        Password.qKnd = qKnd
+        Password.qPwdSve = ""
         Password.SameAsPrevious = False
 
         bRet = BillingLoader.LoadFile("pwd", "")
@@ -529,7 +529,7 @@ Bye_1:
                 Case Else
                     ' For kinds other than sve, no saved password means no prompt and success. For
                     ' sve the prompt is always shown.
-                    If Password.SavedPassword = "" Then HandlePassword = True : GoTo Bye_1
+                    If Password.qPwdSve = "" Then HandlePassword = True : GoTo Bye_1
             End Select
             Call ScreenRouter.ShowScreen("pwd1", "")
             ' Success only when the pwd1 screen sets SameAsPrevious, which was reset to False

@@ -52,7 +52,7 @@ Partial Module AppConfig
 
         Selection.Kind = "ctg"
         ' The last chosen category is offered as the starting selection.
-        Selection.Selection = Local.nCtg
+        Selection.Selection = Local.Category
         Selection.bAll = bAll
 
         ShowScreen("sel1", "")
@@ -64,16 +64,16 @@ Partial Module AppConfig
             End If
 
             Select Case .Selection
-                ' The entry one past CategoryLimit stands for all categories. It returns -1
-                ' without changing Local.nCtg.
-                Case (o1Max.CategoryLimit + 1)
+                ' The entry one past nCtgS stands for all categories. It returns -1
+                ' without changing Local.Category.
+                Case (o1Max.nCtgS + 1)
 
                     nRet = -1
 
                 Case Else
                     nRet = .Selection
                     ' Stored so the next call starts on this category.
-                    Local.nCtg = nRet
+                    Local.Category = nRet
             End Select
 
         End With
@@ -122,8 +122,8 @@ Partial Module AppConfig
         Dim qRet As String = ""
 
         Select Case nSel
-            ' Values outside 1 to ProfileLimit, and any value above 20, return an empty string.
-            Case 1 To o1Max.ProfileLimit
+            ' Values outside 1 to nPrfS, and any value above 20, return an empty string.
+            Case 1 To o1Max.nPrfS
 
                 Select Case nSel
                     Case 1
@@ -322,7 +322,7 @@ Partial Module AppConfig
         Dim nAamTaxKbn As Integer = 0
 
         ' When tax is off or unused, the columns keep whatever visibility they already had.
-        If Features.Tax = False Or Header.bAamTax1Use = False Then
+        If Features.bTax = False Or Header.bAamTax1Use = False Then
             Exit Sub
         End If
 
@@ -478,7 +478,7 @@ Partial Module AppConfig
                 ' False overwrites any existing file. On failure b_ErrRetry decides: a retry
                 ' writes the same text again, otherwise the sub ends without the completion
                 ' message.
-                Using stWrt As New System.IO.StreamWriter(Local.qFilDio, False, System.Text.Encoding.GetEncoding("shift_jis"))
+                Using stWrt As New System.IO.StreamWriter(Local.FilePath, False, System.Text.Encoding.GetEncoding("shift_jis"))
                     stWrt.Write(qTxt)
                 End Using
             Catch exc As Exception
@@ -520,7 +520,7 @@ Partial Module AppConfig
 
         Do
             Try
-                Using stRdr As New System.IO.StreamReader(Local.qFilDio, System.Text.Encoding.GetEncoding("shift_jis"))
+                Using stRdr As New System.IO.StreamReader(Local.FilePath, System.Text.Encoding.GetEncoding("shift_jis"))
                     qTxt = stRdr.ReadToEnd
                     ' One trailing line break is cut so the last line does not count as an extra
                     ' empty row.
@@ -560,7 +560,7 @@ Partial Module AppConfig
                 aZzc_Msg(True, "ファイル処理中です・・・")
 
                 '画面復元等
-                StartForm.XpnLft1.Focus()
+                StartForm.LeftExpandPanel.Focus()
                 ' Redraw is turned back on only after the fill and the recalculation below.
                 .Redraw = False
 
@@ -655,7 +655,7 @@ Partial Module AppConfig
         End If
 
         Try
-            With SearchForm.XtaAas1
+            With SearchForm.DataSheet
                 For nRow = DialogData.nRowStt To DialogData.nRowEnd
                     bLinTop = True
                     qLin = ""
@@ -705,7 +705,7 @@ Partial Module AppConfig
 
         Do
             Try
-                Using stWrt As New System.IO.StreamWriter(Local.qFilDio, False, System.Text.Encoding.GetEncoding("shift_jis"))
+                Using stWrt As New System.IO.StreamWriter(Local.FilePath, False, System.Text.Encoding.GetEncoding("shift_jis"))
                     stWrt.Write(qTxt)
                 End Using
             Catch exc As Exception
@@ -734,7 +734,7 @@ Partial Module AppConfig
         '/ ********************************************************************************
         Dim n As Integer = 0
 
-        With SearchForm.XtaAas1
+        With SearchForm.DataSheet
             .Redraw = False
             ' Rows are removed from the last entry backwards so the earlier row numbers in nRowA
             ' still point at the same rows. nRowA must hold 1-based rows in ascending order from
@@ -756,7 +756,7 @@ Partial Module AppConfig
                 ' Category 1 is used when only one category exists. Otherwise the user picks one,
                 ' and 0 means the selection was cancelled.
                 Master.nCtg = 1
-                If o1Max.CategoryLimit > 1 Then
+                If o1Max.nCtgS > 1 Then
                     ' True offers the all-categories entry, which SelectCategory returns as -1.
                     Master.nCtg = SelectCategory(True)
                     If Master.nCtg = 0 Then
@@ -786,7 +786,7 @@ Partial Module AppConfig
         If Master.nRowS = 0 Then
             '選択対象がない場合のメッセージ処理
 
-            q0Msg = "マスタ呼出する " & Master.qHed & " のデータがありません。"
+            q0Msg = "マスタ呼出する " & Master.Header & " のデータがありません。"
             q0Ttl = "■ マスタ呼出 ■"
             n0Dmy = n_MsgBox(3, q0Msg, q0Ttl, 10, True)
 
@@ -816,7 +816,7 @@ no_mas:
                 '取引先マスタの場合
 
                 Master.nCtg = 1
-                If o1Max.CategoryLimit > 1 Then
+                If o1Max.nCtgS > 1 Then
                     ' False withholds the all-categories entry, so only a single category's file
                     ' is edited.
                     Master.nCtg = SelectCategory(False)
@@ -866,7 +866,7 @@ no_mas:
                     '取引先マスタの場合
 
                     .nCtg = 1
-                    If o1Max.CategoryLimit > 1 Then
+                    If o1Max.nCtgS > 1 Then
                         .nCtg = SelectCategory(False)
                         If .nCtg = 0 Then
                             GoTo no_mas
@@ -889,14 +889,14 @@ no_mas:
         End If
 
         With Master
-            ' Registration is refused once the count reaches MasterLimit, so with a limit of 1,000
+            ' Registration is refused once the count reaches nMasS, so with a limit of 1,000
             ' and 1,000 records nothing is added.
-            If .nRowS >= o1Max.MasterLimit Then
+            If .nRowS >= o1Max.nMasS Then
                 ReDim qMsgA(4)
                 qMsgA(0) = "既存のマスタ登録数（"
                 qMsgA(1) = Format(.nRowS, "###,###,##0")
                 qMsgA(2) = "）が、最大マスタ登録数（"
-                qMsgA(3) = Format(o1Max.MasterLimit, "###,###,##0")
+                qMsgA(3) = Format(o1Max.nMasS, "###,###,##0")
                 qMsgA(4) = "）に達していますので、これ以上マスタ登録できません。"
                 q0Msg = String.Concat(qMsgA)
                 q0Ttl = "■ マスタ登録 ■"
@@ -918,7 +918,7 @@ no_mas:
                 GoTo no_mas
             End If
 
-            If Local.bDiaFin = True Then
+            If Local.DialogFinished = True Then
                 '完了のメッセージ処理
                 q0Msg = "マスタ登録いたしました。"
                 q0Ttl = "■ マスタ登録 ■"

@@ -49,15 +49,15 @@ Partial Module AppConfig
         Dim nAamAdd As Integer                                  'mAam     2015/09/21
         Dim nAarOneRowS As Integer                              'mAar     2016/08/09
         Dim nAasRowS As Integer
-        Dim CopyLimit As Integer
-        Dim CategoryLimit As Integer
-        Dim GroupLimit As Integer
-        Dim MasterLimit As Integer                              'mAas     2016/08/09
+        Dim nCopS As Integer
+        Dim nCtgS As Integer
+        Dim nGrpS As Integer
+        Dim nMasS As Integer                                    'mAas     2016/08/09
         Dim nMasDivS As Integer                                 'mAas     2016/08/09
-        Dim ProfileLimit As Integer
-        Dim LogoLimit As Integer                                'mLgo
-        Dim JumpToAas As Integer                                'Ent_Fnd2 2016/10/20
-        Dim JumpToPrevious As Integer                           'Click,ValueChanged用
+        Dim nPrfS As Integer
+        Dim nLgoS As Integer                                    'mLgo
+        Dim nJmpAas As Integer                                  'Ent_Fnd2 2016/10/20
+        Dim nJmpPrv As Integer                                  'Click,ValueChanged用
     End Structure
 
     Structure CnvStr
@@ -66,7 +66,7 @@ Partial Module AppConfig
     End Structure
 
     Structure CopStr
-        Dim Style As String
+        Dim qStl As String
         Dim CopyValue01 As String
         Dim CopyValue02 As String
         Dim CopyValue03 As String
@@ -92,8 +92,8 @@ Partial Module AppConfig
 
     '--------------------------------------- 2016/06/14
     Structure PwdStr
-        Dim Kind As String                                      'ZxLvl済の１
-        Dim SavedPassword As String
+        Dim qKnd As String                                      'ZxLvl済の１
+        Dim qPwdSve As String
         Dim SameAsPrevious As Boolean                           'ZxLvl処理の必要が無い
     End Structure
 
@@ -105,9 +105,9 @@ Partial Module AppConfig
     End Structure
 
     Structure z161Str                                           'z161 Case 1.ExcelAWM.Aam.xla
-        Dim IsEntered As Boolean
-        Dim PageStart As Integer
-        Dim PageLimit As Integer
+        Dim bEnt As Boolean
+        Dim nPgeStt As Integer
+        Dim nPgeS As Integer
     End Structure
 
     Structure SelStr                                            '選択　2017/10/12_6.0.24.0
@@ -116,50 +116,50 @@ Partial Module AppConfig
         Dim Selection As Integer                                '選択　2017/06/15_6.0.20.0
         Dim SelectionText As String
         Dim bAll As Boolean                                     'すべて
-        Dim SelectionLimit As Integer                           '入力書式のボタンで入力アシスト設定の項目数
+        Dim nSelS As Integer                                    '入力書式のボタンで入力アシスト設定の項目数
         Dim ClipText As String                                  '選択中の項目
     End Structure
 
     Structure FncStr
         ' bAamAdd　：Aam追加　2015/08/27
-        ' AarPaging　：QTAarXta_FooterKeyDown　2016/08/12
+        ' bAarPge　：QTAarXta_FooterKeyDown　2016/08/12
         ' bBakAuto　：バックアップ　2016/07/02
-        ' Billing　：画面位置向け　AarBil　2016/02/10
+        ' bBil　：画面位置向け　AarBil　2016/02/10
         ' bCost　：明細　2017/07/21
-        ' Fractions　：画面位置向け　Aao1Fra　2016/01/27
-        ' Mail　：メイル　一般コース向け　2016/03/17
-        ' MultiLine　：メイル   有料コース向け　2016/12/01　　　　　Aam　2017/03/24
-        ' NumberBox　：ねぎと計画x向け　2017/06/03
+        ' bFra　：画面位置向け　Aao1Fra　2016/01/27
+        ' bMal　：メイル　一般コース向け　2016/03/17
+        ' bMlx　：メイル   有料コース向け　2016/12/01　　　　　Aam　2017/03/24
+        ' bNbx　：ねぎと計画x向け　2017/06/03
         ' bPdf　：印刷プレヴュー・ｐＤＦ日付指定設定　2016/11/22
-        ' PasswordEnabled　：パスワード　2015/09/16
+        ' bPwd　：パスワード　2015/09/16
         ' bRowKil　：QTAao1Clp_RowKil　2016/08/12
-        ' Search　：検索　Aas　2016/02/09
-        ' SlipIssue　：領収書等印字-header    2015/12/16
+        ' bSch　：検索　Aas　2016/02/09
+        ' bSir　：領収書等印字-header    2015/12/16
         ' bSumS　：QTAao1Xta_ColumnsSummation 2016/07/02
-        ' TotalSheet　：Aarの1と7の数	2015/11/09
-        ' Tax　：税計算　2015/09/22
-        ' Tank　：画面位置向け　Aao1Tnk　2016/01/25
+        ' bSuuS　：Aarの1と7の数	2015/11/09
+        ' bTax　：税計算　2015/09/22
+        ' bTnk　：画面位置向け　Aao1Tnk　2016/01/25
         ' bUnique：Uniqueメソッドは密かに存在	Aam	2015/09/17
         ' bZipAdr：zipcode.dbからaddress1を求める_2014/10/11
         Dim bAamAdd As Boolean
-        Dim AarPaging As Boolean
+        Dim bAarPge As Boolean
         Dim bBakAuto As Boolean
-        Dim Billing As Boolean
+        Dim bBil As Boolean
         Dim bCost As Boolean
-        Dim Fractions As Boolean
-        Dim Mail As Boolean
-        Dim MultiLine As Boolean
-        Dim NumberBox As Boolean
+        Dim bFra As Boolean
+        Dim bMal As Boolean
+        Dim bMlx As Boolean
+        Dim bNbx As Boolean
         Dim bPdf As Boolean
-        Dim PasswordEnabled As Boolean
+        Dim bPwd As Boolean
         Dim bRowKil As Boolean
         Dim bRowZap As Boolean
-        Dim Search As Boolean
-        Dim SlipIssue As Boolean
+        Dim bSch As Boolean
+        Dim bSir As Boolean
         Dim bSumS As Boolean
-        Dim TotalSheet As Boolean
-        Dim Tax As Boolean
-        Dim Tank As Boolean
+        Dim bSuuS As Boolean
+        Dim bTax As Boolean
+        Dim bTnk As Boolean
         Dim bUnique As Boolean
         Dim bZipAdr As Boolean
     End Structure

@@ -222,7 +222,7 @@ Partial Friend Module AppConfig
                                         aXta_SetNum(.DataSheet, 19, j, j1Cds)          '### 20170615
                                     End If
                                     '
-                                    If BillingLoader.Local.bChkAraRte = False Then    '### 20170622
+                                    If BillingLoader.Local.AraRateEnabled = False Then    '### 20170622
                                         If j1WutAti <> 0 Then
                                             j1R = (j1WutAti - j1WutZei) / j1WutAti * 100
                                         Else
@@ -394,11 +394,11 @@ Partial Friend Module AppConfig
                                 End If
                                 '
                                 j1R = 0
-                                ' On total rows the two settings can differ. With bChkAraRte off,
+                                ' On total rows the two settings can differ. With AraRateEnabled off,
                                 ' the margin comes from the summed amount and cost. With it on, it
                                 ' comes from the summed column-19 profits, each rounded per row
                                 ' and added by Case 2 rows only when bWutNuk is set.
-                                If BillingLoader.Local.bChkAraRte = False Then    '### 20170622
+                                If BillingLoader.Local.AraRateEnabled = False Then    '### 20170622
                                     If zWut(1) <> 0 Then
                                         '粗利率  = 粗利 / 売上金額
                                         j1R = (zWut(1) - zWutZei(1)) / zWut(1) * 100
@@ -450,7 +450,7 @@ Partial Friend Module AppConfig
                                 End If
                                 '
                                 j1R = 0
-                                If BillingLoader.Local.bChkAraRte = False Then    '### 20170622
+                                If BillingLoader.Local.AraRateEnabled = False Then    '### 20170622
                                     If zWut(2) <> 0 Then
                                         j1R = (zWut(2) - zWutZei(2)) / zWut(2) * 100
                                     End If
@@ -503,7 +503,7 @@ Partial Friend Module AppConfig
                                 End If
                                 '
                                 j1R = 0
-                                If BillingLoader.Local.bChkAraRte = False Then    '### 20170622
+                                If BillingLoader.Local.AraRateEnabled = False Then    '### 20170622
                                     If zWut(3) <> 0 Then
                                         j1R = (zWut(3) - zWutZei(3)) / zWut(3) * 100
                                     End If

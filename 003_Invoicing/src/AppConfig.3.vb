@@ -27,7 +27,7 @@ Partial Friend Module AppConfig
             Else
                 .ProcessTabKey = False
             End If
-            If BillingLoader.Local.bChkAamEnt Then
+            If BillingLoader.Local.AamEntryEnabled Then
                 ' Return moves to the next cell and Shift+Return inserts a line break.
                 .ShortCuts.Add(New GrapeCity.Win.ElTabelleSheet.ShortCut(System.Windows.Forms.Keys.Return, GrapeCity.Win.ElTabelleSheet.KeyAction.EditNextCell))
                 .ShortCuts.Add(New GrapeCity.Win.ElTabelleSheet.ShortCut(System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Return, GrapeCity.Win.ElTabelleSheet.KeyAction.EditLinefeed))
@@ -107,8 +107,8 @@ Partial Friend Module AppConfig
             .Columns(10).Hidden = Not BillingLoader.Header.bAamTni2Use
             .Columns(11).Hidden = Not BillingLoader.Header.bAamOboeUse
             ' The two tax columns are always hidden or shown together.
-            .Columns(12).Hidden = (Not BillingLoader.Header.bAamTax1Use) Or (Features.Tax = False)
-            .Columns(13).Hidden = (Not BillingLoader.Header.bAamTax1Use) Or (Features.Tax = False)
+            .Columns(12).Hidden = (Not BillingLoader.Header.bAamTax1Use) Or (Features.bTax = False)
+            .Columns(13).Hidden = (Not BillingLoader.Header.bAamTax1Use) Or (Features.bTax = False)
             ' Not binds tighter than Or, so this reads (Not use-flag) Or cost-off, the same shape
             ' as the tax lines. Cost columns 14 to 19 are hidden whenever Features.bCost is False.
             .Columns(14).Hidden = Not BillingLoader.Header.bAamHyoUse Or (Features.bCost = False)

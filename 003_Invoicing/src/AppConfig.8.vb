@@ -151,10 +151,10 @@ Partial Module AppConfig
                 Dim s11 As String
                 Dim s12 As String
 
-                ' The loop is inclusive, so GroupLimit + 1 files are copied and FileNames needs an
+                ' The loop is inclusive, so nGrpS + 1 files are copied and FileNames needs an
                 ' entry for each index from 0. The index is padded to three digits, so 7 gives
                 ' mib6x007.bak. Restore uses the same names.
-                For i1 = 0 To o1Max.GroupLimit
+                For i1 = 0 To o1Max.nGrpS
                     s11 = q_StrRit("000" & i1.ToString, 3, 0)
                     s12 = o1App.DbNotice & "mib6x" & s11 & ".bak"
                     ' The copy result is not checked. One failed file neither stops the loop nor
@@ -236,7 +236,7 @@ RtyD:
 
                 ' Uses the same names as the backup loop, copied in the opposite direction over
                 ' the live files.
-                For i1 = 0 To o1Max.GroupLimit
+                For i1 = 0 To o1Max.nGrpS
                     s11 = q_StrRit("000" & i1.ToString, 3, 0)
                     s12 = o1App.DbNotice & "mib6x" & s11 & ".bak"
                     b0Dmy = b_FilCpy(True, s12, FileNames(i1), 0, "")
@@ -510,7 +510,7 @@ RtyD:
 
         Selection.Kind = "bil"
         Selection.ClipText = q1Whr '請求書ＤＢのクエリ（Where）
-        Selection.SelectionLimit = n1Zsu '請求書ＤＢの件数
+        Selection.nSelS = n1Zsu '請求書ＤＢの件数
 
         ScreenRouter.ShowScreen("sel1", "")
 
@@ -656,7 +656,7 @@ RtyD:
 
             ' Placeholder names are set first, so any slot the saved text does not cover keeps a
             ' default.
-            For i = 1 To .GroupLimit
+            For i = 1 To .nGrpS
                 GroupNames(i) = "＜グループ－" & StrConv(i, vbWide) & "＞"
             Next i
 
@@ -669,8 +669,8 @@ RtyD:
             If q02 <> -1 Then
 
                 For i = 1 To q02
-                    ' Saved entries past GroupLimit are ignored.
-                    If i > .GroupLimit Then
+                    ' Saved entries past nGrpS are ignored.
+                    If i > .nGrpS Then
                         Exit For '[E.X]
                     End If
                     GroupNames(i) = q01(i)
@@ -684,10 +684,10 @@ RtyD:
         With o1Max
             Dim i As Integer
 
-            ' Indexes run from 1, so CompanyStyles needs CopyLimit + 1 elements.
-            For i = 1 To .CopyLimit
+            ' Indexes run from 1, so CompanyStyles needs nCopS + 1 elements.
+            For i = 1 To .nCopS
                 With CompanyStyles(i)
-                    .Style = "＜自社情報スタイル－" & StrConv(i, vbWide) & "＞"
+                    .qStl = "＜自社情報スタイル－" & StrConv(i, vbWide) & "＞"
                     .CopyValue01 = ""
                     .CopyValue02 = ""
                     .CopyValue03 = ""
@@ -709,7 +709,7 @@ RtyD:
             ReDim q1(0)
 
             Call a_ClpAryRow(Ini.qClpCop, q3, q1)
-            ' The saved text is a grid. Row i is the field (1 = Style, 2 to 11 = CopyValue01 to
+            ' The saved text is a grid. Row i is the field (1 = qStl, 2 to 11 = CopyValue01 to
             ' CopyValue10) and column q5 is the style number. For example, row 3, column 2 fills
             ' CompanyStyles(2).CopyValue02.
             If q3 <> -1 Then
@@ -721,12 +721,12 @@ RtyD:
                     Call a_ClpAryCol(q1(i), q4, q2)
                     If q4 <> -1 Then
                         For q5 = 1 To q4
-                            If q5 > .CopyLimit Then
+                            If q5 > .nCopS Then
                                 Exit For '[E.X]
                             End If
                             Select Case i
                                 Case 1
-                                    CompanyStyles(q5).Style = q2(q5)
+                                    CompanyStyles(q5).qStl = q2(q5)
                                 Case 2
                                     CompanyStyles(q5).CopyValue01 = q2(q5)
                                 Case 3
@@ -759,7 +759,7 @@ RtyD:
         With o1Max
             Dim i As Integer
 
-            For i = 1 To .CategoryLimit
+            For i = 1 To .nCtgS
                 CategoryNames(i) = "＜カテゴリ－" & StrConv(i, vbWide) & "＞"
             Next i
 
@@ -771,7 +771,7 @@ RtyD:
             If q02 <> -1 Then
 
                 For i = 1 To q02
-                    If i > .CategoryLimit Then
+                    If i > .nCtgS Then
                         Exit For '[E.X]
                     End If
                     CategoryNames(i) = q01(i)
@@ -801,7 +801,7 @@ RtyD:
 
         ' Only values 2 to 6 pick a colour. Any other value returns False with oRetClr set to
         ' Nothing.
-        Select Case Local.nCboConBak
+        Select Case Local.ConnectionBackupIndex
             Case 2
                 oRetClr = BackColorCornflower
             Case 3

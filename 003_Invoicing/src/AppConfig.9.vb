@@ -34,7 +34,7 @@ Partial Module AppConfig
         Call aZzc_Msg(True, "ファイル処理中です・・・")
 
         '区切り記号
-        Select Case BillingLoader.Local.nCboMrkFld
+        Select Case BillingLoader.Local.MarkFieldIndex
             Case 2 : qSep = ","
             Case 3 : qSep = ";"
             Case 4 : qSep = " "
@@ -45,7 +45,7 @@ Partial Module AppConfig
         End Select
 
         '囲み記号
-        Select Case BillingLoader.Local.nCboMrkDat
+        Select Case BillingLoader.Local.MarkDataIndex
             Case 2 : qOpn = """"
             Case 3 : qOpn = "'"
             ' Without a listed choice, fields have no enclosing mark.
@@ -355,7 +355,7 @@ Partial Module AppConfig
             .Selection = 0
             .SelectionText = ""
             .bAll = False
-            .SelectionLimit = 0
+            .nSelS = 0
             .ClipText = ""
         End With
     End Sub
@@ -365,13 +365,13 @@ Partial Module AppConfig
     '===============================================================================
     Public Sub ResetPrint()
         With PrintComposer.Settings
-            .bExe = False    '実行区分
+            .IsExecuted = False    '実行区分
             .nKndFlw = 0      '書類流れ区分
             .nKndDoc = 0     '書類種類
-            .nStt = 0         'スタート行
+            .StartPage = 0         'スタート行
             ' The default print range runs from row 0 to row 99999.
             .nEnd = 99999      'エンド行
-            .nCpyS = 1       '複写サイズ
+            .CopyCount = 1       '複写サイズ
             .qClp = ""
         End With
     End Sub
@@ -434,8 +434,8 @@ Partial Module AppConfig
             .Header = ""      'ヘッダー文字
             .ImeEnabled = True    'IME自動変換 T=入り
             .nLen = 60      '入力文字数
-            .EntryEnabled = False   'Enter区分（手動で連番を貼り付けている）
-            .Selection = ""
+            .bEnt = False   'Enter区分（手動で連番を貼り付けている）
+            .qSel = ""
             .ZSelStart = 0    '全セル選択開始行 0=通常処理
         End With
         '

@@ -28,5 +28,15 @@ Partial Module AppConfig
     Public o1CnvSmsAT() As CnvStr
     Public o1CnvSmmAT() As CnvStr
     Public o1CnvSmlAT() As CnvStr
+
+    ' Master kinds of the old versions' product masters, as the conversion reads them (3001 to 3006).
+    Public Enum MasKnd
+        aNor = 3001
+        aNeb = 3002
+        aSms = 3003
+        aSmm = 3004
+        aSml = 3005
+        aMmo = 3006
+    End Enum
     '-----------------------------------------------------------------------------------------------------------------------
 End Module

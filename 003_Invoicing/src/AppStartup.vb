@@ -149,7 +149,7 @@ Module AppStartup
     Public Const UltPrfLimit As Integer = 20                                    '書式上限
     Public Const UltUsrLimit As Integer = 999                                   'ユーザ数上限
     ''' <summary>
-    ''' Matches the twelve logo fields, qPrnFilLgo01 to qPrnFilLgo12.
+    ''' Matches the twelve logo fields, PrintLogoFile01 to PrintLogoFile12.
     ''' </summary>
     Public Const UltLgoLimit As Integer = 12                                    'ロゴファイル定義
 
@@ -403,7 +403,7 @@ Module AppStartup
                 ' and the kind is not 3, and only for editions with bZipAdr.
                 If AppConfig.Features.bZipAdr Then
                     If nZza_ZipAdrUpd(UpyBaseUrl, UpyFileName, MessageDialogs.q_AppPth(True), 0, "") = 21 Then
-                        If BillingLoader.Local.bDiaFin Then
+                        If BillingLoader.Local.DialogFinished Then
                             MessageDialogs.q0Msg = "郵便番号辞書ファイルを更新しました。"
                             MessageDialogs.q0Ttl = "■ 郵便番号辞書ファイル更新 ■"
                             MessageDialogs.n0Dmy = MessageDialogs.n_MsgBox(1, MessageDialogs.q0Msg, MessageDialogs.q0Ttl, 10, True)
@@ -1494,44 +1494,44 @@ LblEnd:
                 ' Needs the category, group and style texts above already built.
                 AppConfig.aZzc_ClpDiv()
 
-                BillingLoader.Local.nJmpAas = 10
-                BillingLoader.Local.nJmpPrv = 5
-                BillingLoader.Local.nCboSttAax = 1
-                BillingLoader.Local.bChkFndIme = True
-                BillingLoader.Local.bChkEra = False
-                BillingLoader.Local.nCboTaxKnd = 1
-                BillingLoader.Local.nCboTaxFra = 1
-                BillingLoader.Local.dRteTax = 8
-                BillingLoader.Local.nCboFraKnd = 1
-                BillingLoader.Local.nCboFraMny = 1
-                BillingLoader.Local.nSelPrf = 1
-                BillingLoader.Local.bChkSirCop = True
-                BillingLoader.Local.nSelCop = 1
+                BillingLoader.Local.JumpTargetAas = 10
+                BillingLoader.Local.JumpTargetPrev = 5
+                BillingLoader.Local.StartAaxIndex = 1
+                BillingLoader.Local.FindImeEnabled = True
+                BillingLoader.Local.EraseEnabled = False
+                BillingLoader.Local.TaxKindIndex = 1
+                BillingLoader.Local.TaxFractionIndex = 1
+                BillingLoader.Local.TaxRate = 8
+                BillingLoader.Local.FractionKindIndex = 1
+                BillingLoader.Local.FractionMoneyIndex = 1
+                BillingLoader.Local.SelectedProfileIndex = 1
+                BillingLoader.Local.SirCopyEnabled = True
+                BillingLoader.Local.SelectedCopyIndex = 1
                 BillingLoader.Local.nAamRowS = 20
                 BillingLoader.Local.nAamAddS = 0
                 BillingLoader.Local.bChkNebGen = False
-                BillingLoader.Local.bChkNebAra = True
-                BillingLoader.Local.qNbxIni = "No.000000"
+                BillingLoader.Local.NebAraEnabled = True
+                BillingLoader.Local.NbxIniPath = "No.000000"
                 BillingLoader.Local.bChkZipPrf = True
                 BillingLoader.Local.bChkZipWid = False
                 BillingLoader.Local.bChkAamTab = False
-                BillingLoader.Local.bChkAamEnt = False
-                ' qFilDio below copies this folder, so both start at the user's Documents folder.
-                BillingLoader.Local.qFolDio = MessageDialogs.q_AddYen(Environment.GetFolderPath(Environment.SpecialFolder.Personal))
+                BillingLoader.Local.AamEntryEnabled = False
+                ' FilePath below copies this folder, so both start at the user's Documents folder.
+                BillingLoader.Local.FolderPath = MessageDialogs.q_AddYen(Environment.GetFolderPath(Environment.SpecialFolder.Personal))
                 BillingLoader.Local.bChkUnique = False
-                BillingLoader.Local.bDiaFin = True
+                BillingLoader.Local.DialogFinished = True
                 BillingLoader.Local.nCboCptFra = 1
                 BillingLoader.Local.nCboBakAuto = 2
-                BillingLoader.Local.nCboConBak = 1
-                BillingLoader.Local.qMlxMal = ""
-                BillingLoader.Local.qMlxNme = ""
-                BillingLoader.Local.qMlxTtl = "≪このタイトル：「初期値設定」のメーラタブで設定≫"
-                BillingLoader.Local.bChkMlxNme = True
-                BillingLoader.Local.qMlxSmtp = ""
+                BillingLoader.Local.ConnectionBackupIndex = 1
+                BillingLoader.Local.MailAddress = ""
+                BillingLoader.Local.MailName = ""
+                BillingLoader.Local.MailTitle = "≪このタイトル：「初期値設定」のメーラタブで設定≫"
+                BillingLoader.Local.MailNameEnabled = True
+                BillingLoader.Local.MailSmtpHost = ""
                 BillingLoader.Local.qMlxPort = ""
-                BillingLoader.Local.qMlxUsr = ""
-                BillingLoader.Local.qMlxPwd = ""
-                BillingLoader.Local.bChkMlxBcc = True
+                BillingLoader.Local.MailUser = ""
+                BillingLoader.Local.MailPassword = ""
+                BillingLoader.Local.MailBccEnabled = True
                 BillingLoader.Local.qClpAasCW = ""
                 ' One "80\t" per column, trailing tab included: 23 entries here, then 26, 13 and
                 ' 17. Each count follows its column constant.
@@ -1542,50 +1542,50 @@ LblEnd:
                 For nCol = 1 To z1ColAamMasEdt
                     BillingLoader.Local.qClpAamCW = BillingLoader.Local.qClpAamCW & "80" & vbTab
                 Next
-                BillingLoader.Local.qClpMasAaoCW = ""
+                BillingLoader.Local.MasAaoClipWide = ""
                 For nCol = 1 To z1ColMasAaoRit
-                    BillingLoader.Local.qClpMasAaoCW = BillingLoader.Local.qClpMasAaoCW & "80" & vbTab
+                    BillingLoader.Local.MasAaoClipWide = BillingLoader.Local.MasAaoClipWide & "80" & vbTab
                 Next
-                BillingLoader.Local.qClpMasAamCW = ""
+                BillingLoader.Local.MasAamClipWide = ""
                 For nCol = 1 To z1ColMasAamRit
-                    BillingLoader.Local.qClpMasAamCW = BillingLoader.Local.qClpMasAamCW & "80" & vbTab
+                    BillingLoader.Local.MasAamClipWide = BillingLoader.Local.MasAamClipWide & "80" & vbTab
                 Next
-                BillingLoader.Local.bChkDls = True
-                BillingLoader.Local.bChkDlm = True
-                BillingLoader.Local.bMasFzy = True
-                BillingLoader.Local.bMasLrn = True
+                BillingLoader.Local.DlsEnabled = True
+                BillingLoader.Local.DlmEnabled = True
+                BillingLoader.Local.MasFuzzy = True
+                BillingLoader.Local.MasLearn = True
                 BillingLoader.Local.bMasDel = True
-                BillingLoader.Local.nCtg = 1
-                BillingLoader.Local.qFilDio = BillingLoader.Local.qFolDio
-                BillingLoader.Local.nCboMrkFld = 1
-                BillingLoader.Local.nCboMrkDat = 1
+                BillingLoader.Local.Category = 1
+                BillingLoader.Local.FilePath = BillingLoader.Local.FolderPath
+                BillingLoader.Local.MarkFieldIndex = 1
+                BillingLoader.Local.MarkDataIndex = 1
                 BillingLoader.Local.bDelCma = True
                 BillingLoader.Local.bFndFzy = True
-                BillingLoader.Local.nSrtFld1 = 1
-                BillingLoader.Local.nSrtOdr1 = 1
-                BillingLoader.Local.nSrtFld2 = 2
-                BillingLoader.Local.nSrtOdr2 = 1
-                BillingLoader.Local.nSrtFld3 = 2
-                BillingLoader.Local.nSrtOdr3 = 1
+                BillingLoader.Local.SortField1 = 1
+                BillingLoader.Local.SortOrder1 = 1
+                BillingLoader.Local.SortField2 = 2
+                BillingLoader.Local.SortOrder2 = 1
+                BillingLoader.Local.SortField3 = 2
+                BillingLoader.Local.SortOrder3 = 1
                 BillingLoader.Local.qPrnFilHyousi = ""
-                BillingLoader.Local.qPrnFilLgo01 = ""
-                BillingLoader.Local.qPrnFilLgo02 = ""
-                BillingLoader.Local.qPrnFilLgo03 = ""
-                BillingLoader.Local.qPrnFilLgo04 = ""
-                BillingLoader.Local.qPrnFilLgo05 = ""
-                BillingLoader.Local.qPrnFilLgo06 = ""
-                BillingLoader.Local.qPrnFilLgo07 = ""
-                BillingLoader.Local.qPrnFilLgo08 = ""
-                BillingLoader.Local.qPrnFilLgo09 = ""
-                BillingLoader.Local.qPrnFilLgo10 = ""
-                BillingLoader.Local.qPrnFilLgo11 = ""
-                BillingLoader.Local.qPrnFilLgo12 = ""
-                BillingLoader.Local.qPrnSirCop1 = ""
-                BillingLoader.Local.qPrnSirCop2 = ""
-                BillingLoader.Local.qPrnSirCop3 = "様"
-                BillingLoader.Local.qPrnSirPer1 = "様"
-                BillingLoader.Local.qPrnSirPer2 = ""
-                BillingLoader.Local.qPrnSirPer3 = ""
+                BillingLoader.Local.PrintLogoFile01 = ""
+                BillingLoader.Local.PrintLogoFile02 = ""
+                BillingLoader.Local.PrintLogoFile03 = ""
+                BillingLoader.Local.PrintLogoFile04 = ""
+                BillingLoader.Local.PrintLogoFile05 = ""
+                BillingLoader.Local.PrintLogoFile06 = ""
+                BillingLoader.Local.PrintLogoFile07 = ""
+                BillingLoader.Local.PrintLogoFile08 = ""
+                BillingLoader.Local.PrintLogoFile09 = ""
+                BillingLoader.Local.PrintLogoFile10 = ""
+                BillingLoader.Local.PrintLogoFile11 = ""
+                BillingLoader.Local.PrintLogoFile12 = ""
+                BillingLoader.Local.PrintCopy1 = ""
+                BillingLoader.Local.PrintCopy2 = ""
+                BillingLoader.Local.PrintCopy3 = "様"
+                BillingLoader.Local.PrintPerson1 = "様"
+                BillingLoader.Local.PrintPerson2 = ""
+                BillingLoader.Local.PrintPerson3 = ""
                 BillingLoader.Local.nCboStampS = 3
                 BillingLoader.Local.qPrnStampHed1 = "責任者"
                 BillingLoader.Local.qPrnStampHed2 = "責任者"
@@ -1601,51 +1601,51 @@ LblEnd:
                 BillingLoader.Local.qPrnSumNon = "税抜額"
                 BillingLoader.Local.qPrnSumTax = "消費税額"
                 BillingLoader.Local.nCboSumOrder = 1
-                BillingLoader.Local.qPrnBtmIka = "【 以下余白 】"
-                BillingLoader.Local.qPrnBtmNxt = "【 次頁へ続く 】"
-                BillingLoader.Local.qPrnAarHed = "【 備 考 】"
+                BillingLoader.Local.PrintBottomIka = "【 以下余白 】"
+                BillingLoader.Local.PrintBottomNext = "【 次頁へ続く 】"
+                BillingLoader.Local.PrintAarHead = "【 備 考 】"
                 BillingLoader.Local.bChkPaper = False
                 BillingLoader.Local.qPrnPutMit = "御見積金額： "
                 BillingLoader.Local.qPrnPutUke = ""
-                BillingLoader.Local.qPrnPutNou = ""
+                BillingLoader.Local.PrintPutNou = ""
                 BillingLoader.Local.qPrnPutSei = "御請求金額： "
                 BillingLoader.Local.qPrnPutRyo = "領収金額： "
                 BillingLoader.Local.qPrnPutTyu = ""
-                BillingLoader.Local.qPrnPutZyu = ""
+                BillingLoader.Local.PrintPutZyu = ""
                 BillingLoader.Local.qPrnPutKen = ""
                 BillingLoader.Local.qPrnPutSta = ""
-                BillingLoader.Local.nCboDteFmt = 4
-                BillingLoader.Local.qPrnDteNon = "        年    月    日"
+                BillingLoader.Local.DateFormatIndex = 4
+                BillingLoader.Local.PrintDateNone = "        年    月    日"
                 BillingLoader.Local.bChkPdfDetail = False
                 BillingLoader.Local.bPrnMono = False
                 BillingLoader.Local.bPrvCustom = False
                 BillingLoader.Local.dPrvZoom = 1
                 BillingLoader.Local.bExpHed = False
-                BillingLoader.Local.bPrnChg = False
-                BillingLoader.Local.bChkAraRte = True
+                BillingLoader.Local.PrintChanged = False
+                BillingLoader.Local.AraRateEnabled = True
         End Select
 
         ' Runs for every nKnd, so these two values are set even on the app-level call.
-        BillingLoader.ActiveZ06Settings.qPrpUnk = "【 運交 】"
-        BillingLoader.ActiveZ06Settings.dRteUnk = 10
+        BillingLoader.ActiveZ06Settings.UnknownProperty = "【 運交 】"
+        BillingLoader.ActiveZ06Settings.UnknownRate = 10
 
-        AppConfig.Find.bEnt = False
-        AppConfig.Find.qKnd = ""
-        AppConfig.Find.qFnd1 = ""
-        AppConfig.Find.qFnd2 = ""
-        AppConfig.Find.qFnd3 = ""
-        AppConfig.Find.qFnd4 = ""
-        AppConfig.Find.qFnd5 = ""
-        AppConfig.Find.qFnd6 = ""
-        AppConfig.Find.qFnd7 = ""
-        AppConfig.Find.qFnd8 = ""
+        AppConfig.Find.IsEntered = False
+        AppConfig.Find.Kind = ""
+        AppConfig.Find.FindText1 = ""
+        AppConfig.Find.FindText2 = ""
+        AppConfig.Find.FindText3 = ""
+        AppConfig.Find.FindText4 = ""
+        AppConfig.Find.FindText5 = ""
+        AppConfig.Find.FindText6 = ""
+        AppConfig.Find.FindText7 = ""
+        AppConfig.Find.FindText8 = ""
         AppConfig.o1Row.nClpRowS = 0
-        AppConfig.o1Row.qClp = ""
+        AppConfig.o1Row.ClipText = ""
         AppConfig.Password.qKnd = ""
         AppConfig.Password.qPwdSve = ""
-        AppConfig.Password.bSme = False
-        AppConfig.TankTable.bEnt = False
-        AppConfig.TankTable.nKnd = 11
+        AppConfig.Password.SameAsPrevious = False
+        AppConfig.TankTable.IsEntered = False
+        AppConfig.TankTable.Kind = 11
         AppConfig.TankTable.jNum = 0
 
         ' Layouts use kind 1, which chooses by format number. Only formats 1 to 20 have a slot,
@@ -1725,7 +1725,7 @@ LblEnd:
         ' only the later call leaves these overrides in force.
         Select Case CustomerName
             Case "見本物産"
-                BillingLoader.Local.nCboTaxKnd = 2
+                BillingLoader.Local.TaxKindIndex = 2
             Case "見本工務店"
                 AppConfig.o1Max.nAamRowS = 1800
                 AppConfig.o1Max.nGrpS = 5
@@ -2212,7 +2212,7 @@ LblEnd:
                         ' download returns 0, with nRetErr and qRetErr as b_WebDwl left them.
                         If Not MessageDialogs.b_WebDwl(qUpyPth & qWeb, qFolDwl & qWeb, nRetErr, qRetErr) Then Return nRet
                         ' 21 is the only result Main reacts to. It shows the completion message
-                        ' there when bDiaFin is set.
+                        ' there when DialogFinished is set.
                         nRet = 21
                     Case Else
                         nRet = 22

@@ -20,8 +20,8 @@ Module BillingLoader
         Public Header As String
         Public ImeEnabled As Boolean
         Public nLen As Integer
-        Public EntryEnabled As Boolean
-        Public Selection As String
+        Public bEnt As Boolean
+        Public qSel As String
         Public ZSelStart As Integer
     End Structure
     ''' <summary>
@@ -262,7 +262,7 @@ Module BillingLoader
         Public FolderPath As String             'フォルダ
         Public bChkUnique As Boolean            'パスワード費
         Public DialogFinished As Boolean        'ダイヤログを閉じるか
-        Public CaptureFractionIndex As Integer  'フォント種別
+        Public nCboCptFra As Integer            'フォント種別
         Public nCboBakAuto As Integer           '自動バックアップ
         Public ConnectionBackupIndex As Integer '定期バックアップ
         Public MailAddress As String            'メール
@@ -277,8 +277,8 @@ Module BillingLoader
         Public MailUser As String               'ログインユーザー
         Public MailPassword As String           'パスワード
         Public MailBccEnabled As Boolean        'メール送信時に自分にもＢＣ
-        Public AasClipWide As String            'クリップ項目幅	対象aas
-        Public AamClipWide As String            'クリップ項目幅	対象aam
+        Public qClpAasCW As String              'クリップ項目幅	対象aas
+        Public qClpAamCW As String              'クリップ項目幅	対象aam
         Public MasAaoClipWide As String         'クリップ項目幅	顧客マスタ
         Public MasAamClipWide As String         'クリップ項目幅	見積マスタ
         Public DlsEnabled As Boolean            '削除時確認
@@ -291,7 +291,7 @@ Module BillingLoader
         Public MarkFieldIndex As Integer        'マークフィールド
         Public MarkDataIndex As Integer         'マークデータ
         Public bDelCma As Boolean               '削除マーク表示	
-        Public FindFuzzy As Boolean             'ファンクションキーからaam検索時の曖昧検索（半)
+        Public bFndFzy As Boolean               'ファンクションキーからaam検索時の曖昧検索（半)
         Public SortField1 As Integer                  'ソートフィールド(1)
         Public SortOrder1 As Integer                  'ソート方法(1)
         Public SortField2 As Integer                  'ソートフィールド(2)

@@ -280,7 +280,7 @@ Partial Module BillingLoader
                 Local.bChkUnique = CBool(.ReadLine())
                 Local.DialogFinished = CBool(.ReadLine())
 
-                Local.CaptureFractionIndex = CInt(.ReadLine())
+                Local.nCboCptFra = CInt(.ReadLine())
                 Local.nCboBakAuto = CInt(.ReadLine())
                 Local.ConnectionBackupIndex = CInt(.ReadLine())
 
@@ -297,8 +297,8 @@ Partial Module BillingLoader
                 Local.MailPassword = q_PwdDec(.ReadLine(), False)
                 Local.MailBccEnabled = CBool(.ReadLine())
 
-                Local.AasClipWide = CStr(.ReadLine())
-                Local.AamClipWide = CStr(.ReadLine())
+                Local.qClpAasCW = CStr(.ReadLine())
+                Local.qClpAamCW = CStr(.ReadLine())
                 Local.MasAaoClipWide = CStr(.ReadLine())
                 Local.MasAamClipWide = CStr(.ReadLine())
                 Local.DlsEnabled = CBool(.ReadLine())
@@ -313,7 +313,7 @@ Partial Module BillingLoader
                 Local.MarkDataIndex = CInt(.ReadLine())
                 Local.bDelCma = CBool(.ReadLine())
 
-                Local.FindFuzzy = CBool(.ReadLine()) 'あいまい検索
+                Local.bFndFzy = CBool(.ReadLine()) 'あいまい検索
                 Local.SortField1 = CInt(.ReadLine()) 'ソート1
                 Local.SortOrder1 = CInt(.ReadLine())
                 Local.SortField2 = CInt(.ReadLine()) 'ソート2

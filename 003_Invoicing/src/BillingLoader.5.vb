@@ -567,7 +567,7 @@ Partial Module BillingLoader
 
         Dim bExist As Boolean = False
 
-        Dim qFilZ06 As String = mdl.q_AddYen(AppConfig.o1App.qMdbNtf) & "mib6xz06.glo"
+        Dim qFilZ06 As String = mdl.q_AddYen(AppConfig.o1App.DbNotice) & "mib6xz06.glo"
 
         ' A failing b_Dir1 returns False. A missing rate file counts as success and leaves
         ' ActiveZ06Settings as it was.

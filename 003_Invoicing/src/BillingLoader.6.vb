@@ -294,8 +294,8 @@ Bye01:
 			.Header = ""
 			.ImeEnabled = False
 			.nLen = 0
-			.EntryEnabled = False
-			.Selection = ""
+			.bEnt = False
+			.qSel = ""
 		End With
 
 		For N = 2110 To 2241
@@ -397,7 +397,7 @@ Bye01:
 				.Connection = CON
 
 				' クエリー文作成
-				ScreenRouter.StartForm.XpnLft1.Focus()
+				ScreenRouter.StartForm.LeftExpandPanel.Focus()
 				qUpd = qZzf_SetSqlAax( qIdz, qClp )
 
 				' オープン

@@ -41,7 +41,7 @@ Partial Module BillingLoader
                 .WriteLine(Local.FolderPath)
                 .WriteLine(Local.bChkUnique)
                 .WriteLine(Local.DialogFinished)
-                .WriteLine(Local.CaptureFractionIndex)
+                .WriteLine(Local.nCboCptFra)
                 .WriteLine(Local.nCboBakAuto)
                 .WriteLine(Local.ConnectionBackupIndex)
                 .WriteLine(Local.MailAddress)
@@ -55,8 +55,8 @@ Partial Module BillingLoader
                 ' SaveMasterSettingsCore, no flag from q_PwdEnc is checked after encrypting.
                 .WriteLine(q_PwdEnc(Local.MailPassword, False))            '◇暗号化
                 .WriteLine(Local.MailBccEnabled)
-                .WriteLine(Local.AasClipWide)
-                .WriteLine(Local.AamClipWide)
+                .WriteLine(Local.qClpAasCW)
+                .WriteLine(Local.qClpAamCW)
                 .WriteLine(Local.MasAaoClipWide)
                 .WriteLine(Local.MasAamClipWide)
                 .WriteLine(Local.DlsEnabled)
@@ -69,7 +69,7 @@ Partial Module BillingLoader
                 .WriteLine(Local.MarkFieldIndex)
                 .WriteLine(Local.MarkDataIndex)
                 .WriteLine(Local.bDelCma)
-                .WriteLine(Local.FindFuzzy)
+                .WriteLine(Local.bFndFzy)
                 .WriteLine(Local.SortField1)
                 .WriteLine(Local.SortOrder1)
                 .WriteLine(Local.SortField2)
@@ -338,7 +338,7 @@ Partial Module BillingLoader
     Private Function SaveZ06Settings(Optional ByRef nRetErr As Integer = 0, Optional ByRef qRetErr As String = "") As Boolean
         Dim bRtn As Boolean : bRtn = False
         ' Two values, one per line, with no keys. Their order is the file format.
-        Dim qFilNme As String : qFilNme = q_AddYen(o1App.qMdbNtf) & "mib6xz06.glo"
+        Dim qFilNme As String : qFilNme = q_AddYen(o1App.DbNotice) & "mib6xz06.glo"
         Dim cStrem As System.IO.StreamWriter
         Dim cExcept As Exception
 

@@ -571,8 +571,8 @@ Public Class CombinedInvoiceForm
                 Select Case nRow
                     Case 6, 7, 8
                         '-- マスター選択情報設定
-                        BillingLoader.Master.nPrc = nRow - 5
-                        If BillingLoader.Master.nPrc = 2 Then
+                        BillingLoader.Master.Price = nRow - 5
+                        If BillingLoader.Master.Price = 2 Then
                             With ScreenRouter.OptionsForm
                                 ' For nPrc 2, column 1 of every detail row is joined with tabs.
                                 ' TrimEnd then drops the trailing tab, along with any trailing
@@ -589,7 +589,7 @@ Public Class CombinedInvoiceForm
                         If Not BillingLoader.Master.bEnt Then Exit Sub          'マスター選択無し
 
                         '-- 選択結果のセル（値）に反映
-                        If BillingLoader.Master.nPrc = 1 Then
+                        If BillingLoader.Master.Price = 1 Then
                             '--　クリップボードから列分配列を取得
                             a_ClpAryCol(BillingLoader.Master.qSel, nRow1, qColA)
 
@@ -647,8 +647,8 @@ Public Class CombinedInvoiceForm
 
             Case Else
                 '-- マスター選択情報設定
-                BillingLoader.Master.nPrc = nCol - (10 - 1)
-                If BillingLoader.Master.nPrc = 2 Then
+                BillingLoader.Master.Price = nCol - (10 - 1)
+                If BillingLoader.Master.Price = 2 Then
                     ' For nPrc 2, the current text of column 4 in the clicked row is passed to the
                     ' master screen.
                     qSel = qXta_Get(HeaderSheet, 4, nRow, 1, False)
@@ -656,7 +656,7 @@ Public Class CombinedInvoiceForm
                 '-- マスター共通処理
                 AppConfig.ConfigureMaster("bil1", nCol, nRow, 4, "", qSel)
                 If Not BillingLoader.Master.bEnt Then Exit Sub                'マスター選択無し
-                Select Case BillingLoader.Master.nPrc
+                Select Case BillingLoader.Master.Price
 
                     '-- 選択結果のセル（値）に反映
                     Case 1
@@ -941,7 +941,7 @@ Public Class CombinedInvoiceForm
         With DetailSheet
             aXta_SetClpFlx(DetailSheet, 1, 1, 1, .MaxRows, BillingLoader.CurrentBill.qClpAao1, 1, False)
             Try
-                ' Any exception here, such as an nSelCop outside CompanyStyles, is swallowed and
+                ' Any exception here, such as an SelectedCopyIndex outside CompanyStyles, is swallowed and
                 ' leaves row 9 as pasted.
                 aXta_SetTag(DetailSheet, 1, 9, BillingLoader.CurrentBill.nSelCop, AppConfig.CompanyStyles(BillingLoader.CurrentBill.nSelCop).qStl)
             Catch ex As Exception
@@ -1214,7 +1214,7 @@ Public Class CombinedInvoiceForm
         ' returned, which also cancels a pending close.
         If BillingLoader.SaveFile("bil", "") Then
             b2Chg = False                                           '-- データ変更フラグをクリア
-            If BillingLoader.Local.bDiaFin Then
+            If BillingLoader.Local.DialogFinished Then
                 MessageDialogs.q0Msg = "合計請求書データを保存しました。"
                 MessageDialogs.q0Ttl = "■ 合計請求書 ■"
                 MessageDialogs.n0Dmy = MessageDialogs.n_MsgBox(1, MessageDialogs.q0Msg, MessageDialogs.q0Ttl, 10, True)

@@ -263,8 +263,8 @@ Friend Module DbConverter
 
                     '==== デフォルト値
                     Dim nDteV(10) As Int32
-                    Dim qAafV(ScreenRouter.FilterForm.XtaAaf1.MaxRows + 1) As String
-                    Dim qAaoV(ScreenRouter.OptionsForm.XtaAao1.MaxRows + 1) As String
+                    Dim qAafV(ScreenRouter.FilterForm.GeneralSheet.MaxRows + 1) As String
+                    Dim qAaoV(ScreenRouter.OptionsForm.DetailSheet.MaxRows + 1) As String
                     Dim qAamV(24) As String
                     Dim qClpV(6) As String
                     Dim qInfV(22) As String
@@ -1076,8 +1076,8 @@ exitProc:
 
                     '==== デフォルト値
                     Dim nDteV(10) As Int32
-                    Dim qAafV(ScreenRouter.FilterForm.XtaAaf1.MaxRows + 1) As String
-                    Dim qAaoV(ScreenRouter.OptionsForm.XtaAao1.MaxRows + 1) As String
+                    Dim qAafV(ScreenRouter.FilterForm.GeneralSheet.MaxRows + 1) As String
+                    Dim qAaoV(ScreenRouter.OptionsForm.DetailSheet.MaxRows + 1) As String
                     Dim qAamV(24) As String
                     Dim qClpV(6) As String
                     Dim qInfV(22) As String

@@ -61,7 +61,7 @@ Partial Class DocumentForm
         '
         Me.DetailSheet.Data = CType(resources.GetObject("DetailSheet.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
         Me.DetailSheet.Location = New System.Drawing.Point(8, 8)
-        Me.DetailSheet.Name = "DetailSheet"
+        Me.DetailSheet.Name = "XtaAao1"
         Me.DetailSheet.Size = New System.Drawing.Size(800, 272)
         Me.DetailSheet.TabIndex = 1
         '
@@ -78,7 +78,7 @@ Partial Class DocumentForm
         '
         Me.ItemSheet.Data = CType(resources.GetObject("ItemSheet.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
         Me.ItemSheet.Location = New System.Drawing.Point(0, 24)
-        Me.ItemSheet.Name = "ItemSheet"
+        Me.ItemSheet.Name = "XtaAao2"
         Me.ItemSheet.Size = New System.Drawing.Size(778, 240)
         Me.ItemSheet.TabIndex = 7
         '

@@ -151,11 +151,11 @@ Public Class DocumentForm
                         Call aZzc_DteAll(1)
                 End Select
             Case Else                           '2〜9:
-                ' Columns 10 to 12 become Master.nPrc 1 to 3. Only mode 2 passes the current name
+                ' Columns 10 to 12 become Master.Price 1 to 3. Only mode 2 passes the current name
                 ' in as the selection.
-                Master.nPrc = nCol - 9
+                Master.Price = nCol - 9
                 '
-                If Master.nPrc = 2 Then
+                If Master.Price = 2 Then
                     qSel = qXta_Get(ItemSheet, nSht, nRow, 1, False)     '選択：名称
                 End If
                 '
@@ -167,7 +167,7 @@ Public Class DocumentForm
                     Exit Sub
                 End If
                 '
-                If Master.nPrc = 1 Then
+                If Master.Price = 1 Then
                     Call aXta_SetTxt(ItemSheet, nSht, nRow, Master.qSel, 1)
                 End If
         End Select
@@ -180,11 +180,11 @@ Public Class DocumentForm
         '
         Select Case nCol
             Case 2, 3, 4
-                ' Columns 2, 3 and 4 become Master.nPrc 1, 2 and 3, the same modes that
+                ' Columns 2, 3 and 4 become Master.Price 1, 2 and 3, the same modes that
                 ' aAao_BtnAao2 uses.
-                Master.nPrc = nCol - 1
+                Master.Price = nCol - 1
                 '
-                If Master.nPrc = 2 Then
+                If Master.Price = 2 Then
                     qSel = qXta_Get(DetailSheet, 1, nRow, 1, False)       '選択：名称
                 End If
                 '
@@ -194,7 +194,7 @@ Public Class DocumentForm
                     Exit Sub
                 End If
                 '
-                If Master.nPrc = 1 Then
+                If Master.Price = 1 Then
                     Call aXta_SetTxt(DetailSheet, 1, nRow, Master.qSel, 1)
                 End If
                 '

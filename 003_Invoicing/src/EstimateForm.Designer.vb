@@ -48,7 +48,7 @@ Partial Class EstimateForm
         '
         Me.DataSheet.Data = CType(resources.GetObject("XtaAam1.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
         Me.DataSheet.Location = New System.Drawing.Point(8, 8)
-        Me.DataSheet.Name = "DataSheet"
+        Me.DataSheet.Name = "XtaAam1"
         Me.DataSheet.Size = New System.Drawing.Size(952, 248)
         Me.DataSheet.TabIndex = 3
         '

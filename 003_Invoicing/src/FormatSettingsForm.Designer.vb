@@ -78,7 +78,7 @@ Partial Class FormatSettingsForm
         '
         Me.GeneralSheet.Data = CType(resources.GetObject("XtaAaf1.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
         Me.GeneralSheet.Location = New System.Drawing.Point(8, 8)
-        Me.GeneralSheet.Name = "GeneralSheet"
+        Me.GeneralSheet.Name = "XtaAaf1"
         Me.GeneralSheet.Size = New System.Drawing.Size(776, 408)
         Me.GeneralSheet.TabIndex = 0
         '
@@ -98,7 +98,7 @@ Partial Class FormatSettingsForm
         '
         Me.DetailSheet.Data = CType(resources.GetObject("XtaAaf2.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
         Me.DetailSheet.Location = New System.Drawing.Point(8, 8)
-        Me.DetailSheet.Name = "DetailSheet"
+        Me.DetailSheet.Name = "XtaAaf2"
         Me.DetailSheet.Size = New System.Drawing.Size(464, 384)
         Me.DetailSheet.TabIndex = 0
         '

@@ -203,7 +203,7 @@ Public Class FormatSettingsForm
         Dim i1Row As Integer = 0        '行
         Dim q1Sel As String = ""        '名称
 
-        ' Converts to one-based numbers because the aXta_ helpers and Master.nPrc use them.
+        ' Converts to one-based numbers because the aXta_ helpers and Master.Price use them.
         i1Col = (e.Position.Column) + 1
         i1Row = (e.Position.Row) + 1
 
@@ -213,11 +213,11 @@ Public Class FormatSettingsForm
             Case "書類案件名", "書類覚書１", "書類覚書２", "合計請求書ＩＤ"
                 'ﾒﾝﾃからの設定
                 'マスターｸﾘｯｸ時の処理
-                Master.nPrc = i1Col - 1
+                Master.Price = i1Col - 1
 
-                ' Master.nPrc comes from the clicked column, so the button column decides whether
+                ' Master.Price comes from the clicked column, so the button column decides whether
                 ' this is an update or a new entry.
-                If Master.nPrc = ePrc.Upd Then      '更新時
+                If Master.Price = ePrc.Upd Then      '更新時
                     q1Sel = qXta_Get(Me.GeneralSheet, 1, i1Row, eXvl_BlnRes.Txt, False)
                 End If
 
@@ -231,7 +231,7 @@ Public Class FormatSettingsForm
                 End If
                 ' Only a new entry writes Master.qSel back into column 1. An update leaves the
                 ' cell text as it is.
-                If Master.nPrc = ePrc.New_ Then   '新規時
+                If Master.Price = ePrc.New_ Then   '新規時
                     Call aXta_SetTxt(Me.GeneralSheet, 1, i1Row, Master.qSel, 1)
                 End If
 

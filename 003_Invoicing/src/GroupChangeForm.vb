@@ -85,7 +85,7 @@ Public Class GroupChangeForm
     End Sub
 
     Private Sub DataSheet_CellDoubleClick(ByVal sender As System.Object, ByVal e As GrapeCity.Win.ElTabelleSheet.ClickEventArgs) Handles DataSheet.CellDoubleClick
-        ScreenRouter.StartForm.aAaa_Aaa("")
+        ScreenRouter.StartForm.ChangeKindOrDefault("")
 
     End Sub
 
@@ -115,7 +115,7 @@ Public Class GroupChangeForm
 
         ' Enter opens the entry just as a double-click does, and is not passed to aXta_KeyDwn.
         If e.KeyCode = Keys.Enter Then
-            ScreenRouter.StartForm.aAaa_Aaa("")
+            ScreenRouter.StartForm.ChangeKindOrDefault("")
 
         Else
             SheetHelper.aXta_KeyDwn(DataSheet, e, 20, bEnd, bTab)

@@ -438,7 +438,7 @@ Public Class InitialValuesForm
         ' maps to column 1 to 9.
         Dim p1Bun1 As Integer = DocumentTabs.SelectedIndex + 1
 
-        BillingLoader.Master.nPrc = 1
+        BillingLoader.Master.Price = 1
         Call AppConfig.ConfigureMaster("bun1", nCol, nRow, p1Bun1, "", "")
         ' If the master dialog is not confirmed, nothing is written and b2Chg stays as it was.
         If BillingLoader.Master.bEnt = False Then Exit Sub
@@ -954,7 +954,7 @@ Public Class InitialValuesForm
         Call SheetHelper.aXta_SetTxt(LocalSheet, 1, 23, BillingLoader.Local.FolderPath, 1)
         Call SheetHelper.aXta_SetBol(LocalSheet, 1, 24, BillingLoader.Local.bChkUnique)
         Call SheetHelper.aXta_SetBol(LocalSheet, 1, 25, BillingLoader.Local.DialogFinished)
-        Call SheetHelper.aXta_SetCbo(LocalSheet, 1, 26, BillingLoader.Local.CaptureFractionIndex)
+        Call SheetHelper.aXta_SetCbo(LocalSheet, 1, 26, BillingLoader.Local.nCboCptFra)
         Call SheetHelper.aXta_SetCbo(LocalSheet, 1, 27, BillingLoader.Local.nCboBakAuto)
         Call SheetHelper.aXta_SetCbo(LocalSheet, 1, 28, BillingLoader.Local.ConnectionBackupIndex)
         Call SheetHelper.aXta_SetBol(LocalSheet, 1, 29, BillingLoader.Local.AraRateEnabled)
@@ -1051,7 +1051,7 @@ Public Class InitialValuesForm
             .FolderPath = SheetHelper.qXta_Get(LocalSheet, 1, 23, 1, False)
             .bChkUnique = SheetHelper.bXta_Get(LocalSheet, 1, 24)
             .DialogFinished = SheetHelper.bXta_Get(LocalSheet, 1, 25)
-            .CaptureFractionIndex = SheetHelper.nXta_Cbo(LocalSheet, 1, 26)
+            .nCboCptFra = SheetHelper.nXta_Cbo(LocalSheet, 1, 26)
             .nCboBakAuto = SheetHelper.nXta_Cbo(LocalSheet, 1, 27)
             .ConnectionBackupIndex = SheetHelper.nXta_Cbo(LocalSheet, 1, 28)
             .AraRateEnabled = SheetHelper.bXta_Get(LocalSheet, 1, 29)
@@ -1143,7 +1143,7 @@ Public Class InitialValuesForm
         Call AppConfig.aZzc_ClpDiv()
         ' Group names may have been edited on the group tab, so the start form's group label is
         ' reread from GroupNames for the current group.
-        ScreenRouter.StartForm.LblGrp1.Text = AppStartup.GroupNames(AppConfig.o1App.nGrpNow)
+        ScreenRouter.StartForm.GroupLabel.Text = AppStartup.GroupNames(AppConfig.o1App.nGrpNow)
         Call AppConfig.ConfigureKeyboard()
 
         ' Cleared only after both files saved. After a failed save b2Chg stays True, so closing

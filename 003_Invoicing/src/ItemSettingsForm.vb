@@ -332,9 +332,9 @@ Public Class ItemSettingsForm
         ' Cleared only after a successful save, so a failed save still prompts when the form is
         ' closed.
         b2Chg = False
-        ' The confirmation message appears only when bDiaFin is set. The save counts as successful
+        ' The confirmation message appears only when DialogFinished is set. The save counts as successful
         ' either way.
-        If BillingLoader.Local.bDiaFin Then
+        If BillingLoader.Local.DialogFinished Then
             q0Msg = "保存しました。"
             q0Ttl = "■ ファイル保存 ■"
             n0Dmy = n_MsgBox(1, q0Msg, q0Ttl, 10, True)

@@ -260,23 +260,23 @@ Public Partial Class MailForm
             Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 1, SheetHelper.qXta_Get(.DetailSheet, 1, 10, 1, False), 1)
 
             '送信元
-            If BillingLoader.Local.bChkMlxBcc Then
-                Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 3, BillingLoader.Local.qMlxMal, 1) 'Bcc
+            If BillingLoader.Local.MailBccEnabled Then
+                Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 3, BillingLoader.Local.MailAddress, 1) 'Bcc
             End If
-            Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 4, BillingLoader.Local.qMlxMal, 1) 'アドレス
-            Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 5, BillingLoader.Local.qMlxNme, 1) '名前
+            Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 4, BillingLoader.Local.MailAddress, 1) 'アドレス
+            Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 5, BillingLoader.Local.MailName, 1) '名前
 
-            Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 6, BillingLoader.Local.qMlxTtl, 1) 'タイトル
+            Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 6, BillingLoader.Local.MailTitle, 1) 'タイトル
 
-            Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 10, BillingLoader.Local.qMlxSmtp, 1) 'SMTP
+            Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 10, BillingLoader.Local.MailSmtpHost, 1) 'SMTP
             Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 11, BillingLoader.Local.qMlxPort, 1) 'PORT
-            Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 12, BillingLoader.Local.qMlxUsr, 1) 'User
-            Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 13, BillingLoader.Local.qMlxPwd, 1) 'Pass
+            Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 12, BillingLoader.Local.MailUser, 1) 'User
+            Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 13, BillingLoader.Local.MailPassword, 1) 'Pass
 
             Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 7, q2Pdf, 1) 'PDF
 
             'マスターから転記
-            If BillingLoader.Local.bChkMlxNme Then
+            If BillingLoader.Local.MailNameEnabled Then
 
                 With ScreenRouter.OptionsForm
                     For n2Row = 6 To 8
@@ -286,24 +286,24 @@ Public Partial Class MailForm
                         If Not q2Prn.TrimEnd = "" Then
                             ' The GeneralSheet row 12 flag picks the Cop suffix set over the Per
                             ' set. For example, only row 6 = "A" with the flag set gives "A" &
-                            ' qPrnSirCop1 & CrLf, then a blank line, then q1MlxBody.
+                            ' PrintCopy1 & CrLf, then a blank line, then q1MlxBody.
                             If b2Sch1 Then
                                 Select Case n2Row
                                     Case 6
-                                        q2Bcc &= q2Prn & BillingLoader.Local.qPrnSirCop1 & vbCrLf
+                                        q2Bcc &= q2Prn & BillingLoader.Local.PrintCopy1 & vbCrLf
                                     Case 7
-                                        q2Bcc &= q2Prn & BillingLoader.Local.qPrnSirCop2 & vbCrLf
+                                        q2Bcc &= q2Prn & BillingLoader.Local.PrintCopy2 & vbCrLf
                                     Case 8
-                                        q2Bcc &= q2Prn & BillingLoader.Local.qPrnSirCop3 & vbCrLf
+                                        q2Bcc &= q2Prn & BillingLoader.Local.PrintCopy3 & vbCrLf
                                 End Select
                             Else
                                 Select Case n2Row
                                     Case 6
-                                        q2Bcc &= q2Prn & BillingLoader.Local.qPrnSirPer1 & vbCrLf
+                                        q2Bcc &= q2Prn & BillingLoader.Local.PrintPerson1 & vbCrLf
                                     Case 7
-                                        q2Bcc &= q2Prn & BillingLoader.Local.qPrnSirPer2 & vbCrLf
+                                        q2Bcc &= q2Prn & BillingLoader.Local.PrintPerson2 & vbCrLf
                                     Case 8
-                                        q2Bcc &= q2Prn & BillingLoader.Local.qPrnSirPer3 & vbCrLf
+                                        q2Bcc &= q2Prn & BillingLoader.Local.PrintPerson3 & vbCrLf
                                 End Select
                             End If
                         End If
@@ -395,7 +395,7 @@ Public Partial Class MailForm
         ' n_UnloadCnf an unchanged state.
         Me.b2Chg = False
 
-        If BillingLoader.Local.bDiaFin Then
+        If BillingLoader.Local.DialogFinished Then
             MessageDialogs.q0Msg = "送信しました。"
             MessageDialogs.q0Ttl = "■ 独自メーラ ■"
             MessageDialogs.n0Dmy = MessageDialogs.n_MsgBox(1, MessageDialogs.q0Msg, MessageDialogs.q0Ttl, 10, True) '自動閉じる

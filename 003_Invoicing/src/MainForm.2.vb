@@ -17,7 +17,7 @@ Partial Public Class MainForm
     End Sub
 
     '明細(Aam)－表II クリック
-    Private Sub TolRxd2_Click(sender As Object, e As EventArgs) Handles TolRxd2.Click
+    Private Sub TolRxd2_Click(sender As Object, e As EventArgs) Handles ToolbarDeleteMenuItem.Click
         ' The result is kept in b0Dmy and is not checked here.
         MessageDialogs.b0Dmy = AppConfig.bZzc_AmxDel()
         RestoreActiveFocus()
@@ -48,17 +48,17 @@ Partial Public Class MainForm
         RestoreActiveFocus()
     End Sub
     '行攻─空白上 クリック
-    Private Sub TolRxl2_Click(sender As Object, e As EventArgs) Handles TolRxl2.Click
+    Private Sub TolRxl2_Click(sender As Object, e As EventArgs) Handles ToolbarListMenuItem.Click
         MessageDialogs.b0Dmy = AppConfig.ClearSelectedRows()
         RestoreActiveFocus()
     End Sub
     '行攻－複写 クリック
-    Private Sub TolRxc2_Click(sender As Object, e As EventArgs) Handles TolRxc2.Click
+    Private Sub TolRxc2_Click(sender As Object, e As EventArgs) Handles ToolbarCutMenuItem.Click
         MessageDialogs.b0Dmy = AppConfig.CopySelectedRows()
         RestoreActiveFocus()
     End Sub
     '行攻－切取 クリック
-    Private Sub TolRxt2_Click(sender As Object, e As EventArgs) Handles TolRxt2.Click
+    Private Sub TolRxt2_Click(sender As Object, e As EventArgs) Handles ToolbarTextMenuItem.Click
         MessageDialogs.b0Dmy = AppConfig.CutSelectedRows()
         RestoreActiveFocus()
     End Sub

@@ -106,8 +106,8 @@ Partial Public Class MainForm
     ''' 画面コントロール値設定
     ''' </summary>
     Private Sub aAaa_SetCon()
-        DelimiterSetCheckBox.Checked = Local.bChkDls
-        DelimitedCheckBox.Checked = Local.bChkDlm
+        DelimiterSetCheckBox.Checked = Local.DlsEnabled
+        DelimitedCheckBox.Checked = Local.DlmEnabled
     End Sub
 
     ''' <summary>
@@ -115,8 +115,8 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub aAaa_SetDat()
         'チェックボックス状態を Local 退避
-        Local.bChkDls = DelimiterSetCheckBox.Checked
-        Local.bChkDlm = DelimitedCheckBox.Checked
+        Local.DlsEnabled = DelimiterSetCheckBox.Checked
+        Local.DlmEnabled = DelimitedCheckBox.Checked
         '-----------------------------------------------------------------------------------------
         '画面の状態を記憶
         Select Case WindowState
@@ -128,10 +128,10 @@ Partial Public Class MainForm
             ' bounds.
             Case Else 'Normal（元に戻す）
                 o1App.nMdiWin = 1
-                o1App.nMdiLft = Me.Left
+                o1App.MdiLeft = Me.Left
                 o1App.nMdiTop = Me.Top
-                o1App.nMdiWid = Me.Width
-                o1App.nMdiHei = Me.Height
+                o1App.MdiWidth = Me.Width
+                o1App.MdiHeight = Me.Height
         End Select
     End Sub
 
@@ -144,23 +144,23 @@ Partial Public Class MainForm
         Dim nGrpS As Integer = 0 'カード
         Dim nGrpR As Integer = 0 '行
 
-        ' ConfigureMaster reads Master.nPrc. The write-back test checks Master.nPrc again after it
+        ' ConfigureMaster reads Master.Price. The write-back test checks Master.Price again after it
         ' returns, so the value on Master at that point decides.
-        Master.nPrc = nPrc
+        Master.Price = nPrc
         Select Case AaaKind
             Case "aaf"
                 With FilterForm
                     ' Only the named sheets support the lookup. Any other active control leaves
                     ' bMas False and shows the message below.
                     Select Case .ActiveControl.Name
-                        Case "GeneralSheet"
+                        Case "XtaAaf1"
                             Call aXta_DoEvents(.GeneralSheet)
                             nGrpS = 1 'カード数
                             nGrpR = .GeneralSheet.ActivePosition.Row + 1
                             Call ConfigureMaster("aaf1", nGrpS, nGrpR, 0, "", qXta_Get(.GeneralSheet, nGrpS, nGrpR, 1, False))
                             ' The selection is written into column 1 of the active row only when
                             ' the lookup was confirmed and the mode is 1.
-                            If Master.bEnt And Master.nPrc = 1 Then
+                            If Master.bEnt And Master.Price = 1 Then
                                 Call aXta_SetTxt(.GeneralSheet, nGrpS, nGrpR, Master.qSel, 1)
                             End If
                             bMas = True '処理完了フラグ
@@ -169,23 +169,23 @@ Partial Public Class MainForm
             Case "aao"
                 With OptionsForm
                     Select Case .ActiveControl.Name
-                        Case "DetailSheet"
+                        Case "XtaAao1"
                             Call aXta_DoEvents(.DetailSheet)
                             nGrpS = 1 'カード数
                             nGrpR = .DetailSheet.ActivePosition.Row + 1
                             Call ConfigureMaster("aao1", nGrpS, nGrpR, 0, "", qXta_Get(.DetailSheet, nGrpS, nGrpR, 1, False))
-                            If Master.bEnt And Master.nPrc = 1 Then
+                            If Master.bEnt And Master.Price = 1 Then
                                 Call aXta_SetTxt(.DetailSheet, nGrpS, nGrpR, Master.qSel, 1)
                             End If
                             bMas = True '処理完了フラグ
-                        Case "ItemSheet"
+                        Case "XtaAao2"
                             Call aXta_DoEvents(.ItemSheet)
                             ' The card number is the selected tab index plus 1. It is passed both
                             ' as the card and as the fourth argument.
                             nGrpS = .DocumentTabs.SelectedIndex + 1 '選択カード
                             nGrpR = .ItemSheet.ActivePosition.Row + 1
                             Call ConfigureMaster("aao2", nGrpS, nGrpR, nGrpS, "", qXta_Get(.ItemSheet, nGrpS, nGrpR, 1, False))
-                            If Master.bEnt And Master.nPrc = 1 Then
+                            If Master.bEnt And Master.Price = 1 Then
                                 Call aXta_SetTxt(.ItemSheet, nGrpS, nGrpR, Master.qSel, 1)
                             End If
                             bMas = True '処理完了フラグ
@@ -194,7 +194,7 @@ Partial Public Class MainForm
             Case "aam"
                 With MediaForm
                     Select Case .ActiveControl.Name
-                        Case "DataSheet"
+                        Case "XtaAam1"
                             Call aXta_DoEvents(.DataSheet)
                             ' This sheet uses PasteMasterAam with the caller's nPrc instead of
                             ' ConfigureMaster, and has no card number.
@@ -207,13 +207,13 @@ Partial Public Class MainForm
             Case "aar"
                 With RouteForm
                     Select Case .ActiveControl.Name
-                        Case "ReportSheet"
+                        Case "XtaAar1"
                             Call aXta_DoEvents(.ReportSheet)
                             ' This lookup always reads card 2.
                             nGrpS = 2 'カード2
                             nGrpR = .ReportSheet.ActivePosition.Row + 1
                             Call ConfigureMaster("aar1", nGrpS, nGrpR, 0, "", qXta_Get(.ReportSheet, nGrpS, nGrpR, 1, False))
-                            If Master.bEnt And Master.nPrc = 1 Then
+                            If Master.bEnt And Master.Price = 1 Then
                                 Call aXta_SetTxt(.ReportSheet, nGrpS, nGrpR, Master.qSel, 1)
                             End If
                             bMas = True '処理完了フラグ
@@ -284,7 +284,7 @@ Partial Public Class MainForm
         SettingsUclSeparator.Visible = Features.bUnique
         SettingsUclMenu.Visible = Features.bUnique
         'ログインユーザ
-        HelpNotifyMenu.Visible = o1App.nUsrS > 1
+        HelpNotifyMenu.Visible = o1App.UserCount > 1
         'TOOLBAR
         'PDF
         TolPdf.Visible = Features.bPdf
@@ -392,107 +392,107 @@ Partial Public Class MainForm
 
 #Region "内訳 ---------------------------------------------------------------------------------"
     '運送単票1
-    Private Sub TolBipZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolBipZ.Click
+    Private Sub TolBipZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarBipZButton.Click
         Call DispatchToolbarCommand("bip")
     End Sub
     '運送単票2
-    Private Sub TolBiiZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolBiiZ.Click
+    Private Sub TolBiiZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarBiiZButton.Click
         Call DispatchToolbarCommand("bii")
     End Sub
     '行選択／切り取り
-    Private Sub TolRctZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRctZ.Click
+    Private Sub TolRctZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRctZButton.Click
         Call DispatchToolbarCommand("rct")
     End Sub
     '行選択／コピー
-    Private Sub TolRcpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRcpZ.Click
+    Private Sub TolRcpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRcpZButton.Click
         Call DispatchToolbarCommand("rcp")
     End Sub
     '行選択／貼り付け
-    Private Sub TolRpsZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRpsZ.Click
+    Private Sub TolRpsZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRpsZButton.Click
         Call DispatchToolbarCommand("rps")
     End Sub
     '行選択／削除
-    Private Sub TolRdlZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRdlZ.Click
+    Private Sub TolRdlZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRdlZButton.Click
         Call DispatchToolbarCommand("rdl")
     End Sub
     '行選択／クリア
-    Private Sub TolRclZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRclZ.Click
+    Private Sub TolRclZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRclZButton.Click
         Call DispatchToolbarCommand("rcl")
     End Sub
     '連続行選択／切り取り
-    Private Sub TolRxt2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRxt2Z.Click
+    Private Sub TolRxt2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuRxt2ZItem.Click
         Call DispatchToolbarCommand("rxt2")
     End Sub
     '連続／コピー
-    Private Sub TolRxc2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRxc2Z.Click
+    Private Sub TolRxc2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuRxc2ZItem.Click
         Call DispatchToolbarCommand("rxc2")
     End Sub
     '連続／削除
-    Private Sub TolRxd2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRxd2Z.Click
+    Private Sub TolRxd2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuRxd2ZItem.Click
         Call DispatchToolbarCommand("rxd2")
     End Sub
     '連続／クリア
-    Private Sub TolRxl2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRxl2Z.Click
+    Private Sub TolRxl2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuRxl2ZItem.Click
         Call DispatchToolbarCommand("rxl2")
     End Sub
     '行挿入
-    Private Sub TolRnoZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRnoZ.Click
+    Private Sub TolRnoZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRnoZButton.Click
         Call DispatchToolbarCommand("rno")
     End Sub
     '行挿入
-    Private Sub TolRmiZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRmiZ.Click
+    Private Sub TolRmiZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRmiZButton.Click
         Call DispatchToolbarCommand("rmi")
     End Sub
     '行挿入
-    Private Sub TolRssZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRssZ.Click
+    Private Sub TolRssZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRssZButton.Click
         Call DispatchToolbarCommand("rss")
     End Sub
     '行挿入
-    Private Sub TolRsmZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRsmZ.Click
+    Private Sub TolRsmZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRsmZButton.Click
         Call DispatchToolbarCommand("rsm")
     End Sub
     '行挿入
-    Private Sub TolRslZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRslZ.Click
+    Private Sub TolRslZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRslZButton.Click
         Call DispatchToolbarCommand("rsl")
     End Sub
     '行挿入
-    Private Sub TolRmeZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRmeZ.Click
+    Private Sub TolRmeZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRmeZButton.Click
         Call DispatchToolbarCommand("rme")
     End Sub
     '行挿入
-    Private Sub TolRzpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRzpZ.Click
+    Private Sub TolRzpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRzpZButton.Click
         Call DispatchToolbarCommand("rzp")
     End Sub
     '行挿入
-    Private Sub TolRklZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRklZ.Click
+    Private Sub TolRklZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRklZButton.Click
         Call DispatchToolbarCommand("rkl")
     End Sub
     '行編集画面
-    Private Sub TolRmxZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRmxZ.Click
+    Private Sub TolRmxZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRmxZButton.Click
         Call DispatchToolbarCommand("rmx")
     End Sub
     '行／次行
-    Private Sub TolNxpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolNxpZ.Click
+    Private Sub TolNxpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarNxpZButton.Click
         Call DispatchToolbarCommand("nxp")
     End Sub
     '行／最終行へ
-    Private Sub TolNxrZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolNxrZ.Click
+    Private Sub TolNxrZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarNxrZButton.Click
         Call DispatchToolbarCommand("nxr")
     End Sub
     'タンク
-    Private Sub TolTnkZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolTnkZ.Click
+    Private Sub TolTnkZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarTnkZButton.Click
         Call DispatchToolbarCommand("tnk")
     End Sub
     'ページ操作／コピー
-    Private Sub TolPcpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolPcpZ.Click
+    Private Sub TolPcpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarPcpZButton.Click
         Call DispatchToolbarCommand("pcp")
     End Sub
     'ページ操作／ページ貼り付け
-    Private Sub TolPpsZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolPpsZ.Click
+    Private Sub TolPpsZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarPpsZButton.Click
         Call DispatchToolbarCommand("pps")
     End Sub
     'ページ操作／クリア
-    Private Sub TolPclZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolPclZ.Click
+    Private Sub TolPclZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarPclZButton.Click
         Call DispatchToolbarCommand("pcl")
     End Sub
     '運交行-各行毎（１行のみ）
@@ -500,7 +500,7 @@ Partial Public Class MainForm
         Call DispatchToolbarCommand("run")
     End Sub
     '運交行-連続行
-    Private Sub TolRusZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRusZ.Click
+    Private Sub TolRusZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RusToolButton.Click
         Call DispatchToolbarCommand("rus")
     End Sub
 
@@ -548,7 +548,7 @@ Partial Public Class MainForm
                             ' The fee is the preceding total row's column 8 times the rate as a
                             ' percentage, after j_Cmny converts the rate. For example, a total of
                             ' 50,000 at a rate of 3 gives a fee of 1,500.
-                            dPrcC *= (j_Cmny(ActiveZ06Settings.dRteUnk) / 100)
+                            dPrcC *= (j_Cmny(ActiveZ06Settings.UnknownRate) / 100)
                     End Select
                 End With
             End If
@@ -571,10 +571,10 @@ Partial Public Class MainForm
             Call FormatLayout(False, False, True, False)
             'プロパティ設定
             With MediaForm
-                ' The new row gets property code 8 and the label from qPrpUnk in column 3. This
+                ' The new row gets property code 8 and the label from UnknownProperty in column 3. This
                 ' has to happen after FormatLayout has run for the inserted row.
                 Call aZzc_AamPrpSet(.DataSheet, 8, nRowC, False, True)
-                Call aXta_SetTxt(.DataSheet, 3, nRowC, ActiveZ06Settings.qPrpUnk, 1)
+                Call aXta_SetTxt(.DataSheet, 3, nRowC, ActiveZ06Settings.UnknownProperty, 1)
             End With
             '数量計算
             If bWrn Then

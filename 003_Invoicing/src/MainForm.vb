@@ -7,7 +7,7 @@ Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' An empty qKnd falls back to the stored setting BillingLoader.Local.nCboSttAax: 1 gives
+    ''' An empty qKnd falls back to the stored setting BillingLoader.Local.StartAaxIndex: 1 gives
     ''' "aaf", 2 "aao", 3 "aam" and 4 "aar". Any other stored value leaves sKnd empty, and
     ''' SwitchEditMode is then called with "". A non-empty qKnd is passed through without being
     ''' checked.
@@ -17,7 +17,7 @@ Partial Public Class MainForm
 
         Select Case qKnd
             Case ""
-                Select Case BillingLoader.Local.nCboSttAax
+                Select Case BillingLoader.Local.StartAaxIndex
                     Case 1
                         sKnd = "aaf"
                     Case 2
@@ -88,7 +88,7 @@ Partial Public Class MainForm
                 .WindowState = FormWindowState.Normal
             Else
                 .WindowState = FormWindowState.Maximized
-            End If : .Left = o1App.nMdiLft : .Top = o1App.nMdiTop : .Width = o1App.nMdiWid : .Height = o1App.nMdiHei
+            End If : .Left = o1App.MdiLeft : .Top = o1App.nMdiTop : .Width = o1App.MdiWidth : .Height = o1App.MdiHeight
 
         End With
 
@@ -109,7 +109,7 @@ Partial Public Class MainForm
         Me.Cursor = Cursors.Default
 
         'RefTax修正対応
-        If BillingLoader.Local.dRteTax < 8 Then
+        If BillingLoader.Local.TaxRate < 8 Then
             q0Msg = "「初期値設定」の消費税率が、旧税率の設定値となっています。" & vbCrLf & vbCrLf & _
                     "変更のためにも、「初期値設定」のウインドウを表示しますか？"
             q0Ttl = "■ 旧消費税率 ■"
@@ -129,23 +129,23 @@ Partial Public Class MainForm
         End Select
     End Sub
 
-    Private Sub MnuAAaf_Click(sender As Object, e As EventArgs) Handles MnuAAaf.Click
+    Private Sub MnuAAaf_Click(sender As Object, e As EventArgs) Handles ToolsItem2MenuItem.Click
         SwitchEditMode("aaf") : Exit Sub
     End Sub
 
-    Private Sub MnuAAam_Click(sender As Object, e As EventArgs) Handles MnuAAam.Click
+    Private Sub MnuAAam_Click(sender As Object, e As EventArgs) Handles ToolsItem4MenuItem.Click
         SwitchEditMode("aam") : Exit Sub
     End Sub
 
-    Private Sub MnuAAao_Click(sender As Object, e As EventArgs) Handles MnuAAao.Click
+    Private Sub MnuAAao_Click(sender As Object, e As EventArgs) Handles ToolsItem3MenuItem.Click
         SwitchEditMode("aao") : Exit Sub
     End Sub
 
-    Private Sub MnuAAar_Click(sender As Object, e As EventArgs) Handles MnuAAar.Click
+    Private Sub MnuAAar_Click(sender As Object, e As EventArgs) Handles ToolsItem5MenuItem.Click
         SwitchEditMode("aar") : Exit Sub
     End Sub
 
-    Private Sub MnuAAas_Click(sender As Object, e As EventArgs) Handles MnuAAas.Click
+    Private Sub MnuAAas_Click(sender As Object, e As EventArgs) Handles ToolsItem1MenuItem.Click
         ' Only the switch back to the starter ("aas") asks about unsaved changes first. The other
         ' kind switches above change mode without asking.
         If ConfirmDiscardChanges() Then SwitchEditMode("aas") : Exit Sub
@@ -162,11 +162,11 @@ Partial Public Class MainForm
         ApplyTableEdit(ActiveMdiChild.ActiveControl.Name, "all") : Exit Sub
     End Sub
 
-    Private Sub MnuECpy_Click(sender As Object, e As EventArgs) Handles MnuECpy.Click
+    Private Sub MnuECpy_Click(sender As Object, e As EventArgs) Handles EditCopyMenuItem.Click
         ApplyTableEdit(ActiveMdiChild.ActiveControl.Name, "cpy") : Exit Sub
     End Sub
 
-    Private Sub MnuECut_Click(sender As Object, e As EventArgs) Handles MnuECut.Click
+    Private Sub MnuECut_Click(sender As Object, e As EventArgs) Handles EditCutMenuItem.Click
         ApplyTableEdit(ActiveMdiChild.ActiveControl.Name, "cut") : Exit Sub
     End Sub
 
@@ -174,104 +174,104 @@ Partial Public Class MainForm
         ApplyTableEdit(ActiveMdiChild.ActiveControl.Name, "del") : Exit Sub
     End Sub
 
-    Private Sub MnuEFnd_Click(sender As Object, e As EventArgs) Handles MnuEFnd.Click
+    Private Sub MnuEFnd_Click(sender As Object, e As EventArgs) Handles EditFindMenuItem.Click
         FindText(True) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuEFne_Click(sender As Object, e As EventArgs) Handles MnuEFne.Click
+    Private Sub MnuEFne_Click(sender As Object, e As EventArgs) Handles EditFindNextMenuItem.Click
         FindText(False) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuEPcp_Click(sender As Object, e As EventArgs) Handles MnuEPcp.Click
+    Private Sub MnuEPcp_Click(sender As Object, e As EventArgs) Handles EditCopyPageMenu.Click
         RemarksPageAction("cpy") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuEPcl_Click(sender As Object, e As EventArgs) Handles MnuEPcl.Click
+    Private Sub MnuEPcl_Click(sender As Object, e As EventArgs) Handles EditClearMenu.Click
         RemarksPageAction("cls") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuEPps_Click(sender As Object, e As EventArgs) Handles MnuEPps.Click
+    Private Sub MnuEPps_Click(sender As Object, e As EventArgs) Handles EditPastePageMenu.Click
         RemarksPageAction("pst") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuEPst_Click(sender As Object, e As EventArgs) Handles MnuEPst.Click
+    Private Sub MnuEPst_Click(sender As Object, e As EventArgs) Handles EditPasteMenuItem.Click
         ApplyTableEdit(ActiveMdiChild.ActiveControl.Name, "pst") : Exit Sub
     End Sub
 
-    Private Sub MnuEUdo_Click(sender As Object, e As EventArgs) Handles MnuEUdo.Click
+    Private Sub MnuEUdo_Click(sender As Object, e As EventArgs) Handles EditUndoMenuItem.Click
         ApplyTableEdit(ActiveMdiChild.ActiveControl.Name, "udo") : Exit Sub
     End Sub
 
     'ファイルメニュー
-    Private Sub MnuFAme_Click(sender As Object, e As EventArgs) Handles MnuFAme.Click
+    Private Sub MnuFAme_Click(sender As Object, e As EventArgs) Handles FileAmendNamesMenuItem.Click
         ' RunFileTransfer is called with 22, 21 and 12 from the three transfer items. The codes
         ' must stay distinct.
         RunFileTransfer(22) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFAmi_Click(sender As Object, e As EventArgs) Handles MnuFAmi.Click
+    Private Sub MnuFAmi_Click(sender As Object, e As EventArgs) Handles FileAmendMenuItem.Click
         RunFileTransfer(21) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFAse_Click(sender As Object, e As EventArgs) Handles MnuFAse.Click
+    Private Sub MnuFAse_Click(sender As Object, e As EventArgs) Handles FileSaveAsMenuItem.Click
         RunFileTransfer(12) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFFcp_Click(sender As Object, e As EventArgs) Handles MnuFFcp.Click
+    Private Sub MnuFFcp_Click(sender As Object, e As EventArgs) Handles FileCopyMenuItem.Click
         ' The Boolean result of each file copy, move or delete is stored in b0Dmy and not checked.
         ' Focus is restored in every case.
         b0Dmy = CopyDocumentFile() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFFcx2_Click(sender As Object, e As EventArgs) Handles MnuFFcx2.Click
+    Private Sub MnuFFcx2_Click(sender As Object, e As EventArgs) Handles FileCancelMenuItem.Click
         b0Dmy = CopyDocuments() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFFdl_Click(sender As Object, e As EventArgs) Handles MnuFFdl.Click
+    Private Sub MnuFFdl_Click(sender As Object, e As EventArgs) Handles FileDownloadMenuItem.Click
         ' The delete uses the current state of DelimiterSetCheckBox at click time. The toolbar
         ' delete passes the same flag.
         b0Dmy = bZzc_FilDel(DelimiterSetCheckBox.Checked) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFFdx2_Click(sender As Object, e As EventArgs) Handles MnuFFdx2.Click
+    Private Sub MnuFFdx2_Click(sender As Object, e As EventArgs) Handles FileDeleteExtMenuItem.Click
         b0Dmy = bZzc_FlxDel() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFFmv_Click(sender As Object, e As EventArgs) Handles MnuFFmv.Click
+    Private Sub MnuFFmv_Click(sender As Object, e As EventArgs) Handles FileMoveMenuItem.Click
         b0Dmy = MoveDocumentFile() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFFmx2_Click(sender As Object, e As EventArgs) Handles MnuFFmx2.Click
+    Private Sub MnuFFmx2_Click(sender As Object, e As EventArgs) Handles FileMaxMenuItem.Click
         b0Dmy = MoveDocuments() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFGrp_Click(sender As Object, e As EventArgs) Handles MnuFGrp.Click
+    Private Sub MnuFGrp_Click(sender As Object, e As EventArgs) Handles FileGroupMenuItem.Click
         SelectGroup() : Exit Sub
     End Sub
 
-    Private Sub MnuFNew_Click(sender As Object, e As EventArgs) Handles MnuFNew.Click
+    Private Sub MnuFNew_Click(sender As Object, e As EventArgs) Handles FileNewMenuItem.Click
         ' If bZzc_FilNew returns false, the form falls back to the starter mode. Focus is restored
         ' in both cases because RestoreActiveFocus is on its own line.
         If Not bZzc_FilNew() Then SwitchEditMode("aas")
         RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFPdf_Click(sender As Object, e As EventArgs) Handles MnuFPdf.Click
+    Private Sub MnuFPdf_Click(sender As Object, e As EventArgs) Handles FileExportPdfMenuItem.Click
         ' All three print paths open the same "pra1" screen. nKndFlw must be set before ShowScreen
         ' because it is the only thing that tells them apart: 13 for PDF, 11 for print and 12 for
         ' preview.
         PrintComposer.Settings.nKndFlw = 13 : ShowScreen("pra1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFPrt_Click(sender As Object, e As EventArgs) Handles MnuFPrt.Click
+    Private Sub MnuFPrt_Click(sender As Object, e As EventArgs) Handles FilePrintMenuItem.Click
         PrintComposer.Settings.nKndFlw = 11 : ShowScreen("pra1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFPrv_Click(sender As Object, e As EventArgs) Handles MnuFPrv.Click
+    Private Sub MnuFPrv_Click(sender As Object, e As EventArgs) Handles FilePrintPreviewMenuItem.Click
         PrintComposer.Settings.nKndFlw = 12 : ShowScreen("pra1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFSve_Click(sender As Object, e As EventArgs) Handles MnuFSve.Click
+    Private Sub MnuFSve_Click(sender As Object, e As EventArgs) Handles FileSaveMenuItem.Click
         ' The wait message is shown before the save and hidden after it with the same text. A save
         ' that throws would leave the message on screen.
         aZzc_Msg(True, "しばらくお待ちください…")
@@ -283,120 +283,120 @@ Partial Public Class MainForm
     End Sub
 
     '操作メニュー'
-    Private Sub MnuMFst_Click(sender As Object, e As EventArgs) Handles MnuMFst.Click
+    Private Sub MnuMFst_Click(sender As Object, e As EventArgs) Handles MarkFirstMenuItem.Click
         ' All navigation items share aZzc_NavMov, and only the code differs. Each code must stay
         ' unique to its item.
         aZzc_NavMov(11) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuMJpa_Click(sender As Object, e As EventArgs) Handles MnuMJpa.Click
+    Private Sub MnuMJpa_Click(sender As Object, e As EventArgs) Handles MarkJumpAheadMenuItem.Click
         aZzc_NavMov(22) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuMJpb_Click(sender As Object, e As EventArgs) Handles MnuMJpb.Click
+    Private Sub MnuMJpb_Click(sender As Object, e As EventArgs) Handles MarkJumpBackMenuItem.Click
         aZzc_NavMov(12) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuMLas_Click(sender As Object, e As EventArgs) Handles MnuMLas.Click
+    Private Sub MnuMLas_Click(sender As Object, e As EventArgs) Handles MarkLastMenuItem.Click
         aZzc_NavMov(23) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuMNxt_Click(sender As Object, e As EventArgs) Handles MnuMNxt.Click
+    Private Sub MnuMNxt_Click(sender As Object, e As EventArgs) Handles MarkNextMenuItem.Click
         aZzc_NavMov(21) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuMPre_Click(sender As Object, e As EventArgs) Handles MnuMPre.Click
+    Private Sub MnuMPre_Click(sender As Object, e As EventArgs) Handles MarkPreviousMenuItem.Click
         aZzc_NavMov(13) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuMScm_Click(sender As Object, e As EventArgs) Handles MnuMScm.Click
+    Private Sub MnuMScm_Click(sender As Object, e As EventArgs) Handles MarkScanMenuItem.Click
         aZzc_NavMov(31) : RestoreActiveFocus() : Exit Sub
     End Sub
-    Private Sub MnuMScu_Click(sender As Object, e As EventArgs) Handles MnuMScu.Click
+    Private Sub MnuMScu_Click(sender As Object, e As EventArgs) Handles MarkScanUpMenuItem.Click
         aZzc_NavMov(32) : RestoreActiveFocus() : Exit Sub
     End Sub
 
     '行制御メニュー'
-    Private Sub MnuRNxp_Click(sender As Object, e As EventArgs) Handles MnuRNxp.Click
+    Private Sub MnuRNxp_Click(sender As Object, e As EventArgs) Handles ReportNextPageMenu.Click
         aZzc_AamRowNxp() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRNxr_Click(sender As Object, e As EventArgs) Handles MnuRNxr.Click
+    Private Sub MnuRNxr_Click(sender As Object, e As EventArgs) Handles ReportNextRecordMenu.Click
         aZzc_RowLastMove() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRcl_Click(sender As Object, e As EventArgs) Handles MnuRRcl.Click
+    Private Sub MnuRRcl_Click(sender As Object, e As EventArgs) Handles ReportCloseMenu.Click
         aZzc_AamRowCls1() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRcp_Click(sender As Object, e As EventArgs) Handles MnuRRcp.Click
+    Private Sub MnuRRcp_Click(sender As Object, e As EventArgs) Handles RecordCopyMenuItem.Click
         CopyActiveRow() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRct_Click(sender As Object, e As EventArgs) Handles MnuRRct.Click
+    Private Sub MnuRRct_Click(sender As Object, e As EventArgs) Handles RecordCountMenuItem.Click
         aZzc_AamRowCut1() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRdl_Click(sender As Object, e As EventArgs) Handles MnuRRdl.Click
+    Private Sub MnuRRdl_Click(sender As Object, e As EventArgs) Handles ReportDeleteMenu.Click
         aZzc_AamRowDel1() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRkl_Click(sender As Object, e As EventArgs) Handles MnuRRkl.Click
+    Private Sub MnuRRkl_Click(sender As Object, e As EventArgs) Handles ReportKeepLinkMenu.Click
         ' Every row-insert item calls aZzc_AamRowIns1, and only the numeric argument differs. Each
         ' number belongs to exactly one menu item.
         aZzc_AamRowIns1(9) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRme_Click(sender As Object, e As EventArgs) Handles MnuRRme.Click
+    Private Sub MnuRRme_Click(sender As Object, e As EventArgs) Handles ReportMergeMenu.Click
         aZzc_AamRowIns1(6) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRmi_Click(sender As Object, e As EventArgs) Handles MnuRRmi.Click
+    Private Sub MnuRRmi_Click(sender As Object, e As EventArgs) Handles ReportMailMenu.Click
 
         aZzc_AamRowIns1(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRmx_Click(sender As Object, e As EventArgs) Handles MnuRRmx.Click
+    Private Sub MnuRRmx_Click(sender As Object, e As EventArgs) Handles ReportMaxMenu.Click
         ShowScreen("rmx1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRno_Click(sender As Object, e As EventArgs) Handles MnuRRno.Click
+    Private Sub MnuRRno_Click(sender As Object, e As EventArgs) Handles ReportNotesMenu.Click
         aZzc_AamRowIns1(1) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRps_Click(sender As Object, e As EventArgs) Handles MnuRRps.Click
+    Private Sub MnuRRps_Click(sender As Object, e As EventArgs) Handles ReportPrintMenu.Click
         aZzc_AamRowPst() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRsl_Click(sender As Object, e As EventArgs) Handles MnuRRsl.Click
+    Private Sub MnuRRsl_Click(sender As Object, e As EventArgs) Handles ReportSaveLayoutMenu.Click
         aZzc_AamRowIns1(5) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRsm_Click(sender As Object, e As EventArgs) Handles MnuRRsm.Click
+    Private Sub MnuRRsm_Click(sender As Object, e As EventArgs) Handles ReportSaveMenu.Click
         aZzc_AamRowIns1(4) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRss_Click(sender As Object, e As EventArgs) Handles MnuRRss.Click
+    Private Sub MnuRRss_Click(sender As Object, e As EventArgs) Handles ReportSaveSnapshotMenu.Click
         aZzc_AamRowIns1(3) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRxc2_Click(sender As Object, e As EventArgs) Handles MnuRRxc2.Click
+    Private Sub MnuRRxc2_Click(sender As Object, e As EventArgs) Handles ReportExportCsvMenu.Click
         b0Dmy = CopySelectedRows() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRxd2_Click(sender As Object, e As EventArgs) Handles MnuRRxd2.Click
+    Private Sub MnuRRxd2_Click(sender As Object, e As EventArgs) Handles ReportExportDocMenu.Click
         b0Dmy = bZzc_AmxDel() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRxl2_Click(sender As Object, e As EventArgs) Handles MnuRRxl2.Click
+    Private Sub MnuRRxl2_Click(sender As Object, e As EventArgs) Handles ReportExportExcelMenu.Click
         b0Dmy = ClearSelectedRows() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRxt2_Click(sender As Object, e As EventArgs) Handles MnuRRxt2.Click
+    Private Sub MnuRRxt2_Click(sender As Object, e As EventArgs) Handles ReportExportTextMenu.Click
         b0Dmy = CutSelectedRows() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRzp_Click(sender As Object, e As EventArgs) Handles MnuRRzp.Click
+    Private Sub MnuRRzp_Click(sender As Object, e As EventArgs) Handles ReportZipMenu.Click
         aZzc_AamRowIns1(8) : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -412,123 +412,123 @@ Partial Public Class MainForm
         ShowScreen("esb", "mit") : Exit Sub
     End Sub
 
-    Private Sub MnuSHed_Click(sender As Object, e As EventArgs) Handles MnuSHed.Click
+    Private Sub MnuSHed_Click(sender As Object, e As EventArgs) Handles SettingsHeaderMenu.Click
         ShowScreen("hed1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuSIni_Click(sender As Object, e As EventArgs) Handles MnuSIni.Click
+    Private Sub MnuSIni_Click(sender As Object, e As EventArgs) Handles SettingsInitMenu.Click
         ShowScreen("ini1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuSPrs_Click(sender As Object, e As EventArgs) Handles MnuSPrs.Click
+    Private Sub MnuSPrs_Click(sender As Object, e As EventArgs) Handles SettingsPrintMenu.Click
         ShowScreen("prs1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuSPwd_Click(sender As Object, e As EventArgs) Handles MnuSPwd.Click
+    Private Sub MnuSPwd_Click(sender As Object, e As EventArgs) Handles MenuPwdItem.Click
         ' The result of HandlePassword is stored in b0Dmy and not checked. Focus is restored
         ' whether or not the password step succeeds.
         b0Dmy = HandlePassword("sve") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuSUcl_Click(sender As Object, e As EventArgs) Handles MnuSUcl.Click
+    Private Sub MnuSUcl_Click(sender As Object, e As EventArgs) Handles SettingsUclMenu.Click
         'データ複製
         b0Dmy = ProcessUnique(4, "", 0) : RestoreActiveFocus() : Exit Sub
     End Sub
 
     '質問メニュー'
-    Private Sub MnuUBii_Click(sender As Object, e As EventArgs) Handles MnuUBii.Click
+    Private Sub MnuUBii_Click(sender As Object, e As EventArgs) Handles MenuUBiiItem.Click
         ' The menu item and toolbar button both call StartBilling(2). Change them together.
         StartBilling(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUBip_Click(sender As Object, e As EventArgs) Handles MnuUBip.Click
+    Private Sub MnuUBip_Click(sender As Object, e As EventArgs) Handles MenuUBipItem.Click
         ' The menu item and toolbar button both call StartBilling(1). Change them together.
         StartBilling(1) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUBrw_Click(sender As Object, e As EventArgs) Handles MnuUBrw.Click
+    Private Sub MnuUBrw_Click(sender As Object, e As EventArgs) Handles UtilityBrowseMenuItem.Click
         LaunchBrowser() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUDtc_Click(sender As Object, e As EventArgs) Handles MnuUDtc.Click
+    Private Sub MnuUDtc_Click(sender As Object, e As EventArgs) Handles UtilityDataCopyMenuItem.Click
         aZzc_DteAll(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUDts_Click(sender As Object, e As EventArgs) Handles MnuUDts.Click
+    Private Sub MnuUDts_Click(sender As Object, e As EventArgs) Handles UtilityDataSetMenuItem.Click
         aZzc_DteAll(1) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUKmc_Click(sender As Object, e As EventArgs) Handles MnuUKmc.Click
+    Private Sub MnuUKmc_Click(sender As Object, e As EventArgs) Handles UtilityKeyCopyMenuItem.Click
         ' PasteMasterAao takes codes 1, 3 and 2 from these three items. Each code belongs to one
         ' menu entry.
         PasteMasterAao(1) : RestoreActiveFocus() : Exit Sub
     End Sub
-    Private Sub MnuUKme_Click(sender As Object, e As EventArgs) Handles MnuUKme.Click
+    Private Sub MnuUKme_Click(sender As Object, e As EventArgs) Handles UtilityKeyEditMenuItem.Click
         PasteMasterAao(3) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUKmr_Click(sender As Object, e As EventArgs) Handles MnuUKmr.Click
+    Private Sub MnuUKmr_Click(sender As Object, e As EventArgs) Handles UtilityKeyRemoveMenuItem.Click
         PasteMasterAao(2) : RestoreActiveFocus() : Exit Sub
     End Sub
-    Private Sub MnuUMal_Click(sender As Object, e As EventArgs) Handles MnuUMal.Click
+    Private Sub MnuUMal_Click(sender As Object, e As EventArgs) Handles UtilityMailMenuItem.Click
         SendMail() : RestoreActiveFocus() : Exit Sub
 
     End Sub
 
-    Private Sub MnuUMlx_Click(sender As Object, e As EventArgs) Handles MnuUMlx.Click
+    Private Sub MnuUMlx_Click(sender As Object, e As EventArgs) Handles UtilityMailExportMenuItem.Click
         LaunchMailer() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUMsc_Click(sender As Object, e As EventArgs) Handles MnuUMsc.Click
+    Private Sub MnuUMsc_Click(sender As Object, e As EventArgs) Handles UtilityScanMenuItem.Click
         ' The RunMasterAction codes 1, 3 and 2 are shared with the TolMsc, TolMse and TolMsr
         ' toolbar buttons. Keep each pair matching.
         RunMasterAction(1) : RestoreActiveFocus() : Exit Sub
     End Sub
-    Private Sub MnuUMse_Click(sender As Object, e As EventArgs) Handles MnuUMse.Click
+    Private Sub MnuUMse_Click(sender As Object, e As EventArgs) Handles UtilitySearchMenuItem.Click
         RunMasterAction(3) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUMsr_Click(sender As Object, e As EventArgs) Handles MnuUMsr.Click
+    Private Sub MnuUMsr_Click(sender As Object, e As EventArgs) Handles UtilityReadMenuItem.Click
         RunMasterAction(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUNbk_Click(sender As Object, e As EventArgs) Handles MnuUNbk.Click
+    Private Sub MnuUNbk_Click(sender As Object, e As EventArgs) Handles UtilityBookmarkMenuItem.Click
         AssignAutoNumber(1) : RestoreActiveFocus() : Exit Sub
     End Sub
-    Private Sub MnuUNbt_Click(sender As Object, e As EventArgs) Handles MnuUNbt.Click
+    Private Sub MnuUNbt_Click(sender As Object, e As EventArgs) Handles UtilityNotebookMenuItem.Click
         AssignAutoNumber(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUTnk_Click(sender As Object, e As EventArgs) Handles MnuUTnk.Click
+    Private Sub MnuUTnk_Click(sender As Object, e As EventArgs) Handles UtilityTankMenuItem.Click
         ApplyTaxToRows() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUZpa_Click(sender As Object, e As EventArgs) Handles MnuUZpa.Click
+    Private Sub MnuUZpa_Click(sender As Object, e As EventArgs) Handles UtilityZipAddMenuItem.Click
         aZzc_ZipAdr(1) : RestoreActiveFocus() : Exit Sub
     End Sub
-    Private Sub MnuUZpz_Click(sender As Object, e As EventArgs) Handles MnuUZpz.Click
+    Private Sub MnuUZpz_Click(sender As Object, e As EventArgs) Handles UtilityZipExtractMenuItem.Click
         aZzc_ZipAdr(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 
     '表示メニュー'
-    Private Sub MnuVGrj_Click(sender As Object, e As EventArgs) Handles MnuVGrj.Click
+    Private Sub MnuVGrj_Click(sender As Object, e As EventArgs) Handles ViewGroupMenuItem.Click
         ShowScreen("grj1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuVRfl_Click(sender As Object, e As EventArgs) Handles MnuVRfl.Click
+    Private Sub MnuVRfl_Click(sender As Object, e As EventArgs) Handles ViewRefreshMenuItem.Click
         RefreshDocuments() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuVSmp_Click(sender As Object, e As EventArgs) Handles MnuVSmp.Click
+    Private Sub MnuVSmp_Click(sender As Object, e As EventArgs) Handles ViewSampleMenuItem.Click
         ShowScreen("smp1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuVSrt_Click(sender As Object, e As EventArgs) Handles MnuVSrt.Click
+    Private Sub MnuVSrt_Click(sender As Object, e As EventArgs) Handles ViewSortMenuItem.Click
         ShowScreen("srt1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
     '支援と計算メニュー
-    Private Sub MnuHApn_Click(sender As Object, e As EventArgs) Handles MnuHApn.Click
+    Private Sub MnuHApn_Click(sender As Object, e As EventArgs) Handles HelpAboutMenu.Click
         ShowScreen("apn1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -540,7 +540,7 @@ Partial Public Class MainForm
         OpenProgramFolderInExplorer() : Exit Sub
     End Sub
 
-    Private Sub MnuHFol_Click(sender As Object, e As EventArgs) Handles MnuHFol.Click
+    Private Sub MnuHFol_Click(sender As Object, e As EventArgs) Handles HelpFolderMenu.Click
         OpenInstallFolder() : Exit Sub
     End Sub
 
@@ -548,7 +548,7 @@ Partial Public Class MainForm
     ''' A kind other than the five listed leaves sJpg empty, and ShowHelpTopic is still called with
     ''' the empty name.
     ''' </summary>
-    Private Sub MnuHHlp_Click(sender As Object, e As EventArgs) Handles MnuHHlp.Click
+    Private Sub MnuHHlp_Click(sender As Object, e As EventArgs) Handles HelpMenu.Click
         Dim sJpg As String = ""
         Select Case AaaKind
             Case "aas"
@@ -566,11 +566,11 @@ Partial Public Class MainForm
         ShowHelpTopic(Me, sJpg)
     End Sub
 
-    Private Sub MnuHNtf_Click(sender As Object, e As EventArgs) Handles MnuHNtf.Click
+    Private Sub MnuHNtf_Click(sender As Object, e As EventArgs) Handles HelpNotifyMenu.Click
         OpenNetworkFolder() : Exit Sub
     End Sub
 
-    Private Sub MnuHSit_Click(sender As Object, e As EventArgs) Handles MnuHSit.Click
+    Private Sub MnuHSit_Click(sender As Object, e As EventArgs) Handles HelpSiteMenu.Click
         ' The leading True is passed unchanged to OpenSiteInBrowser by all three site links.
         OpenSiteInBrowser(True, "https://www.vendor.example/") : Exit Sub
     End Sub
@@ -583,105 +583,105 @@ Partial Public Class MainForm
         OpenSiteInBrowser(True, "https://www.vendor.example/qfrm/SslUsr.html") : Exit Sub
     End Sub
 
-    Private Sub MnuHVer_Click(sender As Object, e As EventArgs) Handles MnuHVer.Click
+    Private Sub MnuHVer_Click(sender As Object, e As EventArgs) Handles HelpVersionMenu.Click
         ShowScreen("ver1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
     'ツールバー
-    Private Sub TolBii_Click(sender As Object, e As EventArgs) Handles TolBii.Click
+    Private Sub TolBii_Click(sender As Object, e As EventArgs) Handles ToolbarBiiButton.Click
         StartBilling(2) : RestoreActiveFocus() : Exit Sub
     End Sub
-    Private Sub TolBip_Click(sender As Object, e As EventArgs) Handles TolBip.Click
+    Private Sub TolBip_Click(sender As Object, e As EventArgs) Handles ToolbarBipButton.Click
         StartBilling(1) : RestoreActiveFocus() : Exit Sub
     End Sub
-    Private Sub TolCpy_Click(sender As Object, e As EventArgs) Handles TolCpy.Click
+    Private Sub TolCpy_Click(sender As Object, e As EventArgs) Handles CopyToolButton.Click
         ' This needs an active MDI child with an active control, the same as the Copy menu item.
         ApplyTableEdit(ActiveMdiChild.ActiveControl.Name, "cpy") : Exit Sub
     End Sub
 
-    Private Sub TolCut_Click(sender As Object, e As EventArgs) Handles TolCut.Click
+    Private Sub TolCut_Click(sender As Object, e As EventArgs) Handles CutToolButton.Click
         ApplyTableEdit(ActiveMdiChild.ActiveControl.Name, "cut") : Exit Sub
     End Sub
 
-    Private Sub TolFcp_Click(sender As Object, e As EventArgs) Handles TolFcp.Click
+    Private Sub TolFcp_Click(sender As Object, e As EventArgs) Handles FileCopyToolButton.Click
         ' This must call the same routine as the File > Copy menu item. The toolbar and menu
         ' copies of each command are kept as separate handlers.
         b0Dmy = CopyDocumentFile() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolFcx2_Click(sender As Object, e As EventArgs) Handles TolFcx2.Click
+    Private Sub TolFcx2_Click(sender As Object, e As EventArgs) Handles ExtraToolMenuItem1.Click
         b0Dmy = CopyDocuments() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolFdl_Click(sender As Object, e As EventArgs) Handles TolFdl.Click
+    Private Sub TolFdl_Click(sender As Object, e As EventArgs) Handles FileDownloadToolButton.Click
         ' This delete must pass the same DelimiterSetCheckBox flag as the menu delete so that both
         ' behave the same.
         b0Dmy = bZzc_FilDel(DelimiterSetCheckBox.Checked) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolFdx2_Click(sender As Object, e As EventArgs) Handles TolFdx2.Click
+    Private Sub TolFdx2_Click(sender As Object, e As EventArgs) Handles ExtraToolMenuItem3.Click
         b0Dmy = bZzc_FlxDel() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolFmv_Click(sender As Object, e As EventArgs) Handles TolFmv.Click
+    Private Sub TolFmv_Click(sender As Object, e As EventArgs) Handles FileMoveToolButton.Click
         b0Dmy = MoveDocumentFile() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolFmx2_Click(sender As Object, e As EventArgs) Handles TolFmx2.Click
+    Private Sub TolFmx2_Click(sender As Object, e As EventArgs) Handles ExtraToolMenuItem2.Click
         b0Dmy = MoveDocuments() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolFnd_Click(sender As Object, e As EventArgs) Handles TolFnd.Click
+    Private Sub TolFnd_Click(sender As Object, e As EventArgs) Handles FindToolButton.Click
         FindText(True) : RestoreActiveFocus() : Exit Sub
 
     End Sub
 
-    Private Sub TolFne_Click(sender As Object, e As EventArgs) Handles TolFne.Click
+    Private Sub TolFne_Click(sender As Object, e As EventArgs) Handles FindNextToolButton.Click
         FindText(False) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolFnw_Click(sender As Object, e As EventArgs) Handles TolFnw.Click
+    Private Sub TolFnw_Click(sender As Object, e As EventArgs) Handles NewWindowToolButton.Click
         ' The fallback to the starter mode on a false result is the same as for the File > New
         ' menu item. Keep the two handlers in sync.
         If Not bZzc_FilNew() Then SwitchEditMode("aas")
         RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolGrj_Click(sender As Object, e As EventArgs) Handles TolGrj.Click
+    Private Sub TolGrj_Click(sender As Object, e As EventArgs) Handles GroupButton.Click
         ' Unlike the other handlers this one has no Exit Sub. It behaves the same because this is
         ' the last statement.
         ShowScreen("grj1", "") : RestoreActiveFocus()
     End Sub
 
-    Private Sub TolIni_Click(sender As Object, e As EventArgs) Handles TolIni.Click
+    Private Sub TolIni_Click(sender As Object, e As EventArgs) Handles InitializeButton.Click
         ShowScreen("ini1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolMsc_Click(sender As Object, e As EventArgs) Handles TolMsc.Click
+    Private Sub TolMsc_Click(sender As Object, e As EventArgs) Handles MiscButton.Click
         RunMasterAction(1) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolMse_Click(sender As Object, e As EventArgs) Handles TolMse.Click
+    Private Sub TolMse_Click(sender As Object, e As EventArgs) Handles MouseButton.Click
         RunMasterAction(3) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolMsr_Click(sender As Object, e As EventArgs) Handles TolMsr.Click
+    Private Sub TolMsr_Click(sender As Object, e As EventArgs) Handles MeasureButton.Click
         RunMasterAction(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolNxp_Click(sender As Object, e As EventArgs) Handles TolNxp.Click
+    Private Sub TolNxp_Click(sender As Object, e As EventArgs) Handles ToolbarNextPageButton.Click
         aZzc_AamRowNxp() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolNxr_Click(sender As Object, e As EventArgs) Handles TolNxr.Click
+    Private Sub TolNxr_Click(sender As Object, e As EventArgs) Handles ToolbarNextRecordButton.Click
         aZzc_RowLastMove() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolPcl_Click(sender As Object, e As EventArgs) Handles TolPcl.Click
+    Private Sub TolPcl_Click(sender As Object, e As EventArgs) Handles ToolbarPclButton.Click
         RemarksPageAction("cls") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolPcp_Click(sender As Object, e As EventArgs) Handles TolPcp.Click
+    Private Sub TolPcp_Click(sender As Object, e As EventArgs) Handles ToolbarCopyPageButton.Click
         RemarksPageAction("cpy") : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -692,25 +692,25 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub TolPps_Click(sender As Object, e As EventArgs) Handles TolPps.Click
+    Private Sub TolPps_Click(sender As Object, e As EventArgs) Handles ToolbarPastePageButton.Click
         RemarksPageAction("pst") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolPrs_Click(sender As Object, e As EventArgs) Handles TolPrs.Click
+    Private Sub TolPrs_Click(sender As Object, e As EventArgs) Handles PrintButton.Click
         ShowScreen("prs1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolPrt_Click(sender As Object, e As EventArgs) Handles TolPrt.Click
+    Private Sub TolPrt_Click(sender As Object, e As EventArgs) Handles PrintToolButton.Click
         ' This uses the same nKndFlw value (11) as the Print menu item.
         PrintComposer.Settings.nKndFlw = 11 : ShowScreen("pra1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolPrv_Click(sender As Object, e As EventArgs) Handles TolPrv.Click
+    Private Sub TolPrv_Click(sender As Object, e As EventArgs) Handles PrintPreviewToolButton.Click
         ' This uses the same nKndFlw value (12) as the Preview menu item.
         PrintComposer.Settings.nKndFlw = 12 : ShowScreen("pra1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolPst_Click(sender As Object, e As EventArgs) Handles TolPst.Click
+    Private Sub TolPst_Click(sender As Object, e As EventArgs) Handles PasteToolButton.Click
         ' This needs an active MDI child with an active control, the same as the Paste menu item.
         ApplyTableEdit(ActiveMdiChild.ActiveControl.Name, "pst") : Exit Sub
     End Sub

@@ -1050,10 +1050,10 @@ Public Class MasterForm
         Dim nWork As Integer = 0                    '作業用変数
         Dim qTtl As String = ""
         ' Slip-line sheet width. Columns 2 to 16 take their captions from
-        ' ScreenRouter.MediaForm.XtaAam1, which aMas_SetCon reads again for hidden states. Columns
+        ' ScreenRouter.MediaForm.DataSheet, which aMas_SetCon reads again for hidden states. Columns
         ' 1 and 17 keep their own captions.
         n2ColS = 17                                 '列数初期設定
-        Dim XtaTmp As Sheet = ScreenRouter.MediaForm.XtaAam1
+        Dim XtaTmp As Sheet = ScreenRouter.MediaForm.DataSheet
 
         '見出し名称を明細フォームから取得
         For nWork = 2 To n2ColS - 1
@@ -1610,7 +1610,7 @@ Public Class MasterForm
                         ' even if the slip screen shows it.
                         If (nColS >= 3) AndAlso (nColS <= n2ColS - 1) Then      '指定範囲内の列
                             If Not .Columns(nColS - 1).Hidden Then              '非表示列でない場合
-                                .Columns(nColS - 1).Hidden = ScreenRouter.MediaForm.XtaAam1.Columns(nColS - 1).Hidden  '明細フォームの状態を設定
+                                .Columns(nColS - 1).Hidden = ScreenRouter.MediaForm.DataSheet.Columns(nColS - 1).Hidden  '明細フォームの状態を設定
                             End If
                         End If
                         ' Only visible columns become combo entries, so a hidden column cannot be
@@ -1874,7 +1874,7 @@ Public Class MasterForm
     End Sub
 
     ''' <summary>
-    ''' Stores the chosen entry in BillingLoader.Master.Selection: columns 1 to 12 for customer,
+    ''' Stores the chosen entry in BillingLoader.Master.qSel: columns 1 to 12 for customer,
     ''' columns 2 to 16 for slip line, and column 1 text for general. When the learning flag is on
     ''' and its cell is enabled, the chosen row is also moved to the top and the list is saved
     ''' without a message.
@@ -1901,7 +1901,7 @@ Public Class MasterForm
 
                     .Redraw = False
                     nHitRow = .ActivePosition.Row + 1
-                    BillingLoader.Master.Selection = SheetHelper.qXta_Clp(AaoSheet, 1, nHitRow, n2ColS - 1, nHitRow, 1)    'クリップボード設定
+                    BillingLoader.Master.qSel = SheetHelper.qXta_Clp(AaoSheet, 1, nHitRow, n2ColS - 1, nHitRow, 1)    'クリップボード設定
 
                     '選択行を先頭に移動
                     If bFzy Then
@@ -1931,21 +1931,21 @@ Public Class MasterForm
                     '特定ユーザー：選択行をまとめて取得・設定
                     If AppStartup.CustomerName = "株式会社サンプル商店" Then
                         ' This branch returns every selected row. ZSelStart counts them, and
-                        ' Selection holds their texts end to end in sheet order. No learning move
+                        ' qSel holds their texts end to end in sheet order. No learning move
                         ' is done on this path.
                         BillingLoader.Master.ZSelStart = 0
-                        BillingLoader.Master.Selection = ""
+                        BillingLoader.Master.qSel = ""
                         For nHitRow = 1 To AamSheet.MaxRows
                             If AamSheet.Rows(nHitRow - 1).Selected Then
                                 BillingLoader.Master.ZSelStart = BillingLoader.Master.ZSelStart + 1
-                                BillingLoader.Master.Selection = BillingLoader.Master.Selection & SheetHelper.qXta_Clp(AamSheet, 2, nHitRow, n2ColS - 1, nHitRow, 1)
+                                BillingLoader.Master.qSel = BillingLoader.Master.qSel & SheetHelper.qXta_Clp(AamSheet, 2, nHitRow, n2ColS - 1, nHitRow, 1)
                             End If
                         Next
                     Else
                         nHitRow = .ActivePosition.Row + 1
                         ' Slip-line selections start at column 2, the property name; the category
                         ' code is not returned.
-                        BillingLoader.Master.Selection = SheetHelper.qXta_Clp(AamSheet, 2, nHitRow, n2ColS - 1, nHitRow, 1)    'クリップボード設定
+                        BillingLoader.Master.qSel = SheetHelper.qXta_Clp(AamSheet, 2, nHitRow, n2ColS - 1, nHitRow, 1)    'クリップボード設定
 
                         '選択行を先頭に移動
                         If bFzy Then
@@ -1973,7 +1973,7 @@ Public Class MasterForm
                     nHitRow = .ActivePosition.Row + 1
 
                     'データ領域
-                    BillingLoader.Master.Selection = SheetHelper.qXta_Get(XtaGen1, 1, nHitRow, 1, False)  'クリップボード設定
+                    BillingLoader.Master.qSel = SheetHelper.qXta_Get(XtaGen1, 1, nHitRow, 1, False)  'クリップボード設定
 
                     '選択行を先頭に移動
                     If bFzy Then
@@ -1995,7 +1995,7 @@ Public Class MasterForm
         '　▼　入出力項目の退避
         '----------------------------------------------------------------------------------------
 
-        BillingLoader.Master.EntryEnabled = True                                     '決定フラグON
+        BillingLoader.Master.bEnt = True                                     '決定フラグON
         BillingLoader.Local.MasFuzzy = SheetHelper.bXta_Get(MasterSheet, 7, 2)       'マスタあいまい検索
         BillingLoader.Local.MasLearn = SheetHelper.bXta_Get(MasterSheet, 1, 3)       'マスタ学習を行う
         BillingLoader.Local.bMasDel = SheetHelper.bXta_Get(MasterSheet, 3, 5)        'マスタの削除を行う
@@ -2369,19 +2369,19 @@ Public Class MasterForm
 
                 ' Kind codes tell the shared dialog which master is being exported; import uses
                 ' different codes.
-                AppConfig.DialogData.nKnd = 64
+                AppConfig.DialogData.Kind = 64
                 ' The end row defaults to the full sheet. The start row is whatever the dialog
                 ' leaves in DialogData.nRowStt.
                 AppConfig.DialogData.nRowEnd = AaoSheet.MaxRows
 
             Case 3001 To 3999                       '伝票明細行
 
-                AppConfig.DialogData.nKnd = 66
+                AppConfig.DialogData.Kind = 66
                 AppConfig.DialogData.nRowEnd = AamSheet.MaxRows
 
             Case Else                               '一般マスタ
 
-                AppConfig.DialogData.nKnd = 62
+                AppConfig.DialogData.Kind = 62
                 AppConfig.DialogData.nRowEnd = XtaGen1.MaxRows
 
         End Select
@@ -2390,7 +2390,7 @@ Public Class MasterForm
 
         ' Cancelling the dialog leaves before the status text is changed, so nothing needs
         ' restoring.
-        If Not AppConfig.DialogData.bEnt Then
+        If Not AppConfig.DialogData.IsEntered Then
             Exit Sub
         End If
 
@@ -2494,21 +2494,21 @@ aExp_Exit:
 
             Case 2000                               '[顧客マスタ]
 
-                AppConfig.DialogData.nKnd = 63
+                AppConfig.DialogData.Kind = 63
 
             Case 3001 To 3999                       '伝票明細行
 
-                AppConfig.DialogData.nKnd = 65
+                AppConfig.DialogData.Kind = 65
 
             Case Else                               '一般マスタ
 
-                AppConfig.DialogData.nKnd = 61
+                AppConfig.DialogData.Kind = 61
 
         End Select
 
         Call ScreenRouter.ShowScreen("dio1", "")    'ファイルを開く
 
-        If Not AppConfig.DialogData.bEnt Then
+        If Not AppConfig.DialogData.IsEntered Then
             Exit Sub
         End If
 

@@ -18,7 +18,7 @@ Public Class PasswordForm
         Handles MyBase.Load
 
         '### 個別初期処理
-        Password.bSme = False
+        Password.SameAsPrevious = False
 
         '### 初期処理
         a_FrmHid(Me)
@@ -401,7 +401,7 @@ Public Class PasswordForm
                 End Select
 
                 '### 終了更新 : メニュー選択処理をLoad時に参照させるために設定
-                Password.bSme = True
+                Password.SameAsPrevious = True
 
         End Select
 

@@ -15,7 +15,7 @@ Module PrintComposer
 
         Public IsExecuted As Boolean                                            '印刷フラグ
 
-        Public FlowKind As Integer                                              '流れ番号
+        Public nKndFlw As Integer                                               '流れ番号
         Public nKndDoc As Integer                                               '書類番号
 
         ''' <summary>
@@ -27,7 +27,7 @@ Module PrintComposer
         Public nEnd As Integer                                                  '終了データ番号
 
         Public CopyCount As Integer                                             'コピー数
-        Public ClipText As String                                               'クリップボードデータ
+        Public qClp As String                                                   'クリップボードデータ
 
     End Structure
 
@@ -273,8 +273,8 @@ Module PrintComposer
 
         Dim qFlw13(0) As String
 
-        bEra = LocalWorkState.bChkEra
-        bSirCop = LocalWorkState.bChkSirCop                                     '会社名「御中」フラグ
+        bEra = LocalWorkState.EraseEnabled
+        bSirCop = LocalWorkState.SirCopyEnabled                                     '会社名「御中」フラグ
 
         'クリップボード情報
         Call a_ClpAryRow(CurrentBill.qClpAao1, nRowS, qFlw13)
@@ -312,13 +312,13 @@ Module PrintComposer
             If bSirCop Then
                 ' Honorific suffixes are appended only to name lines that are not blank, so empty
                 ' lines stay empty on paper.
-                If qAao1(6).TrimEnd() <> "" Then qAao1(6) += LocalWorkState.qPrnSirCop1                 '御中その１
-                If qAao1(7).TrimEnd() <> "" Then qAao1(7) += LocalWorkState.qPrnSirCop2                 '御中その２
-                If qAao1(8).TrimEnd() <> "" Then qAao1(8) += LocalWorkState.qPrnSirCop3                 '御中その３
+                If qAao1(6).TrimEnd() <> "" Then qAao1(6) += LocalWorkState.PrintCopy1                 '御中その１
+                If qAao1(7).TrimEnd() <> "" Then qAao1(7) += LocalWorkState.PrintCopy2                 '御中その２
+                If qAao1(8).TrimEnd() <> "" Then qAao1(8) += LocalWorkState.PrintCopy3                 '御中その３
             Else
-                If qAao1(6).TrimEnd() <> "" Then qAao1(6) += LocalWorkState.qPrnSirPer1                 '殿その１
-                If qAao1(7).TrimEnd() <> "" Then qAao1(7) += LocalWorkState.qPrnSirPer2                 '殿その２
-                If qAao1(8).TrimEnd() <> "" Then qAao1(8) += LocalWorkState.qPrnSirPer3                 '殿その３
+                If qAao1(6).TrimEnd() <> "" Then qAao1(6) += LocalWorkState.PrintPerson1                 '殿その１
+                If qAao1(7).TrimEnd() <> "" Then qAao1(7) += LocalWorkState.PrintPerson2                 '殿その２
+                If qAao1(8).TrimEnd() <> "" Then qAao1(8) += LocalWorkState.PrintPerson3                 '殿その３
             End If
         End If
 
@@ -334,16 +334,16 @@ Module PrintComposer
             Case 1 To o1Max.nCopS
             Case Else : nCopRow = 1
         End Select
-        If bXta_PrfGet("自社情報１") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).qCop01)
-        If bXta_PrfGet("自社情報２") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).qCop02)
-        If bXta_PrfGet("自社情報３") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).qCop03)
-        If bXta_PrfGet("自社情報４") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).qCop04)
-        If bXta_PrfGet("自社情報５") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).qCop05)
-        If bXta_PrfGet("自社情報６") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).qCop06)
-        If bXta_PrfGet("自社情報７") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).qCop07)
-        If bXta_PrfGet("自社情報８") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).qCop08)
-        If bXta_PrfGet("自社情報９") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).qCop09)
-        If bXta_PrfGet("自社情報１０") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).qCop10)
+        If bXta_PrfGet("自社情報１") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).CopyValue01)
+        If bXta_PrfGet("自社情報２") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).CopyValue02)
+        If bXta_PrfGet("自社情報３") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).CopyValue03)
+        If bXta_PrfGet("自社情報４") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).CopyValue04)
+        If bXta_PrfGet("自社情報５") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).CopyValue05)
+        If bXta_PrfGet("自社情報６") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).CopyValue06)
+        If bXta_PrfGet("自社情報７") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).CopyValue07)
+        If bXta_PrfGet("自社情報８") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).CopyValue08)
+        If bXta_PrfGet("自社情報９") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).CopyValue09)
+        If bXta_PrfGet("自社情報１０") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , CompanyStyles(nCopRow).CopyValue10)
 
         ' The invoice passes page 0 to every helper, so items flagged page-1-only always print on
         ' its single page.
@@ -368,16 +368,16 @@ Module PrintComposer
         If bXta_PrfGet("印刷書類文８") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , qAao2(10))       '印刷書類文８
 
         '項目金額合計額
-        Dim dRteTax As Decimal = Decimal.Divide(j_Cchg(LocalWorkState.dRteTax.ToString()), 100D)        '消費税率（小数）
+        Dim dRteTax As Decimal = Decimal.Divide(j_Cchg(LocalWorkState.TaxRate.ToString()), 100D)        '消費税率（小数）
 
         ' The tax rate is stored as a percentage and is divided by 100 before this call, e.g. 10 →
         ' 0.10. This call fills nInc, nNon and nTax from CurrentBill.jMnySum. aZzp_OutAaoPut below
         ' still receives the percentage from LocalWorkState.
-        Call a_MnyTax(LocalWorkState.nCboTaxFra, 0, dRteTax, CurrentBill.jMnySum, nInc, nNon, nTax)
+        Call a_MnyTax(LocalWorkState.TaxFractionIndex, 0, dRteTax, CurrentBill.jMnySum, nInc, nNon, nTax)
 
         Call aZzp_OutAaoPut(oXpd, bFmt2, 0, 1, _
-                            LocalWorkState.nCboFraKnd, LocalWorkState.nCboFraMny, _
-                            LocalWorkState.dRteTax, nInc, nNon, nTax)
+                            LocalWorkState.FractionKindIndex, LocalWorkState.FractionMoneyIndex, _
+                            LocalWorkState.TaxRate, nInc, nNon, nTax)
 
     End Sub
 
@@ -638,7 +638,7 @@ Module PrintComposer
 
         ReDim nBakClr(3)
 
-        With SearchForm.XtaAas1
+        With SearchForm.DataSheet
 
             nClmS = .MaxColumns
 
@@ -867,7 +867,7 @@ Module PrintComposer
         If bXta_PrfGet("データ") Then
             For nDsp = nDsp1 To nDsp2
 
-                With SearchForm.XtaAas1
+                With SearchForm.DataSheet
 
                     ' The text is rebuilt for each row from grid columns 3 to 19 (Position takes
                     ' 0-based column and row) and prints as three lines of six cells. The cell
@@ -1237,11 +1237,11 @@ TTL_RTN:
             Select Case Settings.nKndDoc
                 Case 1 : qPut = LocalWorkState.qPrnPutMit
                 Case 2 : qPut = LocalWorkState.qPrnPutUke
-                Case 3 : qPut = LocalWorkState.qPrnPutNou
+                Case 3 : qPut = LocalWorkState.PrintPutNou
                 Case 4 : qPut = LocalWorkState.qPrnPutSei
                 Case 5 : qPut = LocalWorkState.qPrnPutRyo
                 Case 6 : qPut = LocalWorkState.qPrnPutTyu
-                Case 7 : qPut = LocalWorkState.qPrnPutZyu
+                Case 7 : qPut = LocalWorkState.PrintPutZyu
                 Case 8 : qPut = LocalWorkState.qPrnPutKen
                 Case 9 : qPut = LocalWorkState.qPrnPutSta
                 Case -3 : qPut = LocalWorkState.qPrnPutSei                          '請求
@@ -1672,18 +1672,18 @@ IMG_RTN:
                 Select Case nLgoS
                     Case 1 To 2
                         Select Case nInt
-                            Case 1 : qImg = LocalWorkState.qPrnFilLgo01
-                            Case 2 : qImg = LocalWorkState.qPrnFilLgo02
-                            Case 3 : qImg = LocalWorkState.qPrnFilLgo03
-                            Case 4 : qImg = LocalWorkState.qPrnFilLgo04
-                            Case 5 : qImg = LocalWorkState.qPrnFilLgo05
-                            Case 6 : qImg = LocalWorkState.qPrnFilLgo06
-                            Case 7 : qImg = LocalWorkState.qPrnFilLgo07
-                            Case 8 : qImg = LocalWorkState.qPrnFilLgo08
-                            Case 9 : qImg = LocalWorkState.qPrnFilLgo09
-                            Case 10 : qImg = LocalWorkState.qPrnFilLgo10
-                            Case 11 : qImg = LocalWorkState.qPrnFilLgo11
-                            Case 12 : qImg = LocalWorkState.qPrnFilLgo12
+                            Case 1 : qImg = LocalWorkState.PrintLogoFile01
+                            Case 2 : qImg = LocalWorkState.PrintLogoFile02
+                            Case 3 : qImg = LocalWorkState.PrintLogoFile03
+                            Case 4 : qImg = LocalWorkState.PrintLogoFile04
+                            Case 5 : qImg = LocalWorkState.PrintLogoFile05
+                            Case 6 : qImg = LocalWorkState.PrintLogoFile06
+                            Case 7 : qImg = LocalWorkState.PrintLogoFile07
+                            Case 8 : qImg = LocalWorkState.PrintLogoFile08
+                            Case 9 : qImg = LocalWorkState.PrintLogoFile09
+                            Case 10 : qImg = LocalWorkState.PrintLogoFile10
+                            Case 11 : qImg = LocalWorkState.PrintLogoFile11
+                            Case 12 : qImg = LocalWorkState.PrintLogoFile12
                         End Select
 
                         ' A file name without a folder is looked up in the application folder
@@ -2363,7 +2363,7 @@ TXT_RTN:
                                nBakClrA(0), nClrLin, s2LinInn, _
                                0, "")
 
-        With MediaForm.XtaAam1
+        With MediaForm.DataSheet
 
             ' sCoY is absolute and already includes s2SttTop; sCoT is an offset.
             sCoY = s2SttTop + sCoT + sHedHei
@@ -2451,7 +2451,7 @@ TXT_RTN:
                                 bBld(nPrp) = o0PrfT.bFntB
                                 bUnd(nPrp) = o0PrfT.bFntU
                                 bIta(nPrp) = o0PrfT.bFntI
-                                qTxt = "4:" & LocalWorkState.qPrnBtmIka
+                                qTxt = "4:" & LocalWorkState.PrintBottomIka
                             End If
                         End If
                 End Select
@@ -2663,7 +2663,7 @@ TXT_RTN:
                         b0Dmy = bXpv_TblTxt(oXpd, 4, _
                                             s2SttLft + sCoL + o0PrfT.sCoL, sCoY, _
                                             s2SttLft + sWidAll - o0PrfT.sCoL, sCoY + o0PrfT.sSiz, _
-                                            LocalWorkState.qPrnBtmNxt, qFntNme, o0PrfT.sFntSiz, nXpv_Clr(o0PrfT.qClr), _
+                                            LocalWorkState.PrintBottomNext, qFntNme, o0PrfT.sFntSiz, nXpv_Clr(o0PrfT.qClr), _
                                             o0PrfT.bFntB, o0PrfT.bFntU, o0PrfT.bFntI, _
                                             -1, nClrLin, 0!, _
                                             0, "")
@@ -2759,13 +2759,13 @@ TXT_RTN:
             ' the personal ones. This happens only with the Features.bSir option and only on name
             ' lines that are not blank.
             If bXta_Get(FilterForm.GeneralSheet, 1, 12) Then
-                If qFlw13(6).TrimEnd() <> "" Then qFlw13(6) += LocalWorkState.qPrnSirCop1       '御中その１
-                If qFlw13(7).TrimEnd() <> "" Then qFlw13(7) += LocalWorkState.qPrnSirCop2       '御中その２
-                If qFlw13(8).TrimEnd() <> "" Then qFlw13(8) += LocalWorkState.qPrnSirCop3       '御中その３
+                If qFlw13(6).TrimEnd() <> "" Then qFlw13(6) += LocalWorkState.PrintCopy1       '御中その１
+                If qFlw13(7).TrimEnd() <> "" Then qFlw13(7) += LocalWorkState.PrintCopy2       '御中その２
+                If qFlw13(8).TrimEnd() <> "" Then qFlw13(8) += LocalWorkState.PrintCopy3       '御中その３
             Else
-                If qFlw13(6).TrimEnd() <> "" Then qFlw13(6) += LocalWorkState.qPrnSirPer1       '殿その１
-                If qFlw13(7).TrimEnd() <> "" Then qFlw13(7) += LocalWorkState.qPrnSirPer2       '殿その２
-                If qFlw13(8).TrimEnd() <> "" Then qFlw13(8) += LocalWorkState.qPrnSirPer3       '殿その３
+                If qFlw13(6).TrimEnd() <> "" Then qFlw13(6) += LocalWorkState.PrintPerson1       '殿その１
+                If qFlw13(7).TrimEnd() <> "" Then qFlw13(7) += LocalWorkState.PrintPerson2       '殿その２
+                If qFlw13(8).TrimEnd() <> "" Then qFlw13(8) += LocalWorkState.PrintPerson3       '殿その３
             End If
         End If
 
@@ -2780,16 +2780,16 @@ TXT_RTN:
         If bXta_PrfGet("表書入力覚書") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , qFlw13(12))      '表書入力覚書
 
         '自社情報
-        If bXta_PrfGet("自社情報１") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).qCop01)
-        If bXta_PrfGet("自社情報２") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).qCop02)
-        If bXta_PrfGet("自社情報３") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).qCop03)
-        If bXta_PrfGet("自社情報４") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).qCop04)
-        If bXta_PrfGet("自社情報５") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).qCop05)
-        If bXta_PrfGet("自社情報６") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).qCop06)
-        If bXta_PrfGet("自社情報７") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).qCop07)
-        If bXta_PrfGet("自社情報８") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).qCop08)
-        If bXta_PrfGet("自社情報９") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).qCop09)
-        If bXta_PrfGet("自社情報１０") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).qCop10)
+        If bXta_PrfGet("自社情報１") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).CopyValue01)
+        If bXta_PrfGet("自社情報２") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).CopyValue02)
+        If bXta_PrfGet("自社情報３") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).CopyValue03)
+        If bXta_PrfGet("自社情報４") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).CopyValue04)
+        If bXta_PrfGet("自社情報５") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).CopyValue05)
+        If bXta_PrfGet("自社情報６") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).CopyValue06)
+        If bXta_PrfGet("自社情報７") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).CopyValue07)
+        If bXta_PrfGet("自社情報８") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).CopyValue08)
+        If bXta_PrfGet("自社情報９") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).CopyValue09)
+        If bXta_PrfGet("自社情報１０") Then Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , CompanyStyles(nCopRow).CopyValue10)
 
         Call aZzp_OutAaoStamp(oXpd, bFmt2, nPge)                            '印鑑
 
@@ -2842,7 +2842,7 @@ TXT_RTN:
         nRowS = (nPge - 1) * o1Max.nAarOneRowS + 1                              '開始行
         nRowE = nRowS + o1Max.nAarOneRowS - 1                                   '終了行
 
-        With RouteForm.XtaAar1
+        With RouteForm.ReportSheet
             For nRow = nRowS To nRowE
                 ' Remarks are read from grid column 2 (0-based 1).
                 .CellPosition = New GrapeCity.Win.ElTabelleSheet.Position(1, nRow - 1)
@@ -2866,7 +2866,7 @@ TXT_RTN:
                     sY = sY - s2SttTop + 2
                     o0PrfT.sCoT = sY
                 End If
-                Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , LocalWorkState.qPrnAarHed)    '備考
+                Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , LocalWorkState.PrintAarHead)    '備考
             End If
         End If
 
@@ -2953,7 +2953,7 @@ TXT_RTN:
         ReDim jSum10(0)
         ReDim qFlw13(4)
 
-        With SearchForm.XtaAas1
+        With SearchForm.DataSheet
 
             nClmS = .MaxColumns
 
@@ -3304,7 +3304,7 @@ TXT_RTN:
                 Select Case nRow
                     Case Is <= nAllRowS
 
-                        With MediaForm.XtaAam1
+                        With MediaForm.DataSheet
                             For nCol = 1 To 20
                                 .CellPosition = New GrapeCity.Win.ElTabelleSheet.Position(nCol - 1, nRow - 1)
                                 qCell(nCol) = .CellText
@@ -3555,18 +3555,18 @@ AAO_RTN:
         Dim qWrk As String
 
         ' Only 10-position date text is formatted. Anything else, including the unfilled mask
-        ' ____/__/__, prints LocalWorkState.qPrnDteNon.
+        ' ____/__/__, prints LocalWorkState.PrintDateNone.
         If n_LenB(qDte) <> 10 Then qDte = ""
         If qDte = "____/__/__" Then qDte = ""
 
         qWrk = qDte.TrimEnd
 
         If qWrk = "" Then
-            qRet = LocalWorkState.qPrnDteNon
+            qRet = LocalWorkState.PrintDateNone
         Else
             ' Date format choices 1 to 3 map to q_Dte format codes 11, 12 and 21; other values map
             ' to 22.
-            Select Case LocalWorkState.nCboDteFmt
+            Select Case LocalWorkState.DateFormatIndex
                 Case 1 : nFmt = 11
                 Case 2 : nFmt = 12
                 Case 3 : nFmt = 21

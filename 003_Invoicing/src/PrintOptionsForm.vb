@@ -142,7 +142,7 @@ Public Class PrintOptionsForm
 
     End Sub
     ''' <summary>
-    ''' nKndFlw comes from the buttons: 11 print, 12 preview, 13 PDF. It is stored in FlowKind,
+    ''' nKndFlw comes from the buttons: 11 print, 12 preview, 13 PDF. It is stored in nKndFlw,
     ''' which aSrt_SetCon reads the next time the form opens.
     ''' </summary>
     Private Sub aPra_Nxt(ByVal nKndFlw As Integer)
@@ -167,7 +167,7 @@ Public Class PrintOptionsForm
         nKndPrn = SheetHelper.nXta_Tag(ScreenRouter.FilterForm.GeneralSheet, 1, 11)
 
         '2.初期設定
-        AppConfig.ResetPrint() : PrintComposer.Settings.IsExecuted = True : PrintComposer.Settings.FlowKind = nKndFlw
+        AppConfig.ResetPrint() : PrintComposer.Settings.IsExecuted = True : PrintComposer.Settings.nKndFlw = nKndFlw
 
         '3.設定処理
 
@@ -175,34 +175,34 @@ Public Class PrintOptionsForm
         Select Case nRow1
             ' Rows 10 and 11 get negative kinds, so they never clash with rows 1 to 9, which pass
             ' their row number as the kind.
-            Case 10 : PrintComposer.Settings.nKndDoc = -1 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClpIti
-            Case 11 : PrintComposer.Settings.nKndDoc = -2 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClpZik
+            Case 10 : PrintComposer.Settings.nKndDoc = -1 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClpIti
+            Case 11 : PrintComposer.Settings.nKndDoc = -2 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClpZik
             ' nKndPrn values 2 to 20 pick the matching clip. Any other value, including 0 or 1,
             ' falls back to qClp01.
             Case Else
                 PrintComposer.Settings.nKndDoc = nRow1
                 ''2)納品書のクリップ
                 Select Case nKndPrn
-                    Case 2 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp02
-                    Case 3 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp03
-                    Case 4 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp04
-                    Case 5 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp05
-                    Case 6 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp06
-                    Case 7 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp07
-                    Case 8 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp08
-                    Case 9 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp09
-                    Case 10 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp10
-                    Case 11 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp11
-                    Case 12 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp12
-                    Case 13 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp13
-                    Case 14 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp14
-                    Case 15 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp15
-                    Case 16 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp16
-                    Case 17 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp17
-                    Case 18 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp18
-                    Case 19 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp19
-                    Case 20 : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp20
-                    Case Else : PrintComposer.Settings.ClipText = BillingLoader.PersonState.qClp01
+                    Case 2 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp02
+                    Case 3 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp03
+                    Case 4 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp04
+                    Case 5 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp05
+                    Case 6 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp06
+                    Case 7 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp07
+                    Case 8 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp08
+                    Case 9 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp09
+                    Case 10 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp10
+                    Case 11 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp11
+                    Case 12 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp12
+                    Case 13 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp13
+                    Case 14 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp14
+                    Case 15 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp15
+                    Case 16 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp16
+                    Case 17 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp17
+                    Case 18 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp18
+                    Case 19 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp19
+                    Case 20 : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp20
+                    Case Else : PrintComposer.Settings.qClp = BillingLoader.PersonState.qClp01
                 End Select
         End Select
 
@@ -306,7 +306,7 @@ Public Class PrintOptionsForm
         Dim nRow1 As Integer = 0
 
         '1行目の情報
-        nRow1 = ScreenRouter.OptionsForm.XtbAao2.SelectedIndex + 1
+        nRow1 = ScreenRouter.OptionsForm.DocumentTabs.SelectedIndex + 1
 
         '1.種類
         SheetHelper.aXta_Mve(KindSheet, 1, nRow1)
@@ -325,7 +325,7 @@ Public Class PrintOptionsForm
 
         ' The same 11, 12 and 13 codes leave only the matching button highlighted. Any other value
         ' keeps all three highlights.
-        Select Case PrintComposer.Settings.FlowKind
+        Select Case PrintComposer.Settings.nKndFlw
             Case 11
                 '印刷用
                 HighlightLabel2.Visible = False : HighlightLabel3.Visible = False

@@ -837,27 +837,27 @@ Public Class PrintSettingsForm
                     If Not AppConfig.LoadDocumentList() Then Exit Sub
                 End If
                 Call AppConfig.ResetPrint()
-                PrintComposer.Settings.FlowKind = 21 : PrintComposer.Settings.nKndDoc = ScreenRouter.OptionsForm.XtbAao2.SelectedIndex + 1
+                PrintComposer.Settings.nKndFlw = 21 : PrintComposer.Settings.nKndDoc = ScreenRouter.OptionsForm.DocumentTabs.SelectedIndex + 1
                 ' The preview prints the sheet text as it stands, not the saved format, so unsaved
                 ' edits are visible.
-                PrintComposer.Settings.ClipText = qXta_Clp(FormatSheet, 1, 1, FormatSheet.MaxColumns, FormatSheet.MaxRows, 1)
+                PrintComposer.Settings.qClp = qXta_Clp(FormatSheet, 1, 1, FormatSheet.MaxColumns, FormatSheet.MaxRows, 1)
             Case 3
                 Call AppConfig.ResetPrint()
                 ' nKndDoc is the OptionsForm selection on tab 2, and -1, -2 and -3 on tabs 3, 4
                 ' and 5.
-                PrintComposer.Settings.FlowKind = 21 : PrintComposer.Settings.nKndDoc = -1
+                PrintComposer.Settings.nKndFlw = 21 : PrintComposer.Settings.nKndDoc = -1
                 ' The list preview starts at the SearchForm row that is active (0-based row plus
                 ' 1) and runs to its last row.
-                PrintComposer.Settings.StartPage = ScreenRouter.SearchForm.XtaAas1.ActivePosition.Row + 1
-                PrintComposer.Settings.nEnd = ScreenRouter.SearchForm.XtaAas1.MaxRows
-                PrintComposer.Settings.ClipText = qXta_Clp(ListSheet, 1, 1, ListSheet.MaxColumns, ListSheet.MaxRows, 1)
+                PrintComposer.Settings.StartPage = ScreenRouter.SearchForm.DataSheet.ActivePosition.Row + 1
+                PrintComposer.Settings.nEnd = ScreenRouter.SearchForm.DataSheet.MaxRows
+                PrintComposer.Settings.qClp = qXta_Clp(ListSheet, 1, 1, ListSheet.MaxColumns, ListSheet.MaxRows, 1)
             Case 4
                 If AppStartup.AaaKind = "aas" Then
                     If Not AppConfig.LoadDocumentList() Then Exit Sub
                 End If
                 Call AppConfig.ResetPrint()
-                PrintComposer.Settings.FlowKind = 21 : PrintComposer.Settings.nKndDoc = -2
-                PrintComposer.Settings.ClipText = qXta_Clp(BudgetSheet, 1, 1, BudgetSheet.MaxColumns, BudgetSheet.MaxRows, 1)
+                PrintComposer.Settings.nKndFlw = 21 : PrintComposer.Settings.nKndDoc = -2
+                PrintComposer.Settings.qClp = qXta_Clp(BudgetSheet, 1, 1, BudgetSheet.MaxColumns, BudgetSheet.MaxRows, 1)
             Case 5
                 Dim qKndWrk As String = "bil"
                 Dim nPrmSel As Integer = 0
@@ -865,13 +865,13 @@ Public Class PrintSettingsForm
                 Dim nDmy As Integer = 0, qIni As String = ""
                 If Not BillingLoader.ReadData(qKndWrk, nPrmSel, bBakUp, nDmy, qIni) Then Exit Sub
                 Call AppConfig.ResetSelection()
-                AppConfig.Selection.qKnd = "bil" : AppConfig.Selection.qClp = qIni : AppConfig.Selection.nSelS = nDmy
+                AppConfig.Selection.Kind = "bil" : AppConfig.Selection.ClipText = qIni : AppConfig.Selection.nSelS = nDmy
                 Call ScreenRouter.ShowScreen("sel1", "")
-                ' Nothing is previewed unless the selection screen reports bEnt.
-                If Not AppConfig.Selection.bEnt Then Exit Sub
+                ' Nothing is previewed unless the selection screen reports IsEntered.
+                If Not AppConfig.Selection.IsEntered Then Exit Sub
                 ' Every CurrentBill field is reset before LoadFile. Anything the load does not
                 ' fill starts blank or zero rather than keeping an earlier bill's values.
-                BillingLoader.CurrentBill.qBilId = AppConfig.Selection.qSel : BillingLoader.CurrentBill.qIdz = "" : BillingLoader.CurrentBill.qClpSel = "" : BillingLoader.CurrentBill.qClpAao1 = ""
+                BillingLoader.CurrentBill.qBilId = AppConfig.Selection.SelectionText : BillingLoader.CurrentBill.qIdz = "" : BillingLoader.CurrentBill.qClpSel = "" : BillingLoader.CurrentBill.qClpAao1 = ""
                 BillingLoader.CurrentBill.nSelCop = 1 : BillingLoader.CurrentBill.nDteBil = n_Dte("now") : BillingLoader.CurrentBill.qClpAao2 = ""
                 BillingLoader.CurrentBill.qClpMnyHed = "前回請求残高" & vbCrLf & "別紙請求書" & vbCrLf & vbCrLf & vbCrLf & vbCrLf & _
                     vbCrLf & vbCrLf & "請求金額" : BillingLoader.CurrentBill.qMnyNum = ""
@@ -890,8 +890,8 @@ Public Class PrintSettingsForm
                 End If
                 '
                 Call AppConfig.ResetPrint()
-                PrintComposer.Settings.FlowKind = 21 : PrintComposer.Settings.nKndDoc = -3
-                PrintComposer.Settings.ClipText = qXta_Clp(InvoiceSheet, 1, 1, InvoiceSheet.MaxColumns, InvoiceSheet.MaxRows, 1)
+                PrintComposer.Settings.nKndFlw = 21 : PrintComposer.Settings.nKndDoc = -3
+                PrintComposer.Settings.qClp = qXta_Clp(InvoiceSheet, 1, 1, InvoiceSheet.MaxColumns, InvoiceSheet.MaxRows, 1)
         End Select
         Call ScreenRouter.ShowScreen("prv1", "")
     End Sub

@@ -137,16 +137,16 @@ Module ScreenRouter
         ' The selection is reset and its kind set to "drv" before sel1 opens, so the selection
         ' screen starts without values from an earlier use.
         Call AppConfig.ResetSelection()
-        AppConfig.Selection.qKnd = "drv"
+        AppConfig.Selection.Kind = "drv"
         Call ShowScreen("sel1")
-        ' If the selection is cancelled (bEnt False), the data path keeps its old value and the
+        ' If the selection is cancelled (IsEntered False), the data path keeps its old value and the
         ' fifth-step form is not shown.
-        If AppConfig.Selection.bEnt = False Then
+        If AppConfig.Selection.IsEntered = False Then
             Exit Sub
         Else
             ' The folder name is appended to the selected value. For example, "D:" becomes
             ' "D:\DokoMib6\".
-            o1App.qDkoPth = AppConfig.Selection.qSel & "\DokoMib6\"
+            o1App.DkoPath = AppConfig.Selection.SelectionText & "\DokoMib6\"
         End If
         oFrm.Cursor = System.Windows.Forms.Cursors.WaitCursor
         Call oFrm.ShowDialog()
@@ -186,12 +186,12 @@ Module ScreenRouter
         StartForm.LeftExpandPanel.Focus()
         Dim oFrm As New PrintOptionsForm
         Call aZzc_Msg(True, "しばらくお待ちください…")
-        ' bExe is cleared before the dialog opens, so a True left over from an earlier run cannot
+        ' IsExecuted is cleared before the dialog opens, so a True left over from an earlier run cannot
         ' start printing. Output happens only if this dialog sets it again.
-        PrintComposer.Settings.bExe = False
+        PrintComposer.Settings.IsExecuted = False
         Call oFrm.ShowDialog()
         Call oFrm.Dispose()
-        If PrintComposer.Settings.bExe = True Then
+        If PrintComposer.Settings.IsExecuted = True Then
             ' The work state is set to Local before either output path runs.
             BillingLoader.LocalWorkState = BillingLoader.Local
             ' Flow kind 12 opens the preview. Every other value goes straight to the print dialog.

@@ -43,7 +43,7 @@ Public Class SelectionForm
         ' Disabled first so the tick runs only once.
         Me.StartupTimer.Enabled = False
         Me.Cursor = Cursors.Default
-        ' b2Suc stays False when Selection.qKnd matches none of the cases, so an unknown kind ends
+        ' b2Suc stays False when Selection.Kind matches none of the cases, so an unknown kind ends
         ' in the error message and the form closing.
         If b2Suc Then
             Me.SelectionSheet.Visible = True
@@ -160,9 +160,9 @@ Public Class SelectionForm
 
                 ' These fields are written only after the sheet has been read. If reading throws,
                 ' they keep their earlier values.
-                Selection.bEnt = True
-                Selection.nSel = nSel
-                Selection.qSel = qSel
+                Selection.IsEntered = True
+                Selection.Selection = nSel
+                Selection.SelectionText = qSel
 
             End With
 
@@ -214,7 +214,7 @@ Public Class SelectionForm
 
     Private Sub aSel_SetCon()
         ' Each case fills the sheet and returns whether it succeeded.
-        Select Case Selection.qKnd
+        Select Case Selection.Kind
 
             Case "bil"
                 b2Suc = bSel_Bil()
@@ -246,14 +246,14 @@ Public Class SelectionForm
         Dim n2Row As Integer = 0
 
         With Me.SelectionSheet
-            ' The row count comes from Selection.nSelS, and the text comes from Selection.qClp.
+            ' The row count comes from Selection.nSelS, and the text comes from Selection.ClipText.
             .MaxRows = Selection.nSelS
 
             .Rows.SetAllRowsHeight(21)
             .ColumnHeaders(0).Caption = "合計請求書ＩＤ"
 
             '-- データのセット --
-            aXta_SetClpFlx(Me.SelectionSheet, 1, 1, 1, Selection.nSelS, Selection.qClp, 1, False)
+            aXta_SetClpFlx(Me.SelectionSheet, 1, 1, 1, Selection.nSelS, Selection.ClipText, 1, False)
 
             .Focus()
         End With
@@ -279,8 +279,8 @@ Public Class SelectionForm
                 .CellText = CompanyStyles(n2Row).qStl
             Next
 
-            ' Selection.nSel on entry gives the 1-based row that is highlighted first.
-            aXta_Mve(Me.SelectionSheet, 1, Selection.nSel)
+            ' Selection.Selection on entry gives the 1-based row that is highlighted first.
+            aXta_Mve(Me.SelectionSheet, 1, Selection.Selection)
 
             .Focus()
 
@@ -315,7 +315,7 @@ Public Class SelectionForm
                 .CellText = "＜全カテゴリ＞"
             End If
 
-            aXta_Mve(Me.SelectionSheet, 1, Selection.nSel)
+            aXta_Mve(Me.SelectionSheet, 1, Selection.Selection)
 
             .Focus()
 
@@ -450,7 +450,7 @@ Public Class SelectionForm
                 .CellText = GroupNames(n2Row)
             Next
 
-            aXta_Mve(Me.SelectionSheet, 1, Selection.nSel)
+            aXta_Mve(Me.SelectionSheet, 1, Selection.Selection)
 
             .Focus()
         End With
@@ -476,7 +476,7 @@ Public Class SelectionForm
                 .CellText = GetProfileName(n2Row)
             Next
 
-            aXta_Mve(Me.SelectionSheet, 1, Selection.nSel)
+            aXta_Mve(Me.SelectionSheet, 1, Selection.Selection)
 
             .Focus()
         End With
@@ -495,7 +495,7 @@ Public Class SelectionForm
             .ColumnHeaders(0).Caption = "郵便番号住所変換データ"
 
             '-- データのセット --
-            aXta_SetClpFlx(Me.SelectionSheet, 1, 1, 1, Selection.nSelS, Selection.qClp, 1, False)
+            aXta_SetClpFlx(Me.SelectionSheet, 1, 1, 1, Selection.nSelS, Selection.ClipText, 1, False)
 
             .Focus()
         End With

@@ -72,15 +72,15 @@ Public Class SheetReportForm
         wPs = e.Position : wX = wPs.Column + 1 : wY = wPs.Row + 1
         ' Column 3 gives 1 and column 4 gives 2. Only 1 writes the selection back, and only 2
         ' passes the current column-2 text to the lookup.
-        Master.nPrc = wX - 2
-        If Master.nPrc = 2 Then
+        Master.Price = wX - 2
+        If Master.Price = 2 Then
             wANm = SheetHelper.qXta_Get(ReportSheet, 2, wY, 1, False)
         End If
         AppConfig.ConfigureMaster("aar1", wX, wY, 0, "", wANm)
         ' A cancelled lookup leaves the row and Changed untouched.
         If Not Master.bEnt Then Exit Sub
 
-        If Master.nPrc = 1 Then
+        If Master.Price = 1 Then
             SheetHelper.aXta_SetTxt(ReportSheet, 2, wY, Master.qSel, 1)
         End If
         Changed = True

@@ -333,7 +333,7 @@ Public Class SortForm
         '------------------------------------
         ' 見出し配列取得
         '------------------------------------
-        With ScreenRouter.SearchForm.XtaAas1
+        With ScreenRouter.SearchForm.DataSheet
             ' Room for the two fixed entries plus every column, even if none is hidden. For
             ' example, MaxColumns 5 gives 8.
             nMaxCol = 2 + .MaxColumns + 1

@@ -310,9 +310,9 @@ Public Class SpecialInputForm
         '-- 変更フラグ
         AppStartup.Changed = True : b2Chg = False
 
-        ' The completion message appears only when BillingLoader.Local.bDiaFin is set. The close
+        ' The completion message appears only when BillingLoader.Local.DialogFinished is set. The close
         ' that follows happens either way.
-        If BillingLoader.Local.bDiaFin Then
+        If BillingLoader.Local.DialogFinished Then
             MessageDialogs.q0Msg = "決定処理しました。"
             MessageDialogs.q0Ttl = "■ " & "決定処理" & " ■"
             MessageDialogs.n0Dmy = MessageDialogs.n_MsgBox(1, MessageDialogs.q0Msg, MessageDialogs.q0Ttl, 10, True)

@@ -160,12 +160,12 @@ Public Class StartupForm
     '==============================================================================
     Private Sub aFst_Apn()
 
-        ' The product number screen opens by itself only when the kind is neither 0 nor 3, qApn
+        ' The product number screen opens by itself only when the kind is neither 0 nor 3, AppTitle
         ' does not start with "516", and ApnEnabled is set.
         If AppConfig.o1App.nKndApp = 0 Then Exit Sub
         If AppConfig.o1App.nKndApp = 3 Then Exit Sub
-        ' Compares the first Len("516") = 3 characters of qApn.
-        If MessageDialogs.q_StrLft(AppConfig.o1App.qApn, Len("516"), 0) = "516" Then Exit Sub
+        ' Compares the first Len("516") = 3 characters of AppTitle.
+        If MessageDialogs.q_StrLft(AppConfig.o1App.AppTitle, Len("516"), 0) = "516" Then Exit Sub
         If Not AppStartup.ApnEnabled Then Exit Sub
 
         Call ScreenRouter.ShowScreen("apn1", "")
@@ -263,7 +263,7 @@ Public Class StartupForm
         End If
 
         'ネットワーク設定
-        BtnNtf1.Enabled = If(AppConfig.o1App.nUsrS > 1, True, False)
+        BtnNtf1.Enabled = If(AppConfig.o1App.UserCount > 1, True, False)
 
         '自動リストア
         BtnRex1.Enabled = AppConfig.Features.bBakAuto
@@ -293,9 +293,9 @@ Public Class StartupForm
         Dim b As Boolean = False
         Dim bFln As Boolean = False
 
-        ' The database file is looked for in the folder held in qMdbNtf. If b_Dir1 fails or
+        ' The database file is looked for in the folder held in DbNotice. If b_Dir1 fails or
         ' reports no file, b stays False and group selection, compaction and backup all stay off.
-        Dim qFlNm As String = MessageDialogs.q_AddYen(AppConfig.o1App.qMdbNtf) & "mib6x000.mdb"
+        Dim qFlNm As String = MessageDialogs.q_AddYen(AppConfig.o1App.DbNotice) & "mib6x000.mdb"
 
         If MessageDialogs.b_Dir1(qFlNm, bFln, 0, "") Then
             b = bFln
@@ -391,7 +391,7 @@ Public Class StartupForm
         '  ●特に指定しない場合は、『見積番』フォルダに作成されます。
         'ネットワークフォルダを変更しますか？
         MessageDialogs.q0Msg = "現在のネットワークフォルダは、" & vbCrLf &
-                      "「" & AppConfig.o1App.qMdbNtf & "」です。" & vbCrLf &
+                      "「" & AppConfig.o1App.DbNotice & "」です。" & vbCrLf &
                       vbCrLf &
                       "●ネットワークフォルダとは、『見積番』で使用するＤＢ（データベース）ファイルを共有する場所です。" & vbCrLf &
                       "●特に指定しない場合は、『見積番』フォルダに作成されます。" & vbCrLf &
@@ -402,12 +402,12 @@ Public Class StartupForm
 
         'データ共有する 『見積番 6.0』 の共有用ネットワークフォルダを指定してください。
         MessageDialogs.q0Msg = "データ共有する 『見積番 6.0』 の共有用ネットワークフォルダを指定してください。"
-        qNtf = MessageDialogs.q_FolRef(MessageDialogs.q0Msg, AppConfig.o1App.qMdbNtf, True)
+        qNtf = MessageDialogs.q_FolRef(MessageDialogs.q0Msg, AppConfig.o1App.DbNotice, True)
         If qNtf = "" Then Exit Sub
 
-        ' The folder is stored after q_AddYen because aFst_Pak passes qMdbNtf to dbx1.exe without
+        ' The folder is stored after q_AddYen because aFst_Pak passes DbNotice to dbx1.exe without
         ' calling it again.
-        AppConfig.o1App.qMdbNtf = MessageDialogs.q_AddYen(qNtf)
+        AppConfig.o1App.DbNotice = MessageDialogs.q_AddYen(qNtf)
         ' This is re-run so the four controls follow the file check in the newly chosen folder.
         Call aFst_EnaMdb()                   '前回終了時のグループコード編集処理
 
@@ -473,7 +473,7 @@ Public Class StartupForm
 
         Me.Cursor = Cursors.WaitCursor
         ' This is the argument line for dbx1.exe: the network folder, a space, then mib6pwd.
-        qRun = AppConfig.o1App.qMdbNtf & " mib6pwd"
+        qRun = AppConfig.o1App.DbNotice & " mib6pwd"
 
         objPac = System.Diagnostics.Process.Start(MessageDialogs.q_AppPth(True) & "dbx1.exe", qRun)
         With objPac
@@ -562,20 +562,20 @@ Public Class StartupForm
         Call AppConfig.ResetSelection()
 
         '選択画面コントロール個別設定
-        AppConfig.Selection.qKnd = "grp"
+        AppConfig.Selection.Kind = "grp"
         ' The current group is pre-selected so the selection screen opens on it.
-        AppConfig.Selection.nSel = AppConfig.o1App.nGrpNow
+        AppConfig.Selection.Selection = AppConfig.o1App.nGrpNow
 
         '選択画面
         Call ScreenRouter.ShowScreen("sel1", "")
 
         '選択確定時（呼出元グローバル変数個別設定）
-        If AppConfig.Selection.bEnt = False Then Exit Sub
-        ' Only a confirmed selection (bEnt) changes nGrpNow and the label. Cancelling keeps the
+        If AppConfig.Selection.IsEntered = False Then Exit Sub
+        ' Only a confirmed selection (IsEntered) changes nGrpNow and the label. Cancelling keeps the
         ' previous group.
-        AppConfig.o1App.nGrpNow = AppConfig.Selection.nSel
-        ' GroupNames is indexed by the selection number returned in nSel.
-        Me.GroupLabel.Text = AppStartup.GroupNames(AppConfig.Selection.nSel)
+        AppConfig.o1App.nGrpNow = AppConfig.Selection.Selection
+        ' GroupNames is indexed by the selection number returned in Selection.
+        Me.GroupLabel.Text = AppStartup.GroupNames(AppConfig.Selection.Selection)
 
     End Sub
 

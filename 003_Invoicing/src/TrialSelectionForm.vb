@@ -47,7 +47,7 @@ Public Class TrialSelectionForm
 
     '体験版実行 ： エースエディション
     Private Sub BtnAce1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAce1.Click
-        ' All four edition buttons go through aFst_Exp. The code string is stored in o1App.qEdi as
+        ' All four edition buttons go through aFst_Exp. The code string is stored in o1App.Edition as
         ' given.
         Call aFst_Exp("ace")
     End Sub
@@ -152,9 +152,9 @@ Public Class TrialSelectionForm
         AppConfig.o1App.nKndApp = 0
 
         'アプリ情報の設定
-        AppConfig.o1App.qEdi = qEdi
+        AppConfig.o1App.Edition = qEdi
         ' One user, matching the single-user limit the trial tab lists.
-        AppConfig.o1App.nUsrS = 1
+        AppConfig.o1App.UserCount = 1
 
         '終了処理
         Call aFst_Nxt("")

@@ -1,0 +1,155 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FifthStepDialog
+    Inherits System.Windows.Forms.Form
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    'Windows フォーム デザイナーを使用して変更できます。  
+    'コード エディターを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.XplBak1 = New GrapeCity.Win.Containers.GcContainer()
+        Me.PnlTop1 = New System.Windows.Forms.Panel()
+        Me.XlbBtm1 = New GrapeCity.Win.Buttons.GcLabel()
+        Me.BtnEnt1 = New System.Windows.Forms.Button()
+        Me.BtnMan1 = New System.Windows.Forms.Button()
+        Me.BtnEsc1 = New System.Windows.Forms.Button()
+        Me.LblPth1 = New System.Windows.Forms.Label()
+        Me.TxtPth1 = New System.Windows.Forms.TextBox()
+        Me.XplBak1.SuspendLayout()
+        Me.PnlTop1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'XplBak1
+        '
+        Me.XplBak1.Controls.Add(Me.LblPth1)
+        Me.XplBak1.Controls.Add(Me.TxtPth1)
+        Me.XplBak1.Controls.Add(Me.PnlTop1)
+        Me.XplBak1.Controls.Add(Me.XlbBtm1)
+        Me.XplBak1.GradientEffect = New GrapeCity.Win.Common.GradientEffect(GrapeCity.Win.Common.GradientStyle.RadialOuter, GrapeCity.Win.Common.GradientDirection.Custom, System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
+        Me.XplBak1.Location = New System.Drawing.Point(8, 8)
+        Me.XplBak1.Name = "XplBak1"
+        Me.XplBak1.Size = New System.Drawing.Size(424, 144)
+        Me.XplBak1.TabIndex = 50
+        '
+        'LblPth1
+        '
+        Me.LblPth1.BackColor = System.Drawing.Color.Transparent
+        Me.LblPth1.ForeColor = System.Drawing.Color.White
+        Me.LblPth1.Location = New System.Drawing.Point(16, 80)
+        Me.LblPth1.Name = "LblPth1"
+        Me.LblPth1.Size = New System.Drawing.Size(72, 22)
+        Me.LblPth1.TabIndex = 44
+        Me.LblPth1.Text = "作成先："
+        Me.LblPth1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TxtPth1
+        '
+        Me.TxtPth1.Font = New System.Drawing.Font("MS UI Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.TxtPth1.Location = New System.Drawing.Point(88, 80)
+        Me.TxtPth1.Name = "TxtPth1"
+        Me.TxtPth1.ReadOnly = True
+        Me.TxtPth1.Size = New System.Drawing.Size(320, 22)
+        Me.TxtPth1.TabIndex = 45
+        Me.TxtPth1.TabStop = False
+        '
+        'PnlTop1
+        '
+        Me.PnlTop1.BackColor = System.Drawing.Color.Transparent
+        Me.PnlTop1.Controls.Add(Me.BtnEnt1)
+        Me.PnlTop1.Controls.Add(Me.BtnMan1)
+        Me.PnlTop1.Controls.Add(Me.BtnEsc1)
+        Me.PnlTop1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PnlTop1.Location = New System.Drawing.Point(0, 0)
+        Me.PnlTop1.Name = "PnlTop1"
+        Me.PnlTop1.Size = New System.Drawing.Size(424, 56)
+        Me.PnlTop1.TabIndex = 43
+        '
+        'BtnEnt1
+        '
+        Me.BtnEnt1.Location = New System.Drawing.Point(8, 8)
+        Me.BtnEnt1.Name = "BtnEnt1"
+        Me.BtnEnt1.Padding = New System.Windows.Forms.Padding(4)
+        Me.BtnEnt1.Size = New System.Drawing.Size(112, 40)
+        Me.BtnEnt1.TabIndex = 47
+        Me.BtnEnt1.Text = "作成"
+        Me.BtnEnt1.UseVisualStyleBackColor = True
+        '
+        'BtnMan1
+        '
+        Me.BtnMan1.Location = New System.Drawing.Point(128, 8)
+        Me.BtnMan1.Name = "BtnMan1"
+        Me.BtnMan1.Padding = New System.Windows.Forms.Padding(4)
+        Me.BtnMan1.Size = New System.Drawing.Size(112, 40)
+        Me.BtnMan1.TabIndex = 48
+        Me.BtnMan1.Text = "説明ページ"
+        Me.BtnMan1.UseVisualStyleBackColor = True
+        '
+        'BtnEsc1
+        '
+        Me.BtnEsc1.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.BtnEsc1.Location = New System.Drawing.Point(248, 8)
+        Me.BtnEsc1.Name = "BtnEsc1"
+        Me.BtnEsc1.Padding = New System.Windows.Forms.Padding(4)
+        Me.BtnEsc1.Size = New System.Drawing.Size(112, 40)
+        Me.BtnEsc1.TabIndex = 49
+        Me.BtnEsc1.Text = "取消"
+        Me.BtnEsc1.UseVisualStyleBackColor = True
+        '
+        'XlbBtm1
+        '
+        Me.XlbBtm1.BackColor = System.Drawing.Color.MidnightBlue
+        Me.XlbBtm1.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.XlbBtm1.Font = New System.Drawing.Font("メイリオ", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.XlbBtm1.ForeColor = System.Drawing.Color.White
+        Me.XlbBtm1.GradientEffect = New GrapeCity.Win.Common.GradientEffect(GrapeCity.Win.Common.GradientStyle.Linear, GrapeCity.Win.Common.GradientDirection.Vertical, System.Drawing.Color.RoyalBlue, System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
+        Me.XlbBtm1.Location = New System.Drawing.Point(0, 120)
+        Me.XlbBtm1.Name = "XlbBtm1"
+        Me.XlbBtm1.Size = New System.Drawing.Size(424, 24)
+        Me.XlbBtm1.TabIndex = 0
+        Me.XlbBtm1.Text = "作成先を確認して［作成］を押してください。"
+        Me.XlbBtm1.TextHAlign = CType(3, GrapeCity.Win.Common.TextHAlign)
+        Me.XlbBtm1.TextVAlign = CType(2, GrapeCity.Win.Common.TextVAlign)
+        '
+        'FifthStepDialog
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.BtnEsc1
+        Me.ClientSize = New System.Drawing.Size(440, 160)
+        Me.Controls.Add(Me.XplBak1)
+        Me.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "FifthStepDialog"
+        Me.ShowInTaskbar = False
+        Me.XplBak1.ResumeLayout(False)
+        Me.XplBak1.PerformLayout()
+        Me.PnlTop1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents XplBak1 As GrapeCity.Win.Containers.GcContainer
+    Friend WithEvents PnlTop1 As System.Windows.Forms.Panel
+    Friend WithEvents XlbBtm1 As GrapeCity.Win.Buttons.GcLabel
+    Friend WithEvents BtnEnt1 As System.Windows.Forms.Button
+    Friend WithEvents BtnMan1 As System.Windows.Forms.Button
+    Friend WithEvents BtnEsc1 As System.Windows.Forms.Button
+    Friend WithEvents LblPth1 As System.Windows.Forms.Label
+    Friend WithEvents TxtPth1 As System.Windows.Forms.TextBox
+End Class
