@@ -24,6 +24,9 @@ Namespace C1.C1Preview
         Public Sub Export(ByVal fileName As String, ByVal highQuality As Boolean)
             PdfFonts.Register()
             Using pdf As New PdfDocument()
+                ' PDFsharp writes an unreadable compressed stream for a page with nothing on it,
+                ' so such a document is written uncompressed.
+                pdf.Options.CompressContentStreams = Pages.List.TrueForAll(Function(p) p.Items.Count > 0)
                 For Each pg As Page In Pages.List
                     Dim pdfPage As PdfPage = pdf.AddPage()
                     pdfPage.Width = XUnit.FromMillimeter(pg.WidthMm)
