@@ -18,6 +18,7 @@ Namespace Global.System.Data.OleDb
         Public Property Connection As OleDbConnection
         Public Property CommandText As String = ""
         Public Property CommandType As CommandType = CommandType.Text
+        ''' <summary>Kept only: in SQLite every command of the connection runs in its open transaction.</summary>
         Public Property Transaction As OleDbTransaction
 
         ''' <summary>Kept across changes of CommandText, as with OleDb.</summary>

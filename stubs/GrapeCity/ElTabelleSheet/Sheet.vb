@@ -334,6 +334,7 @@ Namespace GrapeCity.Win.ElTabelleSheet
             Dim nMax As Integer = MyBase.Rows.Count
             If row < 0 OrElse row >= nMax OrElse count <= 0 Then Exit Sub
             count = Math.Min(count, nMax - row)
+            Dim pt As Point = CurrentCellAddress
             m_nInit += 1
             Try
                 EndEdit()
@@ -348,12 +349,20 @@ Namespace GrapeCity.Win.ElTabelleSheet
             Finally
                 m_nInit -= 1
             End Try
+            aCurBak(pt)
+        End Sub
+
+        ' The active cell stays where it was (row and column numbers) after rows moved.
+        Private Sub aCurBak(ByVal pt As Point)
+            If pt.X < 0 OrElse pt.Y < 0 Then Exit Sub
+            ActivePosition = New Position(pt.X, pt.Y)
         End Sub
 
         ''' <summary>Removes a row; the rows below move up and a blank row is added at the end
         ''' (MaxRows stays).</summary>
         Public Sub RemoveRow(ByVal row As Integer)
             If row < 0 OrElse row >= MyBase.Rows.Count Then Exit Sub
+            Dim pt As Point = CurrentCellAddress
             m_nInit += 1
             Try
                 EndEdit()
@@ -364,6 +373,7 @@ Namespace GrapeCity.Win.ElTabelleSheet
             Finally
                 m_nInit -= 1
             End Try
+            aCurBak(pt)
         End Sub
 
         ' A new row: its height and the cell types of the columns.

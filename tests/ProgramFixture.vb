@@ -1,0 +1,66 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Invoicing
+
+' Shared start for the job tests: brings the program in-process to where AppStartup.Main stands after
+' the start menu's 稼働 (databases made or opened in the program folder), without the two start
+' dialogs, and shows the main window. Both may be called more than once.
+Public Module ProgramFixture
+
+    ' Calls one of AppStartup's Private start steps by name (the tests see only Friend members).
+    Public Function CallStart(qNme As String, ParamArray oArg() As Object) As Object
+        Dim oMth = GetType(AppStartup).GetMethod(qNme, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static)
+        Return oMth.Invoke(Nothing, oArg)
+    End Function
+
+    ' The start steps of AppStartup.Main in its order, for a trial of edition qEdition
+    ' (hyp/ace/lit/bgn) chosen as TrialSelectionForm.aFst_Exp sets it. The registry is not read, so
+    ' what other tests stored there doesn't change the state.
+    Public Sub StartTrial(Optional qEdition As String = "hyp")
+        Dim oPre() As Object = {AppStartup.CustomerName, False}
+        CallStart("bZza_Pre", oPre)
+        AppStartup.CustomerName = ""
+        CallStart("aZza_Ini", 1)
+        AppConfig.o1App.nKndApp = 0
+        AppConfig.o1App.Edition = qEdition
+        AppConfig.o1App.UserCount = 1
+        AppConfig.o1App.DbNotice = MessageDialogs.q_AppPth(True)
+        CallStart("aZza_Set")
+        CallStart("aZza_Ini", 2)
+        BillingLoader.LoadFile("lcl", "")
+        BillingLoader.LoadFile("mal", "")
+        AppStartup.FlowState = ""
+        Assert.True(BillingLoader.OpenMdbWithRetry(New GrapeCity.Win.Buttons.GcLabel), "the start menu's database open failed")
+        BillingLoader.LoadFile("z06", "")
+        Assert.True(AppConfig.HandlePassword("chk"), "the password check stopped the start")
+    End Sub
+
+    ' Shows the main window non-modally as ScreenRouter.aZzb_Aaa1 would, waits until its Shown
+    ' handler has loaded the group (answering the first-document message) and returns it.
+    ' Queue your own DialogAnswerer answers after this returns.
+    Public Function ShowMainWindow() As MainForm
+        If ScreenRouter.StartForm.Visible Then Return ScreenRouter.StartForm
+        If ScreenRouter.StartForm.IsDisposed OrElse ScreenRouter.StartForm.IsHandleCreated Then
+            ' A closed main window can't be shown again: build the six resident forms anew as
+            ' ScreenRouter's fields do.
+            ScreenRouter.StartForm = New MainForm : ScreenRouter.SearchForm = New GroupChangeForm
+            ScreenRouter.FilterForm = New FormatSettingsForm : ScreenRouter.OptionsForm = New DocumentForm
+            ScreenRouter.MediaForm = New EstimateForm : ScreenRouter.RouteForm = New SheetReportForm
+        End If
+        Dim oFrm = ScreenRouter.StartForm
+        Dim bShown = False
+        AddHandler oFrm.Shown, Sub() bShown = True
+        DialogAnswerer.Answer("ＯＫ")
+        oFrm.Show()
+        Dim dEnd = Now.AddSeconds(60)
+        Do Until bShown OrElse Now > dEnd
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Assert.True(bShown, "the main window did not finish its start")
+        ' The first-document message comes only for an empty group.
+        If DialogAnswerer.Pending > 0 Then DialogAnswerer.Reset()
+        Return oFrm
+    End Function
+
+End Module
