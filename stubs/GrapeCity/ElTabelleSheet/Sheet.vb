@@ -51,6 +51,7 @@ Namespace GrapeCity.Win.ElTabelleSheet
         Private m_bEdit As Boolean                      ' a cell is being edited by the user
         Private m_nInGrdKey As Integer                  ' > 0 while the grid handles a key message
         Private m_bMseDwn As Boolean                    ' a mouse button is down on the grid
+        Private m_oTopPnd As Position                   ' TopLeft set before the sheet was shown
         Private ReadOnly m_oRszCol As New List(Of Integer)  ' columns the user is resizing
         Private m_nInit As Integer                      ' > 0 while the grid is being rebuilt
 
@@ -887,13 +888,51 @@ Namespace GrapeCity.Win.ElTabelleSheet
             End Get
             Set(value As Position)
                 If value Is Nothing Then Exit Property
+                Dim oFrm As Form = FindForm()
+                If Not IsHandleCreated OrElse oFrm Is Nothing OrElse Not oFrm.Visible Then
+                    m_oTopPnd = value
+                    Exit Property
+                End If
+                m_oTopPnd = Nothing
                 Try
                     If value.Row >= 0 AndAlso value.Row < MyBase.Rows.Count AndAlso MyBase.Rows(value.Row).Visible Then FirstDisplayedScrollingRowIndex = value.Row
                     If value.Column >= 0 AndAlso value.Column < MyBase.Columns.Count AndAlso MyBase.Columns(value.Column).Visible AndAlso Not MyBase.Columns(value.Column).Frozen Then FirstDisplayedScrollingColumnIndex = value.Column
                 Catch ex As InvalidOperationException
                 End Try
+                aScrTo(value.Column, value.Row)
+                aRepaint()
             End Set
         End Property
+
+        ' Moves the scroll bars so that the cell is at the top left (the grid follows its bars).
+        Private Sub aScrTo(ByVal nCol As Integer, ByVal nRow As Integer)
+            Dim n As Integer = 0
+            If nRow >= 0 AndAlso nRow < MyBase.Rows.Count AndAlso VerticalScrollBar.Visible Then
+                For r As Integer = 0 To nRow - 1
+                    If MyBase.Rows(r).Visible Then n += MyBase.Rows(r).Height
+                Next
+                aBarVal(VerticalScrollBar, n)
+            End If
+            n = 0
+            ' (Mono's grid scrolls frozen columns too, so they count.)
+            If nCol >= 0 AndAlso nCol < MyBase.Columns.Count AndAlso HorizontalScrollBar.Visible AndAlso Not MyBase.Columns(nCol).Frozen Then
+                For c As Integer = 0 To nCol - 1
+                    If MyBase.Columns(c).Visible Then n += MyBase.Columns(c).Width
+                Next
+                aBarVal(HorizontalScrollBar, n)
+            End If
+        End Sub
+
+        ' Sets a scroll bar as if its thumb was dragged there (the grid follows its Scroll event).
+        Private Shared Sub aBarVal(ByVal oBar As ScrollBar, ByVal n As Integer)
+            n = Math.Max(oBar.Minimum, Math.Min(n, oBar.Maximum - oBar.LargeChange + 1))
+            Dim nOld As Integer = oBar.Value
+            If nOld = n Then Exit Sub
+            oBar.Value = n
+            Dim eOri As ScrollOrientation = If(TypeOf oBar Is VScrollBar, ScrollOrientation.VerticalScroll, ScrollOrientation.HorizontalScroll)
+            Dim oMth As Reflection.MethodInfo = GetType(ScrollBar).GetMethod("OnScroll", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            If oMth IsNot Nothing Then oMth.Invoke(oBar, New Object() {New ScrollEventArgs(ScrollEventType.ThumbPosition, nOld, n, eOri)})
+        End Sub
 
 #End Region
 
@@ -1337,17 +1376,24 @@ Namespace GrapeCity.Win.ElTabelleSheet
             End If
         End Sub
 
+        ' Same value: the same text (blank for empty), or the same number (12.5 and 12.50).
         Private Shared Function bSame(ByVal o1 As Object, ByVal o2 As Object) As Boolean
             Dim q1 As String = If(o1 Is Nothing OrElse TypeOf o1 Is DBNull, "", o1.ToString)
             Dim q2 As String = If(o2 Is Nothing OrElse TypeOf o2 Is DBNull, "", o2.ToString)
-            Return q1 = q2
+            If q1 = q2 Then Return True
+            Dim d1, d2 As Decimal
+            Dim oCul As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+            Return Decimal.TryParse(q1, Globalization.NumberStyles.Number, oCul, d1) AndAlso Decimal.TryParse(q2, Globalization.NumberStyles.Number, oCul, d2) AndAlso d1 = d2
         End Function
 
         Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
             MyBase.OnCellValueChanged(e)
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse m_nInit > 0 Then Exit Sub
+            Dim bUsr As Boolean = m_bEdit AndAlso CurrentCellAddress.X = e.ColumnIndex AndAlso CurrentCellAddress.Y = e.RowIndex
+            ' An edit that ends with the text it began with (blank for empty) changes nothing.
+            If bUsr AndAlso bSame(m_oEdtOld, MyBase.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) Then Exit Sub
             RaiseEvent ValueChanged(Me, New ValueChangedEventArgs(New Position(e.ColumnIndex, e.RowIndex)))
-            If m_bEdit AndAlso CurrentCellAddress.X = e.ColumnIndex AndAlso CurrentCellAddress.Y = e.RowIndex Then aUsrChg(e.ColumnIndex, e.RowIndex)
+            If bUsr Then aUsrChg(e.ColumnIndex, e.RowIndex)
         End Sub
 
         ' The cell being left gets what was typed into it before LeaveCell is told.
@@ -1421,6 +1467,12 @@ Namespace GrapeCity.Win.ElTabelleSheet
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             If Not m_bRedraw Then Exit Sub
             MyBase.OnPaint(e)
+            ' A TopLeft set before the sheet was shown scrolls it once it is.
+            If m_oTopPnd IsNot Nothing Then
+                Dim oPos As Position = m_oTopPnd
+                m_oTopPnd = Nothing
+                BeginInvoke(New MethodInvoker(Sub() TopLeft = oPos))
+            End If
         End Sub
 
         Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
@@ -1428,6 +1480,15 @@ Namespace GrapeCity.Win.ElTabelleSheet
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
             Dim oInf As CellInfo = TryCast(MyBase.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag, CellInfo)
             If oInf IsNot Nothing AndAlso Not oInf.Enabled Then e.CellStyle.ForeColor = SystemColors.GrayText
+            ' A number cell with its decimals given shows its number with them.
+            Dim oFmt As CellFormat = oCelFmt(e.ColumnIndex, e.RowIndex)
+            If oFmt.Kind = CellKind.Number AndAlso oFmt.Decimals >= 0 AndAlso e.Value IsNot Nothing Then
+                Dim d As Decimal
+                If Decimal.TryParse(e.Value.ToString.Replace(",", ""), Globalization.NumberStyles.Any, Globalization.CultureInfo.InvariantCulture, d) Then
+                    e.Value = d.ToString("F" & oFmt.Decimals, Globalization.CultureInfo.InvariantCulture)
+                    e.FormattingApplied = True
+                End If
+            End If
             If Not m_bKeepHil AndAlso Not m_bHasFoc Then
                 e.CellStyle.SelectionBackColor = e.CellStyle.BackColor
                 e.CellStyle.SelectionForeColor = e.CellStyle.ForeColor
