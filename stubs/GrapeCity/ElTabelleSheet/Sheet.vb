@@ -455,7 +455,9 @@ Namespace GrapeCity.Win.ElTabelleSheet
                 If oNew IsNot Nothing Then
                     oNew.Tag = oOld.Tag
                     If oOld.HasStyle Then oNew.Style = oOld.Style
-                    oRow.Cells(column) = oNew
+                    ' Mono's grid inserts on a plain assignment without removing the old cell.
+                    oRow.Cells.RemoveAt(column)
+                    oRow.Cells.Insert(column, oNew)
                 End If
                 oRow.Cells(column).Value = oVal
             Finally
@@ -1099,6 +1101,7 @@ Namespace GrapeCity.Win.ElTabelleSheet
                     If oTxt IsNot Nothing Then
                         oTxt.Multiline = True
                         oTxt.SelectedText = vbCrLf
+                        CurrentCell.Style.WrapMode = DataGridViewTriState.True
                     End If
                     Exit Sub
                 Case ElTabelleSheet.KeyAction.EndEdit
@@ -1532,6 +1535,20 @@ Namespace GrapeCity.Win.ElTabelleSheet
         Protected Overrides Sub OnCurrentCellChanged(e As EventArgs)
             MyBase.OnCurrentCellChanged(e)
             If m_oActBdr IsNot Nothing Then Invalidate()
+        End Sub
+
+        ' Mono's grid rebinds when a BindingContext appears above it (a combo cell anywhere in the
+        ' window asks for one) and moves its current cell to the first cell; a sheet has no data
+        ' source, so the cell the user is on stays.
+        Protected Overrides Sub OnBindingContextChanged(e As EventArgs)
+            Dim pt As Point = CurrentCellAddress
+            m_nInit += 1
+            Try
+                MyBase.OnBindingContextChanged(e)
+                If DataSource Is Nothing AndAlso pt <> CurrentCellAddress Then aCurBak(pt)
+            Finally
+                m_nInit -= 1
+            End Try
         End Sub
 
         ' Column headers (one band per header row), row headers (one band per header column) and

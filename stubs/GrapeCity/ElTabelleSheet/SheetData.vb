@@ -18,7 +18,8 @@
 '   Corner=0,0;Caption=...                   (corner header cell: header column, header row)
 ' Types: Text, Number, Check, Combo, Button, Date, Label (read-only text). Every key but the first
 ' is optional; what is left out keeps the sheet's defaults (Text cells, width 64, unlocked,
-' visible). Captions, Header/RowHeader/Corner cells also take BackColor, ForeColor and Align.
+' visible; a sheet without layout has 5 columns and 10 rows). Header, RowHeader and Corner lines
+' also take BackColor, ForeColor and Align. Text of a Button or Label column or cell is its caption.
 ' Colours are #RRGGBB or a colour name. Values hold no ; or line break.
 Imports System.ComponentModel
 Imports System.Globalization
