@@ -71,9 +71,10 @@ Partial Public Module MessageDialogs
     Function q_AddYen(ByVal qBas As String) As String
         q_AddYen = qBas
         If Not (RTrim(q_AddYen) = "") Then
-            ' A path like "D:" becomes "D:\", while "D:\" is left as it is. Blank input is
-            ' returned unchanged.
-            If Not (q_AddYen.Substring(q_AddYen.Length - 1) = "\") Then q_AddYen = q_AddYen & "\"
+            ' The system's folder separator ends the path: "D:" becomes "D:\" on Windows, "/x" becomes
+            ' "/x/" under Mono, while a path that already ends with it is left as it is. Blank input
+            ' is returned unchanged.
+            If Not (q_AddYen.Substring(q_AddYen.Length - 1) = Path.DirectorySeparatorChar) Then q_AddYen = q_AddYen & Path.DirectorySeparatorChar
         End If
     End Function
 #End Region

@@ -1267,6 +1267,12 @@ Namespace GrapeCity.Win.ElTabelleSheet
         End Sub
 
         ' The grid's own keys: KeyDown and KeyPress are told before the grid acts on them.
+        ' The cells take the sheet's font (Mono's grid doesn't pass a changed font on by itself).
+        Protected Overrides Sub OnFontChanged(e As EventArgs)
+            MyBase.OnFontChanged(e)
+            DefaultCellStyle.Font = Font
+        End Sub
+
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
             RaiseEvent KeyDown(Me, e)
             If e.Handled Then Exit Sub
