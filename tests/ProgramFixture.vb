@@ -36,8 +36,8 @@ Public Module ProgramFixture
     End Sub
 
     ' Shows the main window non-modally as ScreenRouter.aZzb_Aaa1 would, waits until its Shown
-    ' handler has loaded the group (answering the first-document message) and returns it.
-    ' Queue your own DialogAnswerer answers after this returns.
+    ' handler has loaded the group and returns it. For an empty group the first-document message
+    ' is answered with ＯＫ, unless the caller has queued answers: then its first answer gets it.
     Public Function ShowMainWindow() As MainForm
         If ScreenRouter.StartForm.Visible Then Return ScreenRouter.StartForm
         If ScreenRouter.StartForm.IsDisposed OrElse ScreenRouter.StartForm.IsHandleCreated Then
@@ -50,7 +50,9 @@ Public Module ProgramFixture
         Dim oFrm = ScreenRouter.StartForm
         Dim bShown = False
         AddHandler oFrm.Shown, Sub() bShown = True
-        DialogAnswerer.Answer("ＯＫ")
+        Dim nRows As Integer = -1
+        BillingLoader.ReadData("aas", AppConfig.o1App.nGrpNow, False, nRows, "")
+        If nRows = 0 AndAlso DialogAnswerer.Pending = 0 Then DialogAnswerer.Answer("ＯＫ")
         oFrm.Show()
         Dim dEnd = Now.AddSeconds(60)
         Do Until bShown OrElse Now > dEnd
@@ -58,8 +60,6 @@ Public Module ProgramFixture
             Threading.Thread.Sleep(20)
         Loop
         Assert.True(bShown, "the main window did not finish its start")
-        ' The first-document message comes only for an empty group.
-        If DialogAnswerer.Pending > 0 Then DialogAnswerer.Reset()
         Return oFrm
     End Function
 
