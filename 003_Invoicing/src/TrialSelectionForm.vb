@@ -81,9 +81,8 @@ Public Class TrialSelectionForm
     Private Sub BtnExp0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnExp0.Click
         Try
             ' Runs mib6exp.exe from the application path. Any failure to start it is swallowed, so
-            ' the button then does nothing visible. Path.Combine keeps the folder's own separator, so
-            ' the started program finds its libraries beside it.
-            System.Diagnostics.Process.Start(System.IO.Path.Combine(MessageDialogs.q_AppPth(False), "mib6" & "exp.exe"))
+            ' the button then does nothing visible.
+            System.Diagnostics.Process.Start(MessageDialogs.q_AppPth(True) & "mib6" & "exp.exe")
         Catch ex As Exception
 
         End Try
