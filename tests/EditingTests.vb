@@ -2,16 +2,23 @@ Imports System.Windows.Forms
 Imports GrapeCity.Win.ElTabelleSheet
 Imports Invoicing
 
-' Editing a document (issue 13): detail rows, special rows, amounts and tax, memo lines, pages,
-' unit prices, remarks pages, dates, numbering, postcodes, customer extras.
+' Editing a document (issue 13): detail rows, special rows, amounts, tax and totals, memo lines,
+' pages, postcodes, run from the main window's toolbar buttons and menus as a user would.
 Public Class EditingTests
 
-    ' The main window of a fresh hyper-edition trial, on the 明細入力 screen of a document.
+    ' The main window of a hyper-edition trial on the 明細入力 screen of a document whose detail
+    ' rows are empty, with the amount rounding of the trial's initial values (1 = 切上げ).
     Private Shared Function OpenDetail() As MainForm
         ProgramFixture.StartTrial("hyp")
         Dim oMf = ProgramFixture.ShowMainWindow()
-        oMf.ToolsItem4MenuItem.PerformClick()
+        oMf.ToolsItem4MenuItem.PerformClick()                                  '明細入力
         Application.DoEvents()
+        Assert.Equal("aam", AppStartup.AaaKind)
+        oMf.DelimitedCheckBox.Checked = False
+        For i = 1 To AppConfig.nZzc_AamRowS(False)
+            RowAt(1) : AppConfig.aZzc_AamRowDel1()
+        Next
+        BillingLoader.Local.nCboCptFra = 1
         Return oMf
     End Function
 
@@ -21,29 +28,337 @@ Public Class EditingTests
         End Get
     End Property
 
+    Private Shared Function Cel(nCol As Integer, nRow As Integer) As String
+        Return SheetHelper.qXta_Get(Aam, nCol, nRow, 1, True)
+    End Function
+
+    ' Types a value into a detail cell as the sheet tells the program of an edit.
+    Private Shared Sub Typ(nCol As Integer, nRow As Integer, qVal As String)
+        SheetHelper.aXta_SetTxt(Aam, nCol, nRow, qVal, 1)
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub RowAt(nRow As Integer)
+        SheetHelper.aXta_Mve(Aam, 3, nRow)
+    End Sub
+
+    ' Job 3 with job 2: quantity × price, cost and gross profit per row; a discount row turns
+    ' its price negative; the subtotal adds them; the document tax follows the sales method
+    ' (外税 / 内税) and the rounding kind (1 切上げ, 2 四捨五入, 3 切捨て) of 書式入力.
     <Fact>
-    Public Sub Explore()
+    Public Sub TypedRowsGiveAmountsProfitSubtotalAndTax()
         Dim oMf = OpenDetail()
-        Console.WriteLine("kind=" & AppStartup.AaaKind & " rows=" & Aam.MaxRows)
-        SheetHelper.aXta_SetTxt(Aam, 3, 1, "ねじ", 1)
-        SheetHelper.aXta_SetNum(Aam, 5, 1, "3")
-        SheetHelper.aXta_SetNum(Aam, 7, 1, "105.5")
-        SheetHelper.aXta_SetNum(Aam, 16, 1, "80")
-        For c = 1 To 20
-            Console.Write(c & "=" & SheetHelper.qXta_Get(Aam, c, 1, 1, False) & " | ")
+        Typ(3, 1, "ねじ") : Typ(5, 1, "10") : Typ(7, 1, "105") : Typ(16, 1, "80")
+        Assert.Equal({"1050", "800", "25", "250"}, {Cel(8, 1), Cel(17, 1), Cel(18, 1), Cel(19, 1)})
+
+        RowAt(2) : oMf.ToolbarMinimizeButton.PerformClick()                    '値引
+        Typ(3, 2, "お値引き") : Typ(7, 2, "45")
+        Assert.Equal({"-45", "-45"}, {Cel(7, 2), Cel(8, 2)})
+        RowAt(3) : oMf.ToolbarSaveButton.PerformClick()                        '小計
+        Assert.Equal(AppStartup.AamPropTexts(3), Cel(2, 3))
+        Assert.Equal("1005", Cel(8, 3))
+
+        Dim oAaf = ScreenRouter.FilterForm.GeneralSheet
+        SheetHelper.aXta_SetNum(oAaf, 1, 8, "10")                              '消費税率
+        Dim jInc, jNon, jTax As Decimal
+        For Each o In {New With {.Sls = 2, .Fra = 1, .Tax = 101D}, New With {.Sls = 2, .Fra = 2, .Tax = 101D},
+                       New With {.Sls = 2, .Fra = 3, .Tax = 100D}, New With {.Sls = 1, .Fra = 1, .Tax = 92D},
+                       New With {.Sls = 1, .Fra = 2, .Tax = 91D}, New With {.Sls = 1, .Fra = 3, .Tax = 91D}}
+            SheetHelper.aXta_SetCbo(oAaf, 1, 6, o.Sls) : SheetHelper.aXta_SetCbo(oAaf, 1, 7, o.Fra)
+            AppConfig.aZzc_AamSumTtl(-1, jInc, jNon, jTax)
+            Assert.Equal(o.Tax, jTax)
+            ' 外税: 1005 + tax; 内税: 1005 holds the tax.
+            Assert.Equal(If(o.Sls = 2, 1005D + o.Tax, 1005D), jInc)
+            Assert.Equal(jInc - jTax, jNon)
         Next
-        Console.WriteLine()
-        For r = 6 To 22
-            Console.WriteLine("aaf2 r" & r & " c4=" & SheetHelper.nXta_Cbo(ScreenRouter.FilterForm.DetailSheet, 4, r))
-        Next
-        For r = 1 To 18
-            Console.WriteLine("aaf1 r" & r & " =" & SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, r, 1, False) & " cbo=" & SheetHelper.nXta_Cbo(ScreenRouter.FilterForm.GeneralSheet, 1, r))
-        Next
-        Console.WriteLine("cptfra=" & BillingLoader.Local.nCboCptFra & " ara=" & BillingLoader.Local.AraRateEnabled)
-        For i = 1 To 9
-            Console.WriteLine("prop" & i & "=" & AppStartup.AamPropTexts(i))
-        Next
-        Console.WriteLine("seen: " & String.Join(" // ", DialogAnswerer.Seen))
+
+        ' Saved and loaded again, the rows and their amounts come back.
+        Assert.True(BillingLoader.SaveFile("aax", ""))
+        Assert.True(AppConfig.LoadDocumentList())
+        Assert.Equal({"ねじ", "1050", "-45", "1005"}, {Cel(3, 1), Cel(8, 1), Cel(8, 2), Cel(8, 3)})
+    End Sub
+
+    ' Job 2: a sundry row needs a total row above it; elsewhere the code's message says so and
+    ' nothing is inserted. Below a subtotal it takes the sundry rate of the initial values.
+    <Fact>
+    Public Sub SundryRowOnlyBelowATotalRow()
+        Dim oMf = OpenDetail()
+        Typ(3, 1, "ねじ") : Typ(5, 1, "10") : Typ(7, 1, "100")
+        RowAt(2) : oMf.ToolbarSaveButton.PerformClick()                        '小計
+        DialogAnswerer.Reset()
+        DialogAnswerer.Answer("ＯＫ")
+        RowAt(2) : oMf.ToolbarZoomButton.PerformClick()                        '雑費 below a normal row
+        Assert.Contains("雑費行の前に合計行がありません", String.Join("", DialogAnswerer.Seen))
+        Assert.Equal(AppStartup.AamPropTexts(3), Cel(2, 2))
+        BillingLoader.Ini.dRteZap = 5
+        RowAt(3) : oMf.ToolbarZoomButton.PerformClick()                        '雑費 below the subtotal
+        Assert.Equal(AppStartup.AamPropTexts(8), Cel(2, 3))
+        Assert.Equal("50", Cel(8, 3))
+    End Sub
+
+    ' Job 1: delete asks first when 明細行入力削除確認 is ticked (キャンセル keeps the row), and not
+    ' when it is clear; copy and paste put a copy above the active row; cut takes the row out;
+    ' clear empties it in place.
+    <Fact>
+    Public Sub RowDeleteCopyPasteCutClear()
+        Dim oMf = OpenDetail()
+        Typ(3, 1, "Ａ") : Typ(3, 2, "Ｂ") : Typ(3, 3, "Ｃ")
+        oMf.DelimitedCheckBox.Checked = True
+        DialogAnswerer.Reset()
+        DialogAnswerer.Answer("キャンセル")
+        RowAt(1) : oMf.ReadLinesButton.PerformClick()                          '行削
+        Assert.Equal(1, DialogAnswerer.Seen.Count)
+        Assert.Equal("Ａ", Cel(3, 1))
+        DialogAnswerer.Answer("ＯＫ")
+        RowAt(1) : oMf.ReadLinesButton.PerformClick()
+        Assert.Equal({"Ｂ", "Ｃ"}, {Cel(3, 1), Cel(3, 2)})
+
+        oMf.DelimitedCheckBox.Checked = False
+        RowAt(2) : oMf.RecapButton.PerformClick()                              '行複 Ｃ
+        RowAt(1) : oMf.RepeatButton.PerformClick()                             '行貼
+        Assert.Equal({"Ｃ", "Ｂ", "Ｃ"}, {Cel(3, 1), Cel(3, 2), Cel(3, 3)})
+        RowAt(2) : oMf.RectangleButton.PerformClick()                          '行切 Ｂ
+        Assert.Equal({"Ｃ", "Ｃ"}, {Cel(3, 1), Cel(3, 2)})
+        RowAt(3) : oMf.RepeatButton.PerformClick()
+        Assert.Equal("Ｂ", Cel(3, 3))
+        RowAt(1) : oMf.ToolbarCloseButton.PerformClick()                       '行ク
+        Assert.Equal({"", "Ｃ"}, {Cel(3, 1), Cel(3, 2)})
+        Assert.Equal(0, DialogAnswerer.Pending)
+    End Sub
+
+    ' Job 4: メモ行編集 writes the editor's text back as memo rows of at most 100 bytes, adding
+    ' the rows it needs (130 half-width letters take two rows).
+    <Fact>
+    Public Sub MemoEditorSplitsTextIntoMemoRowsByBytes()
+        Dim oMf = OpenDetail()
+        RowAt(1) : oMf.ToolbarMenuButton.PerformClick()                        'メモ
+        Assert.Equal(AppStartup.AamPropTexts(6), Cel(2, 1))
+        Dim qMmo = Cel(3, 1)
+        Dim oTmr As New Timer With {.Interval = 50}
+        AddHandler oTmr.Tick, Sub()
+                                  ' Shown has put the memo row's text in the editor.
+                                  Dim oRmx = Application.OpenForms.OfType(Of MemoLineEditorForm).FirstOrDefault()
+                                  If oRmx Is Nothing OrElse oRmx.TxtRmx1.Text.Trim() <> qMmo Then Return
+                                  oTmr.Stop()
+                                  oRmx.TxtRmx1.Text = New String("a"c, 130) & vbCrLf & "ＢＢ"
+                                  ' 決定 is pressed here, so the answerer's timer is free for the confirmation.
+                                  DialogAnswerer.Answer("ＯＫ")
+                                  oRmx.BtnEnt1.PerformClick()
+                              End Sub
+        DialogAnswerer.Reset()
+        oTmr.Start()
+        RowAt(1) : oMf.ToolbarReportMaxButton.PerformClick()                   'メ編
+        oTmr.Stop()
+        Assert.Equal({New String("a"c, 100), New String("a"c, 30), "ＢＢ"}, {Cel(3, 1), Cel(3, 2), Cel(3, 3)})
+        Assert.All({Cel(2, 1), Cel(2, 2), Cel(2, 3)}, Sub(q) Assert.Equal(AppStartup.AamPropTexts(6), q))
+    End Sub
+
+    ' Job 5: 改ページ at row 2 pushes that row to the top of the next page with blank rows (after
+    ' asking), and 最後の次行に移動 goes to the row after the last one in use.
+    <Fact>
+    Public Sub PageBreakAndPastTheLastRow()
+        Dim oMf = OpenDetail()
+        Typ(3, 1, "Ａ") : Typ(3, 2, "Ｂ") : Typ(3, 3, "Ｃ")
+        Dim nPge = MessageDialogs.n_Cchg(SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, 14, 1, True))  '縦行数
+        DialogAnswerer.Reset()
+        DialogAnswerer.Answer("ＯＫ")
+        RowAt(2) : oMf.ReportNextPageMenu.PerformClick()
+        Assert.Contains("改ページします", String.Join("", DialogAnswerer.Seen))
+        Assert.Equal({"Ａ", "", "Ｂ", "Ｃ"}, {Cel(3, 1), Cel(3, 2), Cel(3, nPge + 1), Cel(3, nPge + 2)})
+        Assert.Equal(nPge, Aam.ActivePosition.Row)
+        oMf.ReportNextRecordMenu.PerformClick()
+        Assert.Equal(nPge + 2, Aam.ActivePosition.Row)
+    End Sub
+
+    ' Job 7: 「備考入力」ページコピー copies the page of the active row, ページ貼り付け writes it over
+    ' the page of the active row (after asking), ページクリア empties a page (after asking).
+    <Fact>
+    Public Sub RemarksPageCopyPasteClear()
+        Dim oMf = OpenDetail()
+        oMf.ToolsItem5MenuItem.PerformClick()                                  '備考入力
+        Application.DoEvents()
+        Dim oAar = ScreenRouter.RouteForm.ReportSheet
+        Dim nRowS = AppConfig.o1Max.nAarOneRowS
+        SheetHelper.aXta_SetTxt(oAar, 2, 1, "備考１", 1) : SheetHelper.aXta_SetTxt(oAar, 2, 2, "備考２", 1)
+        SheetHelper.aXta_SetTxt(oAar, 2, nRowS + 1, "", 1) : SheetHelper.aXta_SetTxt(oAar, 2, nRowS + 2, "古い", 1)
+        DialogAnswerer.Reset()
+        DialogAnswerer.Answer("ＯＫ", "ＯＫ", "ＯＫ")
+        SheetHelper.aXta_Mve(oAar, 2, 2) : oMf.EditCopyPageMenu.PerformClick()
+        SheetHelper.aXta_Mve(oAar, 2, nRowS + 1) : oMf.EditPastePageMenu.PerformClick()
+        Assert.Equal({"備考１", "備考２"}, {SheetHelper.qXta_Get(oAar, 2, nRowS + 1, 1, True), SheetHelper.qXta_Get(oAar, 2, nRowS + 2, 1, True)})
+        SheetHelper.aXta_Mve(oAar, 2, 1) : oMf.EditClearMenu.PerformClick()
+        Assert.Equal({"", "", "備考１"}, {SheetHelper.qXta_Get(oAar, 2, 1, 1, True), SheetHelper.qXta_Get(oAar, 2, 2, 1, True), SheetHelper.qXta_Get(oAar, 2, nRowS + 1, 1, True)})
+        Assert.Equal(3, DialogAnswerer.Seen.Count)
+    End Sub
+
+    ' Job 8: 日付全設定 copies the date of the document tab shown to all nine documents (with no
+    ' date there it says so), 日付全消去 clears them all (after asking).
+    <Fact>
+    Public Sub SetAndClearAllDocumentDates()
+        Dim oMf = OpenDetail()
+        oMf.ToolsItem3MenuItem.PerformClick()                                  '表書入力
+        Application.DoEvents()
+        Dim oAao = ScreenRouter.OptionsForm
+        Dim nTab = oAao.DocumentTabs.SelectedIndex + 1
+        Dim Dts = Function() Enumerable.Range(1, oAao.DocumentTabs.TabCount).Select(Function(c) SheetHelper.qXta_Get(oAao.ItemSheet, c, 1, 1, True)).ToArray()
+        DialogAnswerer.Reset()
+        DialogAnswerer.Answer("ＯＫ", "ＯＫ", "ＯＫ", "ＯＫ")
+        oMf.UtilityDataCopyMenuItem.PerformClick()                             '日付全消去
+        oMf.UtilityDataSetMenuItem.PerformClick()                              '日付全設定 without a date
+        Assert.Contains("設定する日付がありません", DialogAnswerer.Seen.Last())
+        SheetHelper.aXta_SetTxt(oAao.ItemSheet, nTab, 1, "2026/12/15", 1)
+        Dim qDte = SheetHelper.qXta_Get(oAao.ItemSheet, nTab, 1, 1, True)
+        Assert.NotEqual("", qDte)
+        oMf.UtilityDataSetMenuItem.PerformClick()
+        Assert.Equal(9, oAao.DocumentTabs.TabCount)
+        Assert.All(Dts(), Sub(q) Assert.Equal(qDte, q))
+        oMf.UtilityDataCopyMenuItem.PerformClick()
+        Assert.All(Dts(), Sub(q) Assert.Equal("", q))
+        Assert.Equal(0, DialogAnswerer.Pending)
+    End Sub
+
+    ' Job 9: 簡易自動連番 (this group) and 通し自動連番 (all groups) put the number after the largest
+    ' saved No. into this document's No. (after asking).
+    <Fact>
+    Public Sub AutoNumberTakesTheNextOfTheLargestSavedNumber()
+        Dim oMf = OpenDetail()
+        oMf.ToolsItem3MenuItem.PerformClick()                                  '表書入力
+        Application.DoEvents()
+        Dim oAao = ScreenRouter.OptionsForm.DetailSheet
+        SheetHelper.aXta_SetTxt(oAao, 1, 1, "ｚｚ-0099", 1)
+        Assert.True(BillingLoader.SaveFile("aax", ""))
+        SheetHelper.aXta_SetTxt(oAao, 1, 1, "", 1)
+        DialogAnswerer.Reset()
+        DialogAnswerer.Answer("ＯＫ")
+        oMf.UtilityBookmarkMenuItem.PerformClick()
+        Assert.Equal("ｚｚ-0100", SheetHelper.qXta_Get(oAao, 1, 1, 1, True))
+        SheetHelper.aXta_SetTxt(oAao, 1, 1, "", 1)
+        DialogAnswerer.Answer("ＯＫ")
+        oMf.UtilityNotebookMenuItem.PerformClick()
+        Assert.Equal("ｚｚ-0100", SheetHelper.qXta_Get(oAao, 1, 1, 1, True))
+        Assert.Equal(2, DialogAnswerer.Seen.Count)
+    End Sub
+
+    ' Presses a button cell of a sheet as a click on it does.
+    Private Shared Sub PressCell(oXta As Sheet, nCol As Integer, nRow As Integer)
+        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(oXta, {New DataGridViewCellEventArgs(nCol - 1, nRow - 1)})
+    End Sub
+
+    ' Job 6: 単価反映 on all rows (全行 tab, 標準価格 × rate) writes each row's unit price and the
+    ' amounts follow; on the current row (現在行 tab) it writes the unit price computed there.
+    <Fact>
+    Public Sub UnitPriceReflectOnAllRowsAndTheCurrentRow()
+        Dim oMf = OpenDetail()
+        Typ(3, 1, "ねじ") : Typ(5, 1, "2") : Typ(15, 1, "2000")
+        Typ(3, 2, "座金") : Typ(5, 2, "3") : Typ(15, 2, "1000")
+        Dim oStp As Action(Of UnitPriceForm) = Nothing
+        Dim oTmr As New Timer With {.Interval = 50}
+        AddHandler oTmr.Tick, Sub()
+                                  Dim oTnk = Application.OpenForms.OfType(Of UnitPriceForm).FirstOrDefault()
+                                  If oTnk Is Nothing OrElse Not oTnk.XtaTnk1.Visible Then Return
+                                  oTmr.Stop()
+                                  oStp(oTnk)
+                              End Sub
+        oStp = Sub(oTnk)
+                   SheetHelper.aXta_SetNum(oTnk.XtaTnk2, 2, 1, "80")          '標準価格 × 80 %
+                   DialogAnswerer.Answer("ＯＫ")
+                   PressCell(oTnk.XtaTnk2, 4, 1)
+               End Sub
+        DialogAnswerer.Reset()
+        oTmr.Start()
+        oMf.ToolbarTankButton.PerformClick()                                   '単価
+        Assert.Equal({"1600", "3200", "800", "2400"}, {Cel(7, 1), Cel(8, 1), Cel(7, 2), Cel(8, 2)})
+
+        oStp = Sub(oTnk)
+                   Dim nRow = Enumerable.Range(1, oTnk.XtaTnk1.MaxRows).First(Function(r) SheetHelper.jXta_Get(oTnk.XtaTnk1, 1, r) <> 0)
+                   SheetHelper.aXta_SetNum(oTnk.XtaTnk1, 3, nRow, "50")       '定価 × 50 %
+                   PressCell(oTnk.XtaTnk1, 5, nRow)
+                   PressCell(oTnk.XtaTnk1, 8, nRow)
+               End Sub
+        oTmr.Start()
+        RowAt(2) : oMf.ToolbarTankButton.PerformClick()
+        Assert.Equal({"1600", "500", "1500"}, {Cel(7, 1), Cel(7, 2), Cel(8, 2)})
+    End Sub
+
+    ' Job 1, several rows: 複数明細行削除 and 複数明細行クリア act on the rows picked in
+    ' MultiDetailSelectForm (each asks first when 明細行入力削除確認 is ticked).
+    <Fact>
+    Public Sub SeveralRowsDeleteAndClearThroughTheRowPicker()
+        Dim oMf = OpenDetail()
+        Typ(3, 1, "Ａ") : Typ(3, 2, "Ｂ") : Typ(3, 3, "Ｃ") : Typ(3, 4, "Ｄ")
+        Dim nPck() As Integer = Nothing
+        Dim oTmr As New Timer With {.Interval = 50}
+        AddHandler oTmr.Tick, Sub()
+                                  Dim oAmx = Application.OpenForms.OfType(Of MultiDetailSelectForm).FirstOrDefault()
+                                  If oAmx Is Nothing OrElse Not oAmx.DetailSheet.Visible Then Return
+                                  oTmr.Stop()
+                                  Dim oDgv As DataGridView = oAmx.DetailSheet
+                                  oDgv.ClearSelection()
+                                  For Each n In nPck
+                                      oDgv.Rows(n - 1).Selected = True
+                                  Next
+                                  oAmx.BtnEnt1.PerformClick()
+                              End Sub
+        oMf.DelimitedCheckBox.Checked = True
+        DialogAnswerer.Reset()
+        DialogAnswerer.Answer("ＯＫ")
+        nPck = {1, 3} : oTmr.Start()
+        oMf.ReportExportDocMenu.PerformClick()                                 '複数明細行削除
+        Assert.Equal({"Ｂ", "Ｄ", ""}, {Cel(3, 1), Cel(3, 2), Cel(3, 3)})
+        Assert.Equal(1, DialogAnswerer.Seen.Count)
+        DialogAnswerer.Answer("ＯＫ")
+        nPck = {2} : oTmr.Start()
+        oMf.ReportExportExcelMenu.PerformClick()                               '複数明細行クリア
+        Assert.Equal({"Ｂ", ""}, {Cel(3, 1), Cel(3, 2)})
+        Assert.Equal(2, DialogAnswerer.Seen.Count)
+    End Sub
+
+    ' Job 11, freight: for the customer named in mib6x.cst that has the freight toolbar, 運設 sets
+    ' the freight row's label and rate, and 運交 below a total row inserts a sundry row of
+    ' total × rate %.
+    <Fact>
+    Public Sub FreightRowTakesItsRateFromTheFreightSettings()
+        Dim oMf = OpenDetail()
+        Typ(3, 1, "ねじ") : Typ(5, 1, "10") : Typ(7, 1, "100")
+        RowAt(2) : oMf.ToolbarSaveButton.PerformClick()                        '小計
+        AppStartup.CustomerName = "株式会社ひかり工業"
+        Try
+            oMf.ToolsItem4MenuItem.PerformClick()                              'the customer's buttons
+            Assert.True(oMf.TolRunZ.Enabled AndAlso oMf.RusToolButton.Enabled)
+            Dim oTmr As New Timer With {.Interval = 50}
+            AddHandler oTmr.Tick, Sub()
+                                      Dim oZ06 = Application.OpenForms.OfType(Of BankTransferSettingsForm).FirstOrDefault()
+                                      If oZ06 Is Nothing OrElse Not oZ06.XtaRow1.Visible Then Return
+                                      oTmr.Stop()
+                                      SheetHelper.aXta_SetTxt(oZ06.XtaRow1, 2, 1, "運送費", 1)
+                                      SheetHelper.aXta_SetNum(oZ06.XtaRow1, 4, 1, "5")
+                                      oZ06.BtnClo1.PerformClick()
+                                  End Sub
+            oTmr.Start()
+            oMf.RusToolButton.PerformClick()                                   '運設
+            Assert.Equal(5.0, BillingLoader.ActiveZ06Settings.UnknownRate)
+            RowAt(3) : oMf.TolRunZ.PerformClick()                              '運交
+            Assert.Equal({AppStartup.AamPropTexts(8), "運送費", "50"}, {Cel(2, 3), Cel(3, 3), Cel(8, 3)})
+        Finally
+            AppStartup.CustomerName = ""
+            oMf.ToolsItem4MenuItem.PerformClick()
+        End Try
+    End Sub
+
+    ' Job 10: with no postcode dictionary (zip21.mde to zip99.mde) beside the program, 郵便番号→住所変換
+    ' on 表書入力 ends with the code's own message and changes nothing.
+    <Fact>
+    Public Sub PostcodeToAddressWithoutDictionaryTellsSo()
+        Dim oMf = OpenDetail()
+        oMf.ToolsItem3MenuItem.PerformClick()                                  '表書入力
+        Application.DoEvents()
+        Dim qAdr = SheetHelper.qXta_Get(ScreenRouter.OptionsForm.DetailSheet, 1, 3, 1, False)
+        DialogAnswerer.Reset()
+        DialogAnswerer.Answer("ＯＫ")
+        oMf.UtilityZipAddMenuItem.PerformClick()
+        Assert.Contains("郵便番号辞書ファイルがないか", String.Join("", DialogAnswerer.Seen))
+        Assert.Equal(qAdr, SheetHelper.qXta_Get(ScreenRouter.OptionsForm.DetailSheet, 1, 3, 1, False))
     End Sub
 
 End Class

@@ -334,7 +334,7 @@ Partial Public Class MainForm
         ' One customer uses SheetGrid as its bar, and MainSheet is not repainted for that
         ' customer. All others use MainSheet.
         Select Case AppStartup.CustomerName
-            Case "見本工業合同会社"
+            Case "株式会社ひかり工業"
                 UpdateSecondBarSheet(qKnd)
             Case Else
                 aAaa_DspBar(qKnd)
@@ -484,7 +484,7 @@ Partial Public Class MainForm
         ' The Z buttons are set only for the customer that uses SheetGrid. For everyone else they
         ' keep whatever state they had.
         Select Case AppStartup.CustomerName
-            Case "見本工業合同会社"
+            Case "株式会社ひかり工業"
                 ToolbarBipZButton.Enabled = (o1Aas)
                 ToolbarBiiZButton.Enabled = (o1Aas)
                 ToolbarRctZButton.Enabled = (o1Aam)

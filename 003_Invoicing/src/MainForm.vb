@@ -80,15 +80,16 @@ Partial Public Class MainForm
         'マスターの先頭表示
         ShowScreen("xxx1", "")
 
-        ' An nMdiWin of 1 restores a normal window and any other value maximizes it. The stored
-        ' Left, Top, Width and Height are applied after the state in both cases.
+        ' An nMdiWin of 1 restores a normal window at the stored Left, Top, Width and Height, and
+        ' any other value maximizes it (under Mono sizing a maximized window would shrink it).
         With Me
             'Formの座標とサイズの取得
             If o1App.nMdiWin = 1 Then
                 .WindowState = FormWindowState.Normal
+                .Left = o1App.MdiLeft : .Top = o1App.nMdiTop : .Width = o1App.MdiWidth : .Height = o1App.MdiHeight
             Else
                 .WindowState = FormWindowState.Maximized
-            End If : .Left = o1App.MdiLeft : .Top = o1App.nMdiTop : .Width = o1App.MdiWidth : .Height = o1App.MdiHeight
+            End If
 
         End With
 
