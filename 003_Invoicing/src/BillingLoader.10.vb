@@ -686,7 +686,7 @@ Module BillingLoader
         ' = compares strings under the module's Option Compare, which is Binary unless set
         ' otherwise. Under Binary, a difference in case or in full-width versus half-width
         ' characters fails the match.
-        If AppStartup.CustomerName = "見本機材商会" Then
+        If AppStartup.CustomerName = "長内重機サービス" Then
             With ScreenRouter.StartForm
                 ' MaxRows is read when the call is made, so the result follows the sheet's row
                 ' count at that moment.

@@ -585,7 +585,7 @@ Partial Public Class MainForm
             Case "架空物産合同会社"
                 ViewSampleMenuItem.Visible = False
                 SampleButton.Visible = False
-            Case "例示建機センター"
+            Case "長内重機サービス"
                 BtnCst1.Enabled = Not (qKnd = "aas")
             Case Else
         End Select

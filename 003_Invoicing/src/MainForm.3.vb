@@ -69,7 +69,7 @@ Partial Public Class MainForm
                     .Height = MainToolStrip.Height
                     .Visible = True
                 End With
-            Case "北斗建機"
+            Case "長内重機サービス"
                 BtnCst1.Visible = True
         End Select
         'クライアント最大化対応

@@ -125,7 +125,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub BtnCst1_Click(sender As Object, e As EventArgs) Handles BtnCst1.Click
         Select Case CustomerName
-            Case "サンプル建設"
+            Case "長内重機サービス"
                 ShowScreen("z141", "")
         End Select
     End Sub
