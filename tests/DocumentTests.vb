@@ -1,0 +1,470 @@
+Imports System.Windows.Forms
+Imports GrapeCity.Win.ElTabelleSheet
+Imports Mono.Data.Sqlite
+Imports Invoicing
+
+' Documents and the main window (issue 12): the five screens, opening and moving between documents,
+' refresh, new, save, copy/move/delete, the unsaved-change guard, groups, page totals, sort, find and
+' the edit menu. Each job runs from the main window's own menu items and toolbar buttons; what it
+' wrote is read back from the group's TblAax.
+Public Class DocumentTests
+
+    ' The main window of a hyper-edition trial, on the list of group nGrp with nothing unsaved.
+    Private Shared Function OnList(Optional nGrp As Integer = 1) As MainForm
+        ProgramFixture.StartTrial("hyp")
+        Dim oMf = ProgramFixture.ShowMainWindow()
+        AppStartup.Changed = False
+        If AppStartup.AaaKind <> "aas" Then oMf.ToolsItem1MenuItem.PerformClick()
+        ' An empty group gets its first document with a message.
+        DialogAnswerer.Answer("ＯＫ")
+        AppConfig.o1App.nGrpNow = nGrp
+        Assert.True(AppConfig.LoadGroupDocuments())
+        DialogAnswerer.Reset()
+        Return oMf
+    End Function
+
+    Private Shared ReadOnly Property List As Sheet
+        Get
+            Return ScreenRouter.SearchForm.DataSheet
+        End Get
+    End Property
+
+    ' A value of group nGrp's database (SQLite under the OleDb stand-in).
+    Private Shared Function Db(nGrp As Integer, qSql As String, ParamArray oPrm() As Object) As Object
+        Using oCon As New SqliteConnection("Data Source=" & AppStartup.FileNames(nGrp).Replace("\"c, "/"c))
+            oCon.Open()
+            Using oCmd = oCon.CreateCommand()
+                oCmd.CommandText = qSql
+                For Each o In oPrm
+                    oCmd.Parameters.Add(New SqliteParameter With {.Value = o})
+                Next
+                Dim oVal = oCmd.ExecuteScalar()
+                Return If(TypeOf oVal Is Long, CInt(oVal), oVal)
+            End Using
+        End Using
+    End Function
+
+    Private Shared Function Count(nGrp As Integer) As Integer
+        Return CInt(Db(nGrp, "SELECT COUNT(*) FROM TblAax"))
+    End Function
+
+    ' The document the list's cursor is on.
+    Private Shared Function CurrentId() As String
+        Return SheetHelper.qXta_Idz(List, 0)
+    End Function
+
+    ' Runs oAct on the first visible modal window of type T that opens (it must close the window).
+    Private Shared Sub OnModal(Of T As Form)(oAct As Action(Of T))
+        Dim oTmr As New Timer With {.Interval = 100}
+        AddHandler oTmr.Tick, Sub()
+                                  Dim oFrm = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+                                  If oFrm Is Nothing Then Return
+                                  oTmr.Stop()
+                                  oAct(oFrm)
+                              End Sub
+        oTmr.Start()
+    End Sub
+
+    ' Picks row nRow (1-based) of the selection window (sel1) and presses 決定.
+    Private Shared Sub PickInSelection(nRow As Integer)
+        OnModal(Of SelectionForm)(Sub(f)
+                                      SheetHelper.aXta_Mve(f.SelectionSheet, 1, nRow)
+                                      f.BtnEnt1.PerformClick()
+                                  End Sub)
+    End Sub
+
+    ' Makes group 1 hold at least n documents, by 書新 on the list.
+    Private Shared Sub AtLeast(oMf As MainForm, n As Integer)
+        While List.MaxRows < n
+            oMf.NewWindowToolButton.PerformClick()
+        End While
+    End Sub
+
+    ' 6. 保存: what was typed on 書式入力 and 明細入力 is in TblAax and comes back when the document
+    ' is loaded again.
+    <Fact>
+    Public Sub SaveWritesTheScreensToTblAaxAndTheyComeBack()
+        Dim oMf = OnList()
+        Dim qIdz = CurrentId()
+        Dim qCase = "件名" & (Now.Ticks Mod 1000000).ToString()
+        oMf.ToolsItem2MenuItem.PerformClick()
+        SheetHelper.aXta_SetTxt(ScreenRouter.FilterForm.GeneralSheet, 1, 1, qCase, 1)
+        oMf.ToolsItem4MenuItem.PerformClick()
+        SheetHelper.aXta_SetTxt(ScreenRouter.MediaForm.DataSheet, 3, 1, "六角ボルト", 1)
+        AppStartup.Changed = True
+
+        oMf.FileSaveMenuItem.PerformClick()
+
+        Assert.False(AppStartup.Changed)
+        Assert.Equal(qCase, Db(1, "SELECT qAnken FROM TblAax WHERE qIdz=?", qIdz))
+        Assert.Contains("六角ボルト", CStr(Db(1, "SELECT qClpAamHin1 FROM TblAax WHERE qIdz=?", qIdz)))
+        Assert.StartsWith(qCase, SheetHelper.qXta_Get(List, 3, List.ActivePosition.Row + 1, 1, False))
+
+        ' Back to the list and in again: the screens are filled from the row just written.
+        SheetHelper.aXta_SetTxt(ScreenRouter.FilterForm.GeneralSheet, 1, 1, "", 1)
+        SheetHelper.aXta_SetTxt(ScreenRouter.MediaForm.DataSheet, 3, 1, "", 1)
+        oMf.ToolsItem1MenuItem.PerformClick()
+        oMf.ToolsItem2MenuItem.PerformClick()
+        Assert.Equal(qCase, SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, 1, 1, False))
+        Assert.Equal("六角ボルト", SheetHelper.qXta_Get(ScreenRouter.MediaForm.DataSheet, 3, 1, 1, False))
+        oMf.ToolsItem1MenuItem.PerformClick()
+    End Sub
+
+    ' 5. 書類ファイル新規作成 adds a row to TblAax and the list up to the trial's 20 per group; the
+    ' next one is refused with its message.
+    <Fact>
+    Public Sub NewDocumentStopsAtTheTrialLimitOfTwentyPerGroup()
+        Dim oMf = OnList(3)
+        Assert.Equal(20, AppConfig.o1Max.nAasRowS)
+        While List.MaxRows < 20
+            Dim n = List.MaxRows
+            oMf.FileNewMenuItem.PerformClick()
+            Assert.Equal(n + 1, List.MaxRows)
+            Assert.Equal(n + 1, Count(3))
+            Assert.Equal((n + 1).ToString() & "/" & (n + 1).ToString(), SheetHelper.qXta_Get(oMf.XtaNav1, 4, 1, 1, False))
+        End While
+
+        DialogAnswerer.Answer("ＯＫ")
+        oMf.NewWindowToolButton.PerformClick()
+
+        Assert.Equal(20, List.MaxRows)
+        Assert.Equal(20, Count(3))
+        Assert.Contains("１グループ保存数（20）をこえるため", DialogAnswerer.Seen.Last())
+    End Sub
+
+    ' 1. 画面 menu: each of the five screens shows its own window and the menus follow it.
+    <Fact>
+    Public Sub ScreenMenuSwitchesBetweenTheFiveScreens()
+        Dim oMf = OnList()
+        Dim oScr = {(oMf.ToolsItem2MenuItem, "aaf", CType(ScreenRouter.FilterForm, Form)),
+                    (oMf.ToolsItem3MenuItem, "aao", CType(ScreenRouter.OptionsForm, Form)),
+                    (oMf.ToolsItem4MenuItem, "aam", CType(ScreenRouter.MediaForm, Form)),
+                    (oMf.ToolsItem5MenuItem, "aar", CType(ScreenRouter.RouteForm, Form)),
+                    (oMf.ToolsItem1MenuItem, "aas", CType(ScreenRouter.SearchForm, Form))}
+        For Each s In oScr
+            s.Item1.PerformClick()
+            Assert.Equal(s.Item2, AppStartup.AaaKind)
+            Assert.True(s.Item3.Visible, s.Item2)
+            Assert.False(s.Item1.Enabled, s.Item2)
+            For Each o In oScr.Where(Function(x) x.Item2 <> s.Item2)
+                Assert.False(o.Item3.Visible, o.Item2 & " still shown on " & s.Item2)
+            Next
+        Next
+        Assert.False(oMf.FileSaveMenuItem.Enabled)
+    End Sub
+
+    ' 2. Opening a document from the list (double-click / Enter) goes to the screen set in the
+    ' settings (Local.StartAaxIndex 3: 明細入力) with the document the cursor is on.
+    <Fact>
+    Public Sub OpeningFromTheListUsesTheStartScreenSetting()
+        Dim oMf = OnList()
+        AtLeast(oMf, 2)
+        SheetHelper.aXta_Mve(List, 3, 2)
+        Dim qIdz = CurrentId()
+        Dim nOld = BillingLoader.Local.StartAaxIndex
+        BillingLoader.Local.StartAaxIndex = 3
+
+        ScreenRouter.StartForm.ChangeKindOrDefault("")
+        BillingLoader.Local.StartAaxIndex = nOld
+
+        Assert.Equal("aam", AppStartup.AaaKind)
+        Assert.True(ScreenRouter.MediaForm.Visible)
+        Assert.Equal(qIdz, CurrentId())
+        Assert.Equal(CStr(Db(1, "SELECT qAnken FROM TblAax WHERE qIdz=?", qIdz)),
+                     SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, 1, 1, False))
+        oMf.ToolsItem1MenuItem.PerformClick()
+    End Sub
+
+    ' 3. 移動 menu on an entry screen: first/next/previous/last/jump, with the n/N counter and the
+    ' document loaded from TblAax.
+    <Fact>
+    Public Sub MoveMenuStepsThroughDocumentsWithTheCounter()
+        Dim oMf = OnList()
+        AtLeast(oMf, 3)
+        Dim n = List.MaxRows
+        SheetHelper.aXta_Mve(List, 3, 1)
+        oMf.ToolsItem2MenuItem.PerformClick()
+        Dim Nav = Function() SheetHelper.qXta_Get(oMf.XtaNav1, 4, 1, 1, False)
+        Dim Shown = Function() SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, 1, 1, False)
+
+        ' A document of its own name on row 2, to see it loaded.
+        Db(1, "UPDATE TblAax SET qAnken=? WHERE qIdz=?", "二番目", SheetHelper.qXta_Idz(List, 2))
+        oMf.MarkNextMenuItem.PerformClick()
+        Assert.Equal("2/" & n, Nav())
+        Assert.Equal("二番目", Shown())
+        oMf.MarkLastMenuItem.PerformClick()
+        Assert.Equal(n & "/" & n, Nav())
+        Assert.Equal(SheetHelper.qXta_Idz(List, n), CurrentId())
+        oMf.MarkPreviousMenuItem.PerformClick()
+        Assert.Equal((n - 1) & "/" & n, Nav())
+        oMf.MarkJumpBackMenuItem.PerformClick()
+        Assert.Equal(Math.Max(1, n - 1 - BillingLoader.Local.JumpTargetAas) & "/" & n, Nav())
+        oMf.MarkFirstMenuItem.PerformClick()
+        Assert.Equal("1/" & n, Nav())
+        oMf.MarkJumpAheadMenuItem.PerformClick()
+        Assert.Equal(Math.Min(n, 1 + BillingLoader.Local.JumpTargetAas) & "/" & n, Nav())
+        oMf.ToolsItem1MenuItem.PerformClick()
+    End Sub
+
+    ' 7. Copy and move a document to group 2, delete one with and without the confirmation.
+    <Fact>
+    Public Sub CopyMoveAndDeleteADocument()
+        Dim oMf = OnList(2)
+        Dim n2 = Count(2)
+        OnList(1)
+        AtLeast(oMf, 4)
+        Dim n1 = Count(1)
+        SheetHelper.aXta_Mve(List, 3, 1)
+        Dim qIdz = CurrentId()
+        Db(1, "UPDATE TblAax SET qAnken=? WHERE qIdz=?", "複写元", qIdz)
+
+        PickInSelection(2)
+        DialogAnswerer.Answer("ＯＫ")
+        oMf.FileCopyMenuItem.PerformClick()
+        Assert.Equal(n1, Count(1))
+        Assert.Equal(n2 + 1, Count(2))
+        Assert.Equal(1, Db(2, "SELECT COUNT(*) FROM TblAax WHERE qAnken=? AND qIdz<>?", "複写元", qIdz))
+
+        PickInSelection(2)
+        DialogAnswerer.Answer("ＯＫ")
+        oMf.FileMoveMenuItem.PerformClick()
+        Assert.Equal(n1 - 1, Count(1))
+        Assert.Equal(n2 + 2, Count(2))
+        Assert.Equal(0, Db(1, "SELECT COUNT(*) FROM TblAax WHERE qIdz=?", qIdz))
+        Assert.Equal(n1 - 1, List.MaxRows)
+
+        ' 書類ファイル削除 asks when 一覧選択書類削除確認 is ticked, and not when it isn't.
+        oMf.DelimiterSetCheckBox.Checked = True
+        qIdz = CurrentId()
+        DialogAnswerer.Answer("キャンセル")
+        oMf.FileDownloadMenuItem.PerformClick()
+        Assert.Equal(n1 - 1, Count(1))
+        DialogAnswerer.Answer("ＯＫ")
+        oMf.FileDownloadMenuItem.PerformClick()
+        Assert.Equal(n1 - 2, Count(1))
+        Assert.Equal(0, Db(1, "SELECT COUNT(*) FROM TblAax WHERE qIdz=?", qIdz))
+        DialogAnswerer.Reset()
+        oMf.DelimiterSetCheckBox.Checked = False
+        oMf.FileDownloadToolButton.PerformClick()
+        Assert.Equal(n1 - 3, Count(1))
+        Assert.Empty(DialogAnswerer.Seen)
+        Assert.Equal(n1 - 3, List.MaxRows)
+        oMf.DelimiterSetCheckBox.Checked = True
+    End Sub
+
+    ' 7. 複数書類ファイル処理: copy, move and delete the rows picked in MultiFileSelectForm.
+    <Fact>
+    Public Sub CopyMoveAndDeleteSeveralDocuments()
+        Dim oMf = OnList(2)
+        Dim n2 = Count(2)
+        OnList(1)
+        AtLeast(oMf, 5)
+        Dim n1 = Count(1)
+        Dim PickRows = Sub() OnModal(Of MultiFileSelectForm)(Sub(f)
+                                                                 f.FileSheet.UIAddSelection(New Range(2, 0, 3, 1))
+                                                                 f.BtnEnt1.PerformClick()
+                                                             End Sub)
+        PickRows()
+        PickInSelection(2)
+        DialogAnswerer.Answer("ＯＫ")
+        oMf.FileCancelMenuItem.PerformClick()
+        Assert.Equal(n1, Count(1))
+        Assert.Equal(n2 + 2, Count(2))
+
+        PickRows()
+        PickInSelection(2)
+        DialogAnswerer.Answer("ＯＫ")
+        oMf.FileMaxMenuItem.PerformClick()
+        Assert.Equal(n1 - 2, Count(1))
+        Assert.Equal(n2 + 4, Count(2))
+
+        PickRows()
+        DialogAnswerer.Answer("ＯＫ")
+        oMf.FileDeleteExtMenuItem.PerformClick()
+        Assert.Equal(n1 - 4, Count(1))
+        Assert.Equal(n1 - 4, List.MaxRows)
+    End Sub
+
+    ' 8. Leaving an edited document asks to save: Cancel stays, No drops the edit, Yes saves.
+    <Fact>
+    Public Sub UnsavedChangeGuardOnLeavingADocument()
+        Dim oMf = OnList()
+        Dim qIdz = CurrentId()
+        Dim qOld = CStr(Db(1, "SELECT qAnken FROM TblAax WHERE qIdz=?", qIdz))
+        oMf.ToolsItem2MenuItem.PerformClick()
+        Dim Edit = Sub(q As String)
+                       SheetHelper.aXta_SetTxt(ScreenRouter.FilterForm.GeneralSheet, 1, 1, q, 1)
+                       AppStartup.Changed = True
+                   End Sub
+
+        Edit("取消")
+        DialogAnswerer.Answer("キャンセル")
+        oMf.ToolsItem1MenuItem.PerformClick()
+        Assert.Equal("aaf", AppStartup.AaaKind)
+        Assert.True(AppStartup.Changed)
+        Assert.Contains("保存しますか", DialogAnswerer.Seen.Last())
+
+        DialogAnswerer.Answer("いいえ")
+        oMf.ToolsItem1MenuItem.PerformClick()
+        Assert.Equal("aas", AppStartup.AaaKind)
+        Assert.Equal(qOld, Db(1, "SELECT qAnken FROM TblAax WHERE qIdz=?", qIdz))
+
+        oMf.ToolsItem2MenuItem.PerformClick()
+        Edit("保存済")
+        DialogAnswerer.Answer("はい")
+        oMf.ToolsItem1MenuItem.PerformClick()
+        Assert.Equal("aas", AppStartup.AaaKind)
+        Assert.False(AppStartup.Changed)
+        Assert.Equal("保存済", Db(1, "SELECT qAnken FROM TblAax WHERE qIdz=?", qIdz))
+    End Sub
+
+    ' 9. グループ変更 shows the picked group's documents; グループ情報表示 counts each group's.
+    <Fact>
+    Public Sub GroupChangeAndGroupInformation()
+        Dim oMf = OnList()
+        PickInSelection(2)
+        oMf.FileGroupMenuItem.PerformClick()
+        Assert.Equal(2, AppConfig.o1App.nGrpNow)
+        Assert.Equal(AppStartup.GroupNames(2), oMf.GroupLabel.Text)
+        Assert.Equal(Count(2), List.MaxRows)
+
+        Dim qCnt As String = Nothing
+        OnModal(Of GroupInfoForm)(Sub(f)
+                                      Dim dEnd = Now.AddSeconds(10)
+                                      Do While SheetHelper.qXta_Get(f.DataSheet, 2, 1, 1, False) = "" AndAlso Now < dEnd
+                                          Application.DoEvents()
+                                      Loop
+                                      qCnt = String.Join(",", Enumerable.Range(1, 3).Select(Function(g) SheetHelper.qXta_Get(f.DataSheet, 2, g, 1, False)))
+                                      f.Close()
+                                  End Sub)
+        oMf.ViewGroupMenuItem.PerformClick()
+        Assert.Equal(String.Join(",", Enumerable.Range(1, 3).Select(Function(g) Count(g).ToString())), qCnt)
+        OnList(1)
+    End Sub
+
+    ' 11. 編集 menu on each screen's sheet: copy and paste, delete and undo, cut, select all.
+    <Fact>
+    Public Sub EditMenuWorksOnEachScreensSheet()
+        Dim oMf = OnList()
+        For Each s In {(oMf.ToolsItem2MenuItem, CType(ScreenRouter.FilterForm, Form), ScreenRouter.FilterForm.GeneralSheet, 1),
+                       (oMf.ToolsItem3MenuItem, CType(ScreenRouter.OptionsForm, Form), ScreenRouter.OptionsForm.DetailSheet, 1),
+                       (oMf.ToolsItem4MenuItem, CType(ScreenRouter.MediaForm, Form), ScreenRouter.MediaForm.DataSheet, 3),
+                       (oMf.ToolsItem5MenuItem, CType(ScreenRouter.RouteForm, Form), ScreenRouter.RouteForm.ReportSheet, 2)}
+            Dim oXta = s.Item3, c = s.Item4
+            Dim Cell = Function(r As Integer) SheetHelper.qXta_Get(oXta, c, r, 1, False)
+            s.Item1.PerformClick()
+            s.Item2.ActiveControl = oXta
+            SheetHelper.aXta_SetTxt(oXta, c, 1, "複写元", 1)
+            SheetHelper.aXta_SetTxt(oXta, c, 2, "", 1)
+            SheetHelper.aXta_Mve(oXta, c, 1)
+            oMf.EditCopyMenuItem.PerformClick()
+            SheetHelper.aXta_Mve(oXta, c, 2)
+            oMf.EditPasteMenuItem.PerformClick()
+            Assert.Equal("複写元", Cell(2))
+            oMf.MnuEDel.PerformClick()
+            Assert.Equal("", Cell(2))
+            oMf.EditUndoMenuItem.PerformClick()
+            Assert.Equal("複写元", Cell(2))
+            oMf.EditCutMenuItem.PerformClick()
+            Assert.Equal("", Cell(2))
+            oMf.MnuEAll.PerformClick()
+            Assert.Equal(oXta.MaxRows * oXta.MaxColumns, DirectCast(oXta, DataGridView).SelectedCells.Count)
+        Next
+        AppStartup.Changed = False
+        oMf.ToolsItem1MenuItem.PerformClick()
+    End Sub
+
+    ' 10. 頁計 on 明細入力: PageTotalForm lists each page's amounts and the total row.
+    <Fact>
+    Public Sub PageTotalsShowTheDetailAmounts()
+        Dim oMf = OnList()
+        oMf.ToolsItem4MenuItem.PerformClick()
+        Dim oAam = ScreenRouter.MediaForm.DataSheet
+        SheetHelper.aXta_SetTxt(oAam, 3, 1, "ねじ", 1)
+        SheetHelper.aXta_SetNum(oAam, 5, 1, "3")
+        SheetHelper.aXta_SetNum(oAam, 7, 1, "100")
+        AppConfig.CalculateRowAmounts(True, True, -1)
+        Dim qRow As String = Nothing
+        OnModal(Of PageTotalForm)(Sub(f)
+                                      Dim oSmp = f.SummarySheet
+                                      qRow = oSmp.MaxRows & ":" & SheetHelper.qXta_Get(oSmp, 1, 1, 1, False) & "," & SheetHelper.qXta_Get(oSmp, 1, oSmp.MaxRows, 1, False)
+                                      f.BtnClo1.PerformClick()
+                                  End Sub)
+        oMf.SampleButton.PerformClick()
+        ' One page and the ＜全＞ row; 3 × 100 is the amount of both.
+        Assert.Equal("2:300,300", qRow)
+        AppStartup.Changed = False
+        oMf.ToolsItem1MenuItem.PerformClick()
+    End Sub
+
+    ' 10. 並べ替え: SortForm's first key (案件名, ascending) orders the list by TblAax.qAnken.
+    <Fact>
+    Public Sub SortOrdersTheListByTheChosenKey()
+        Dim oMf = OnList()
+        AtLeast(oMf, 3)
+        Dim nOld = {BillingLoader.Local.SortField1, BillingLoader.Local.SortField2, BillingLoader.Local.SortField3}
+        For i = 1 To List.MaxRows
+            Db(1, "UPDATE TblAax SET qAnken=? WHERE qIdz=?", "K" & (100 - i).ToString(), SheetHelper.qXta_Idz(List, i))
+        Next
+        OnModal(Of SortForm)(Sub(f)
+                                 SheetHelper.aXta_SetCbo(f.SortSheet, 1, 1, 3)
+                                 SheetHelper.aXta_SetCbo(f.SortSheet, 2, 1, 1)
+                                 SheetHelper.aXta_SetCbo(f.SortSheet, 1, 2, 2)
+                                 SheetHelper.aXta_SetCbo(f.SortSheet, 1, 3, 2)
+                                 f.BtnEnt1.PerformClick()
+                             End Sub)
+        Try
+            oMf.ViewSortMenuItem.PerformClick()
+            Assert.Equal(3, BillingLoader.Local.SortField1)
+            Assert.Equal(Db(1, "SELECT qIdz FROM TblAax ORDER BY qAnken LIMIT 1"), SheetHelper.qXta_Idz(List, 1))
+            Assert.Equal(Db(1, "SELECT qIdz FROM TblAax ORDER BY qAnken DESC LIMIT 1"), SheetHelper.qXta_Idz(List, List.MaxRows))
+        Finally
+            BillingLoader.Local.SortField1 = nOld(0) : BillingLoader.Local.SortField2 = nOld(1) : BillingLoader.Local.SortField3 = nOld(2)
+        End Try
+    End Sub
+
+    ' 10. 検索 / 次を検索 on the list: FindDialog's text moves the cursor to the next row holding it,
+    ' F3 to the one after (wrapping); a text found nowhere gives its message.
+    <Fact>
+    Public Sub FindAndFindNextOnTheList()
+        Dim oMf = OnList()
+        AtLeast(oMf, 4)
+        SheetHelper.aXta_SetTxt(List, 3, 2, "探し物A", 1)
+        SheetHelper.aXta_SetTxt(List, 3, 4, "探し物B", 1)
+        SheetHelper.aXta_Mve(List, 3, 1)
+        Dim Ask = Sub(q As String) OnModal(Of FindDialog)(Sub(f)
+                                                              f.TxtFnd1.Text = q
+                                                              f.BtnEnt1.PerformClick()
+                                                          End Sub)
+        Ask("探し物")
+        oMf.EditFindMenuItem.PerformClick()
+        Assert.Equal(2, List.ActivePosition.Row + 1)
+        oMf.EditFindNextMenuItem.PerformClick()
+        Assert.Equal(4, List.ActivePosition.Row + 1)
+        oMf.FindNextToolButton.PerformClick()
+        Assert.Equal(2, List.ActivePosition.Row + 1)
+
+        Ask("どこにもない語")
+        DialogAnswerer.Answer("ＯＫ")
+        oMf.FindToolButton.PerformClick()
+        Assert.Equal(2, List.ActivePosition.Row + 1)
+        Assert.Contains("検索文字列が見つかりません", DialogAnswerer.Seen.Last())
+        AppConfig.Find.FindText1 = ""
+    End Sub
+
+    ' 4. 最新の情報に更新 reads the list again from TblAax (a row added behind its back shows up).
+    <Fact>
+    Public Sub RefreshReadsTheListAgain()
+        Dim oMf = OnList()
+        AtLeast(oMf, 2)
+        Dim n = List.MaxRows
+        Dim qIdz = SheetHelper.qXta_Idz(List, 1)
+        Db(1, "INSERT INTO TblAax SELECT * FROM TblAax WHERE qIdz=?", qIdz)
+        Db(1, "UPDATE TblAax SET qIdz='9999999999999999', qClpAas=replace(qClpAas, ?, '9999999999999999') WHERE rowid=(SELECT MAX(rowid) FROM TblAax)", qIdz)
+        DialogAnswerer.Answer("ＯＫ")
+        oMf.ViewRefreshMenuItem.PerformClick()
+        Assert.Equal(n + 1, List.MaxRows)
+        Assert.Equal("9999999999999999", SheetHelper.qXta_Idz(List, n + 1))
+    End Sub
+
+End Class
