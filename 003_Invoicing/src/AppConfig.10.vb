@@ -475,6 +475,9 @@ aZzc_Nbx_Exit:
                     '標準プリンタを設定
                     Dim ps As New Printing.PrinterSettings
                     ps = oXpv.PreviewPane.PrinterSettings
+                    ' The printer picked by ChangePrinter (kept in q0PrtNme, as the system default
+                    ' can't be switched here) is the one printed on.
+                    If MessageDialogs.q0PrtNme <> "" Then ps.PrinterName = MessageDialogs.q0PrtNme
                     Dim pk As Printing.PaperKind = oXpd.PageLayout.PageSettings.PaperKind
                     With ps
                         'PageSettingsのPaperSizeを取得

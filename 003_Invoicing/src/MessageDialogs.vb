@@ -752,10 +752,12 @@ Partial Public Module MessageDialogs
 
     ''' <summary>
     ''' Splits one row of clip text into its cells: qRetAry(1) to qRetAry(nRetColS), index 0
-    ''' unused. An empty text gives nRetColS = -1 and qRetAry with the single empty slot 0.
+    ''' unused. An empty text gives nRetColS = -1 and qRetAry with the single empty slot 0. The
+    ''' line break that closes a row of clip text is not part of its last cell.
     ''' </summary>
     Sub a_ClpAryCol(ByVal qClp As String, ByRef nRetColS As Integer, ByRef qRetAry() As String)
         Dim qCel() As String
+        If qClp IsNot Nothing AndAlso qClp.EndsWith(vbCrLf) Then qClp = qClp.Substring(0, qClp.Length - 2)
         If qClp Is Nothing OrElse qClp = "" Then
             nRetColS = -1
             qRetAry = New String(0) {""}
@@ -769,10 +771,12 @@ Partial Public Module MessageDialogs
     End Sub
 
     ''' <summary>
-    ''' Number of rows in clip text (the same rows a_ClpAryRow gives); 0 for an empty text.
+    ''' Number of rows in clip text; 0 for an empty text. The line break that closes every row
+    ''' of clip text starts no further row.
     ''' </summary>
     Function n_ClpRowS(ByVal qClp As String) As Integer
         If qClp Is Nothing OrElse qClp = "" Then Return 0
+        If qClp.EndsWith(vbLf) Then qClp = qClp.Substring(0, qClp.Length - If(qClp.EndsWith(vbCrLf), 2, 1))
         Return qZz_Lin(qClp).Length
     End Function
 

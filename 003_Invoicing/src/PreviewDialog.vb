@@ -42,6 +42,9 @@ Public Class PreviewDialog
 
         PrintComposer.RenderDocument(XpvPrv1, XpdPrv1)                      '書類の作成
         XpvPrv1.Document = XpdPrv1
+        ' With プレビュ倍率指定 ticked on the print options the preview opens at the zoom kept from
+        ' the last preview; otherwise the control fits the page itself.
+        If BillingLoader.Local.bPrvCustom Then XpvPrv1.PreviewPane.ZoomFactor = BillingLoader.Local.dPrvZoom
 
         Me.Cursor = System.Windows.Forms.Cursors.Default
 
@@ -49,6 +52,13 @@ Public Class PreviewDialog
         BtnPrt1.Focus()
 
         aZzc_Msg(False, "しばらくお待ちください…")                          'ﾒｯｾｰｼﾞ表示制御
+
+    End Sub
+
+    Private Sub PreviewDialog_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+
+        ' The zoom the user left the preview at is kept for the next one (saved with the local file).
+        If BillingLoader.Local.bPrvCustom Then BillingLoader.Local.dPrvZoom = XpvPrv1.PreviewPane.ZoomFactor
 
     End Sub
 

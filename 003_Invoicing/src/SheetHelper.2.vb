@@ -88,14 +88,15 @@ Partial Public Module SheetHelper
 
     ''' <summary>
     ''' Makes a cell (or a column with nRow -1) a text cell: bIme switches the Japanese input on,
-    ''' nLen is the maximum length (0: no limit), bLck locks it.
+    ''' nLen is the maximum length (0: no limit), bAsc keeps it to half-width characters.
     ''' </summary>
-    Public Sub aXta_FmtTxt(ByVal oXta As Sheet, ByVal nCol As Integer, ByVal nRow As Integer, ByVal bIme As Boolean, ByVal nLen As Integer, ByVal bLck As Boolean)
+    Public Sub aXta_FmtTxt(ByVal oXta As Sheet, ByVal nCol As Integer, ByVal nRow As Integer, ByVal bIme As Boolean, ByVal nLen As Integer, ByVal bAsc As Boolean)
         Dim oFmt As New XtaFmt
         oFmt.nKnd = 1
         oFmt.bIme = bIme
         oFmt.nLen = nLen
-        aXtaFmtSet(oXta, nCol, nRow, oFmt, bLck)
+        oFmt.bAsc = bAsc
+        aXtaFmtSet(oXta, nCol, nRow, oFmt, False)
     End Sub
 
     ''' <summary>

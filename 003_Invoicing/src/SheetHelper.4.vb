@@ -32,6 +32,7 @@ Partial Public Module SheetHelper
         Public jMax As Decimal
         Public bZero As Boolean
         Public bRit As Boolean
+        Public bAsc As Boolean
     End Class
 
     Private ReadOnly o2XtaInf As New ConditionalWeakTable(Of Sheet, XtaInf)
@@ -358,7 +359,9 @@ Partial Public Module SheetHelper
         qNew = qTxt
         Select Case oFmt.nKnd
             Case 1
-                If oFmt.nLen > 0 AndAlso qTxt.Length > oFmt.nLen Then qNew = qTxt.Substring(0, oFmt.nLen)
+                ' Half-width alphanumeric cells (passwords, the machine name) keep only half-width characters.
+                If oFmt.bAsc Then qNew = New String(StrConv(qNew, VbStrConv.Narrow).Where(Function(c) AscW(c) < 128).ToArray())
+                If oFmt.nLen > 0 AndAlso qNew.Length > oFmt.nLen Then qNew = qNew.Substring(0, oFmt.nLen)
             Case 2
                 If bXtaNum(qTxt, jVal) Then
                     jVal = Math.Round(jVal, oFmt.nDec, MidpointRounding.AwayFromZero)

@@ -1512,11 +1512,16 @@ Namespace GrapeCity.Win.ElTabelleSheet
                 e.Handled = True
                 Exit Sub
             End If
-            Dim oInf As CellInfo = TryCast(MyBase.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag, CellInfo)
+            Dim oCel As DataGridViewCell = MyBase.Rows(e.RowIndex).Cells(e.ColumnIndex)
+            Dim oInf As CellInfo = TryCast(oCel.Tag, CellInfo)
             Dim bAct As Boolean = m_oActBdr IsNot Nothing AndAlso CurrentCellAddress.X = e.ColumnIndex AndAlso CurrentCellAddress.Y = e.RowIndex
-            If (oInf Is Nothing OrElse (oInf.Border(0) Is Nothing AndAlso oInf.Border(1) Is Nothing AndAlso oInf.Border(2) Is Nothing AndAlso oInf.Border(3) Is Nothing)) AndAlso Not bAct Then Exit Sub
-            e.Paint(e.ClipBounds, DataGridViewPaintParts.All)
+            ' Mono's text box cell draws no text when a line is taller than the cell less its
+            ' borders and 3 pixels (a 9 pt Latin line in an 18 pixel row): the sheet draws it.
+            Dim bTxt As Boolean = TypeOf oCel Is DataGridViewTextBoxCell AndAlso Not oCel.IsInEditMode AndAlso (e.PaintParts And DataGridViewPaintParts.ContentForeground) <> 0
+            If (oInf Is Nothing OrElse (oInf.Border(0) Is Nothing AndAlso oInf.Border(1) Is Nothing AndAlso oInf.Border(2) Is Nothing AndAlso oInf.Border(3) Is Nothing)) AndAlso Not bAct AndAlso Not bTxt Then Exit Sub
+            e.Paint(e.ClipBounds, If(bTxt, e.PaintParts And Not DataGridViewPaintParts.ContentForeground, DataGridViewPaintParts.All))
             Dim rc As Rectangle = e.CellBounds
+            If bTxt Then aPaintTxt(e)
             If oInf IsNot Nothing Then
                 aLine(e.Graphics, oInf.Border(0), rc.Left, rc.Top, rc.Left, rc.Bottom - 1)
                 aLine(e.Graphics, oInf.Border(1), rc.Left, rc.Top, rc.Right - 1, rc.Top)
@@ -1529,6 +1534,22 @@ Namespace GrapeCity.Win.ElTabelleSheet
                 End Using
             End If
             e.Handled = True
+        End Sub
+
+        ' The text of a text box cell, over the whole cell (within its grid lines), in its style.
+        Private Shared Sub aPaintTxt(ByVal e As DataGridViewCellPaintingEventArgs)
+            Dim q As String = If(e.FormattedValue Is Nothing, "", e.FormattedValue.ToString)
+            If q = "" Then Exit Sub
+            Dim oSty As DataGridViewCellStyle = e.CellStyle
+            Dim flg As TextFormatFlags = TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPrefix Or TextFormatFlags.EndEllipsis
+            flg = flg Or If(oSty.WrapMode = DataGridViewTriState.True, TextFormatFlags.WordBreak, TextFormatFlags.SingleLine)
+            Select Case eAlign(oSty.Alignment)
+                Case AlignHorizontal.Center : flg = flg Or TextFormatFlags.HorizontalCenter
+                Case AlignHorizontal.Right : flg = flg Or TextFormatFlags.Right
+            End Select
+            Dim rc As New Rectangle(e.CellBounds.Left, e.CellBounds.Top, e.CellBounds.Width - 1, e.CellBounds.Height - 1)
+            Dim c As Color = If((e.State And DataGridViewElementStates.Selected) <> 0, oSty.SelectionForeColor, oSty.ForeColor)
+            TextRenderer.DrawText(e.Graphics, q, oSty.Font, rc, c, flg)
         End Sub
 
         Private Shared Sub aLine(ByVal g As Graphics, ByVal oLin As BorderLine, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer)

@@ -1,0 +1,320 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GrapeCity.Win.ElTabelleSheet
+Imports Invoicing
+
+' Masters (issue 14): register, call and edit from the main window's menus and toolbar, the
+' master list screen (MasterForm) and its buttons, the .msx files and TblMas, the trial's limit.
+Public Class MasterTests
+
+    ' The main window of a hyper-edition trial (categories on, 50 masters) on screen qKnd.
+    Private Shared Function Open(qKnd As String) As MainForm
+        ProgramFixture.StartTrial("hyp")
+        Dim oMf = ProgramFixture.ShowMainWindow()
+        Select Case qKnd
+            Case "aaf" : oMf.ToolsItem2MenuItem.PerformClick()
+            Case "aam" : oMf.ToolsItem4MenuItem.PerformClick()
+        End Select
+        Application.DoEvents()
+        DialogAnswerer.Reset()
+        BillingLoader.Local.MasLearn = False
+        Return oMf
+    End Function
+
+    ' The .msx file of master kind nKnd (category nCtg for detail-row masters).
+    Private Shared Function Msx(nKnd As Integer, Optional nCtg As Integer = 0) As String
+        BillingLoader.Master.nKnd = nKnd
+        Return AppConfig.BuildMasterFilePath(nCtg, False)
+    End Function
+
+    Private Shared Function Decoded(qPth As String) As String
+        Return MessageDialogs.q_PwdDec(File.ReadAllText(qPth))
+    End Function
+
+    ' A general master saved as the program saves it.
+    Private Shared Sub SaveGeneral(nKnd As Integer, ParamArray qRow() As String)
+        BillingLoader.Master.nKnd = nKnd : BillingLoader.Master.nCtg = 0
+        BillingLoader.Master.qClpAll = String.Concat(qRow.Select(Function(q) q & vbCrLf))
+        Assert.True(BillingLoader.SaveFile("mas", ""))
+    End Sub
+
+    ' Runs oAct on dialog T once it is up and filled (oRdy), from within its modal loop.
+    Private Shared Sub WhenUp(Of T As Form)(oRdy As Func(Of T, Boolean), oAct As Action(Of T))
+        Dim oTmr As New Timer With {.Interval = 100}
+        AddHandler oTmr.Tick,
+            Sub()
+                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso oRdy(x))
+                If f Is Nothing Then Return
+                oTmr.Stop()
+                oAct(f)
+            End Sub
+        oTmr.Start()
+    End Sub
+
+    Private Shared Sub OnMaster(oAct As Action(Of MasterForm))
+        WhenUp(Of MasterForm)(Function(f) f.MasterSheet.Visible, oAct)
+    End Sub
+
+    ' The file name typed into the data in/out dialog and 決定 pressed.
+    Private Shared Sub OnDataIo(qPth As String)
+        WhenUp(Of DataIoForm)(Function(f) f.DataSheet.Visible,
+            Sub(f)
+                SheetHelper.aXta_SetTxt(f.DataSheet, 1, 1, qPth, 1)
+                f.BtnEnt1.PerformClick()
+            End Sub)
+    End Sub
+
+    ' A click on a button cell (1-based column and row), as the sheet reports it.
+    Private Shared Sub Press(oXta As Sheet, nCol As Integer, nRow As Integer)
+        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance) _
+            .Invoke(oXta, New Object() {New DataGridViewCellEventArgs(nCol - 1, nRow - 1)})
+    End Sub
+
+    Private Shared Function Rows(oXta As Sheet) As String
+        Return SheetHelper.qXta_Clp(oXta, 1, 1, 1, oXta.MaxRows, 1)
+    End Function
+
+    ' Job 3 with job 1's register: マスタ登録 (Shift+F4) on the format screen's 書類案件名 puts the
+    ' cell's text in front of the master and writes it encoded to mib6xm1000.msx; after a restart
+    ' the master is read back from that file. Without a file the master comes from TblMas.
+    <Fact>
+    Public Sub RegisteredMasterIsSavedEncodedAndReadBackAfterRestart()
+        Dim oMf = Open("aaf")
+        Dim oGen = ScreenRouter.FilterForm.GeneralSheet
+        Dim qMsx = Msx(1000)
+        File.Delete(qMsx)
+        ScreenRouter.FilterForm.ActiveControl = oGen
+        For Each q In {"案件Ａ", "案件Ｂ"}
+            SheetHelper.aXta_SetTxt(oGen, 1, 1, q, 1)
+            SheetHelper.aXta_Mve(oGen, 1, 1)
+            DialogAnswerer.Answer("ＯＫ")
+            oMf.UtilityReadMenuItem.PerformClick()                              'マスタ登録
+        Next
+        DialogAnswerer.Reset()
+        Assert.DoesNotContain("案件", File.ReadAllText(qMsx))
+        Assert.Equal("案件Ｂ" & vbCrLf & "案件Ａ" & vbCrLf, Decoded(qMsx))
+
+        BillingLoader.Master.qClpAll = "" : BillingLoader.Master.nRowS = 0
+        ProgramFixture.StartTrial("hyp")
+        BillingLoader.Master.nKnd = 1000 : BillingLoader.Master.nCtg = 0
+        Assert.True(BillingLoader.LoadFile("mas", ""))
+        Assert.Equal(2, BillingLoader.Master.nRowS)
+        Assert.Equal("案件Ｂ" & vbCrLf & "案件Ａ" & vbCrLf, BillingLoader.Master.qClpAll)
+
+        File.Delete(Msx(1001))
+        Sql("DELETE FROM TblMas WHERE [nKnd]=?;", 1001)
+        Sql("INSERT INTO TblMas VALUES (?,?,?,?,?,?,?,?,?,?);", "1", 1001, 0, 2, 0, "覚書甲" & vbCrLf & "覚書乙", "", "", 0, 0)
+        BillingLoader.Master.nKnd = 1001 : BillingLoader.Master.nCtg = 0
+        Assert.True(BillingLoader.LoadFile("mas", ""))
+        Assert.Equal(2, BillingLoader.Master.nRowS)
+        Assert.Equal("覚書甲" & vbCrLf & "覚書乙" & vbCrLf, BillingLoader.Master.qClpAll)
+        Sql("DELETE FROM TblMas WHERE [nKnd]=?;", 1001)
+    End Sub
+
+    ' A statement on the main database, through the program's OleDb classes.
+    Private Shared Sub Sql(qSql As String, ParamArray oVal() As Object)
+        Dim oAsm = GetType(AccessDb).Assembly
+        Dim oCon As Object = Activator.CreateInstance(oAsm.GetType("System.Data.OleDb.OleDbConnection"))
+        Assert.True(AccessDb.bMdb_Open(oCon, AppStartup.FileNames(0), "<DB_PASSWORD>", 0, ""))
+        Dim oCmd As Object = Activator.CreateInstance(oAsm.GetType("System.Data.OleDb.OleDbCommand"))
+        oCmd.Connection = oCon
+        oCmd.CommandText = qSql
+        For i = 0 To oVal.Length - 1
+            oCmd.Parameters.AddWithValue("@p" & i, oVal(i))
+        Next
+        oCmd.ExecuteNonQuery()
+        oCon.Close()
+    End Sub
+
+    ' The trial's 50 masters: the 51st registration is refused with the limit message and the
+    ' file keeps its 50 rows.
+    <Fact>
+    Public Sub TrialRefusesTheFiftyFirstMaster()
+        ProgramFixture.StartTrial("hyp")
+        Assert.Equal(50, AppConfig.o1Max.nMasS)
+        SaveGeneral(1002, Enumerable.Range(1, 50).Select(Function(n) "覚書" & n).ToArray)
+        DialogAnswerer.Reset()
+        DialogAnswerer.Answer("ＯＫ")
+        BillingLoader.Master.Price = 2
+        AppConfig.ConfigureMaster("aaf1", 1, 3, 0, "", "五十一")
+        Assert.Contains(DialogAnswerer.Seen, Function(q) q.Contains("最大マスタ登録数（50）"))
+        DialogAnswerer.Reset()
+        Assert.Equal(50, MessageDialogs.n_ClpRowS(Decoded(Msx(1002))))
+        Assert.DoesNotContain("五十一", Decoded(Msx(1002)))
+    End Sub
+
+    ' Job 2's pick with job 1's call: マ呼 (toolbar) and F4 (menu) open the list; a filter keeps
+    ' the matching row and 決定 puts it into the calling cell; clearing the filter and a
+    ' double-click on another row pick that one; 取消 leaves the cell alone; an empty master
+    ' says so and opens nothing.
+    <Fact>
+    Public Sub CallPicksTheChosenRowIntoTheCallingCell()
+        Dim oMf = Open("aaf")
+        Dim oGen = ScreenRouter.FilterForm.GeneralSheet
+        File.Delete(Msx(1001))
+        SaveGeneral(1000, "甲", "乙", "丙")
+        ScreenRouter.FilterForm.ActiveControl = oGen
+
+        SheetHelper.aXta_Mve(oGen, 1, 1)
+        OnMaster(Sub(f)
+                     SheetHelper.aXta_SetCbo(f.MasterSheet, 1, 2, 1)
+                     SheetHelper.aXta_SetTxt(f.MasterSheet, 3, 2, "乙", 1)
+                     Press(f.MasterSheet, 4, 2)                                 '抽出実行
+                     Assert.Equal(1, f.XtaGen1.MaxRows)
+                     f.BtnEnt1.PerformClick()                                   '決定
+                 End Sub)
+        Press(oGen, 2, 1)                                                       '呼出 of 書類案件名
+        Assert.Equal("乙", SheetHelper.qXta_Get(oGen, 1, 1, 1, False))
+
+        OnMaster(Sub(f)
+                     SheetHelper.aXta_SetCbo(f.MasterSheet, 1, 2, 1)
+                     SheetHelper.aXta_SetTxt(f.MasterSheet, 3, 2, "丁", 1)
+                     Press(f.MasterSheet, 4, 2)                                 '抽出実行: none
+                     Assert.False(f.BtnEnt1.Enabled)
+                     Press(f.MasterSheet, 5, 2)                                 '抽出クリア
+                     Assert.Equal(3, f.XtaGen1.MaxRows)
+                     SheetHelper.aXta_Mve(f.XtaGen1, 1, 3)
+                     GetType(DataGridView).GetMethod("OnCellMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance) _
+                         .Invoke(f.XtaGen1, New Object() {New DataGridViewCellMouseEventArgs(0, 2, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0))})
+                 End Sub)
+        oMf.UtilityScanMenuItem.PerformClick()                                  'マスタ呼出 F4
+        Assert.Equal("丙", SheetHelper.qXta_Get(oGen, 1, 1, 1, False))
+
+        OnMaster(Sub(f) f.BtnEsc1.PerformClick())                               '取消
+        oMf.UtilityScanMenuItem.PerformClick()
+        Assert.False(BillingLoader.Master.bEnt)
+        Assert.Equal("丙", SheetHelper.qXta_Get(oGen, 1, 1, 1, False))
+
+        SheetHelper.aXta_Mve(oGen, 1, 2)
+        DialogAnswerer.Answer("ＯＫ")
+        oMf.UtilityScanMenuItem.PerformClick()
+        Assert.Contains(DialogAnswerer.Seen, Function(q) q.Contains("書類覚書１ のデータがありません"))
+        DialogAnswerer.Reset()
+    End Sub
+
+    ' Job 2's editing with job 1's edit (Ctrl+M): sort, tidy (blanks and repeats), add, move up,
+    ' delete, sort descending, save; then delete all and close without saving keeps the file.
+    <Fact>
+    Public Sub EditScreenButtonsChangeAndSaveTheMaster()
+        Dim oMf = Open("aaf")
+        Dim oGen = ScreenRouter.FilterForm.GeneralSheet
+        SaveGeneral(1001, "b", "a", "", "a", "c")
+        ScreenRouter.FilterForm.ActiveControl = oGen
+        SheetHelper.aXta_Mve(oGen, 1, 2)
+        OnMaster(Sub(f)
+                     Dim oXta = f.XtaGen1
+                     SheetHelper.aXta_SetCbo(f.MasterSheet, 1, 1, 1)
+                     Press(f.MasterSheet, 4, 1)                                 '昇順
+                     DialogAnswerer.Answer("ＯＫ", "ＯＫ")
+                     Press(f.MasterSheet, 1, 5)                                 '整理
+                     Assert.Equal("a" & vbCrLf & "b" & vbCrLf & "c" & vbCrLf, Rows(oXta))
+                     Press(f.MasterSheet, 3, 4)                                 '行追加
+                     SheetHelper.aXta_SetTxt(oXta, 1, 4, "d", 1)
+                     SheetHelper.aXta_Mve(oXta, 1, 4)
+                     Press(f.MasterSheet, 4, 4)                                 '上移動
+                     SheetHelper.aXta_Mve(oXta, 1, 1)
+                     SheetHelper.aXta_SetBol(f.MasterSheet, 3, 5, False)
+                     Press(f.MasterSheet, 2, 4)                                 '行削除
+                     Press(f.MasterSheet, 1, 4)                                 '行挿入
+                     Assert.Equal(vbCrLf & "b" & vbCrLf & "d" & vbCrLf & "c" & vbCrLf, Rows(oXta))
+                     Press(f.MasterSheet, 5, 1)                                 '降順
+                     DialogAnswerer.Answer("ＯＫ")
+                     f.BtnSve1.PerformClick()                                   '保存
+                     DialogAnswerer.Answer("ＯＫ", "いいえ")
+                     Press(f.MasterSheet, 6, 4)                                 '全行削除
+                     Assert.Equal(vbCrLf, Rows(oXta))
+                     f.BtnClo1.PerformClick()                                   '閉じる
+                 End Sub)
+        oMf.UtilitySearchMenuItem.PerformClick()                                'マスタ編集 Ctrl+M
+        DialogAnswerer.Reset()
+        Assert.Equal("d" & vbTab & vbCrLf & "c" & vbTab & vbCrLf & "b" & vbTab & vbCrLf, Decoded(Msx(1001)))
+    End Sub
+
+    ' Job 2's export and import: the list goes out as Shift-JIS text through the data in/out
+    ' dialog and comes back in after the rows were deleted.
+    <Fact>
+    Public Sub ExportAndImportAMasterAsShiftJisText()
+        Dim oMf = Open("aaf")
+        Dim oGen = ScreenRouter.FilterForm.GeneralSheet
+        Dim qTxt = Path.Combine(MessageDialogs.q_AppPth(True), "mastest.txt")
+        File.Delete(qTxt)
+        SaveGeneral(1003, "請求甲", "請求乙")
+        BillingLoader.Local.bExpHed = False
+        ScreenRouter.FilterForm.ActiveControl = oGen
+        SheetHelper.aXta_Mve(oGen, 1, 4)
+        OnMaster(Sub(f)
+                     OnDataIo(qTxt)
+                     DialogAnswerer.Answer("ＯＫ")
+                     Press(f.MasterSheet, 5, 5)                                 'エクスポート
+                     DialogAnswerer.Answer("ＯＫ")
+                     Press(f.MasterSheet, 6, 4)                                 '全行削除
+                     OnDataIo(qTxt)
+                     DialogAnswerer.Answer("ＯＫ")
+                     Press(f.MasterSheet, 4, 5)                                 'インポート
+                     DialogAnswerer.Answer("ＯＫ")
+                     f.BtnSve1.PerformClick()
+                     f.BtnClo1.PerformClick()
+                 End Sub)
+        oMf.UtilitySearchMenuItem.PerformClick()
+        DialogAnswerer.Reset()
+        Dim qSjis = System.Text.Encoding.GetEncoding("shift_jis").GetString(File.ReadAllBytes(qTxt))
+        Assert.StartsWith("請求甲" & vbTab & vbCrLf & "請求乙" & vbTab & vbCrLf, qSjis)
+        Assert.Equal("請求甲" & vbTab & vbCrLf & "請求乙" & vbTab & vbCrLf, Decoded(Msx(1003)))
+    End Sub
+
+    ' Job 1 on the detail screen with categories: マスタ登録 asks for the category and keeps the
+    ' row in that category's file; マスタ呼出 asks again and pastes the row into the current row.
+    <Fact>
+    Public Sub DetailRowRegisteredInACategoryIsCalledIntoAnotherRow()
+        Dim oMf = Open("aam")
+        Dim oAam = ScreenRouter.MediaForm.DataSheet
+        oMf.DelimitedCheckBox.Checked = False
+        For i = 1 To AppConfig.nZzc_AamRowS(False)
+            SheetHelper.aXta_Mve(oAam, 3, 1) : AppConfig.aZzc_AamRowDel1()
+        Next
+        BillingLoader.Local.Category = 2
+        File.Delete(Msx(3001, 2))
+        ScreenRouter.MediaForm.ActiveControl = oAam
+        SheetHelper.aXta_SetTxt(oAam, 3, 1, "ねじ", 1)
+        SheetHelper.aXta_SetTxt(oAam, 5, 1, "10", 1)
+        SheetHelper.aXta_SetTxt(oAam, 7, 1, "105", 1)
+        SheetHelper.aXta_Mve(oAam, 3, 1)
+        DialogAnswerer.Answer("決定", "ＯＫ")                                   'category, done
+        oMf.UtilityReadMenuItem.PerformClick()                                  'マスタ登録
+        DialogAnswerer.Reset()
+        Assert.StartsWith("2" & vbTab & AppStartup.AamPropTexts(1) & vbTab & "ねじ", Decoded(Msx(3001, 2)))
+
+        SheetHelper.aXta_Mve(oAam, 3, 2)
+        DialogAnswerer.Answer("決定")
+        OnMaster(Sub(f) f.BtnEnt1.PerformClick())
+        oMf.UtilityScanMenuItem.PerformClick()                                  'マスタ呼出
+        DialogAnswerer.Reset()
+        Assert.Equal({"ねじ", "10", "105", "1050"}, {3, 5, 7, 8}.Select(Function(c) SheetHelper.qXta_Get(oAam, c, 2, 1, False)).ToArray)
+    End Sub
+
+    ' The customer-master commands on the cover screen: 顧客マスタ登録 keeps the cover's rows 1-12
+    ' as one customer; 顧客マスタ呼出 puts the chosen customer back into those rows.
+    <Fact>
+    Public Sub CustomerMasterKeepsAndRestoresTheCoverRows()
+        Dim oMf = Open("aam")
+        oMf.ToolsItem3MenuItem.PerformClick()                                   '表書入力
+        Application.DoEvents()
+        Dim oAao = ScreenRouter.OptionsForm.DetailSheet
+        File.Delete(Msx(2000))
+        Dim qVal = Enumerable.Range(1, 12).Select(Function(n) "顧客" & n).ToArray
+        For n = 1 To 12
+            SheetHelper.aXta_SetTxt(oAao, 1, n, qVal(n - 1), 1)
+        Next
+        DialogAnswerer.Answer("ＯＫ")
+        oMf.UtilityKeyRemoveMenuItem.PerformClick()                             '顧客マスタ登録
+        DialogAnswerer.Reset()
+        For n = 1 To 12
+            SheetHelper.aXta_SetTxt(oAao, 1, n, "", 1)
+        Next
+        OnMaster(Sub(f) f.BtnEnt1.PerformClick())
+        oMf.UtilityKeyCopyMenuItem.PerformClick()                               '顧客マスタ呼出
+        Assert.Equal(qVal, Enumerable.Range(1, 12).Select(Function(n) SheetHelper.qXta_Get(oAao, 1, n, 1, False)).ToArray)
+    End Sub
+
+End Class

@@ -1,0 +1,328 @@
+Imports System.Windows.Forms
+Imports GrapeCity.Win.ElTabelleSheet
+Imports Invoicing
+
+' Settings, password, help and information (issue 17): 初期値設定, 項目設定, 簡易パスワード設定,
+' the format screen's choices, バージョン情報, データ容量表示, help, folders and e-stamps.
+Public Class SettingsTests
+
+    ' Runs fAct on the modal form of type T once it is shown and ready, while the caller's click
+    ' is still running.
+    Private Shared Sub WhenShown(Of T As Form)(fReady As Func(Of T, Boolean), fAct As Action(Of T))
+        Dim oTmr As New Timer With {.Interval = 200}
+        AddHandler oTmr.Tick,
+            Sub()
+                Dim oFrm = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                If oFrm Is Nothing OrElse Not oFrm.Visible OrElse Not fReady(oFrm) Then Return
+                oTmr.Stop()
+                fAct(oFrm)
+            End Sub
+        oTmr.Start()
+    End Sub
+
+    ' Types the texts into column 1 of a sheet, one row each, from row 1.
+    Private Shared Sub Put(oXta As Sheet, ParamArray qTxt() As String)
+        For i = 0 To qTxt.Length - 1
+            SheetHelper.aXta_SetTxt(oXta, 1, i + 1, qTxt(i), 1)
+        Next
+    End Sub
+
+    ' 簡易パスワード設定 from the menu with the current, new and confirmation passwords; pressed
+    ' 決定 (or パスワード削除 when bDel) once per row set.
+    ' Set when a password row of 簡易パスワード設定 was locked.
+    Private Shared bPwdLck As Boolean
+
+    Private Shared Sub SavePassword(oMf As MainForm, bDel As Boolean, ParamArray qRows()() As String)
+        WhenShown(Of PasswordForm)(Function(f) f.SaveSheet.Visible,
+            Sub(f)
+                bPwdLck = bPwdLck OrElse DirectCast(f.SaveSheet, DataGridView).Rows.Cast(Of DataGridViewRow).Any(Function(r) r.Cells(0).ReadOnly)
+                For Each qRow In qRows
+                    Put(f.SaveSheet, qRow)
+                    If bDel Then f.DeletePasswordButton.PerformClick() Else f.BtnEnt1.PerformClick()
+                Next
+            End Sub)
+        oMf.MenuPwdItem.PerformClick()
+    End Sub
+
+    ' The password check of the start with the passwords typed in turn; True when it let in.
+    Private Shared Function StartCheck(ParamArray qPwd() As String) As Boolean
+        WhenShown(Of PasswordForm)(Function(f) f.CheckSheet.Visible,
+            Sub(f)
+                For Each q In qPwd
+                    SheetHelper.aXta_SetTxt(f.CheckSheet, 1, 2, q, 1)
+                    f.BtnEnt1.PerformClick()
+                Next
+                If f.Visible Then f.BtnEsc1.PerformClick()
+            End Sub)
+        Return AppConfig.HandlePassword("chk")
+    End Function
+
+    <Fact>
+    Public Sub PasswordIsSetChangedDeletedAndAskedAtStart()
+        bPwdLck = False
+        Try
+            Dim oMf = MainWindow("hyp")
+            DialogAnswerer.Reset()
+            ' Set: a confirmation that differs is refused, then the matching one is saved.
+            DialogAnswerer.Answer("ＯＫ", "ＯＫ")
+            SavePassword(oMf, False, {"", "abc1", "abc2"}, {"", "abc1", "abc1"})
+            Assert.Contains("新しいパスワードと確認用パスワードが違います", DialogAnswerer.Seen(0))
+            Assert.Contains("正常に保存しました", DialogAnswerer.Seen(1))
+            ' The start asks for it: a wrong one refuses, 終了 ends; the right one lets in.
+            DialogAnswerer.Answer("ＯＫ")
+            Assert.False(StartCheck("abc9"))
+            Assert.True(StartCheck("abc1"))
+            ' Change: the old password is asked for.
+            DialogAnswerer.Reset()
+            DialogAnswerer.Answer("ＯＫ", "ＯＫ")
+            SavePassword(oMf, False, {"abc9", "xyz2", "xyz2"}, {"abc1", "xyz2", "xyz2"})
+            Assert.Contains("現在のパスワードが違います", DialogAnswerer.Seen(0))
+            Assert.True(StartCheck("xyz2"))
+            ' Delete: after it the start asks for nothing.
+            DialogAnswerer.Reset()
+            DialogAnswerer.Answer("ＯＫ", "ＯＫ")
+            SavePassword(oMf, True, {"xyz2", "", ""})
+            Assert.Contains("パスワードを削除しました", DialogAnswerer.Seen(1))
+            Assert.True(AppConfig.HandlePassword("chk"))
+            Assert.False(Application.OpenForms.OfType(Of PasswordForm)().Any())
+            ' A user types into the three rows: none may be locked.
+            Assert.False(bPwdLck, "the password rows of 簡易パスワード設定 can't be typed in")
+        Finally
+            ' A password left stored would stop every later start.
+            AppConfig.Password.qPwdSve = ""
+            BillingLoader.SaveFile("pwd", "")
+        End Try
+    End Sub
+
+    ' Presses a button cell of a sheet as a click on it would (column and row from 1).
+    Private Shared Sub Press(oXta As Sheet, nCol As Integer, nRow As Integer)
+        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(oXta, {New DataGridViewCellEventArgs(nCol - 1, nRow - 1)})
+    End Sub
+
+    ' One of the answered windows said q.
+    Private Shared Sub Said(q As String, Optional qSeen As List(Of String) = Nothing)
+        qSeen = If(qSeen, DialogAnswerer.Seen)
+        Assert.True(qSeen.Any(Function(s) s.Contains(q)), "no window said " & q & ": " & String.Join(" // ", qSeen))
+    End Sub
+
+    ' A trial of edition qEdi with its main window started anew on the list.
+    Private Shared Function MainWindow(qEdi As String) As MainForm
+        ProgramFixture.StartTrial(qEdi)
+        AppStartup.Changed = False
+        CloseMainWindow()
+        Return ProgramFixture.ShowMainWindow()
+    End Function
+
+    ' Closes the main window, so that the next ShowMainWindow starts it anew.
+    Private Shared Sub CloseMainWindow()
+        If Not ScreenRouter.StartForm.Visible Then Return
+        ScreenRouter.StartForm.Close()
+        For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+    End Sub
+
+    <Fact>
+    Public Sub InitialValuesAreSavedAndInForceAfterARestart()
+        Dim oMf = MainWindow("hyp")
+        ' The local file and TblIni are shared with the other tests: put them back after.
+        Dim oLcl = If(File.Exists(AppStartup.LclFilePath), File.ReadAllBytes(AppStartup.LclFilePath), Nothing)
+        Dim oIni = BillingLoader.Ini
+        Try
+            ' An old tax rate offers 初期値設定 when the main window starts (the group has a
+            ' document now, so ＯＫ answers that offer).
+            BillingLoader.Local.TaxRate = 5
+            CloseMainWindow()
+            Dim qSeen As New List(Of String)
+            DialogAnswerer.Reset()
+            DialogAnswerer.Answer("ＯＫ")
+            WhenShown(Of InitialValuesForm)(Function(f) f.LocalSheet.Visible,
+                Sub(f)
+                    SheetHelper.aXta_SetCbo(f.LocalSheet, 1, 6, 2)
+                    SheetHelper.aXta_SetNum(f.LocalSheet, 1, 8, "10")
+                    SheetHelper.aXta_SetBol(f.LocalSheet, 1, 21, True)
+                    SheetHelper.aXta_SetBol(f.LocalSheet, 1, 25, True)
+                    SheetHelper.aXta_SetTxt(f.GroupSheet, 1, 1, "営業一課", 1)
+                    ' 自社情報: a paste before any copy is refused; copy column 1 to 2, clear 1.
+                    SheetHelper.aXta_SetTxt(f.CompanySheet, 1, 2, "見本商事株式会社", 1)
+                    DialogAnswerer.Answer("ＯＫ", "ＯＫ", "ＯＫ", "ＯＫ", "ＯＫ")
+                    Press(f.CompanySheet, 2, 13)
+                    Press(f.CompanySheet, 1, 12)
+                    Press(f.CompanySheet, 2, 13)
+                    Press(f.CompanySheet, 1, 14)
+                    f.BtnSve1.PerformClick()
+                    qSeen = DialogAnswerer.Seen.ToList()
+                    f.BtnClo1.PerformClick()
+                End Sub)
+            oMf = ProgramFixture.ShowMainWindow()
+            Said("旧税率", qSeen) : Said("貼り付ける自社情報データがありません", qSeen) : Said("保存しました", qSeen)
+            Assert.Equal("営業一課", oMf.GroupLabel.Text)
+
+            ' A restart reads them back from the local file and TblIni.
+            CloseMainWindow()
+            ProgramFixture.StartTrial("hyp")
+            Assert.Equal(10D, CDec(BillingLoader.Local.TaxRate))
+            Assert.Equal("見本商事株式会社", AppConfig.CompanyStyles(2).CopyValue01)
+            Assert.Equal("", AppConfig.CompanyStyles(1).CopyValue01)
+            oMf = ProgramFixture.ShowMainWindow()
+            Assert.Equal("営業一課", oMf.GroupLabel.Text)
+            Assert.True(ScreenRouter.MediaForm.DataSheet.ProcessTabKey)
+            ' A new document's detail rows are taxed outside (外税) at the new rate.
+            oMf.FileNewMenuItem.PerformClick() : Application.DoEvents()
+            oMf.ToolsItem4MenuItem.PerformClick() : Application.DoEvents()
+            SheetHelper.aXta_SetNum(ScreenRouter.MediaForm.DataSheet, 5, 1, "1")
+            SheetHelper.aXta_SetNum(ScreenRouter.MediaForm.DataSheet, 7, 1, "1000")
+            Dim jInc, jNon, jTax As Decimal
+            AppConfig.aZzc_AamSumTtl(-1, jInc, jNon, jTax)
+            Assert.Equal(100D, jTax)
+            ' The other tests take the list's last document: remove this one.
+            AppStartup.Changed = False
+            oMf.ToolsItem1MenuItem.PerformClick() : Application.DoEvents()
+            Assert.True(AppConfig.bZzc_FilDel(False))
+        Finally
+            CloseMainWindow()
+            If oLcl Is Nothing Then File.Delete(AppStartup.LclFilePath) Else File.WriteAllBytes(AppStartup.LclFilePath, oLcl)
+            BillingLoader.Ini = oIni
+            BillingLoader.SaveFile("ini", "")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ItemHeadingsAreSavedAndShownOnTheDetailSheet()
+        Dim oMf = MainWindow("hyp")
+        Dim oHed = BillingLoader.Header
+        Try
+            BillingLoader.Local.DialogFinished = True
+            DialogAnswerer.Reset()
+            DialogAnswerer.Answer("ＯＫ")
+            WhenShown(Of ItemSettingsForm)(Function(f) f.ItemSheet.Visible,
+                Sub(f)
+                    SheetHelper.aXta_SetTxt(f.ItemSheet, 2, 5, "商品名", 1)
+                    SheetHelper.aXta_SetTxt(f.ItemSheet, 2, 7, "個数", 1)
+                    f.BtnSve1.PerformClick()
+                    f.BtnClo1.PerformClick()
+                End Sub)
+            oMf.SettingsHeaderMenu.PerformClick()
+            Said("保存しました")
+            Dim oAam = ScreenRouter.MediaForm.DataSheet
+            Assert.Equal("商品名", oAam.ColumnHeaders(2).Caption)
+            Assert.Equal("個数", oAam.ColumnHeaders(4).Caption)
+            ' TblHed holds them for the next start.
+            BillingLoader.Header = oHed
+            Assert.True(BillingLoader.LoadFile("hed", ""))
+            Assert.Equal("商品名", BillingLoader.Header.qAamHin1)
+            Assert.Equal("個数", BillingLoader.Header.qAamSuu1)
+        Finally
+            BillingLoader.Header = oHed
+            BillingLoader.SaveFile("hed", "")
+            AppConfig.FormatText()
+        End Try
+    End Sub
+
+    ' バージョン情報 of a trial of edition qEdi: the limits column as shown, the name and version
+    ' labels; the icon click is answered.
+    Private Shared Function AboutShows(qEdi As String) As String()
+        Dim oMf = MainWindow(qEdi)
+        Dim qRet As String() = Nothing
+        DialogAnswerer.Reset()
+        DialogAnswerer.Answer("ＯＫ")
+        WhenShown(Of AboutForm)(Function(f) f.VersionSheet.Visible,
+            Sub(f)
+                qRet = {f.NameLabel.Text, f.BottomLabel.Text, SheetHelper.qXta_Get(f.VersionSheet, 2, 1, 1, False),
+                        SheetHelper.qXta_Get(f.VersionSheet, 2, 4, 1, False), SheetHelper.qXta_Get(f.VersionSheet, 2, 6, 1, False)}
+                GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                    Invoke(f.IconPicture, {EventArgs.Empty})
+                f.CloseButton.PerformClick()
+            End Sub)
+        oMf.HelpVersionMenu.PerformClick()
+        CloseMainWindow()
+        Return qRet
+    End Function
+
+    <Fact>
+    Public Sub VersionInformationShowsEditionLimitsAndVersion()
+        Dim qHyp = AboutShows("hyp")
+        ' A trial: 3 groups, 40 detail rows, the edition's 40 categories.
+        Assert.Equal({"『見積番ハイパ 6.0・体験版』", "詳細バージョン番号： [6.0.7.01]", "3", "40", "40"}, qHyp)
+        Said("詳細バージョン番号： 6.0.7.01.a")
+        ' The basic edition shows dashes for the groups and categories it lacks.
+        Assert.Equal({"『見積番ビギン 6.0・体験版』", "詳細バージョン番号： [6.0.7.01]", "-", "40", "-"}, AboutShows("bgn"))
+        ProgramFixture.StartTrial("hyp")
+    End Sub
+
+    <Fact>
+    Public Sub DataCapacityCountsTheDatabaseAndMasterFiles()
+        Dim oMf = MainWindow("hyp")
+        Dim qDir = Path.Combine(Path.GetTempPath(), "cpc-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(qDir)
+        Try
+            ' 1.5 MB of databases and 2 MB of masters count; other files don't.
+            File.WriteAllBytes(Path.Combine(qDir, "mib6x000.mdb"), New Byte(999999) {})
+            File.WriteAllBytes(Path.Combine(qDir, "mib6x001.mdb"), New Byte(499999) {})
+            File.WriteAllBytes(Path.Combine(qDir, "mib6xm1.msx"), New Byte(1999999) {})
+            File.WriteAllBytes(Path.Combine(qDir, "mib6x001.bak"), New Byte(4999999) {})
+            AppConfig.o1App.DbNotice = qDir
+            DialogAnswerer.Reset()
+            DialogAnswerer.Answer("ＯＫ")
+            oMf.HelpDataCapacityMenuItem.PerformClick()
+            Said("データ容量は、約 3ＭＢ")
+        Finally
+            AppConfig.o1App.DbNotice = MessageDialogs.q_AppPth(True)
+            Directory.Delete(qDir, True)
+        End Try
+    End Sub
+
+    ' Presses the 選択 button (column 2) of row nRow and picks row nPck of the selection screen;
+    ' gives the picked row's text.
+    Private Shared Function Choose(oXta As Sheet, nRow As Integer, nPck As Integer) As String
+        Dim qTxt = ""
+        WhenShown(Of SelectionForm)(Function(f) f.SelectionSheet.Visible,
+            Sub(f)
+                qTxt = SheetHelper.qXta_Get(f.SelectionSheet, 1, nPck, 1, False)
+                SheetHelper.aXta_Mve(f.SelectionSheet, 1, nPck)
+                f.BtnEnt1.PerformClick()
+            End Sub)
+        Press(oXta, 2, nRow)
+        Return qTxt
+    End Function
+
+    <Fact>
+    Public Sub FormatChoicesAreSavedWithTheDocument()
+        Dim oMf = MainWindow("hyp")
+        oMf.FileNewMenuItem.PerformClick() : Application.DoEvents()
+        oMf.ToolsItem2MenuItem.PerformClick() : Application.DoEvents()
+        Dim oAaf = ScreenRouter.FilterForm.GeneralSheet
+        ' 印刷書式 (row 11) and 自社情報 (row 13): the second of each.
+        Dim qPrf = Choose(oAaf, 11, 2)
+        Dim qCop = Choose(oAaf, 13, 2)
+        Assert.NotEqual("", qPrf)
+        Assert.Equal(qCop, SheetHelper.qXta_Get(oAaf, 1, 13, 1, False))
+        oMf.FileSaveMenuItem.PerformClick() : Application.DoEvents()
+        ' Back to the list and into the document again: read from its saved row.
+        oMf.ToolsItem1MenuItem.PerformClick() : Application.DoEvents()
+        SheetHelper.aXta_SetTag(oAaf, 1, 11, 1, "") : SheetHelper.aXta_SetTag(oAaf, 1, 13, 1, "")
+        oMf.ToolsItem2MenuItem.PerformClick() : Application.DoEvents()
+        Assert.Equal(2, SheetHelper.nXta_Tag(oAaf, 1, 11))
+        Assert.Equal(qPrf, SheetHelper.qXta_Get(oAaf, 1, 11, 1, False))
+        Assert.Equal(2, SheetHelper.nXta_Tag(oAaf, 1, 13))
+        Assert.Equal(qCop, SheetHelper.qXta_Get(oAaf, 1, 13, 1, False))
+    End Sub
+
+    <Fact>
+    Public Sub HelpFoldersAndStampsHandOverToWindowsPrograms()
+        Dim oMf = MainWindow("hyp")
+        ' F1: the HTML Help hand-over, which Mono passes over without a viewer.
+        oMf.HelpMenu.PerformClick()
+        ' Opening the program folder ends the program after asking: キャンセル keeps it; ＯＫ hands
+        ' over to Explorer, which isn't here, and the start fails before the window closes.
+        DialogAnswerer.Reset()
+        DialogAnswerer.Answer("キャンセル", "ＯＫ", "ＯＫ")
+        oMf.HelpFolderMenu.PerformClick()
+        Assert.Throws(Of System.ComponentModel.Win32Exception)(Sub() oMf.HelpFolderMenu.PerformClick())
+        Assert.Throws(Of System.ComponentModel.Win32Exception)(Sub() oMf.HelpExeFolderMenuItem.PerformClick())
+        Assert.Equal(3, DialogAnswerer.Seen.Count)
+        Assert.True(oMf.Visible)
+        ' 『電子印鑑番』 starts esb1.exe beside the program, which isn't there.
+        Assert.Throws(Of System.ComponentModel.Win32Exception)(Sub() ScreenRouter.ShowScreen("esb", "kak"))
+    End Sub
+
+End Class
