@@ -78,6 +78,35 @@ Public Class EditingTests
         Assert.Equal({"ねじ", "1050", "-45", "1005"}, {Cel(3, 1), Cel(8, 1), Cel(8, 2), Cel(8, 3)})
     End Sub
 
+    ' Job 2: 中計 adds all rows since the last 中計 or 大計 (subtotals not twice), 大計 all rows
+    ' since the last 大計; below a 相殺 row the totals and the document total start again from
+    ' zero; an edited quantity is carried into every total row; the rows come back after reload.
+    <Fact>
+    Public Sub MiddleGrandTotalAndOffsetRows()
+        Dim oMf = OpenDetail()
+        Typ(3, 1, "Ａ") : Typ(5, 1, "10") : Typ(7, 1, "100")
+        RowAt(2) : oMf.ReportSaveSnapshotMenu.PerformClick()                   '小計
+        Typ(3, 3, "Ｂ") : Typ(5, 3, "2") : Typ(7, 3, "100")
+        RowAt(4) : oMf.ReportSaveMenu.PerformClick()                           '中計
+        Typ(3, 5, "Ｃ") : Typ(5, 5, "1") : Typ(7, 5, "50")
+        RowAt(6) : oMf.ReportSaveLayoutMenu.PerformClick()                     '大計
+        RowAt(7) : oMf.ReportKeepLinkMenu.PerformClick()                       '相殺
+        Typ(3, 8, "Ｄ") : Typ(5, 8, "3") : Typ(7, 8, "10")
+        RowAt(9) : oMf.ReportSaveSnapshotMenu.PerformClick()
+        Dim Tot = Function() {Cel(8, 2), Cel(8, 4), Cel(8, 6), Cel(8, 9)}
+        Assert.Equal({"1000", "1200", "1250", "30"}, Tot())
+        Typ(5, 1, "20")
+        Assert.Equal({"2000", "2200", "2250", "30"}, Tot())
+        SheetHelper.aXta_SetCbo(ScreenRouter.FilterForm.GeneralSheet, 1, 6, 1)  '内税
+        Dim jInc, jNon, jTax As Decimal
+        AppConfig.aZzc_AamSumTtl(-1, jInc, jNon, jTax)
+        Assert.Equal(30D, jInc)
+
+        Assert.True(BillingLoader.SaveFile("aax", ""))
+        Assert.True(AppConfig.LoadDocumentList())
+        Assert.Equal({"M", "L", "0", "2250"}, {Cel(2, 4), Cel(2, 6), Cel(2, 7), Cel(8, 6)})
+    End Sub
+
     ' Job 2: a sundry row needs a total row above it; elsewhere the code's message says so and
     ' nothing is inserted. Below a subtotal it takes the sundry rate of the initial values.
     <Fact>
@@ -314,6 +343,19 @@ Public Class EditingTests
         Assert.Equal(2, DialogAnswerer.Seen.Count)
     End Sub
 
+    ' Runs fAct on the open form of type T once fReady holds, from a timer, so that it runs while
+    ' the caller's click still shows that form modally.
+    Private Shared Sub OnForm(Of T As Form)(fReady As Func(Of T, Boolean), fAct As Action(Of T))
+        Dim oTmr As New Timer With {.Interval = 50}
+        AddHandler oTmr.Tick, Sub()
+                                  For Each oFrm In Application.OpenForms.OfType(Of T)().Where(fReady).Take(1).ToArray()
+                                      oTmr.Stop()
+                                      fAct(oFrm)
+                                  Next
+                              End Sub
+        oTmr.Start()
+    End Sub
+
     ' Job 11, freight: for the customer named in mib6x.cst that has the freight toolbar, 運設 sets
     ' the freight row's label and rate, and 運交 below a total row inserts a sundry row of
     ' total × rate %.
@@ -326,16 +368,12 @@ Public Class EditingTests
         Try
             oMf.ToolsItem4MenuItem.PerformClick()                              'the customer's buttons
             Assert.True(oMf.TolRunZ.Enabled AndAlso oMf.RusToolButton.Enabled)
-            Dim oTmr As New Timer With {.Interval = 50}
-            AddHandler oTmr.Tick, Sub()
-                                      Dim oZ06 = Application.OpenForms.OfType(Of BankTransferSettingsForm).FirstOrDefault()
-                                      If oZ06 Is Nothing OrElse Not oZ06.XtaRow1.Visible Then Return
-                                      oTmr.Stop()
-                                      SheetHelper.aXta_SetTxt(oZ06.XtaRow1, 2, 1, "運送費", 1)
-                                      SheetHelper.aXta_SetNum(oZ06.XtaRow1, 4, 1, "5")
-                                      oZ06.BtnClo1.PerformClick()
-                                  End Sub
-            oTmr.Start()
+            OnForm(Of BankTransferSettingsForm)(Function(f) f.XtaRow1.Visible,
+                Sub(f)
+                    SheetHelper.aXta_SetTxt(f.XtaRow1, 2, 1, "運送費", 1)
+                    SheetHelper.aXta_SetNum(f.XtaRow1, 4, 1, "5")
+                    f.BtnClo1.PerformClick()
+                End Sub)
             oMf.RusToolButton.PerformClick()                                   '運設
             Assert.Equal(5.0, BillingLoader.ActiveZ06Settings.UnknownRate)
             RowAt(3) : oMf.TolRunZ.PerformClick()                              '運交
@@ -343,6 +381,90 @@ Public Class EditingTests
         Finally
             AppStartup.CustomerName = ""
             oMf.ToolsItem4MenuItem.PerformClick()
+        End Try
+    End Sub
+
+    ' Job 11, special input: for the customer named in mib6x.cst that has 特殊処理, the values of
+    ' the special input form go with the document, are saved and loaded with it, and the PDF shows
+    ' them in the machine block with the labour amount (3,000 and its 10 % tax added to the 1,000
+    ' presented).
+    <Fact>
+    Public Sub SpecialInputIsSavedLoadedAndPrinted()
+        Dim oMf = OpenDetail()
+        Typ(3, 1, "ねじ") : Typ(5, 1, "10") : Typ(7, 1, "100")
+        AppStartup.CustomerName = "長内重機サービス"
+        Try
+            ' The button is laid out for the customer when the main window starts.
+            GetType(MainForm).GetMethod("ConfigureLayout", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oMf, Nothing)
+            oMf.ToolsItem4MenuItem.PerformClick()
+            Assert.True(oMf.BtnCst1.Visible AndAlso oMf.BtnCst1.Enabled)
+            OnForm(Of SpecialInputForm)(Function(f) f.EditSheet.Visible,
+                Sub(f)
+                    SheetHelper.aXta_SetTxt(f.EditSheet, 1, 1, "油圧ショベル", 1)
+                    SheetHelper.aXta_SetTxt(f.EditSheet, 1, 6, "オイル交換", 1)
+                    SheetHelper.aXta_SetNum(f.EditSheet, 1, 16, "3000")
+                    DialogAnswerer.Answer("ＯＫ")                             '決定処理しました
+                    f.BtnEnt1.PerformClick()
+                End Sub)
+            DialogAnswerer.Reset()
+            oMf.BtnCst1.PerformClick()                                         '特殊処理
+            Dim Z14 = Function() {SheetHelper.qXta_Get(oMf.Z141Sheet, 1, 1, 1, False), SheetHelper.qXta_Get(oMf.Z141Sheet, 1, 6, 1, False), SheetHelper.jXta_Get(oMf.Z141Sheet, 1, 16).ToString()}
+            Assert.Equal({"油圧ショベル", "オイル交換", "3000"}, Z14())
+            Assert.True(BillingLoader.SaveFile("aax", ""))
+            SheetHelper.aXta_Cls(oMf.Z141Sheet, 1, 1, 1, 16, False)
+            Assert.True(AppConfig.LoadDocumentList())
+            Assert.Equal({"油圧ショベル", "オイル交換", "3000"}, Z14())
+
+            SheetHelper.aXta_SetCbo(ScreenRouter.FilterForm.GeneralSheet, 1, 6, 1)  '内税
+            SheetHelper.aXta_SetNum(ScreenRouter.FilterForm.GeneralSheet, 1, 8, "10")
+            Dim qDir = Path.Combine(Path.GetTempPath(), "z14-" & Guid.NewGuid().ToString("N"))
+            Directory.CreateDirectory(qDir)
+            BillingLoader.Local.FolderPath = qDir
+            DialogAnswerer.Reset()
+            DialogAnswerer.Answer("ＰＤＦ出力", "Save", "ＯＫ")
+            oMf.FileExportPdfMenuItem.PerformClick()
+            Dim oInf As New ProcessStartInfo("pdftotext", "-layout """ & Path.Combine(qDir, "書類.pdf") & """ -") With {
+                .UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = System.Text.Encoding.UTF8}
+            Dim qTxt = Process.Start(oInf).StandardOutput.ReadToEnd()
+            For Each q In {"整備機械名", "油圧ショベル", "オイル交換", "工 賃：3,000円", "4,300円"}
+                Assert.True(qTxt.Contains(q), "missing """ & q & """ in:" & vbLf & qTxt)
+            Next
+        Finally
+            AppStartup.CustomerName = ""
+            oMf.ToolsItem4MenuItem.PerformClick()
+        End Try
+    End Sub
+
+    ' Job 11, assembly fee: for the customer named in mib6x.cst that has the 組込費 buttons, a row's
+    ' amount adds quantity × fee (column 15); 除去再計算 takes the fees out of all rows, 付加再計算
+    ' puts them back (キャンセル changes nothing), 一括削除 clears the fees.
+    <Fact>
+    Public Sub AssemblyFeeRecalculation()
+        Dim oMf = OpenDetail()
+        Dim oAam = ScreenRouter.MediaForm
+        AppStartup.CustomerName = "obmetec"
+        Try
+            ' The buttons are laid out for the customer when the detail screen loads.
+            GetType(EstimateForm).GetMethod("aAam_Prp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oAam, Nothing)
+            Assert.True(oAam.BottomPanel.Visible)
+            Typ(3, 1, "架台") : Typ(5, 1, "2") : Typ(7, 1, "100") : Typ(15, 1, "30")
+            Typ(3, 2, "配管") : Typ(5, 2, "3") : Typ(7, 2, "50") : Typ(15, 2, "10")
+            Dim Amt = Function() {Cel(8, 1), Cel(8, 2)}
+            Assert.Equal({"260", "180"}, Amt())
+            DialogAnswerer.Reset()
+            DialogAnswerer.Answer("ＯＫ", "キャンセル", "ＯＫ", "ＯＫ")
+            oAam.RemoveRecalcButton.PerformClick()
+            Assert.Equal({"200", "150"}, Amt())
+            oAam.BtnCptA.PerformClick()
+            Assert.Equal({"200", "150"}, Amt())
+            oAam.BtnCptA.PerformClick()
+            Assert.Equal({"260", "180"}, Amt())
+            oAam.BtnDelK.PerformClick()
+            Assert.Equal({"200", "150", "", ""}, {Cel(8, 1), Cel(8, 2), Cel(15, 1), Cel(15, 2)})
+            Assert.Equal(4, DialogAnswerer.Seen.Count)
+        Finally
+            AppStartup.CustomerName = ""
+            oAam.BottomPanel.Visible = False
         End Try
     End Sub
 

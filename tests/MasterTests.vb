@@ -144,10 +144,10 @@ Public Class MasterTests
         Assert.DoesNotContain("五十一", Decoded(Msx(1002)))
     End Sub
 
-    ' Job 2's pick with job 1's call: マ呼 (toolbar) and F4 (menu) open the list; a filter keeps
-    ' the matching row and 決定 puts it into the calling cell; clearing the filter and a
-    ' double-click on another row pick that one; 取消 leaves the cell alone; an empty master
-    ' says so and opens nothing.
+    ' Job 2's pick with job 1's call: the row's 呼出 button and F4 (menu) open the list; a
+    ' filter keeps the matching row and 決定 puts it into the calling cell; clearing the filter
+    ' and a double-click on another row pick that one; 取消 leaves the cell alone; an empty
+    ' master says so and opens nothing.
     <Fact>
     Public Sub CallPicksTheChosenRowIntoTheCallingCell()
         Dim oMf = Open("aaf")
@@ -268,14 +268,7 @@ Public Class MasterTests
     <Fact>
     Public Sub DetailRowRegisteredInACategoryIsCalledIntoAnotherRow()
         Dim oMf = Open("aam")
-        Dim oAam = ScreenRouter.MediaForm.DataSheet
-        oMf.DelimitedCheckBox.Checked = False
-        For i = 1 To AppConfig.nZzc_AamRowS(False)
-            SheetHelper.aXta_Mve(oAam, 3, 1) : AppConfig.aZzc_AamRowDel1()
-        Next
-        BillingLoader.Local.Category = 2
-        File.Delete(Msx(3001, 2))
-        ScreenRouter.MediaForm.ActiveControl = oAam
+        Dim oAam = EmptyDetail(oMf, 3001)
         SheetHelper.aXta_SetTxt(oAam, 3, 1, "ねじ", 1)
         SheetHelper.aXta_SetTxt(oAam, 5, 1, "10", 1)
         SheetHelper.aXta_SetTxt(oAam, 7, 1, "105", 1)
@@ -291,6 +284,46 @@ Public Class MasterTests
         oMf.UtilityScanMenuItem.PerformClick()                                  'マスタ呼出
         DialogAnswerer.Reset()
         Assert.Equal({"ねじ", "10", "105", "1050"}, {3, 5, 7, 8}.Select(Function(c) SheetHelper.qXta_Get(oAam, c, 2, 1, False)).ToArray)
+    End Sub
+
+    ' The detail screen of oMf without rows, category 2 chosen and its master of kind nKnd gone.
+    Private Shared Function EmptyDetail(oMf As MainForm, nKnd As Integer) As Sheet
+        Dim oAam = ScreenRouter.MediaForm.DataSheet
+        oMf.DelimitedCheckBox.Checked = False
+        For i = 1 To AppConfig.nZzc_AamRowS(False)
+            SheetHelper.aXta_Mve(oAam, 3, 1) : AppConfig.aZzc_AamRowDel1()
+        Next
+        BillingLoader.Local.Category = 2
+        File.Delete(Msx(nKnd, 2))
+        ScreenRouter.MediaForm.ActiveControl = oAam
+        Return oAam
+    End Function
+
+    ' Job 1's detail buttons: columns 24, 25 and 26 are 呼出, 登録 and 編集 of the master that
+    ' the row's property picks (a discount row: 商品マスタ－値引行, kind 3002).
+    <Fact>
+    Public Sub DetailButtonsWorkOnTheMasterOfTheRowsProperty()
+        Dim oMf = Open("aam")
+        Dim oAam = EmptyDetail(oMf, 3002)
+        For r = 1 To 2
+            SheetHelper.aXta_Mve(oAam, 3, r) : oMf.ToolbarMinimizeButton.PerformClick()    '値引
+        Next
+        SheetHelper.aXta_SetTxt(oAam, 3, 1, "お値引き", 1)
+        DialogAnswerer.Answer("決定", "ＯＫ")                                   'category, done
+        Press(oAam, 25, 1)                                                      '登録
+        Assert.StartsWith("2" & vbTab & AppStartup.AamPropTexts(2) & vbTab & "お値引き", Decoded(Msx(3002, 2)))
+        DialogAnswerer.Answer("決定")
+        OnMaster(Sub(f) f.BtnEnt1.PerformClick())
+        Press(oAam, 24, 2)                                                      '呼出
+        Assert.Equal("お値引き", SheetHelper.qXta_Get(oAam, 3, 2, 1, False))
+        DialogAnswerer.Answer("決定")
+        OnMaster(Sub(f)
+                     Dim qRow1 = SheetHelper.qXta_Clp(f.AamSheet, 1, 1, f.AamSheet.MaxColumns, 1, 1)
+                     f.BtnClo1.PerformClick()
+                     Assert.Contains(AppStartup.AamPropTexts(2) & vbTab & "お値引き", qRow1)
+                 End Sub)
+        Press(oAam, 26, 2)                                                      '編集
+        DialogAnswerer.Reset()
     End Sub
 
     ' The customer-master commands on the cover screen: 顧客マスタ登録 keeps the cover's rows 1-12
@@ -315,6 +348,65 @@ Public Class MasterTests
         OnMaster(Sub(f) f.BtnEnt1.PerformClick())
         oMf.UtilityKeyCopyMenuItem.PerformClick()                               '顧客マスタ呼出
         Assert.Equal(qVal, Enumerable.Range(1, 12).Select(Function(n) SheetHelper.qXta_Get(oAao, 1, n, 1, False)).ToArray)
+    End Sub
+
+    ' Job 1's other entry points: each sheet's 呼出 button, and マ呼 on the toolbar where the
+    ' screen has its own branch of RunMasterAction, opens the master of its own kind, and 決定
+    ' on the second row puts that row into the calling cell. The customer buttons (顧客呼出) of
+    ' the cover and the combined invoice were locked by their column and did nothing.
+    <Fact>
+    Public Sub EachEntryPointPutsThePickedRowIntoItsCell()
+        Dim oMf = Open("aam")
+        oMf.ToolsItem3MenuItem.PerformClick() : Application.DoEvents()          '表書入力
+        Dim oAao = ScreenRouter.OptionsForm
+        Picks(2004, oAao.DetailSheet, 1, 3, Sub() Press(oAao.DetailSheet, 2, 3))
+        Picks(2000, oAao.DetailSheet, 1, 1, Sub() Press(oAao.DetailSheet, 6, 6))
+        Picks(2111, oAao.ItemSheet, 1, 3, Sub() Press(oAao.ItemSheet, 10, 3))
+        oAao.ActiveControl = oAao.ItemSheet
+        SheetHelper.aXta_Mve(oAao.ItemSheet, 1, 4)
+        Picks(2112, oAao.ItemSheet, 1, 4, Sub() oMf.MiscButton.PerformClick())  'マ呼
+        oMf.ToolsItem5MenuItem.PerformClick() : Application.DoEvents()          '備考入力
+        Dim oAar = ScreenRouter.RouteForm.ReportSheet
+        Picks(4002, oAar, 2, 2, Sub() Press(oAar, 3, 2))
+        ScreenRouter.RouteForm.ActiveControl = oAar
+        SheetHelper.aXta_Mve(oAar, 2, 3)
+        Picks(4003, oAar, 2, 3, Sub() oMf.MiscButton.PerformClick())
+        InDialog(Of InitialValuesForm)(Function(f) f.LocalSheet.Visible,
+            Sub(f)
+                f.SettingsTabs.SelectedIndex = 3                                '印刷書類文, 請求書
+                f.DocumentTabs.SelectedIndex = 3
+                Picks(2143, f.DocumentSheet, 4, 5, Sub() Press(f.DocumentSheet, 10, 5))
+            End Sub, Sub() oMf.InitializeButton.PerformClick())
+        BillingLoader.CurrentBill.nKnd = 1                                      'a new one, as StartBilling(1) opens it
+        InDialog(Of CombinedInvoiceForm)(Function(f) f.SelectionSheet.Visible,
+            Sub(f)
+                Picks(2242, f.HeaderSheet, 4, 4, Sub() Press(f.HeaderSheet, 10, 4))
+                Picks(2000, f.DetailSheet, 1, 1, Sub() Press(f.DetailSheet, 6, 6))
+            End Sub, Sub() ScreenRouter.ShowScreen("bil1"))
+    End Sub
+
+    ' Master kind nKnd with two rows; oAct opens it and 決定 on the second row must land in
+    ' cell (nCol, nRow) of oXta.
+    Private Shared Sub Picks(nKnd As Integer, oXta As Sheet, nCol As Integer, nRow As Integer, oAct As Action)
+        Dim qVal = "第二" & nKnd
+        SaveGeneral(nKnd, "第一" & nKnd, qVal)
+        OnMaster(Sub(f)
+                     SheetHelper.aXta_Mve({f.XtaGen1, f.AaoSheet}.First(Function(x) x.Visible), 1, 2)
+                     f.BtnEnt1.PerformClick()
+                 End Sub)
+        oAct()
+        Assert.Equal(qVal, SheetHelper.qXta_Get(oXta, nCol, nRow, 1, False))
+    End Sub
+
+    ' oAct opens dialog T; once it is up oRun runs, then it is closed without saving.
+    Private Shared Sub InDialog(Of T As Form)(oRdy As Func(Of T, Boolean), oRun As Action(Of T), oAct As Action)
+        WhenUp(Of T)(oRdy, Sub(f)
+                               oRun(f)
+                               DialogAnswerer.Answer("いいえ")
+                               f.Close()
+                           End Sub)
+        oAct()
+        DialogAnswerer.Reset()
     End Sub
 
 End Class

@@ -358,8 +358,10 @@ Public Class PrintTests
     End Sub
 
     ' ＰＤＦ出力 from the main window with row nKnd of 印刷前 (1-9 documents, 10 一覧, 11 実行予算書)
-    ' and the page range nStt to nEnd; the text of the PDF written.
-    Private Shared Function PdfOf(oMf As MainForm, nKnd As Integer, nStt As Integer, nEnd As Integer) As String
+    ' and the page range nStt to nEnd, after fMore on 印刷前 when given; the text of the PDF written
+    ' ("" when bWritten says none is to be written).
+    Private Shared Function PdfOf(oMf As MainForm, nKnd As Integer, nStt As Integer, nEnd As Integer,
+                                  Optional fMore As Action(Of PrintOptionsForm) = Nothing, Optional bWritten As Boolean = True) As String
         Dim qPdf = Path.Combine(NewFolder(), "書類.pdf")
         DialogAnswerer.Reset()
         WhenShown(Of PrintOptionsForm)(Function(f) f.KindSheet.Visible,
@@ -367,12 +369,14 @@ Public Class PrintTests
                 SheetHelper.aXta_Mve(f.KindSheet, 1, nKnd)
                 SheetHelper.aXta_SetNum(f.XtaNum1, 1, 1, nStt.ToString())
                 SheetHelper.aXta_SetNum(f.XtaNum1, 1, 2, nEnd.ToString())
+                fMore?.Invoke(f)
                 DialogAnswerer.Answer("Save", "ＯＫ")
                 f.PdfButton.PerformClick()
             End Sub)
         oMf.FileExportPdfMenuItem.PerformClick()
-        Assert.True(File.Exists(qPdf), String.Join(" // ", DialogAnswerer.Seen))
-        Return PdfText(qPdf)
+        Assert.True(File.Exists(qPdf) = bWritten, String.Join(" // ", DialogAnswerer.Seen))
+        DialogAnswerer.Reset()
+        Return If(bWritten, PdfText(qPdf), "")
     End Function
 
     <Fact>
@@ -391,19 +395,56 @@ Public Class PrintTests
         Next
     End Sub
 
-    <Fact>
-    Public Sub PageRangePrintsOnlyThePagesAskedFor()
-        Dim oMf = OpenDocument()
-        ' One detail row on each page: the two rows make two pages.
+    ' Runs fAct with one detail row on each page: OpenDocument's two rows make two pages.
+    Private Shared Sub OnTwoPages(fAct As Action)
         Dim oAaf = ScreenRouter.FilterForm.GeneralSheet
         Dim q14 = SheetHelper.qXta_Get(oAaf, 1, 14, 1, False), q15 = SheetHelper.qXta_Get(oAaf, 1, 15, 1, False)
         SheetHelper.aXta_SetNum(oAaf, 1, 14, "1")
         SheetHelper.aXta_SetNum(oAaf, 1, 15, "1")
-        Dim qTxt = PdfOf(oMf, 1, 2, 2)
-        SheetHelper.aXta_SetNum(oAaf, 1, 14, q14)
-        SheetHelper.aXta_SetNum(oAaf, 1, 15, q15)
+        Try
+            fAct()
+        Finally
+            SheetHelper.aXta_SetNum(oAaf, 1, 14, q14)
+            SheetHelper.aXta_SetNum(oAaf, 1, 15, q15)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PageRangePrintsOnlyThePagesAskedFor()
+        Dim oMf = OpenDocument()
+        Dim qTxt = ""
+        OnTwoPages(Sub() qTxt = PdfOf(oMf, 1, 2, 2))
         Assert.Contains("平座金", qTxt)
         Assert.DoesNotContain("六角ボルト", qTxt)
+    End Sub
+
+    ' On 印刷前, 「ページ指定」する (shown for the one customer) ticked, then on ページ指定 the start
+    ' page nStt and page count nPgeS entered and 決定 (bEnt) or 取消 pressed.
+    Private Shared Sub ChoosePages(f As PrintOptionsForm, nStt As Integer, nPgeS As Integer, bEnt As Boolean)
+        If f.PageRangeCheckBox.Visible Then f.PageRangeCheckBox.Checked = True
+        WhenShown(Of PageRangeForm)(Function(p) p.NumPgeS.Value = 99,
+            Sub(p)
+                p.NumPge1.Value = nStt : p.NumPgeS.Value = nPgeS
+                If bEnt Then p.BtnEnt1.PerformClick() Else p.BtnEsc1.PerformClick()
+            End Sub)
+    End Sub
+
+    ' The customer's page choice (obmetec, z161): its start page and page count number the pages
+    ' (from the second start page on, page 1 shows start − 1, as PrintComposer counts); 取消 stops the job.
+    <Fact>
+    Public Sub CustomerPageChoiceNumbersThePagesOrStopsTheJob()
+        Dim oMf = OpenDocument()
+        Dim qTxt = ""
+        AppStartup.CustomerName = "obmetec"
+        Try
+            OnTwoPages(Sub()
+                           qTxt = PdfOf(oMf, 1, 0, 99999, Sub(f) ChoosePages(f, 5, 12, True))
+                           PdfOf(oMf, 1, 0, 99999, Sub(f) ChoosePages(f, 5, 12, False), False)
+                       End Sub)
+        Finally
+            AppStartup.CustomerName = ""
+        End Try
+        Assert.True(qTxt.Contains("Page: 4/12") AndAlso qTxt.Contains("Page: 5/12"), qTxt)
     End Sub
 
 End Class

@@ -133,10 +133,20 @@ Public Class SettingsTests
             BillingLoader.Local.TaxRate = 5
             CloseMainWindow()
             Dim qSeen As New List(Of String)
+            ' The input/output folder as an older setting kept it, with Windows separators.
+            Dim qDir = Path.GetTempPath().TrimEnd("/"c)
+            Dim bLck As Boolean
             DialogAnswerer.Reset()
             DialogAnswerer.Answer("ＯＫ")
             WhenShown(Of InitialValuesForm)(Function(f) f.LocalSheet.Visible,
                 Sub(f)
+                    ' The number rows (行飛び数, 税率, 明細行数) are typed in.
+                    bLck = {1, 2, 8, 14, 15}.Any(Function(r) DirectCast(f.LocalSheet, DataGridView).Rows(r - 1).Cells(0).ReadOnly)
+                    ' The local tab's 選択 buttons (印刷書式, 自社情報) and 参照 of the folder.
+                    Choose(f.LocalSheet, 11, 2) : Choose(f.LocalSheet, 13, 2)
+                    SheetHelper.aXta_SetTxt(f.LocalSheet, 1, 23, qDir.Replace("/", "\"), 1)
+                    DialogAnswerer.Answer("OK")
+                    Press(f.LocalSheet, 2, 23)
                     SheetHelper.aXta_SetCbo(f.LocalSheet, 1, 6, 2)
                     SheetHelper.aXta_SetNum(f.LocalSheet, 1, 8, "10")
                     SheetHelper.aXta_SetBol(f.LocalSheet, 1, 21, True)
@@ -154,6 +164,7 @@ Public Class SettingsTests
                     f.BtnClo1.PerformClick()
                 End Sub)
             oMf = ProgramFixture.ShowMainWindow()
+            Assert.False(bLck, "a number row of the local tab can't be typed in")
             Said("旧税率", qSeen) : Said("貼り付ける自社情報データがありません", qSeen) : Said("保存しました", qSeen)
             Assert.Equal("営業一課", oMf.GroupLabel.Text)
 
@@ -161,13 +172,19 @@ Public Class SettingsTests
             CloseMainWindow()
             ProgramFixture.StartTrial("hyp")
             Assert.Equal(10D, CDec(BillingLoader.Local.TaxRate))
+            Assert.Equal({2, 2}, {BillingLoader.Local.SelectedProfileIndex, BillingLoader.Local.SelectedCopyIndex})
+            Assert.Equal(qDir, BillingLoader.Local.FolderPath)
             Assert.Equal("見本商事株式会社", AppConfig.CompanyStyles(2).CopyValue01)
             Assert.Equal("", AppConfig.CompanyStyles(1).CopyValue01)
             oMf = ProgramFixture.ShowMainWindow()
             Assert.Equal("営業一課", oMf.GroupLabel.Text)
             Assert.True(ScreenRouter.MediaForm.DataSheet.ProcessTabKey)
-            ' A new document's detail rows are taxed outside (外税) at the new rate.
+            ' A new document takes the chosen print format and company information, and its
+            ' detail rows are taxed outside (外税) at the new rate.
             oMf.FileNewMenuItem.PerformClick() : Application.DoEvents()
+            oMf.ToolsItem2MenuItem.PerformClick() : Application.DoEvents()
+            Assert.Equal(2, SheetHelper.nXta_Tag(ScreenRouter.FilterForm.GeneralSheet, 1, 11))
+            Assert.Equal(2, SheetHelper.nXta_Tag(ScreenRouter.FilterForm.GeneralSheet, 1, 13))
             oMf.ToolsItem4MenuItem.PerformClick() : Application.DoEvents()
             SheetHelper.aXta_SetNum(ScreenRouter.MediaForm.DataSheet, 5, 1, "1")
             SheetHelper.aXta_SetNum(ScreenRouter.MediaForm.DataSheet, 7, 1, "1000")

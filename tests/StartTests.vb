@@ -20,6 +20,34 @@ Public Class StartTests
         Return qDir
     End Function
 
+    ' Starts mib6.exe of the output folder as a user would, with HOME (its registry) and TMPDIR (its
+    ' single-start lock) in qHome.
+    Private Shared Function StartProgram(qHome As String) As Process
+        Dim oInf As New ProcessStartInfo("mono", "mib6.exe") With {.WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory, .UseShellExecute = False}
+        oInf.EnvironmentVariables("TMPDIR") = qHome
+        oInf.EnvironmentVariables("HOME") = qHome
+        Return Process.Start(oInf)
+    End Function
+
+    ' Runs xdotool on the tests' display and gives what it printed.
+    Private Shared Function Xdo(ParamArray qArg() As String) As String
+        Dim oInf As New ProcessStartInfo("xdotool", String.Join(" ", qArg.Select(Function(q) """" & q & """"))) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using oPrc = Process.Start(oInf)
+            Dim qOut = oPrc.StandardOutput.ReadToEnd()
+            oPrc.WaitForExit()
+            Return qOut.Trim()
+        End Using
+    End Function
+
+    ' Waits until a window titled qTtl is shown (bShown) or gone.
+    Private Shared Sub AwaitWindow(qTtl As String, bShown As Boolean)
+        Dim dEnd = Now.AddSeconds(60)
+        Do Until Xdo("search", "--onlyvisible", "--name", "", "getwindowname", "%@").Split(ChrW(10)).Contains(qTtl) = bShown
+            Assert.True(Now < dEnd, qTtl & If(bShown, " was not shown", " stayed"))
+            Threading.Thread.Sleep(300)
+        Loop
+    End Sub
+
     ' Trial screen: the edition button sets the edition, aZza_Set derives the trial limits from it;
     ' a wrong licence key is refused and the program stays a trial.
     <Fact>
@@ -133,22 +161,15 @@ Public Class StartTests
     ' Single start: a second mib6.exe started while one runs is refused and ends by itself.
     <Fact>
     Public Sub SecondCopyIsRefused()
-        Dim qBin = AppDomain.CurrentDomain.BaseDirectory
         Dim qTmp = NewFolder()
-        Dim oStart = Function()
-                         Dim oInf As New ProcessStartInfo("mono", "mib6.exe") With {.WorkingDirectory = qBin, .UseShellExecute = False}
-                         oInf.EnvironmentVariables("TMPDIR") = qTmp
-                         oInf.EnvironmentVariables("HOME") = qTmp
-                         Return Process.Start(oInf)
-                     End Function
-        Using oFst = oStart()
+        Using oFst = StartProgram(qTmp)
             Try
                 Dim dEnd = Now.AddSeconds(30)
                 Do Until File.Exists(Path.Combine(qTmp, "mib6-" & Environment.UserName & ".lck")) OrElse Now > dEnd
                     Threading.Thread.Sleep(200)
                 Loop
                 Threading.Thread.Sleep(2000)
-                Using oSnd = oStart()
+                Using oSnd = StartProgram(qTmp)
                     ' The refusal message closes itself after ten seconds, then the copy ends.
                     Assert.True(oSnd.WaitForExit(40000), "the second copy was not refused")
                 End Using
@@ -209,6 +230,180 @@ Public Class StartTests
             AppConfig.o1App.nGrpNow = 1
             AppStartup.aZza_RegSet(41)
         End Try
+    End Sub
+
+    ' Trial screen, typed as a user would into a mib6.exe of its own: the first three wrong licence
+    ' keys are refused with their message, the fourth ends the program (Main's LblEnd and End). The
+    ' licence kind is never stored.
+    <Fact>
+    Public Sub FourthWrongLicenceKeyEndsTheProgram()
+        Dim qHome = NewFolder()
+        Using oPrc = StartProgram(qHome)
+            Try
+                AwaitWindow("『見積番 6.0』－「初期選択」", True)
+                Xdo("key", "alt+l")
+                For n = 1 To 4
+                    Dim qTtl = If(n < 4, "■ ライセンスキー不正 ■", "■ 強制終了 ■")
+                    Xdo("type", "1234-5678-900" & n)
+                    Xdo("key", "alt+c")
+                    AwaitWindow(qTtl, True)
+                    Xdo("key", "Return")
+                    AwaitWindow(qTtl, False)
+                Next
+                Assert.True(oPrc.WaitForExit(30000), "the program did not end")
+            Finally
+                If Not oPrc.HasExited Then oPrc.Kill()
+            End Try
+        End Using
+        ' It stored its folder at the start, but no licence kind.
+        Dim qReg = Path.Combine(qHome, ".mono/registry/CurrentUser/software/vb and vba program settings/mib6/")
+        Assert.True(Directory.Exists(qReg & "zzz"))
+        Assert.False(Directory.Exists(qReg & "app"))
+    End Sub
+
+    ' Trial screen: the site, purchase, edition and price buttons ask first (キャンセル opens
+    ' nothing), then hand the page to the browser; with none on the PATH that fails with the
+    ' code's message. The guide button starts mib6exp.exe; 終了 closes the screen with "end".
+    <Fact>
+    Public Sub TrialScreenSiteGuideAndQuitButtons()
+        Dim qPth = Environment.GetEnvironmentVariable("PATH")
+        Using oFrm As New TrialSelectionForm
+            oFrm.Show() : Pump(300)
+            Try
+                Environment.SetEnvironmentVariable("PATH", NewFolder())
+                DialogAnswerer.Reset()
+                DialogAnswerer.Answer("キャンセル")
+                oFrm.BtnSit1.PerformClick()
+                Assert.Contains("ブラウザを起動してよろしいですか", DialogAnswerer.Seen.Single())
+                For Each oBtn In {oFrm.BtnSit1, oFrm.BuyLicenseButton, oFrm.BtnSpe1, oFrm.BtnPrc1}
+                    DialogAnswerer.Reset()
+                    DialogAnswerer.Answer("ＯＫ", "ＯＫ")
+                    ' The edition and price buttons are on the trial tab.
+                    If oBtn Is oFrm.BtnSpe1 Then oFrm.BtnSel1.PerformClick()
+                    oBtn.PerformClick()
+                    Assert.Equal(2, DialogAnswerer.Seen.Count)
+                    Assert.StartsWith("■ ブラウザ起動エラー ■", DialogAnswerer.Seen(1))
+                Next
+            Finally
+                Environment.SetEnvironmentVariable("PATH", qPth)
+            End Try
+            ' The guide is installed beside the program (the runner may load the program from a
+            ' shadow copy of its own).
+            Dim qExp = MessageDialogs.q_AppPth(True) & "mib6exp.exe"
+            If Not File.Exists(qExp) Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "mib6exp.exe"), qExp)
+            oFrm.BtnBak2.PerformClick()
+            oFrm.BtnExp0.PerformClick()
+            Dim dEnd = Now.AddSeconds(20)
+            Do While Running(qExp).Length = 0 AndAlso Now < dEnd
+                Threading.Thread.Sleep(200)
+            Loop
+            Dim nIds = Running(qExp)
+            For Each nId In nIds
+                Process.GetProcessById(nId).Kill()
+            Next
+            Assert.Single(nIds)
+            AppStartup.FlowState = ""
+            oFrm.BtnEnd1.PerformClick() : Pump(200)
+            Assert.True(oFrm.IsDisposed)
+        End Using
+        Assert.Equal("end", AppStartup.FlowState)
+    End Sub
+
+    ' The ids of the running processes whose command line holds qExe.
+    Private Shared Function Running(qExe As String) As Integer()
+        Dim nIds As New List(Of Integer)
+        For Each qDir In Directory.GetDirectories("/proc")
+            Try
+                If File.ReadAllText(qDir & "/cmdline").Contains(qExe) Then nIds.Add(CInt(Path.GetFileName(qDir)))
+            Catch ex As Exception
+            End Try
+        Next
+        Return nIds.ToArray()
+    End Function
+
+    ' The program's registry values under section qSec.
+    Private Shared Function RegValues(qSec As String) As String()
+        Using oKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\VB and VBA Program Settings\mib6\" & qSec)
+            Return If(oKey Is Nothing, {}, oKey.GetValueNames().OrderBy(Function(q) q).ToArray())
+        End Using
+    End Function
+
+    ' Start menu: ライセンス削除 in the trial (no licence file to delete). Declined at the second
+    ' question it changes nothing; confirmed twice it deletes the local and mail files and the
+    ' program's registry values but "ver", says the program ends and closes the menu with "end".
+    <Fact>
+    Public Sub LicenceRemovalDeletesTheFilesAndRegistryValues()
+        ProgramFixture.StartTrial("hyp")
+        Dim qFil = {AppStartup.LclFilePath, AppStartup.MalFilePath}
+        Dim oOld = qFil.Select(Function(q) If(File.Exists(q), File.ReadAllBytes(q), Nothing)).ToArray()
+        Try
+            Assert.True(BillingLoader.SaveFile("lcl", "") And BillingLoader.SaveFile("mal", ""))
+            For Each n In {11, 21, 31, 41}
+                AppStartup.aZza_RegSet(n)
+            Next
+            Using oFrm As New StartupForm
+                oFrm.Show() : Pump(300)
+                DialogAnswerer.Reset()
+                DialogAnswerer.Answer("ＯＫ", "キャンセル")
+                oFrm.BtnLix1.PerformClick()
+                Assert.Contains("本当に、ライセンスを削除してよろしいですか", DialogAnswerer.Seen(1))
+                Assert.True(File.Exists(qFil(0)) And File.Exists(qFil(1)))
+                Assert.Contains("knd", RegValues("app"))
+                AppStartup.FlowState = ""
+                DialogAnswerer.Answer("ＯＫ", "ＯＫ", "ＯＫ")
+                oFrm.BtnLix1.PerformClick() : Pump(200)
+                Assert.Contains("ライセンスを削除しました", DialogAnswerer.Seen(4))
+                Assert.True(oFrm.IsDisposed)
+            End Using
+            Assert.Equal("end", AppStartup.FlowState)
+            Assert.False(File.Exists(qFil(0)) Or File.Exists(qFil(1)))
+            Assert.Equal({"ver"}, RegValues("app"))
+            Assert.Equal({"app"}, RegValues("zzz"))
+        Finally
+            For n = 0 To 1
+                If oOld(n) IsNot Nothing Then File.WriteAllBytes(qFil(n), oOld(n))
+            Next
+            AppConfig.o1App.DbNotice = MessageDialogs.q_AppPth(True)
+        End Try
+    End Sub
+
+    ' Start menu in the trial: 製品番号 is off and its screen doesn't open by itself; バージョン情報
+    ' shows the trial edition; 終了 closes the menu with "end". The product number screen, which
+    ' only the licensed kinds reach, refuses a number without the "516" head and keeps nothing.
+    <Fact>
+    Public Sub StartMenuVersionQuitAndProductNumber()
+        ProgramFixture.StartTrial("ace")
+        DialogAnswerer.Reset()
+        DialogAnswerer.Answer("取消")
+        Using oFrm As New StartupForm
+            oFrm.Show() : Pump(500)
+            Assert.Equal(1, DialogAnswerer.Pending)
+            Assert.False(oFrm.BtnApn1.Enabled)
+            DialogAnswerer.Reset()
+            DialogAnswerer.Answer("閉じる")
+            oFrm.BtnVer1.PerformClick()
+            Assert.Contains("『見積番エース 6.0・体験版』", DialogAnswerer.Seen.Single())
+            AppStartup.FlowState = ""
+            oFrm.BtnEnd1.PerformClick() : Pump(200)
+            Assert.True(oFrm.IsDisposed)
+        End Using
+        Assert.Equal("end", AppStartup.FlowState)
+        DialogAnswerer.Reset()
+        AppConfig.o1App.AppTitle = ""
+        Dim oTmr As New Timer With {.Interval = 200}
+        AddHandler oTmr.Tick,
+            Sub()
+                Dim oApn = Application.OpenForms.OfType(Of WaitCursorDialog)().FirstOrDefault()
+                If oApn Is Nothing OrElse Not oApn.Visible Then Return
+                oTmr.Stop()
+                oApn.TxtApn1.Text = "123-4567"
+                DialogAnswerer.Answer("ＯＫ", "取消")
+                oApn.BtnEnt1.PerformClick()
+            End Sub
+        oTmr.Start()
+        ScreenRouter.ShowScreen("apn1", "")
+        Assert.Contains("製品番号は「516」で始まります", DialogAnswerer.Seen(0))
+        Assert.Equal("", AppConfig.o1App.AppTitle)
     End Sub
 
 End Class

@@ -195,7 +195,8 @@ Public Class EstimateForm
 
         Select Case n1Col
             Case 24, 25, 26
-                ' Button columns 24, 25 and 26 map to master kinds 1, 2 and 3.
+                ' Button columns 24, 25 and 26 are call, register and edit (1, 2 and 3); the master
+                ' kind follows the row's property in column 2.
                 PasteMasterAam(n1Col - 23, n1Row)
 
 
@@ -257,7 +258,7 @@ Public Class EstimateForm
         Select Case CustomerName
             ' The bottom panel with the installation-cost buttons is shown only for this customer
             ' name. Otherwise it stays hidden as set in the designer.
-            Case "田中一郎"
+            Case "obmetec"
                 BottomPanel.Visible = True
         End Select
 

@@ -1265,7 +1265,7 @@ TTL_RTN:
                         GoTo BLK_RTN
                     End If
 
-                Case "renvarix"
+                Case "長内重機サービス"
                     Dim nZ(4) As Decimal
 
                     ' dRteTax arrives here as a percentage and is divided by 100, e.g. 8 → 0.08.
@@ -1976,7 +1976,7 @@ TXT_RTN:
             Call aZzp_PrfAao(oXpd, bFmt2, nPge)                             '宛先頭書
 
             Select Case CustomerName
-                Case "renvarix"
+                Case "長内重機サービス"
                     ' Customer-specific block at fixed coordinates, drawn between the header and
                     ' the detail table.
                     Call PrintHeavyMachineForm(oXpd)

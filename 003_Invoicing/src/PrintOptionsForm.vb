@@ -225,7 +225,7 @@ Public Class PrintOptionsForm
         ' For this one customer the page choice happens after the form has closed. bEnt is cleared
         ' first, so if the z161 screen never sets it, the job counts as cancelled. IsExecuted then
         ' takes bEnt, so cancelling that screen stops the whole job.
-        If AppStartup.CustomerName = "山田花子" Then
+        If AppStartup.CustomerName = "obmetec" Then
             If PageRangeCheckBox.Checked = True Then
                 AppConfig.Zone161Table.bEnt = False : AppConfig.Zone161Table.nPgeStt = 1 : AppConfig.Zone161Table.nPgeS = 99
                 ScreenRouter.ShowScreen("z161", "")
@@ -294,7 +294,7 @@ Public Class PrintOptionsForm
         '3.ボタン
         MessageDialogs.a_TolTip(HelpButton, "表示しているウインドウのヘルプを表示します", 500, 5000)
 
-        If AppStartup.CustomerName = "山田花子" Then
+        If AppStartup.CustomerName = "obmetec" Then
             PageRangeCheckBox.Visible = True
         End If
     End Sub

@@ -100,11 +100,12 @@ Partial Public Module SheetHelper
     End Sub
 
     ''' <summary>
-    ''' Makes a cell (or a column with nRow -1) a number cell: bEdt it may be typed in, bSep
-    ''' thousands separators, nInt/nDec digits before/after the point, jMin..jMax the range,
-    ''' bZero zero is shown (else blank), bRit right-aligned.
+    ''' Makes a cell (or a column with nRow -1) a number cell: bNul it may be left blank (else a
+    ''' blank counts as 0 when the cell is left), bSep thousands separators, nInt/nDec digits
+    ''' before/after the point, jMin..jMax the range, bZero zero is shown (else blank), bRit
+    ''' right-aligned.
     ''' </summary>
-    Public Sub aXta_FmtNum(ByVal oXta As Sheet, ByVal nCol As Integer, ByVal nRow As Integer, ByVal bEdt As Boolean, ByVal bSep As Boolean, ByVal nInt As Integer, ByVal nDec As Integer, ByVal jMin As Decimal, ByVal jMax As Decimal, ByVal bZero As Boolean, ByVal bRit As Boolean, ByVal bSpn As Boolean, ByVal nKnd As Integer)
+    Public Sub aXta_FmtNum(ByVal oXta As Sheet, ByVal nCol As Integer, ByVal nRow As Integer, ByVal bNul As Boolean, ByVal bSep As Boolean, ByVal nInt As Integer, ByVal nDec As Integer, ByVal jMin As Decimal, ByVal jMax As Decimal, ByVal bZero As Boolean, ByVal bRit As Boolean, ByVal bSpn As Boolean, ByVal nKnd As Integer)
         Dim oFmt As New XtaFmt
         oFmt.nKnd = 2
         oFmt.bSep = bSep
@@ -114,7 +115,8 @@ Partial Public Module SheetHelper
         oFmt.jMax = jMax
         oFmt.bZero = bZero
         oFmt.bRit = bRit
-        aXtaFmtSet(oXta, nCol, nRow, oFmt, Not bEdt)
+        oFmt.bNul = bNul
+        aXtaFmtSet(oXta, nCol, nRow, oFmt, False)
     End Sub
 
     ''' <summary>

@@ -33,6 +33,7 @@ Partial Public Module SheetHelper
         Public bZero As Boolean
         Public bRit As Boolean
         Public bAsc As Boolean
+        Public bNul As Boolean
     End Class
 
     Private ReadOnly o2XtaInf As New ConditionalWeakTable(Of Sheet, XtaInf)
@@ -363,7 +364,7 @@ Partial Public Module SheetHelper
                 If oFmt.bAsc Then qNew = New String(StrConv(qNew, VbStrConv.Narrow).Where(Function(c) AscW(c) < 128).ToArray())
                 If oFmt.nLen > 0 AndAlso qNew.Length > oFmt.nLen Then qNew = qNew.Substring(0, oFmt.nLen)
             Case 2
-                If bXtaNum(qTxt, jVal) Then
+                If bXtaNum(If(qTxt.Trim = "" AndAlso Not oFmt.bNul, "0", qTxt), jVal) Then
                     jVal = Math.Round(jVal, oFmt.nDec, MidpointRounding.AwayFromZero)
                     If oFmt.jMin < oFmt.jMax Then jVal = Math.Max(oFmt.jMin, Math.Min(oFmt.jMax, jVal))
                     qNew = qXtaNum(jVal)

@@ -34,7 +34,7 @@ Public Module SheetHelper
         Public nColS As Integer
         ''' <summary>Cell back colour as an RGB() value; 0 or below keeps the layout's colours.</summary>
         Public nCelBakClr As Integer
-        ''' <summary>True: the row headers show the row numbers.</summary>
+        ''' <summary>True: the row header column is shown (the layout's captions stay).</summary>
         Public bNumDsp As Boolean
         ''' <summary>Header font size in points; 0 keeps the layout's size.</summary>
         Public sHedFntSiz As Single
@@ -203,11 +203,7 @@ Public Module SheetHelper
                 .CellRange = New Range(0, 0, .MaxColumns - 1, .MaxRows - 1)
                 .CellBackColor = ColorTranslator.FromOle(o0XtaT.nCelBakClr)
             End If
-            If o0XtaT.bNumDsp Then
-                For nRow = 1 To .MaxRows
-                    .RowHeaders(nRow - 1).Caption = nRow.ToString
-                Next
-            End If
+            If o0XtaT.bNumDsp Then .RowHeadersVisible = True
             Select Case o0XtaT.nBdrSty
                 Case eXta_Bdr.Dashed : aXtaBdr(oXta, BorderLineStyle.Hair)
                 Case eXta_Bdr.Solid : aXtaBdr(oXta, BorderLineStyle.Thin)

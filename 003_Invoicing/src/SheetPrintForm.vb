@@ -55,7 +55,9 @@ Public Class SheetPrintForm
     End Sub
 
     Private Sub SheetPrintForm_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
-        ' All work is done in Load, so the form closes as soon as it is first shown.
-        Me.Close()
+        ' All work is done in Load, so the form closes as soon as it is first shown. It closes
+        ' through DialogResult: Mono ignores Close while a window manager still keeps the caller
+        ' (another modal form) active, which left the print waiting on this hidden form.
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 End Class

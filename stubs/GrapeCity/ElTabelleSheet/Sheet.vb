@@ -1251,6 +1251,8 @@ Namespace GrapeCity.Win.ElTabelleSheet
                     RemoveHandler m_oEdtCtl.GotFocus, AddressOf aEdtFocus
                 End If
                 m_oEdtCtl = e.Control
+                ' The form's ActiveControl is then the cell editor: it answers with the sheet's name.
+                m_oEdtCtl.Name = Name
                 AddHandler m_oEdtCtl.KeyDown, AddressOf aEdtKeyDown
                 AddHandler m_oEdtCtl.KeyPress, AddressOf aEdtKeyPress
                 AddHandler m_oEdtCtl.KeyUp, AddressOf aEdtKeyUp
