@@ -268,12 +268,6 @@ Public Class EditingTests
         Assert.Equal(2, DialogAnswerer.Seen.Count)
     End Sub
 
-    ' Presses a button cell of a sheet as a click on it does.
-    Private Shared Sub PressCell(oXta As Sheet, nCol As Integer, nRow As Integer)
-        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            Invoke(oXta, {New DataGridViewCellEventArgs(nCol - 1, nRow - 1)})
-    End Sub
-
     ' Job 6: 単価反映 on all rows (全行 tab, 標準価格 × rate) writes each row's unit price and the
     ' amounts follow; on the current row (現在行 tab) it writes the unit price computed there.
     <Fact>
@@ -292,7 +286,7 @@ Public Class EditingTests
         oStp = Sub(oTnk)
                    SheetHelper.aXta_SetNum(oTnk.XtaTnk2, 2, 1, "80")          '標準価格 × 80 %
                    DialogAnswerer.Answer("ＯＫ")
-                   PressCell(oTnk.XtaTnk2, 4, 1)
+                   Press(oTnk.XtaTnk2, 4, 1)
                End Sub
         DialogAnswerer.Reset()
         oTmr.Start()
@@ -302,8 +296,8 @@ Public Class EditingTests
         oStp = Sub(oTnk)
                    Dim nRow = Enumerable.Range(1, oTnk.XtaTnk1.MaxRows).First(Function(r) SheetHelper.jXta_Get(oTnk.XtaTnk1, 1, r) <> 0)
                    SheetHelper.aXta_SetNum(oTnk.XtaTnk1, 3, nRow, "50")       '定価 × 50 %
-                   PressCell(oTnk.XtaTnk1, 5, nRow)
-                   PressCell(oTnk.XtaTnk1, 8, nRow)
+                   Press(oTnk.XtaTnk1, 5, nRow)
+                   Press(oTnk.XtaTnk1, 8, nRow)
                End Sub
         oTmr.Start()
         RowAt(2) : oMf.ToolbarTankButton.PerformClick()

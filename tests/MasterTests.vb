@@ -65,12 +65,6 @@ Public Class MasterTests
             End Sub)
     End Sub
 
-    ' A click on a button cell (1-based column and row), as the sheet reports it.
-    Private Shared Sub Press(oXta As Sheet, nCol As Integer, nRow As Integer)
-        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance) _
-            .Invoke(oXta, New Object() {New DataGridViewCellEventArgs(nCol - 1, nRow - 1)})
-    End Sub
-
     Private Shared Function Rows(oXta As Sheet) As String
         Return SheetHelper.qXta_Clp(oXta, 1, 1, 1, oXta.MaxRows, 1)
     End Function

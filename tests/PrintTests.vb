@@ -50,20 +50,6 @@ Public Class PrintTests
         Next
     End Sub
 
-    ' Runs fAct on the modal form of type T once it is shown and ready (fReady), as a user would
-    ' look at it, while the caller's click is still running.
-    Private Shared Sub WhenShown(Of T As Form)(fReady As Func(Of T, Boolean), fAct As Action(Of T))
-        Dim oTmr As New Timer With {.Interval = 200}
-        AddHandler oTmr.Tick,
-            Sub()
-                Dim oFrm = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                If oFrm Is Nothing OrElse Not oFrm.Visible OrElse Not fReady(oFrm) Then Return
-                oTmr.Stop()
-                fAct(oFrm)
-            End Sub
-        oTmr.Start()
-    End Sub
-
     <Fact>
     Public Sub PdfOutputWritesTheDocument()
         Dim oMf = OpenDocument()

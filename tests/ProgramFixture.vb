@@ -63,4 +63,24 @@ Public Module ProgramFixture
         Return oFrm
     End Function
 
+    ' Runs fAct on the modal form of type T once it is shown and ready, while the caller's click
+    ' is still running.
+    Public Sub WhenShown(Of T As Form)(fReady As Func(Of T, Boolean), fAct As Action(Of T))
+        Dim oTmr As New Timer With {.Interval = 200}
+        AddHandler oTmr.Tick,
+            Sub()
+                Dim oFrm = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                If oFrm Is Nothing OrElse Not oFrm.Visible OrElse Not fReady(oFrm) Then Return
+                oTmr.Stop()
+                fAct(oFrm)
+            End Sub
+        oTmr.Start()
+    End Sub
+
+    ' Presses a button cell of a sheet as a click on it would (column and row from 1).
+    Public Sub Press(oXta As GrapeCity.Win.ElTabelleSheet.Sheet, nCol As Integer, nRow As Integer)
+        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(oXta, {New DataGridViewCellEventArgs(nCol - 1, nRow - 1)})
+    End Sub
+
 End Module

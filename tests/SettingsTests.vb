@@ -6,20 +6,6 @@ Imports Invoicing
 ' the format screen's choices, バージョン情報, データ容量表示, help, folders and e-stamps.
 Public Class SettingsTests
 
-    ' Runs fAct on the modal form of type T once it is shown and ready, while the caller's click
-    ' is still running.
-    Private Shared Sub WhenShown(Of T As Form)(fReady As Func(Of T, Boolean), fAct As Action(Of T))
-        Dim oTmr As New Timer With {.Interval = 200}
-        AddHandler oTmr.Tick,
-            Sub()
-                Dim oFrm = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                If oFrm Is Nothing OrElse Not oFrm.Visible OrElse Not fReady(oFrm) Then Return
-                oTmr.Stop()
-                fAct(oFrm)
-            End Sub
-        oTmr.Start()
-    End Sub
-
     ' Types the texts into column 1 of a sheet, one row each, from row 1.
     Private Shared Sub Put(oXta As Sheet, ParamArray qTxt() As String)
         For i = 0 To qTxt.Length - 1
@@ -92,12 +78,6 @@ Public Class SettingsTests
             AppConfig.Password.qPwdSve = ""
             BillingLoader.SaveFile("pwd", "")
         End Try
-    End Sub
-
-    ' Presses a button cell of a sheet as a click on it would (column and row from 1).
-    Private Shared Sub Press(oXta As Sheet, nCol As Integer, nRow As Integer)
-        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            Invoke(oXta, {New DataGridViewCellEventArgs(nCol - 1, nRow - 1)})
     End Sub
 
     ' One of the answered windows said q.
