@@ -342,7 +342,8 @@ Public Class DocumentTests
         OnList(1)
     End Sub
 
-    ' 11. 編集 menu on each screen's sheet: copy and paste, delete and undo, cut, select all.
+    ' 11. 編集 menu on each screen's sheet: copy and paste, delete and undo, cut, select all (while a
+    ' cell is being typed in).
     <Fact>
     Public Sub EditMenuWorksOnEachScreensSheet()
         Dim oMf = OnList()
@@ -367,6 +368,7 @@ Public Class DocumentTests
             Assert.Equal("複写元", Cell(2))
             oMf.EditCutMenuItem.PerformClick()
             Assert.Equal("", Cell(2))
+            DirectCast(oXta, DataGridView).BeginEdit(True)                  'as while typing in the cell
             oMf.MnuEAll.PerformClick()
             Assert.Equal(oXta.MaxRows * oXta.MaxColumns, DirectCast(oXta, DataGridView).SelectedCells.Count)
         Next
