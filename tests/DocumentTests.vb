@@ -55,14 +55,7 @@ Public Class DocumentTests
 
     ' Runs oAct on the first visible modal window of type T that opens (it must close the window).
     Private Shared Sub OnModal(Of T As Form)(oAct As Action(Of T))
-        Dim oTmr As New Timer With {.Interval = 100}
-        AddHandler oTmr.Tick, Sub()
-                                  Dim oFrm = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
-                                  If oFrm Is Nothing Then Return
-                                  oTmr.Stop()
-                                  oAct(oFrm)
-                              End Sub
-        oTmr.Start()
+        ProgramFixture.OnModal(Function(f) TypeOf f Is T, Sub(f) oAct(CType(f, T)))
     End Sub
 
     ' Picks row nRow (1-based) of the selection window (sel1) and presses 決定.

@@ -83,4 +83,16 @@ Public Module ProgramFixture
             Invoke(oXta, {New DataGridViewCellEventArgs(nCol - 1, nRow - 1)})
     End Sub
 
+    ' Runs oAct once on the first visible modal window that oIs picks (oAct must close it).
+    Public Sub OnModal(oIs As Func(Of Form, Boolean), oAct As Action(Of Form))
+        Dim oTmr As New Timer With {.Interval = 50}
+        AddHandler oTmr.Tick, Sub()
+                                  Dim oFrm = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso oIs(f))
+                                  If oFrm Is Nothing Then Return
+                                  oTmr.Stop()
+                                  oAct(oFrm)
+                              End Sub
+        oTmr.Start()
+    End Sub
+
 End Module

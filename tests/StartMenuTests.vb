@@ -40,18 +40,6 @@ Public Class StartMenuTests
         AppConfig.aZzc_SetMdb()
     End Sub
 
-    ' Runs oAct once on the first visible modal window that oIs picks (oAct must close it).
-    Private Shared Sub OnModal(oIs As Func(Of Form, Boolean), oAct As Action(Of Form))
-        Dim oTmr As New Timer With {.Interval = 50}
-        AddHandler oTmr.Tick, Sub()
-                                  Dim oFrm = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso oIs(f))
-                                  If oFrm Is Nothing Then Return
-                                  oTmr.Stop()
-                                  oAct(oFrm)
-                              End Sub
-        oTmr.Start()
-    End Sub
-
     ' Answers the next folder or file window (Mono's common dialog) with qPath as a user would pick
     ' it, then queues qThen for the message boxes after it.
     Private Shared Sub PickPath(qPath As String, ParamArray qThen() As String)
