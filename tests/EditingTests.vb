@@ -163,21 +163,16 @@ Public Class EditingTests
         RowAt(1) : oMf.ToolbarMenuButton.PerformClick()                        'メモ
         Assert.Equal(AppStartup.AamPropTexts(6), Cel(2, 1))
         Dim qMmo = Cel(3, 1)
-        Dim oTmr As New Timer With {.Interval = 50}
-        AddHandler oTmr.Tick, Sub()
-                                  ' Shown has put the memo row's text in the editor.
-                                  Dim oRmx = Application.OpenForms.OfType(Of MemoLineEditorForm).FirstOrDefault()
-                                  If oRmx Is Nothing OrElse oRmx.TxtRmx1.Text.Trim() <> qMmo Then Return
-                                  oTmr.Stop()
-                                  oRmx.TxtRmx1.Text = New String("a"c, 130) & vbCrLf & "ＢＢ"
-                                  ' 決定 is pressed here, so the answerer's timer is free for the confirmation.
-                                  DialogAnswerer.Answer("ＯＫ")
-                                  oRmx.BtnEnt1.PerformClick()
-                              End Sub
+        ' Shown has put the memo row's text in the editor.
+        WhenShown(Of MemoLineEditorForm)(Function(f) f.TxtRmx1.Text.Trim() = qMmo,
+            Sub(oRmx)
+                oRmx.TxtRmx1.Text = New String("a"c, 130) & vbCrLf & "ＢＢ"
+                ' 決定 is pressed here, so the answerer's timer is free for the confirmation.
+                DialogAnswerer.Answer("ＯＫ")
+                oRmx.BtnEnt1.PerformClick()
+            End Sub)
         DialogAnswerer.Reset()
-        oTmr.Start()
         RowAt(1) : oMf.ToolbarReportMaxButton.PerformClick()                   'メ編
-        oTmr.Stop()
         Assert.Equal({New String("a"c, 100), New String("a"c, 30), "ＢＢ"}, {Cel(3, 1), Cel(3, 2), Cel(3, 3)})
         Assert.All({Cel(2, 1), Cel(2, 2), Cel(2, 3)}, Sub(q) Assert.Equal(AppStartup.AamPropTexts(6), q))
     End Sub
@@ -276,20 +271,14 @@ Public Class EditingTests
         Typ(3, 1, "ねじ") : Typ(5, 1, "2") : Typ(15, 1, "2000")
         Typ(3, 2, "座金") : Typ(5, 2, "3") : Typ(15, 2, "1000")
         Dim oStp As Action(Of UnitPriceForm) = Nothing
-        Dim oTmr As New Timer With {.Interval = 50}
-        AddHandler oTmr.Tick, Sub()
-                                  Dim oTnk = Application.OpenForms.OfType(Of UnitPriceForm).FirstOrDefault()
-                                  If oTnk Is Nothing OrElse Not oTnk.XtaTnk1.Visible Then Return
-                                  oTmr.Stop()
-                                  oStp(oTnk)
-                              End Sub
+        Dim Ready As Func(Of UnitPriceForm, Boolean) = Function(f) f.XtaTnk1.Visible
         oStp = Sub(oTnk)
                    SheetHelper.aXta_SetNum(oTnk.XtaTnk2, 2, 1, "80")          '標準価格 × 80 %
                    DialogAnswerer.Answer("ＯＫ")
                    Press(oTnk.XtaTnk2, 4, 1)
                End Sub
         DialogAnswerer.Reset()
-        oTmr.Start()
+        WhenShown(Ready, oStp)
         oMf.ToolbarTankButton.PerformClick()                                   '単価
         Assert.Equal({"1600", "3200", "800", "2400"}, {Cel(7, 1), Cel(8, 1), Cel(7, 2), Cel(8, 2)})
 
@@ -299,7 +288,7 @@ Public Class EditingTests
                    Press(oTnk.XtaTnk1, 5, nRow)
                    Press(oTnk.XtaTnk1, 8, nRow)
                End Sub
-        oTmr.Start()
+        WhenShown(Ready, oStp)
         RowAt(2) : oMf.ToolbarTankButton.PerformClick()
         Assert.Equal({"1600", "500", "1500"}, {Cel(7, 1), Cel(7, 2), Cel(8, 2)})
     End Sub
@@ -310,44 +299,29 @@ Public Class EditingTests
     Public Sub SeveralRowsDeleteAndClearThroughTheRowPicker()
         Dim oMf = OpenDetail()
         Typ(3, 1, "Ａ") : Typ(3, 2, "Ｂ") : Typ(3, 3, "Ｃ") : Typ(3, 4, "Ｄ")
-        Dim nPck() As Integer = Nothing
-        Dim oTmr As New Timer With {.Interval = 50}
-        AddHandler oTmr.Tick, Sub()
-                                  Dim oAmx = Application.OpenForms.OfType(Of MultiDetailSelectForm).FirstOrDefault()
-                                  If oAmx Is Nothing OrElse Not oAmx.DetailSheet.Visible Then Return
-                                  oTmr.Stop()
-                                  Dim oDgv As DataGridView = oAmx.DetailSheet
-                                  oDgv.ClearSelection()
-                                  For Each n In nPck
-                                      oDgv.Rows(n - 1).Selected = True
-                                  Next
-                                  oAmx.BtnEnt1.PerformClick()
-                              End Sub
+        Dim Pick = Sub(nPck As Integer())
+                       WhenShown(Of MultiDetailSelectForm)(Function(f) f.DetailSheet.Visible,
+                           Sub(oAmx)
+                               Dim oDgv As DataGridView = oAmx.DetailSheet
+                               oDgv.ClearSelection()
+                               For Each n In nPck
+                                   oDgv.Rows(n - 1).Selected = True
+                               Next
+                               oAmx.BtnEnt1.PerformClick()
+                           End Sub)
+                   End Sub
         oMf.DelimitedCheckBox.Checked = True
         DialogAnswerer.Reset()
         DialogAnswerer.Answer("ＯＫ")
-        nPck = {1, 3} : oTmr.Start()
+        Pick({1, 3})
         oMf.ReportExportDocMenu.PerformClick()                                 '複数明細行削除
         Assert.Equal({"Ｂ", "Ｄ", ""}, {Cel(3, 1), Cel(3, 2), Cel(3, 3)})
         Assert.Equal(1, DialogAnswerer.Seen.Count)
         DialogAnswerer.Answer("ＯＫ")
-        nPck = {2} : oTmr.Start()
+        Pick({2})
         oMf.ReportExportExcelMenu.PerformClick()                               '複数明細行クリア
         Assert.Equal({"Ｂ", ""}, {Cel(3, 1), Cel(3, 2)})
         Assert.Equal(2, DialogAnswerer.Seen.Count)
-    End Sub
-
-    ' Runs fAct on the open form of type T once fReady holds, from a timer, so that it runs while
-    ' the caller's click still shows that form modally.
-    Private Shared Sub OnForm(Of T As Form)(fReady As Func(Of T, Boolean), fAct As Action(Of T))
-        Dim oTmr As New Timer With {.Interval = 50}
-        AddHandler oTmr.Tick, Sub()
-                                  For Each oFrm In Application.OpenForms.OfType(Of T)().Where(fReady).Take(1).ToArray()
-                                      oTmr.Stop()
-                                      fAct(oFrm)
-                                  Next
-                              End Sub
-        oTmr.Start()
     End Sub
 
     ' Job 11, freight: for the customer named in mib6x.cst that has the freight toolbar, 運設 sets
@@ -362,7 +336,7 @@ Public Class EditingTests
         Try
             oMf.ToolsItem4MenuItem.PerformClick()                              'the customer's buttons
             Assert.True(oMf.TolRunZ.Enabled AndAlso oMf.RusToolButton.Enabled)
-            OnForm(Of BankTransferSettingsForm)(Function(f) f.XtaRow1.Visible,
+            WhenShown(Of BankTransferSettingsForm)(Function(f) f.XtaRow1.Visible,
                 Sub(f)
                     SheetHelper.aXta_SetTxt(f.XtaRow1, 2, 1, "運送費", 1)
                     SheetHelper.aXta_SetNum(f.XtaRow1, 4, 1, "5")
@@ -392,7 +366,7 @@ Public Class EditingTests
             GetType(MainForm).GetMethod("ConfigureLayout", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oMf, Nothing)
             oMf.ToolsItem4MenuItem.PerformClick()
             Assert.True(oMf.BtnCst1.Visible AndAlso oMf.BtnCst1.Enabled)
-            OnForm(Of SpecialInputForm)(Function(f) f.EditSheet.Visible,
+            WhenShown(Of SpecialInputForm)(Function(f) f.EditSheet.Visible,
                 Sub(f)
                     SheetHelper.aXta_SetTxt(f.EditSheet, 1, 1, "油圧ショベル", 1)
                     SheetHelper.aXta_SetTxt(f.EditSheet, 1, 6, "オイル交換", 1)

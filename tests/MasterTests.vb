@@ -39,26 +39,13 @@ Public Class MasterTests
         Assert.True(BillingLoader.SaveFile("mas", ""))
     End Sub
 
-    ' Runs oAct on dialog T once it is up and filled (oRdy), from within its modal loop.
-    Private Shared Sub WhenUp(Of T As Form)(oRdy As Func(Of T, Boolean), oAct As Action(Of T))
-        Dim oTmr As New Timer With {.Interval = 100}
-        AddHandler oTmr.Tick,
-            Sub()
-                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso oRdy(x))
-                If f Is Nothing Then Return
-                oTmr.Stop()
-                oAct(f)
-            End Sub
-        oTmr.Start()
-    End Sub
-
     Private Shared Sub OnMaster(oAct As Action(Of MasterForm))
-        WhenUp(Of MasterForm)(Function(f) f.MasterSheet.Visible, oAct)
+        WhenShown(Of MasterForm)(Function(f) f.MasterSheet.Visible, oAct)
     End Sub
 
     ' The file name typed into the data in/out dialog and 決定 pressed.
     Private Shared Sub OnDataIo(qPth As String)
-        WhenUp(Of DataIoForm)(Function(f) f.DataSheet.Visible,
+        WhenShown(Of DataIoForm)(Function(f) f.DataSheet.Visible,
             Sub(f)
                 SheetHelper.aXta_SetTxt(f.DataSheet, 1, 1, qPth, 1)
                 f.BtnEnt1.PerformClick()
@@ -394,7 +381,7 @@ Public Class MasterTests
 
     ' oAct opens dialog T; once it is up oRun runs, then it is closed without saving.
     Private Shared Sub InDialog(Of T As Form)(oRdy As Func(Of T, Boolean), oRun As Action(Of T), oAct As Action)
-        WhenUp(Of T)(oRdy, Sub(f)
+        WhenShown(Of T)(oRdy, Sub(f)
                                oRun(f)
                                DialogAnswerer.Answer("いいえ")
                                f.Close()

@@ -69,8 +69,8 @@ Public Module ProgramFixture
         Dim oTmr As New Timer With {.Interval = 200}
         AddHandler oTmr.Tick,
             Sub()
-                Dim oFrm = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                If oFrm Is Nothing OrElse Not oFrm.Visible OrElse Not fReady(oFrm) Then Return
+                Dim oFrm = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso fReady(f))
+                If oFrm Is Nothing Then Return
                 oTmr.Stop()
                 fAct(oFrm)
             End Sub

@@ -390,17 +390,12 @@ Public Class StartTests
         Assert.Equal("end", AppStartup.FlowState)
         DialogAnswerer.Reset()
         AppConfig.o1App.AppTitle = ""
-        Dim oTmr As New Timer With {.Interval = 200}
-        AddHandler oTmr.Tick,
-            Sub()
-                Dim oApn = Application.OpenForms.OfType(Of WaitCursorDialog)().FirstOrDefault()
-                If oApn Is Nothing OrElse Not oApn.Visible Then Return
-                oTmr.Stop()
+        WhenShown(Of WaitCursorDialog)(Function(f) True,
+            Sub(oApn)
                 oApn.TxtApn1.Text = "123-4567"
                 DialogAnswerer.Answer("ＯＫ", "取消")
                 oApn.BtnEnt1.PerformClick()
-            End Sub
-        oTmr.Start()
+            End Sub)
         ScreenRouter.ShowScreen("apn1", "")
         Assert.Contains("製品番号は「516」で始まります", DialogAnswerer.Seen(0))
         Assert.Equal("", AppConfig.o1App.AppTitle)
