@@ -155,8 +155,9 @@ Public Class EditingTests
         Assert.Equal(0, DialogAnswerer.Pending)
     End Sub
 
-    ' Job 4: メモ行編集 writes the editor's text back as memo rows of at most 100 bytes, adding
-    ' the rows it needs (130 half-width letters take two rows).
+    ' Job 4: メモ行編集 writes the editor's text back as memo rows of at most 100 bytes, one or more
+    ' a line whether it ends in LF (Return in Mono's TextBox) or CR LF, adding the rows it needs
+    ' (130 half-width letters take two rows).
     <Fact>
     Public Sub MemoEditorSplitsTextIntoMemoRowsByBytes()
         Dim oMf = OpenDetail()
@@ -166,15 +167,16 @@ Public Class EditingTests
         ' Shown has put the memo row's text in the editor.
         WhenShown(Of MemoLineEditorForm)(Function(f) f.TxtRmx1.Text.Trim() = qMmo,
             Sub(oRmx)
-                oRmx.TxtRmx1.Text = New String("a"c, 130) & vbCrLf & "ＢＢ"
+                oRmx.TxtRmx1.Text = New String("a"c, 130) & vbLf & "ＢＢ" & vbCrLf & "ＣＣ"
                 ' 決定 is pressed here, so the answerer's timer is free for the confirmation.
                 DialogAnswerer.Answer("ＯＫ")
                 oRmx.BtnEnt1.PerformClick()
             End Sub)
         DialogAnswerer.Reset()
         RowAt(1) : oMf.ToolbarReportMaxButton.PerformClick()                   'メ編
-        Assert.Equal({New String("a"c, 100), New String("a"c, 30), "ＢＢ"}, {Cel(3, 1), Cel(3, 2), Cel(3, 3)})
-        Assert.All({Cel(2, 1), Cel(2, 2), Cel(2, 3)}, Sub(q) Assert.Equal(AppStartup.AamPropTexts(6), q))
+        Assert.Contains("4行のメモ行を反映します", DialogAnswerer.Seen.Single())
+        Assert.Equal({New String("a"c, 100), New String("a"c, 30), "ＢＢ", "ＣＣ"}, {Cel(3, 1), Cel(3, 2), Cel(3, 3), Cel(3, 4)})
+        Assert.All({Cel(2, 1), Cel(2, 2), Cel(2, 3), Cel(2, 4)}, Sub(q) Assert.Equal(AppStartup.AamPropTexts(6), q))
     End Sub
 
     ' Job 5: 改ページ at row 2 pushes that row to the top of the next page with blank rows (after

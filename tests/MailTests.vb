@@ -210,15 +210,14 @@ Public Class MailTests
         End Try
     End Sub
 
-    ' 送信 with no address is refused with the error (中止 keeps the form open); with no server on
-    ' the port the retry dialog comes, and 再試行 sends once the server is there.
+    ' 送信 with no address is refused with the error and sends nothing to the server (中止 keeps the
+    ' form open); with no server on the port the retry dialog comes, and 再試行 sends once the
+    ' server is there.
     <Fact>
     Public Sub OwnMailerRefusesAnEmptyAddressAndRetriesTheServer()
         Dim oMf = OpenDocument("")
-        Dim nPrt As Integer
-        Using oFree As New SmtpReceiver
-            nPrt = oFree.Port
-        End Using
+        Dim oFirst As New SmtpReceiver
+        Dim nPrt = oFirst.Port
         BillingLoader.Local.MailAddress = "me@example.test"
         BillingLoader.Local.MailSmtpHost = "127.0.0.1"
         BillingLoader.Local.qMlxPort = nPrt.ToString()
@@ -235,6 +234,7 @@ Public Class MailTests
                 f.BtnSnd1.PerformClick()
                 qSeen.AddRange(DialogAnswerer.Seen)
                 bOpen = f.Visible
+                oFirst.Dispose()
                 SheetHelper.aXta_SetTxt(f.MessageSheet, 1, 1, "to@example.test", 1)
                 WhenShown(Of ErrorDialogs)(Function(e) e.RetryButton.Visible,
                     Sub(e)
@@ -249,6 +249,7 @@ Public Class MailTests
         Try
             Assert.True(bOpen, "the form closed after the refused send")
             Assert.Contains("メール送信エラー", qSeen(2))
+            Assert.Null(oFirst.Data)
             Assert.True(oSmtp IsNot Nothing, "no retry dialog: " & String.Join(" // ", DialogAnswerer.Seen))
             Assert.Equal({"to@example.test"}, oSmtp.Rcpt.ToArray())
             Assert.Contains("送信しました", DialogAnswerer.Seen.Last())

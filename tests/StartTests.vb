@@ -130,7 +130,7 @@ Public Class StartTests
     End Sub
 
     ' Main window: on an empty group it says so and creates the first document, which the list
-    ' shows and group 1's database holds.
+    ' shows and group 1's database holds; the window stands on the screen.
     <Fact>
     Public Sub MainWindowCreatesTheFirstDocumentOfAnEmptyGroup()
         ProgramFixture.StartTrial("hyp")
@@ -145,6 +145,7 @@ Public Class StartTests
             Assert.Contains("書類ファイルを一つ新規作成します", DialogAnswerer.Seen.Single())
             Assert.Equal(1, ScreenRouter.SearchForm.DataSheet.MaxRows)
             Assert.Equal(AppStartup.GroupNames(1), oFrm.GroupLabel.Text)
+            Assert.True(Screen.PrimaryScreen.Bounds.Contains(oFrm.Bounds), oFrm.Bounds.ToString())
             Using oCon As New SqliteConnection("Data Source=" & Path.Combine(qDir, "mib6x001.mdb"))
                 oCon.Open()
                 Using oCmd As New SqliteCommand("SELECT COUNT(*) FROM TblAax", oCon)

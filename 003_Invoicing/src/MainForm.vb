@@ -81,14 +81,15 @@ Partial Public Class MainForm
         ShowScreen("xxx1", "")
 
         ' An nMdiWin of 1 restores a normal window at the stored Left, Top, Width and Height, and
-        ' any other value maximizes it (under Mono sizing a maximized window would shrink it).
+        ' any other value maximizes it at the stored Left and Top, so that it leaves the hidden
+        ' place (under Mono sizing a maximized window would shrink it).
         With Me
             'Formの座標とサイズの取得
             If o1App.nMdiWin = 1 Then
                 .WindowState = FormWindowState.Normal
                 .Left = o1App.MdiLeft : .Top = o1App.nMdiTop : .Width = o1App.MdiWidth : .Height = o1App.MdiHeight
             Else
-                .WindowState = FormWindowState.Maximized
+                .Left = o1App.MdiLeft : .Top = o1App.nMdiTop : .WindowState = FormWindowState.Maximized
             End If
 
         End With

@@ -221,7 +221,7 @@ Public Class MemoLineEditorForm
             qRmxA1() As String = New String(AppConfig.o1Max.nAamRowS + 1) {}
 
         'メモ行を一行ずつに分割して配列格納
-        For Each strRem As String In Split(TxtRmx1.Text, vbCrLf)
+        For Each strRem As String In Split(Replace(TxtRmx1.Text, vbCrLf, vbLf), vbLf)
 
             If MessageDialogs.n_LenB(strRem) > 0 Then
 

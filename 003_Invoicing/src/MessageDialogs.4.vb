@@ -452,6 +452,8 @@ Partial Public Module MessageDialogs
                     Next
                 End If
 
+                ' Mono's SmtpClient would send a mail with no recipient; .NET refuses it, so this does.
+                If oMsg.To.Count + oMsg.CC.Count + oMsg.Bcc.Count = 0 Then Throw New InvalidOperationException("A recipient must be specified.")
                 Using oSmtp As New System.Net.Mail.SmtpClient(If(qSvr, "").Trim(), nPrt)
                     oSmtp.DeliveryMethod = System.Net.Mail.SmtpDeliveryMethod.Network
                     oSmtp.EnableSsl = (nPrt = 587)
