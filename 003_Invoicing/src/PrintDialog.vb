@@ -41,8 +41,8 @@ Public Class PrintDialog
         aZzc_Msg(False, "しばらくお待ちください…")                          'ﾒｯｾｰｼﾞ表示制御
 
         ' The screen has done its work once the output returns, whether it succeeded or the
-        ' user cancelled the file choice.
-        Me.Close()
+        ' user cancelled the file choice; it closes through DialogResult as SheetPrintForm does.
+        Me.DialogResult = DialogResult.Cancel
 
     End Sub
 

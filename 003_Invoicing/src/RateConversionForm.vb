@@ -27,10 +27,10 @@ Public Class RateConversionForm
 
     ''' <summary>
     ''' All conversion runs synchronously in Load, so the work is finished once the form is shown
-    ''' and it closes without user input.
+    ''' and it closes without user input, through DialogResult as SheetPrintForm does.
     ''' </summary>
     Private Sub RateConversionForm_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
-        Me.Close()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     ''' <summary>
