@@ -24,8 +24,8 @@ Public Class ExplanationForm
         DisplayHelper.a_FrmHid(Me)
 
         aExp_Prp()
-        ' The startup dialog is modal. Loading and placing this form wait until the user closes
-        ' it.
+        ' The startup dialog is modal. Loading and placing this form wait until it closes, which it
+        ' does itself as soon as it is shown.
         aExp_Xxx1()
 
         With Me
