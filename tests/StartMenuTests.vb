@@ -190,6 +190,53 @@ Public Class StartMenuTests
         End Try
     End Sub
 
+    ' Runs qSql on the SQLite file qFile with the values oVals as @p0, @p1, … and returns its first value.
+    Private Shared Function Sql(qFile As String, qSql As String, ParamArray oVals() As Object) As Object
+        Using oCon As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & qFile), oCmd = oCon.CreateCommand()
+            oCon.Open()
+            oCmd.CommandText = qSql
+            For n = 0 To oVals.Length - 1 : oCmd.Parameters.AddWithValue("@p" & n, oVals(n)) : Next
+            Return oCmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ' An old-format table in qFile with the columns qCols as the converter reads them (q… text, the
+    ' others numbers; '' or 0 where no value is given) and one row of oVals.
+    Private Shared Sub OldTable(qFile As String, qTbl As String, qCols As String, ParamArray oVals() As Object)
+        Dim qCol = qCols.Split(" "c)
+        Sql(qFile, "CREATE TABLE " & qTbl & " (" & String.Join(",", qCol.Select(Function(c) c & If(c.StartsWith("q"), " ntext DEFAULT ''", " int DEFAULT 0"))) & ")")
+        Sql(qFile, "INSERT INTO " & qTbl & " (" & String.Join(",", qCol.Take(oVals.Length)) & ") VALUES (" & String.Join(",", oVals.Select(Function(v, n) "@p" & n)) & ")", oVals)
+    End Sub
+
+    ' 3. Conversion of 4.0 data with masters: it runs past the hidden rate conversion screen to its
+    ' message, and the group name, the master and the document are in the new databases.
+    <Fact>
+    Public Sub ConversionOfOldDataWithMasters()
+        Dim qDb = NewFolder(), qOld = NewFolder()
+        Dim qMas = Path.Combine(qOld, "mib40x00.mdb"), qIdu = "000000000001"
+        OldTable(qMas, "grp", "qIdu lSs qGrp", qIdu, 1, "旧グループ")
+        OldTable(qMas, "cop", "qIdu lSs qSty qCop1 qCop2 qCop3 qCop4 qCop5 qCop6 qCop7 qCop8 qCop9", qIdu, 1, "旧スタイル")
+        OldTable(qMas, "ctg", "qIdu lKnd qCtg", qIdu, 1, "旧カテゴリ")
+        OldTable(qMas, "mas", "qIdu lKnd lCtg lRowS qClp", qIdu, 301, 1, 1, "001" & vbTab & "旧品名")
+        OldTable(Path.Combine(qOld, "mib40x01.mdb"), "doc", "qIdu qAnken cMnyInc cMnyNon cMnyTax lAamPgeS lDteUpd qOboe1 qOboe2 " &
+                 "lDteEra lTaxKnd cTaxRat lPx3 lCop lAamLin lNebGen lNebAra lRsl lSuuKta lTnkKta lKinKta lRitKta qNbr qZip qAdr1 qAdr2 " &
+                 "qNme1 qNme2 qNme3 qClpAaoMit qClpAaoUke qClpAaoNou qClpAaoSei qClpAaoRyo qClpAaoTyu qClpAaoZyu qClpAaoSon qClpAamPrp " &
+                 "qClpAamHin1 qClpAamHin2 qClpAamSuu qClpAamTni qClpAamTnk qClpAamKin qClpAamTek qClpAamHyo qClpAamGenTnk " &
+                 "qClpAamGenKin qClpAamAraTnk qClpAamAraKin qClpAamAraRit qClpAab", qIdu, "旧案件", 10800)
+        Dim oFrm = OpenMenu(qDb)
+        Try
+            PickPath(qOld, "ＯＫ", "ＯＫ")
+            oFrm.ConvertButton.PerformClick()
+            Assert.Contains("コンバージョン失敗数： 0", DialogAnswerer.Seen.Last())
+            Assert.Contains("軽微なエラー数： 0", DialogAnswerer.Seen.Last())
+            Assert.StartsWith("旧グループ", BillingLoader.Ini.qClpGrp)
+            Assert.Contains("旧品名", CStr(Sql(Path.Combine(qDb, "mib6x000.mdb"), "SELECT qClpDiv FROM TblMas WHERE nKnd=@p0 AND nCtg=@p1 AND nMasDivSs=@p2", CInt(AppConfig.MasKnd.aNor), 1, 1)))
+            Assert.Equal(10800D, Sql(Path.Combine(qDb, "mib6x001.mdb"), "SELECT jSumInc FROM TblAax WHERE qAnken=@p0", "旧案件"))
+        Finally
+            CloseMenu(oFrm)
+        End Try
+    End Sub
+
     ' 4. Forced update and the start's update and dictionary checks with no network (web requests
     ' go to a port on this machine where nothing listens): キャンセル does nothing, ＯＫ ends in the
     ' "could not update" message with the menu still open; the checks find nothing, start nothing
