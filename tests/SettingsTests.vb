@@ -80,6 +80,40 @@ Public Class SettingsTests
         End Try
     End Sub
 
+    ' The password of the start typed into its cell and sent with Enter (which presses 決定) is
+    ' checked as typed: a wrong one is refused, the right one lets in.
+    <Fact>
+    Public Sub PasswordTypedAndEnteredIsCheckedAsTyped()
+        ProgramFixture.StartTrial("hyp")
+        ' Stored as 簡易パスワード設定's 決定 stores it.
+        AppConfig.Password.qPwdSve = "abc1"
+        BillingLoader.SaveFile("pwd", "")
+        Dim TypeAndEnter = Function(q As String)
+                               WhenShown(Of PasswordForm)(Function(f) f.CheckSheet.Visible,
+                                   Sub(f)
+                                       Dim oXta As DataGridView = f.CheckSheet
+                                       SheetHelper.aXta_Mve(f.CheckSheet, 1, 2)
+                                       oXta.Focus()
+                                       oXta.BeginEdit(True)
+                                       oXta.EditingControl.Text = q
+                                       Dim m = Message.Create(oXta.EditingControl.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)  'WM_KEYDOWN
+                                       oXta.EditingControl.PreProcessMessage(m)
+                                       If f.Visible Then f.BtnEsc1.PerformClick()
+                                   End Sub)
+                               Return AppConfig.HandlePassword("chk")
+                           End Function
+        Try
+            DialogAnswerer.Reset()
+            DialogAnswerer.Answer("ＯＫ")
+            Assert.False(TypeAndEnter("abc9"))
+            Assert.Contains("パスワードが違います", DialogAnswerer.Seen.Single())
+            Assert.True(TypeAndEnter("abc1"))
+        Finally
+            AppConfig.Password.qPwdSve = ""
+            BillingLoader.SaveFile("pwd", "")
+        End Try
+    End Sub
+
     ' One of the answered windows said q.
     Private Shared Sub Said(q As String, Optional qSeen As List(Of String) = Nothing)
         qSeen = If(qSeen, DialogAnswerer.Seen)

@@ -1188,9 +1188,9 @@ Namespace GrapeCity.Win.ElTabelleSheet
 
 #Region "Keyboard"
 
-        ' Keys the sheet processes itself before the grid: KeyDown is raised first (handlers may
-        ' set Handled), then the key runs its ShortCut; a key the sheet owns but that is not
-        ' bound does nothing.
+        ' Keys the sheet processes itself before the grid: KeyDown is raised first (Enter first
+        ' ends the typing, so the handlers see the typed value in the cell; they may set Handled),
+        ' then the key runs its ShortCut; a key the sheet owns but that is not bound does nothing.
         Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
             Dim nCod As Keys = keyData And Keys.KeyCode
             Dim bNav As Boolean
@@ -1207,6 +1207,7 @@ Namespace GrapeCity.Win.ElTabelleSheet
             If Not (Focused OrElse ContainsFocus) Then Return MyBase.ProcessCmdKey(msg, keyData)
 
             Dim e As New KeyEventArgs(keyData)
+            If nCod = Keys.Enter Then aEndEdt(False)
             RaiseEvent KeyDown(Me, e)
             If e.Handled Then Return True
             If nCod = Keys.Escape Then
