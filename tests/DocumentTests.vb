@@ -168,6 +168,29 @@ Public Class DocumentTests
         oMf.ToolsItem1MenuItem.PerformClick()
     End Sub
 
+    ' 2. Enter on the list opens the document under the cursor as a double-click does; the list's
+    ' cursor, the n/N counter and the document shown stay on that row, also back on the list.
+    <Fact>
+    Public Sub EnterOnTheListOpensTheRowUnderTheCursor()
+        Dim oMf = OnList()
+        AtLeast(oMf, 3)
+        Dim qIdz = SheetHelper.qXta_Idz(List, 1)
+        Db(1, "UPDATE TblAax SET qAnken=? WHERE qIdz=?", "一番目", qIdz)
+        Dim Nav = Function() SheetHelper.qXta_Get(oMf.XtaNav1, 4, 1, 1, False)
+        oMf.MarkFirstMenuItem.PerformClick()
+        Assert.Equal("1/" & List.MaxRows, Nav())
+
+        List.Focus()
+        Dim m = Message.Create(List.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)  'WM_KEYDOWN
+        List.PreProcessMessage(m)
+        Assert.Equal("aaf", AppStartup.AaaKind)
+        Assert.Equal("一番目", SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, 1, 1, False))
+        Assert.Equal("1/" & List.MaxRows, Nav())
+        oMf.ToolsItem1MenuItem.PerformClick()
+        Assert.Equal(qIdz, CurrentId())
+        Assert.Equal("1/" & List.MaxRows, Nav())
+    End Sub
+
     ' 3. 移動 menu on an entry screen: first/next/previous/last/jump, with the n/N counter and the
     ' document loaded from TblAax.
     <Fact>

@@ -1189,8 +1189,9 @@ Namespace GrapeCity.Win.ElTabelleSheet
 #Region "Keyboard"
 
         ' Keys the sheet processes itself before the grid: KeyDown is raised first (Enter first
-        ' ends the typing, so the handlers see the typed value in the cell; they may set Handled),
-        ' then the key runs its ShortCut; a key the sheet owns but that is not bound does nothing.
+        ' ends the typing, so the handlers see the typed value in the cell; they may set Handled,
+        ' or take the focus to another screen, which ends the key), then the key runs its
+        ' ShortCut; a key the sheet owns but that is not bound does nothing.
         Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
             Dim nCod As Keys = keyData And Keys.KeyCode
             Dim bNav As Boolean
@@ -1209,7 +1210,7 @@ Namespace GrapeCity.Win.ElTabelleSheet
             Dim e As New KeyEventArgs(keyData)
             If nCod = Keys.Enter Then aEndEdt(False)
             RaiseEvent KeyDown(Me, e)
-            If e.Handled Then Return True
+            If e.Handled OrElse Not (Focused OrElse ContainsFocus) Then Return True
             If nCod = Keys.Escape Then
                 aEndEdt(True)
                 Return True
