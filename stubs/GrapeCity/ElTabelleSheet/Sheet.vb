@@ -916,9 +916,10 @@ Namespace GrapeCity.Win.ElTabelleSheet
                 aBarVal(VerticalScrollBar, n)
             End If
             n = 0
-            ' (Mono's grid scrolls frozen columns too, so they count.)
+            ' (The bar counts the columns after the frozen ones only. Mono's grid scrolls frozen
+            ' columns too, so they stay in view while the top-left cell is the first column after them.)
             If nCol >= 0 AndAlso nCol < MyBase.Columns.Count AndAlso HorizontalScrollBar.Visible AndAlso Not MyBase.Columns(nCol).Frozen Then
-                For c As Integer = 0 To nCol - 1
+                For c As Integer = FreezeColumns To nCol - 1
                     If MyBase.Columns(c).Visible Then n += MyBase.Columns(c).Width
                 Next
                 aBarVal(HorizontalScrollBar, n)
