@@ -916,9 +916,10 @@ Namespace GrapeCity.Win.ElTabelleSheet
                 aBarVal(VerticalScrollBar, n)
             End If
             n = 0
-            ' (Mono's grid scrolls frozen columns too, so they count.)
+            ' (The bar counts the columns after the frozen ones only. Mono's grid scrolls frozen
+            ' columns too, so they stay in view while the top-left cell is the first column after them.)
             If nCol >= 0 AndAlso nCol < MyBase.Columns.Count AndAlso HorizontalScrollBar.Visible AndAlso Not MyBase.Columns(nCol).Frozen Then
-                For c As Integer = 0 To nCol - 1
+                For c As Integer = FreezeColumns To nCol - 1
                     If MyBase.Columns(c).Visible Then n += MyBase.Columns(c).Width
                 Next
                 aBarVal(HorizontalScrollBar, n)
@@ -1188,9 +1189,10 @@ Namespace GrapeCity.Win.ElTabelleSheet
 
 #Region "Keyboard"
 
-        ' Keys the sheet processes itself before the grid: KeyDown is raised first (handlers may
-        ' set Handled), then the key runs its ShortCut; a key the sheet owns but that is not
-        ' bound does nothing.
+        ' Keys the sheet processes itself before the grid: KeyDown is raised first (Enter first
+        ' ends the typing, so the handlers see the typed value in the cell; they may set Handled,
+        ' or take the focus to another screen, which ends the key), then the key runs its
+        ' ShortCut; a key the sheet owns but that is not bound does nothing.
         Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
             Dim nCod As Keys = keyData And Keys.KeyCode
             Dim bNav As Boolean
@@ -1207,8 +1209,9 @@ Namespace GrapeCity.Win.ElTabelleSheet
             If Not (Focused OrElse ContainsFocus) Then Return MyBase.ProcessCmdKey(msg, keyData)
 
             Dim e As New KeyEventArgs(keyData)
+            If nCod = Keys.Enter Then aEndEdt(False)
             RaiseEvent KeyDown(Me, e)
-            If e.Handled Then Return True
+            If e.Handled OrElse Not (Focused OrElse ContainsFocus) Then Return True
             If nCod = Keys.Escape Then
                 aEndEdt(True)
                 Return True
