@@ -95,4 +95,29 @@ Public Module ProgramFixture
         oTmr.Start()
     End Sub
 
+    ' The path of qExe beside the program, copied there from the test folder when the runner
+    ' loads the program from a shadow copy of its own.
+    Public Function Beside(qExe As String) As String
+        Dim qPth = MessageDialogs.q_AppPth(True) & qExe
+        If Not File.Exists(qPth) Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, qExe), qPth)
+        Return qPth
+    End Function
+
+    ' The ids of the running processes whose command line holds qExe, once there is one (after
+    ' 20 seconds without, none).
+    Public Function Running(qExe As String) As Integer()
+        Dim dEnd = Now.AddSeconds(20)
+        Do
+            Dim nIds As New List(Of Integer)
+            For Each qDir In Directory.GetDirectories("/proc")
+                Try
+                    If File.ReadAllText(qDir & "/cmdline").Contains(qExe) Then nIds.Add(CInt(Path.GetFileName(qDir)))
+                Catch ex As Exception
+                End Try
+            Next
+            If nIds.Count > 0 OrElse Now > dEnd Then Return nIds.ToArray()
+            Threading.Thread.Sleep(200)
+        Loop
+    End Function
+
 End Module

@@ -287,16 +287,10 @@ Public Class StartTests
             Finally
                 Environment.SetEnvironmentVariable("PATH", qPth)
             End Try
-            ' The guide is installed beside the program (the runner may load the program from a
-            ' shadow copy of its own).
-            Dim qExp = MessageDialogs.q_AppPth(True) & "mib6exp.exe"
-            If Not File.Exists(qExp) Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "mib6exp.exe"), qExp)
+            ' The guide is installed beside the program.
+            Dim qExp = Beside("mib6exp.exe")
             oFrm.BtnBak2.PerformClick()
             oFrm.BtnExp0.PerformClick()
-            Dim dEnd = Now.AddSeconds(20)
-            Do While Running(qExp).Length = 0 AndAlso Now < dEnd
-                Threading.Thread.Sleep(200)
-            Loop
             Dim nIds = Running(qExp)
             For Each nId In nIds
                 Process.GetProcessById(nId).Kill()
@@ -308,18 +302,6 @@ Public Class StartTests
         End Using
         Assert.Equal("end", AppStartup.FlowState)
     End Sub
-
-    ' The ids of the running processes whose command line holds qExe.
-    Private Shared Function Running(qExe As String) As Integer()
-        Dim nIds As New List(Of Integer)
-        For Each qDir In Directory.GetDirectories("/proc")
-            Try
-                If File.ReadAllText(qDir & "/cmdline").Contains(qExe) Then nIds.Add(CInt(Path.GetFileName(qDir)))
-            Catch ex As Exception
-            End Try
-        Next
-        Return nIds.ToArray()
-    End Function
 
     ' The program's registry values under section qSec.
     Private Shared Function RegValues(qSec As String) As String()
