@@ -1,5 +1,6 @@
 Imports System.Reflection
 Imports System.Windows.Forms
+Imports Mono.Data.Sqlite
 Imports Invoicing
 
 ' The start menu's (fst2, StartupForm) maintenance jobs: group and network folder before the start,
@@ -222,18 +223,29 @@ Public Class StartMenuTests
         End Try
     End Sub
 
-    ' 5. DB optimisation: キャンセル does nothing; ＯＫ hands over to dbx1.exe beside the program,
-    ' which isn't here: the start fails with the status still saying it optimises.
+    ' 5. DB optimisation: キャンセル does nothing; ＯＫ hands the database folder to dbx1.exe beside
+    ' the program, which compacts the databases there: the one whose print layout row was deleted
+    ' gets smaller and still opens.
     <Fact>
-    Public Sub DbOptimisationHandsOverToTheMissingDbx1()
-        Dim oFrm = OpenMenu()
+    Public Sub DbOptimisationCompactsTheDatabases()
+        Dim qDb = NewFolder()
+        Dim oFrm = OpenMenu(qDb)
+        Dim qMdb = Path.Combine(qDb, "mib6x000.mdb")
         Try
-            Assert.True(oFrm.BtnPak1.Enabled)
-            DialogAnswerer.Answer("キャンセル", "ＯＫ")
+            Using oCon As New SqliteConnection("Data Source=" & qMdb)
+                oCon.Open()
+                Call New SqliteCommand("DELETE FROM TblPrs", oCon).ExecuteNonQuery()
+            End Using
+            Dim nLen = New FileInfo(qMdb).Length
+            Beside("dbx1.exe")
+            DialogAnswerer.Answer("キャンセル", "ＯＫ", "ＯＫ")
             oFrm.BtnPak1.PerformClick()
+            oFrm.BtnPak1.PerformClick()
+            Assert.Equal(3, DialogAnswerer.Seen.Count)
+            Assert.Contains("ＤＢファイル最適化を終了しました", DialogAnswerer.Seen.Last())
             Assert.Equal("いずれかのボタンをクリックしてください。", oFrm.StatusLabel.Text)
-            Assert.Throws(Of System.ComponentModel.Win32Exception)(Sub() oFrm.BtnPak1.PerformClick())
-            Assert.Equal("ＤＢファイル最適化中です・・・", oFrm.StatusLabel.Text)
+            Assert.True(New FileInfo(qMdb).Length < nLen)
+            Assert.True(BillingLoader.OpenMdbWithRetry(New GrapeCity.Win.Buttons.GcLabel))
         Finally
             CloseMenu(oFrm)
         End Try
