@@ -305,21 +305,43 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
-    Public Sub HelpFoldersAndStampsHandOverToWindowsPrograms()
-        Dim oMf = MainWindow("hyp")
-        ' F1: the HTML Help hand-over, which Mono passes over without a viewer.
-        oMf.HelpMenu.PerformClick()
-        ' Opening the program folder ends the program after asking: キャンセル keeps it; ＯＫ hands
-        ' over to Explorer, which isn't here, and the start fails before the window closes.
-        DialogAnswerer.Reset()
-        DialogAnswerer.Answer("キャンセル", "ＯＫ", "ＯＫ")
-        oMf.HelpFolderMenu.PerformClick()
-        Assert.Throws(Of System.ComponentModel.Win32Exception)(Sub() oMf.HelpFolderMenu.PerformClick())
-        Assert.Throws(Of System.ComponentModel.Win32Exception)(Sub() oMf.HelpExeFolderMenuItem.PerformClick())
-        Assert.Equal(3, DialogAnswerer.Seen.Count)
-        Assert.True(oMf.Visible)
-        ' 『電子印鑑番』 starts esb1.exe beside the program, which isn't there.
-        Assert.Throws(Of System.ComponentModel.Win32Exception)(Sub() ScreenRouter.ShowScreen("esb", "kak"))
+    Public Sub HelpFoldersAndStampsHandOverToTheirStandIns()
+        ProgramFixture.StartTrial("hyp")
+        AppStartup.CustomerName = "ミドリ商会"
+        Dim qDir = Environment.CurrentDirectory
+        Try
+            CloseMainWindow()
+            Dim oMf = ProgramFixture.ShowMainWindow()
+            ' F1: the HTML Help hand-over, which Mono passes over without a viewer.
+            oMf.HelpMenu.PerformClick()
+            ' This customer's 角印作成 starts esb1.exe beside the program with /kak; the program goes on.
+            Dim qEsb = Beside("esb1.exe")
+            oMf.EsbKakMenuItem.PerformClick()
+            Dim nIds = Running(qEsb & vbNullChar & "/kak")
+            For Each nId In nIds
+                Process.GetProcessById(nId).Kill()
+            Next
+            Assert.Single(nIds)
+            Assert.True(oMf.Visible)
+            ' The folder commands end the program after asking: キャンセル keeps it; ＯＫ hands the
+            ' folder to EXPLORER.EXE, found in the current folder (the program's, as the README
+            ' starts it), and the main window closes.
+            Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+            DialogAnswerer.Reset()
+            DialogAnswerer.Answer("キャンセル")
+            oMf.HelpFolderMenu.PerformClick()
+            Assert.True(oMf.Visible)
+            For Each fItm In New Func(Of MainForm, ToolStripItem)() {Function(f) f.HelpFolderMenu, Function(f) f.HelpExeFolderMenuItem, Function(f) f.HelpNotifyMenu}
+                oMf = ProgramFixture.ShowMainWindow()
+                DialogAnswerer.Answer("ＯＫ")
+                fItm(oMf).PerformClick()
+                Assert.True(oMf.IsDisposed)
+            Next
+            Assert.Equal(4, DialogAnswerer.Seen.Count)
+        Finally
+            Environment.CurrentDirectory = qDir
+            AppStartup.CustomerName = ""
+        End Try
     End Sub
 
 End Class
