@@ -1,6 +1,5 @@
 Imports System.Reflection
 Imports System.Windows.Forms
-Imports Mono.Data.Sqlite
 Imports Invoicing
 
 ' The start menu's (fst2, StartupForm) maintenance jobs: group and network folder before the start,
@@ -279,10 +278,7 @@ Public Class StartMenuTests
         Dim oFrm = OpenMenu(qDb)
         Dim qMdb = Path.Combine(qDb, "mib6x000.mdb")
         Try
-            Using oCon As New SqliteConnection("Data Source=" & qMdb)
-                oCon.Open()
-                Call New SqliteCommand("DELETE FROM TblPrs", oCon).ExecuteNonQuery()
-            End Using
+            Sql(qMdb, "DELETE FROM TblPrs")
             Dim nLen = New FileInfo(qMdb).Length
             Beside("dbx1.exe")
             DialogAnswerer.Answer("キャンセル", "ＯＫ", "ＯＫ")

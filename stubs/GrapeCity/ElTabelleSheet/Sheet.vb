@@ -1233,10 +1233,7 @@ Namespace GrapeCity.Win.ElTabelleSheet
                 Next
                 Return True
             End If
-            If nCod = Keys.Enter Then
-                aEndEdt(False)
-                Return True
-            End If
+            If nCod = Keys.Enter Then Return True
             If m_oShortCuts.bOwn(keyData) Then Return True
             Return MyBase.ProcessCmdKey(msg, keyData)
         End Function
