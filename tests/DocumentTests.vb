@@ -1,4 +1,4 @@
-Imports System.Windows.Forms
+﻿Imports System.Windows.Forms
 Imports GrapeCity.Win.ElTabelleSheet
 Imports Mono.Data.Sqlite
 Imports Invoicing
@@ -403,11 +403,14 @@ Public Class DocumentTests
         SheetHelper.aXta_SetNum(oAam, 7, 1, "100")
         AppConfig.CalculateRowAmounts(True, True, -1)
         Dim qRow As String = Nothing
-        OnModal(Of PageTotalForm)(Sub(f)
-                                      Dim oSmp = f.SummarySheet
-                                      qRow = oSmp.MaxRows & ":" & SheetHelper.qXta_Get(oSmp, 1, 1, 1, False) & "," & SheetHelper.qXta_Get(oSmp, 1, oSmp.MaxRows, 1, False)
-                                      f.BtnClo1.PerformClick()
-                                  End Sub)
+        ' Shown counts the rows with DoEvents, which would run the tick before the sheet is filled;
+        ' Shown makes the sheet visible at its end.
+        ProgramFixture.OnModal(Function(f) TypeOf f Is PageTotalForm AndAlso CType(f, PageTotalForm).SummarySheet.Visible,
+                               Sub(f)
+                                   Dim oSmp = CType(f, PageTotalForm).SummarySheet
+                                   qRow = oSmp.MaxRows & ":" & SheetHelper.qXta_Get(oSmp, 1, 1, 1, False) & "," & SheetHelper.qXta_Get(oSmp, 1, oSmp.MaxRows, 1, False)
+                                   CType(f, PageTotalForm).BtnClo1.PerformClick()
+                               End Sub)
         oMf.SampleButton.PerformClick()
         ' One page and the ＜全＞ row; 3 × 100 is the amount of both.
         Assert.Equal("2:300,300", qRow)
