@@ -488,4 +488,15 @@ Public Class DocumentTests
         Assert.Equal("9999999999999999", SheetHelper.qXta_Idz(List, n + 1))
     End Sub
 
+    ' The exit stores the list's column widths in GroupChangeForm's Disposed, for the next start.
+    <Fact>
+    Public Sub ExitStoresTheListColumnWidths()
+        Dim oMf = OnList()
+        List.Columns(1).Width = 123
+        oMf.Close()
+        ' As ScreenRouter.aZzb_Aaa1 does after the main window has closed.
+        ScreenRouter.SearchForm.Dispose()
+        Assert.Equal("123", BillingLoader.Local.qClpAasCW.Split(ControlChars.Tab)(1))
+    End Sub
+
 End Class

@@ -54,6 +54,7 @@ Namespace GrapeCity.Win.ElTabelleSheet
         Private m_oTopPnd As Position                   ' TopLeft set before the sheet was shown
         Private ReadOnly m_oRszCol As New List(Of Integer)  ' columns the user is resizing
         Private m_nInit As Integer                      ' > 0 while the grid is being rebuilt
+        Private m_oDspCols As DataGridViewColumn()      ' the columns once disposed (Mono's grid clears its own)
 
 #End Region
 
@@ -114,6 +115,7 @@ Namespace GrapeCity.Win.ElTabelleSheet
 #Region "Grid access (used by the parts)"
 
         Friend Function oGridCol(ByVal index As Integer) As DataGridViewColumn
+            If m_oDspCols IsNot Nothing Then Return m_oDspCols(index)
             If index < 0 OrElse index >= MyBase.Columns.Count Then Throw New ArgumentOutOfRangeException("column", index, "No such column.")
             Return MyBase.Columns(index)
         End Function
@@ -277,6 +279,7 @@ Namespace GrapeCity.Win.ElTabelleSheet
         <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
         Public Property MaxColumns As Integer
             Get
+                If m_oDspCols IsNot Nothing Then Return m_oDspCols.Length
                 Return MyBase.Columns.Count
             End Get
             Set(value As Integer)
@@ -1240,6 +1243,13 @@ Namespace GrapeCity.Win.ElTabelleSheet
 
         ' Keys typed while a cell is being edited reach the sheet's own key events; number cells
         ' take digits, sign, point and separators only.
+        ' A form's Disposed handlers still read the columns' widths, as the control keeps them.
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            Dim oCols = MyBase.Columns.Cast(Of DataGridViewColumn)().ToArray()
+            MyBase.Dispose(disposing)
+            If disposing Then m_oDspCols = oCols
+        End Sub
+
         Protected Overrides Sub OnEditingControlShowing(e As DataGridViewEditingControlShowingEventArgs)
             MyBase.OnEditingControlShowing(e)
             If m_oEdtCtl IsNot e.Control Then
