@@ -499,4 +499,15 @@ Public Class DocumentTests
         Assert.Equal("123", BillingLoader.Local.qClpAasCW.Split(ControlChars.Tab)(1))
     End Sub
 
+    ' The left bar: 表書入力, 一覧選択, then 表書入力 again gives the focus back to the cover screen.
+    <Fact>
+    Public Sub CoverScreenCanBeReachedAgainFromTheList()
+        Dim oMf = OnList()
+        For Each nRow In {6, 2, 6}
+            ProgramFixture.Press(oMf.MainSheet, 1, nRow)
+        Next
+        Assert.True(ScreenRouter.OptionsForm.Visible)
+        Assert.Equal("aao", AppStartup.AaaKind)
+    End Sub
+
 End Class
