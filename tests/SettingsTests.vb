@@ -80,8 +80,8 @@ Public Class SettingsTests
         End Try
     End Sub
 
-    ' The password of the start typed into its cell and sent with Enter (which presses 決定) is
-    ' checked as typed: a wrong one is refused, the right one lets in.
+    ' The password of the start typed where the prompt puts the cursor and sent with Enter (which
+    ' presses 決定) is checked as typed: a wrong one is refused, the right one lets in.
     <Fact>
     Public Sub PasswordTypedAndEnteredIsCheckedAsTyped()
         ProgramFixture.StartTrial("hyp")
@@ -92,8 +92,6 @@ Public Class SettingsTests
                                WhenShown(Of PasswordForm)(Function(f) f.CheckSheet.Visible,
                                    Sub(f)
                                        Dim oXta As DataGridView = f.CheckSheet
-                                       SheetHelper.aXta_Mve(f.CheckSheet, 1, 2)
-                                       oXta.Focus()
                                        oXta.BeginEdit(True)
                                        oXta.EditingControl.Text = q
                                        Dim m = Message.Create(oXta.EditingControl.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)  'WM_KEYDOWN

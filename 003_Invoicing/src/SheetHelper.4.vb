@@ -324,7 +324,7 @@ Partial Public Module SheetHelper
         Return Nothing
     End Function
 
-    ' Gives a cell (or a column with nRow -1) a format, and locks or unlocks it.
+    ' Gives a cell (or a column with nRow -1) a format; bLck locks it, else its lock is kept.
     Private Sub aXtaFmtSet(ByVal oXta As Sheet, ByVal nCol As Integer, ByVal nRow As Integer, ByVal oFmt As XtaFmt, ByVal bLck As Boolean)
         Dim oInf As XtaInf = oXtaInf(oXta)
         Dim nC1, nR1, nC2, nR2 As Integer
@@ -342,7 +342,7 @@ Partial Public Module SheetHelper
         oXta.Redraw = False
         aXtaFmtCel(oXta, nC1, nR1, nC2, nR2, oFmt)
         oXta.CellRange = New Range(nC1 - 1, nR1 - 1, nC2 - 1, nR2 - 1)
-        oXta.CellLock = bLck
+        If bLck Then oXta.CellLock = True
         oXta.Redraw = bRdw
     End Sub
 
