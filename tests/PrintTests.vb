@@ -148,7 +148,18 @@ Public Class PrintTests
             Assert.True(qTxt.Contains(q), "missing """ & q & """ in:" & vbLf & qTxt)
         Next
         Assert.Contains(qQue, Run("lpstat", "-W completed -o " & qQue))
+        ' A printed word is as wide as in the document's PDF.
+        Dim qDir = NewFolder()
+        DialogAnswerer.Answer("ＰＤＦ出力", "Save", "ＯＫ")
+        oMf.FileExportPdfMenuItem.PerformClick()
+        Assert.InRange(WordWidth(qPdf, "見本商事株式会社") / WordWidth(Path.Combine(qDir, "書類.pdf"), "見本商事株式会社"), 0.97, 1.03)
     End Sub
+
+    ' The width in points of the first word qWrd in a PDF, as pdftotext -bbox reads it.
+    Private Shared Function WordWidth(qPdf As String, qWrd As String) As Double
+        Dim oMat = Text.RegularExpressions.Regex.Match(Run("pdftotext", "-bbox """ & qPdf & """ -"), "xMin=""([\d.]+)""[^>]*xMax=""([\d.]+)""[^>]*>" & qWrd & "<")
+        Return Double.Parse(oMat.Groups(2).Value) - Double.Parse(oMat.Groups(1).Value)
+    End Function
 
     ' 印刷値設定 of a fresh trial's main window, worked through fAct once the form shows its sheets.
     Private Shared Sub WithPrintSettings(fAct As Action(Of PrintSettingsForm))

@@ -343,13 +343,14 @@ Namespace C1.C1Preview
                         ' Drawn in points (the unit in which Mono's printing places text
                         ' correctly). The Graphics origin is the printable area's corner;
                         ' positions are from the paper's corner, so move back by the hard margins
-                        ' (1/100 inch).
+                        ' (1/100 inch). Mono's printing draws a font 96/72 times its size in
+                        ' points, so font sizes are taken 72/96 times.
                         Dim m As New PageMap()
                         e.Graphics.PageUnit = GraphicsUnit.Point
                         m.Scale = 72.0! / 25.4!
                         m.OffsetX = -e.PageSettings.HardMarginX * 0.72!
                         m.OffsetY = -e.PageSettings.HardMarginY * 0.72!
-                        m.FontZoom = 1.0!
+                        m.FontZoom = 0.75!
                         Pages.List(nPage).Draw(e.Graphics, m)
                         nPage += 1
                         e.HasMorePages = nPage < Pages.Count
