@@ -38,6 +38,16 @@ Public Class PreviewDialog
         a_FrmCtr(Me, False)
         Me.Refresh()
 
+        ' The document is rendered once ShowDialog's own loop runs, when Mono holds this dialog as
+        ' the modal window. Rendered inside Shown, a window manager's activation of the main window
+        ' (the render's SheetPrintForm hands it back on closing) made Mono pass activation between
+        ' the main window and the preview without end, and the render's DoEvents never returned.
+        BeginInvoke(New MethodInvoker(AddressOf aPrv_Doc))
+
+    End Sub
+
+    Private Sub aPrv_Doc()
+
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
         PrintComposer.RenderDocument(XpvPrv1, XpdPrv1)                      '書類の作成
