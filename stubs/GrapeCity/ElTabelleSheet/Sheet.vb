@@ -1241,8 +1241,6 @@ Namespace GrapeCity.Win.ElTabelleSheet
             Return MyBase.ProcessCmdKey(msg, keyData)
         End Function
 
-        ' Keys typed while a cell is being edited reach the sheet's own key events; number cells
-        ' take digits, sign, point and separators only.
         ' A form's Disposed handlers still read the columns' widths, as the control keeps them.
         Protected Overrides Sub Dispose(disposing As Boolean)
             Dim oCols = MyBase.Columns.Cast(Of DataGridViewColumn)().ToArray()
@@ -1250,6 +1248,8 @@ Namespace GrapeCity.Win.ElTabelleSheet
             If disposing Then m_oDspCols = oCols
         End Sub
 
+        ' Keys typed while a cell is being edited reach the sheet's own key events; number cells
+        ' take digits, sign, point and separators only.
         Protected Overrides Sub OnEditingControlShowing(e As DataGridViewEditingControlShowingEventArgs)
             MyBase.OnEditingControlShowing(e)
             If m_oEdtCtl IsNot e.Control Then
