@@ -331,6 +331,24 @@ Public Class MasterTests
         Assert.Equal(qVal, Enumerable.Range(1, 12).Select(Function(n) SheetHelper.qXta_Get(oAao, 1, n, 1, False)).ToArray)
     End Sub
 
+    ' マ編 after a save on 明細入力 (issue 37): the save puts the focus on the main window's left
+    ' panel, and the detail sheet must still be the screen's active control that マ編 reads.
+    <Fact>
+    Public Sub MasterEditOpensAfterASave()
+        Dim oMf = Open("aam")
+        SheetHelper.aXta_SetTxt(ScreenRouter.MediaForm.DataSheet, 3, 1, "Widget", 1)  '品名１
+        oMf.FileSaveMenuItem.PerformClick()                                     'Ctrl+S
+        Dim bOpn = False
+        DialogAnswerer.Answer("決定")                                           'category
+        OnMaster(Sub(f)
+                     bOpn = True
+                     f.Close()
+                 End Sub)
+        oMf.MouseButton.PerformClick()                                          'マ編
+        DialogAnswerer.Reset()
+        Assert.True(bOpn)
+    End Sub
+
     ' Job 1's other entry points: each sheet's 呼出 button, and マ呼 on the toolbar where the
     ' screen has its own branch of RunMasterAction, opens the master of its own kind, and 決定
     ' on the second row puts that row into the calling cell. The customer buttons (顧客呼出) of

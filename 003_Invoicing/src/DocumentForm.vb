@@ -21,18 +21,6 @@ Public Class DocumentForm
         DetailSheet.Visible = True
     End Sub
 
-    ' Mono clears a form's ActiveControl when the focus leaves it for another screen; .NET keeps it,
-    ' and MainForm.SwitchEditMode gives the focus back to it on each later visit.
-    Private oActLst As Control
-
-    Private Sub DocumentForm_ControlEnter(sender As Object, e As EventArgs) Handles DetailSheet.Enter, ItemSheet.Enter, DocumentTabs.Enter
-        oActLst = CType(sender, Control)
-    End Sub
-
-    Private Sub DocumentForm_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
-        If Visible AndAlso ActiveControl Is Nothing Then ActiveControl = oActLst
-    End Sub
-
     ''    【　シート共通処理　】
     Private Sub DetailSheet_CellNotify(sender As Object, e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles DetailSheet.CellNotify
         Dim bBtn As Boolean = False             'ボタン

@@ -628,6 +628,27 @@ Partial Public Class MainForm
             .BackColor = Color.Lavender
             .Dock = DockStyle.Fill
         End With
+        For Each oFrm As Form In MdiChildren
+            KeepActiveControl(oFrm)
+        Next
+    End Sub
+
+    ' Mono clears a screen's ActiveControl when the focus leaves the screen, for this form's own
+    ' controls or for another screen; .NET keeps it, and RestoreActiveFocus, SwitchEditMode and
+    ' the edit and master commands read it. Mono then validates the controls it has left, the one
+    ' that had the focus first, so that one is put back into Mono's field of the screen there.
+    Private ReadOnly oActFld As Reflection.FieldInfo = GetType(ContainerControl).GetField("active_control", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+
+    Private Sub KeepActiveControl(ByVal oPar As Control)
+        For Each oCtl As Control In oPar.Controls
+            AddHandler oCtl.Validated, AddressOf ChildControl_Validated
+            KeepActiveControl(oCtl)
+        Next
+    End Sub
+
+    Private Sub ChildControl_Validated(sender As Object, e As EventArgs)
+        Dim oFrm As Form = CType(sender, Control).FindForm()
+        If oFrm.ActiveControl Is Nothing Then oActFld.SetValue(oFrm, sender)
     End Sub
 
     Private Sub NavigateFromCell(ByVal e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs)
