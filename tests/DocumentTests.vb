@@ -1,4 +1,4 @@
-﻿Imports System.Windows.Forms
+Imports System.Windows.Forms
 Imports GrapeCity.Win.ElTabelleSheet
 Imports Mono.Data.Sqlite
 Imports Invoicing
