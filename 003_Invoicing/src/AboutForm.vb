@@ -171,7 +171,7 @@ Public Class AboutForm
         '   初期設定
         Call SheetHelper.aXta_Ini(VersionSheet)
         '   フォント初期設定
-        Call SheetHelper.aXta_Fnt(VersionSheet, 2, -1, 1, 11.0F, "ＭＳ Ｐゴシック")       'ラベル　共通
+        Call SheetHelper.aXta_Fnt(VersionSheet, 1, -1, 1, 11.0F, "ＭＳ Ｐゴシック")       'ラベル　共通
         Call SheetHelper.aXta_Fnt(VersionSheet, 2, -1, 1, 11.0F, "ＭＳ Ｐゴシック")       'ラベル　共通
         Call SheetHelper.aXta_Fnt(VersionSheet, 3, -1, 0, 9.0F, "ＭＳ Ｐゴシック")        'column設定のText
         '   色設定
