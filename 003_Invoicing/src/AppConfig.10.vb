@@ -503,6 +503,12 @@ aZzc_Nbx_Exit:
 
                 Catch ex As Exception
 
+                    If bPrnChg = True Then bPrnChg = ChangePrinter(2)
+                    q0Msg = "印刷中にエラーがありました。" & vbNewLine & vbNewLine & _
+                        "エラー内容： " & ex.Message
+                    q0Ttl = "■ 印刷エラー ■"
+                    n0Dmy = n_MsgBox(4, q0Msg, q0Ttl, 30, True)
+
                 End Try
 
             Case nXpd
@@ -607,7 +613,7 @@ aZzc_Nbx_Exit:
 
             Case 3  '切り捨てる
             Case 4  '切り上げる
-                jKetAft1 = jKetAft1 + jFraMny
+                If jKetAft1 < jRetInc Then jKetAft1 = jKetAft1 + jFraMny
             Case Else '5以上なら切り上げ、1~4なら捨てる
                 Select Case jFraUse
                     Case 5 To 9
