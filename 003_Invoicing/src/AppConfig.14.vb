@@ -263,6 +263,7 @@ Partial Module AppConfig
                         nRowEnd = nRowMax
                 End Select
             End With
+            If nRowMax < 1 Then Exit Function
             nRow1 = 3                                           '3行から検索開始　2016/08/10_6.0.9.0
             nRowP = nRowEnd + 1
             Do
@@ -330,6 +331,7 @@ Partial Module AppConfig
                         nRowEnd = nRowMax
                 End Select
             End With
+            If nRowMax < 1 Then Exit Function
             nRow1 = nRowEnd
             Do
                 nRow1 += 1
