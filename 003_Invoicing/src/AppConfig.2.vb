@@ -230,7 +230,7 @@ Partial Friend Module AppConfig
                                         End If
                                     Else        '### 20170615
                                         If bWk3 = True Then     '### 20181115
-                                            If j1WaribikiT <> 0 Then
+                                            If j1WaribikiT <> 0 AndAlso j1WutAti <> 0 Then
                                                 j1R = j1WaribikiT / j1WutAti * 100
                                             Else
                                                 j1R = 0
@@ -308,6 +308,7 @@ Partial Friend Module AppConfig
                                     Else
                                         aXta_SetNum(.DataSheet, 7, j, j1Maisu.ToString)
                                     End If
+                                    j1Cds = ""
                                     j1WutAti = j1Maisu
                                     If j1WutAti = 0 Then
                                         aXta_SetTxt(.DataSheet, 8, j, "", 1)
@@ -322,12 +323,12 @@ Partial Friend Module AppConfig
                                     ' Columns 17 and 19 receive the same rounded text produced for
                                     ' column 8, each only when its GeneralSheet flag is set.
                                     ' Otherwise they are cleared.
-                                    If bWutArr = True And j1WutAti <> 0 Then    '### 20170615
+                                    If bWutArr = True And j1Cds <> "" Then    '### 20170615
                                         aXta_SetNum(.DataSheet, 17, j, j1Cds)
                                     Else
                                         aXta_SetTxt(.DataSheet, 17, j, "", 1)
                                     End If
-                                    If bWutNuk = True And j1WutAti <> 0 Then    '### 20170615
+                                    If bWutNuk = True And j1Cds <> "" Then    '### 20170615
                                         aXta_SetNum(.DataSheet, 19, j, j1Cds)
                                     Else
                                         aXta_SetTxt(.DataSheet, 19, j, "", 1)
@@ -405,7 +406,7 @@ Partial Friend Module AppConfig
                                     End If
                                 Else
                                     If bWk3 = True Then
-                                        If zSir(1) <> 0 Then
+                                        If zSir(1) <> 0 AndAlso zWut(1) <> 0 Then
                                             '粗利率  = 粗利 / 売上金額
                                             j1R = zSir(1) / zWut(1) * 100
                                         End If
@@ -456,7 +457,7 @@ Partial Friend Module AppConfig
                                     End If
                                 Else
                                     If bWk3 = True Then
-                                        If zSir(2) <> 0 Then
+                                        If zSir(2) <> 0 AndAlso zWut(2) <> 0 Then
                                             j1R = zSir(2) / zWut(2) * 100
                                         End If
                                     End If
@@ -509,7 +510,7 @@ Partial Friend Module AppConfig
                                     End If
                                 Else
                                     If bWk3 = True Then
-                                        If zSir(3) <> 0 Then
+                                        If zSir(3) <> 0 AndAlso zWut(3) <> 0 Then
                                             j1R = zSir(3) / zWut(3) * 100
                                         End If
                                     End If
