@@ -165,7 +165,14 @@ Partial Module AppConfig
                 ' Backup copies every .msx file in the folder. Restore brings back only files
                 ' matching mib6xm*.bak, so only .msx files whose names start with mib6xm make the
                 ' round trip. The numbered group backups do not match that pattern.
-                aZzc_BakResACpy("*.msx", ".bak")
+                Try
+                    aZzc_BakResACpy("*.msx", ".bak")
+                Catch exCpy As Exception
+                    q0Msg = "自動バックアップ中に、エラーがありました。" & vbCrLf & vbCrLf & "エラー内容： " & exCpy.Message
+                    q0Ttl = "■ 自動バックアップ ■"
+                    n0Dmy = n_MsgBox(3, q0Msg, q0Ttl, 30, True)
+                    Exit Sub
+                End Try
                 ' This is written after the copies, and the next call measures its interval from
                 ' this value.
                 o1App.UpdateLevel = n_Dte("now")
@@ -242,7 +249,14 @@ RtyD:
                     b0Dmy = b_FilCpy(True, s12, FileNames(i1), 0, "")
                 Next i1
 
-                aZzc_BakResACpy("mib6xm*.bak", ".msx")
+                Try
+                    aZzc_BakResACpy("mib6xm*.bak", ".msx")
+                Catch exCpy As Exception
+                    q0Msg = "自動リストア（復元）中に、エラーがありました。" & vbCrLf & vbCrLf & "エラー内容： " & exCpy.Message
+                    q0Ttl = "■ 自動リストア ■"
+                    n0Dmy = n_MsgBox(3, q0Msg, q0Ttl, 30, True)
+                    Exit Sub
+                End Try
                 q0Msg = "自動リストア（復元）を完了いたしました。"
                 q0Ttl = "■ 自動リストア ■"
                 n0Dmy = n_MsgBox(1, q0Msg, q0Ttl, 30, True)
@@ -263,6 +277,7 @@ RtyD:
 
         Dim qFil As String = ""
         Dim q11 As String = ""
+        Dim exCpy As Exception = Nothing
 
         q11 = o1App.DbNotice
 
@@ -279,12 +294,15 @@ RtyD:
                 Try
                     IO.File.Copy(sP2, q11 & qFil & qCpyExt, True)
                 Catch ex1 As Exception
-                    'エラー時は、そのままスルーする
+                    'エラー時は、残りをコピーしてから呼び出し元へ返す
+                    If exCpy Is Nothing Then exCpy = ex1
                 End Try
             Next sP2
+            If exCpy IsNot Nothing Then Throw exCpy
 
         Catch ex2 As Exception
-            'エラー時は、そのままスルーする
+            'エラー時は、呼び出し元へ返す
+            Throw
         End Try
 
     End Sub
