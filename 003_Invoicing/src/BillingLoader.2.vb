@@ -550,6 +550,7 @@ bFilCpyMve1_Exit:
         Dim qInsFld As String
         Dim qInsVlu As String
         Dim o_Tcn As OleDbTransaction
+        Dim o_Tcs As OleDbTransaction = Nothing
         Dim o_Cmd As OleDbCommand
         Dim o_Ins As OleDbCommand
         Dim o_Sel As OleDbConnection
@@ -586,11 +587,12 @@ bFilCpyMve1_Exit:
                 .Connection = o_Ser
                 .CommandType = CommandType.Text
             End With
-            ' Only the target connection is in the transaction. Deletes on the source group run
-            ' outside it, so a rollback restores the target but does not bring back records
-            ' already deleted from the source.
+            ' Both the target and the source connection are in a transaction, so a rollback
+            ' restores the target and brings back records deleted from the source.
             o_Tcn = o_Ser.BeginTransaction()
             o_Ins.Transaction = o_Tcn
+            o_Tcs = o_Sel.BeginTransaction()
+            o_Cmd.Transaction = o_Tcs
             For nIdz = 1 To nIdzS
                 qNewIdz = (cRev + nIdz).ToString
                 '
@@ -617,6 +619,7 @@ bFilCpyMve1_Exit:
                 End With
             Next nIdz
             o_Tcn.Commit()
+            o_Tcs.Commit()
             o_Ins.Dispose()
             o_Cmd.Dispose()
             If bMdb_Close(o_Ser, nRetErr, qRetErr) = False Then GoTo bFilCpyMve2_Exit
@@ -633,6 +636,14 @@ bFilCpyMve1_Exit:
 bFilCpyMve2_Exit:
         Try
             With o_Tcn
+                If CopyOrMoveRecordsBetweenGroups = False Then .Rollback()
+                .Dispose()
+            End With
+        Catch ex As Exception
+
+        End Try
+        Try
+            With o_Tcs
                 If CopyOrMoveRecordsBetweenGroups = False Then .Rollback()
                 .Dispose()
             End With
@@ -768,9 +779,9 @@ bFilDel_Exit:
                             .Refresh()
                         End With
                         '
-                        nRow += 1
                         ' Rows beyond nAasRowS are not stored and do not reach the sheet.
-                        If nRow > AppConfig.o1Max.nAasRowS Then Exit While
+                        If nRow >= AppConfig.o1Max.nAasRowS Then Exit While
+                        nRow += 1
                         q_Tmp(nRow) = .Item("qClpAas").ToString.TrimEnd
                     End While
                     .Close()
