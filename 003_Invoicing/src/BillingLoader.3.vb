@@ -25,9 +25,10 @@ Partial Module BillingLoader
         Dim qClpAar As String = ""
         Dim qIdzAax As String = ""
         Dim qSQL As String = ""
-        Dim oCmd As OleDb.OleDbCommand
-        Dim oCon As OleDb.OleDbConnection
-        Dim oRec As OleDb.OleDbDataReader
+        Dim bFound As Boolean = False
+        Dim oCmd As OleDb.OleDbCommand = Nothing
+        Dim oCon As OleDb.OleDbConnection = Nothing
+        Dim oRec As OleDb.OleDbDataReader = Nothing
         ' Stays True across calls until the first load succeeds, so the combo setup and the
         ' shipping-slip row count run once, and a failed load runs them again next time.
         Static IsLoaded As Boolean = True
@@ -117,6 +118,7 @@ Partial Module BillingLoader
                         nRowMaxAar = oRec.Item("nClpAarRowS")
                         qClpAar = oRec.Item("qClpAar")
                         LoadSheetClip(oRec)
+                        bFound = True
                     End If
                     .Close()
                 End With
@@ -126,6 +128,11 @@ Partial Module BillingLoader
                 .Close()
                 .Dispose()
             End With
+            If Not bFound Then
+                nRetErr = -1
+                qRetErr = "該当するデータが見つかりません。"
+                GoTo RtnNow
+            End If
             '
             With FilterForm
                 .GeneralSheet.Redraw = False
@@ -253,6 +260,9 @@ Partial Module BillingLoader
                 nRetErr = .Number
                 qRetErr = .Description
             End With
+            If oRec IsNot Nothing Then oRec.Close()
+            If oCmd IsNot Nothing Then oCmd.Dispose()
+            If oCon IsNot Nothing Then oCon.Dispose()
             GoTo RtnNow
         End Try
         ' This is reached only when every step succeeded.
@@ -269,9 +279,9 @@ RtnNow:
     Private Function LoadBillRecord(Optional ByRef nRetErr As Integer = 0, Optional ByRef qRetErr As String = "") As Boolean
         LoadBillRecord = False
         Dim qSQL As String = ""
-        Dim oCmd As OleDb.OleDbCommand
-        Dim oCon As OleDb.OleDbConnection
-        Dim oRec As OleDb.OleDbDataReader
+        Dim oCmd As OleDb.OleDbCommand = Nothing
+        Dim oCon As OleDb.OleDbConnection = Nothing
+        Dim oRec As OleDb.OleDbDataReader = Nothing
 
         Try
             ' Sorting by nDtePrc descending makes the single row read below the latest processed
@@ -328,6 +338,9 @@ RtnNow:
                 nRetErr = .Number
                 qRetErr = .Description
             End With
+            If oRec IsNot Nothing Then oRec.Close()
+            If oCmd IsNot Nothing Then oCmd.Dispose()
+            If oCon IsNot Nothing Then oCon.Dispose()
             GoTo RtnNow
         End Try
         LoadBillRecord = True
