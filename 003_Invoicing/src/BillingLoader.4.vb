@@ -131,6 +131,9 @@ Partial Module BillingLoader
                 nRetErr = .Number
                 qRetErr = .Description
             End With
+            If dr IsNot Nothing Then dr.Close()
+            If cm IsNot Nothing Then cm.Dispose()
+            If cn IsNot Nothing Then cn.Dispose()
             Exit Function
         End Try
 
@@ -207,6 +210,9 @@ Partial Module BillingLoader
                 nRetErr = .Number
                 qRetErr = .Description
             End With
+            If dr IsNot Nothing Then dr.Close()
+            If cm IsNot Nothing Then cm.Dispose()
+            If cn IsNot Nothing Then cn.Dispose()
             Exit Function
         End Try
 
@@ -426,6 +432,7 @@ Partial Module BillingLoader
             ' Error 13 is a type mismatch from CInt, CBool or CDbl on a line that does not parse.
             ' The load then ends quietly with True: fields read before that line hold file values,
             ' and the rest keep whatever they held before.
+            If srd IsNot Nothing Then srd.Dispose()
             If Err.Number = 13 Then
                 TryLoadLocal = True
                 Exit Function
