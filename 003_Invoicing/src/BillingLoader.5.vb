@@ -146,13 +146,14 @@ Partial Module BillingLoader
         Dim qCmd As String = ""
         Dim oSB As New System.Text.StringBuilder
 
+        Dim oConnection As New OleDbConnection
+        Dim oCommand As New OleDbCommand
+        Dim oORD As OleDbDataReader = Nothing
+
         Try
             ' Sorting by nMasDivSs keeps the pieces of one category in division order in the
             ' joined text.
             qCmd = "SELECT * FROM TblMas WHERE [nKnd]=" & Master.nKnd.ToString & " AND [nCtg]=" & nCtg.ToString & " ORDER BY [nMasDivSs];"
-
-            Dim oConnection As New OleDbConnection
-            Dim oCommand As New OleDbCommand
 
             ' When the open fails, nRetErr and qRetErr come from bMdb_Open and nothing in Master
             ' is touched.
@@ -164,7 +165,7 @@ Partial Module BillingLoader
                 .CommandType = CommandType.Text
             End With
 
-            Dim oORD As OleDbDataReader = oCommand.ExecuteReader
+            oORD = oCommand.ExecuteReader
             With oORD
                 Do While .Read = True
                     nMasDivSs = CType(oORD("nMasDivSs"), Integer)
@@ -202,6 +203,12 @@ Partial Module BillingLoader
             With Err()
                 nRetErr = .Number
                 qRetErr = .Description
+            End With
+            If oORD IsNot Nothing Then oORD.Close()
+            oCommand.Dispose()
+            With oConnection
+                .Close()
+                .Dispose()
             End With
             Exit Function
         End Try
@@ -257,6 +264,10 @@ Partial Module BillingLoader
         Dim qCmd As String = ""
         Dim oSB As New System.Text.StringBuilder
 
+        Dim oConnection As New OleDbConnection
+        Dim oCommand As New OleDbCommand
+        Dim oORD As OleDbDataReader = Nothing
+
         Try
             '  指定したものだけロード
             Select Case Master.nCtg
@@ -267,9 +278,6 @@ Partial Module BillingLoader
                 Case Else
                     qCmd = "SELECT * FROM TblMas WHERE [nKnd]=" & Master.nKnd.ToString & " AND [nCtg]=" & Master.nCtg.ToString & " ORDER BY [nMasDivSs];"
             End Select
-
-            Dim oConnection As New OleDbConnection
-            Dim oCommand As New OleDbCommand
 
             If Not AccessDb.bMdb_Open(oConnection, AppStartup.FileNames(0), "<DB_PASSWORD>", nRetErr, qRetErr) Then Exit Function
 
@@ -286,7 +294,7 @@ Partial Module BillingLoader
                 .CommandType = CommandType.Text
             End With
 
-            Dim oORD As OleDbDataReader = oCommand.ExecuteReader
+            oORD = oCommand.ExecuteReader
             With oORD
                 Select Case Master.nCtg
                     Case -1
@@ -366,6 +374,12 @@ Partial Module BillingLoader
                 nRetErr = .Number
                 qRetErr = .Description
             End With
+            If oORD IsNot Nothing Then oORD.Close()
+            oCommand.Dispose()
+            With oConnection
+                .Close()
+                .Dispose()
+            End With
             Exit Function
         End Try
 
@@ -417,11 +431,12 @@ Partial Module BillingLoader
 
         Dim qCmd As String = ""
 
+        Dim oConnection As New OleDbConnection
+        Dim oCommand As New OleDbCommand
+        Dim oORD As OleDbDataReader = Nothing
+
         Try
             qCmd = "SELECT * FROM TblPrs WHERE [qIdz]='1000000000000000';"
-
-            Dim oConnection As New OleDbConnection
-            Dim oCommand As New OleDbCommand
 
             If Not AccessDb.bMdb_Open(oConnection, AppStartup.FileNames(0), "<DB_PASSWORD>", nRetErr, qRetErr) Then Exit Function
 
@@ -431,7 +446,7 @@ Partial Module BillingLoader
                 .CommandType = CommandType.Text
             End With
 
-            Dim oORD As OleDbDataReader = oCommand.ExecuteReader
+            oORD = oCommand.ExecuteReader
             ' Only the first matching row is read. With no row, PersonState stays unchanged and
             ' the function still returns True.
             If oORD.Read Then
@@ -503,6 +518,12 @@ Partial Module BillingLoader
             With Err()
                 nRetErr = .Number
                 qRetErr = .Description
+            End With
+            If oORD IsNot Nothing Then oORD.Close()
+            oCommand.Dispose()
+            With oConnection
+                .Close()
+                .Dispose()
             End With
             Exit Function
         End Try
@@ -581,8 +602,9 @@ Partial Module BillingLoader
         Else
             ' ファイルが存在する場合
             '  データ読込ここから
+            Dim cSR As System.IO.StreamReader = Nothing
             Try
-                Dim cSR As New System.IO.StreamReader(qFilZ06)
+                cSR = New System.IO.StreamReader(qFilZ06)
                 With cSR
                     ' The first line goes to UnknownProperty and the second to UnknownRate. CDbl
                     ' uses the current culture. A non-numeric second line throws into the Catch
@@ -594,6 +616,7 @@ Partial Module BillingLoader
                     .Dispose()
                 End With
             Catch ex As System.Exception
+                If cSR IsNot Nothing Then cSR.Dispose()
                 mdl.q0Msg = "ご使用ＰＣ内で、軽微なファイルエラーがありました。" & vbCrLf & vbCrLf & _
                     "そのまま無視して続行しても、あまり問題ありません。" & vbCrLf & vbCrLf & _
                     "無視して、続行しますか？" & vbCrLf & _
