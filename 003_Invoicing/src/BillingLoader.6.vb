@@ -22,6 +22,7 @@ Partial Module BillingLoader
 
 		qDteNow = MessageDialogs.q_Dte( -1, False , 11 )
 		Dim TRN As OleDbTransaction = Nothing
+		Dim CON As New OleDbConnection
 
 		For nCol = 2 To 9
 			qClpAaoMit &= vbTab
@@ -126,7 +127,6 @@ Partial Module BillingLoader
 			qFld &= ",[nUpdDte]" : qVal &= "," & MessageDialogs.n_Dte( "now" ).ToString
 			qFld &= ",[nUpdTme]" : qVal &= "," & MessageDialogs.n_Tme( "now" ).ToString
 
-			Dim CON As New OleDbConnection
 			Dim CMD As New OleDbCommand
 
 			' ファイル接続
@@ -211,6 +211,8 @@ Bye01:
 		Catch ex As Exception
 		End Try
 
+		If Not bRet Then CON.Dispose()
+
 		Return bRet
 
 	End Function
@@ -222,13 +224,14 @@ Bye01:
 
 		Dim bRet As Boolean = False
 		Dim qSnt As String = ""
+		Dim CON As New OleDbConnection
+		Dim RDR As OleDbDataReader = Nothing
 
 		Try
 			qSnt = "SELECT * FROM TblBil" _
 				& " WHERE [qBilId]=?" _
 				& " ORDER BY [nDtePrc]DESC,[qIdz]DESC;"
 
-			Dim CON As New OleDbConnection
 			Dim CMD As New OleDbCommand
 
 			If Not AccessDb.bMdb_Open( _
@@ -244,7 +247,7 @@ Bye01:
 				.CommandText = qSnt
 				.CommandType = CommandType.Text
 				.Parameters.AddWithValue( "@qBilId", CurrentBill.qBilId & "" )
-				Dim RDR As OleDbDataReader = .ExecuteReader()
+				RDR = .ExecuteReader()
 				If RDR.Read Then
 					CurrentBill.qClpAao1 = CStr( RDR.Item( "qClpAao1" ) )
 					CurrentBill.qClpAao2 = CStr( RDR.Item( "qClpAao2" ) )
@@ -270,6 +273,10 @@ Bye01:
 		bRet = True
 
 Bye01:
+		If Not bRet Then
+			If RDR IsNot Nothing Then RDR.Close()
+			CON.Dispose()
+		End If
 
 		Return bRet
 
@@ -346,9 +353,10 @@ Bye01:
 									& "内訳のとおり領収いたしました。" : nRow = 4
 ' --------------------------------------------------
 				Case 2172 : N = 2180 : qStr = "検収書" : nRow = 1
-				Case 2181 : N = 2239 : qStr = "下記のとおり検収を完了いたしました。" & vbCrLf _
+				Case 2181 : qStr = "下記のとおり検収を完了いたしました。" & vbCrLf _
 									& "内訳のとおり検収を完了いたしました。" & vbCrLf _
 									& "ご査収のほどよろしくお願い申しあげます。" : nRow = 3
+				Case 2182 : N = 2239 : Continue For
 ' --------------------------------------------------
 				Case 2240 : qStr = "合計請求書" : nRow = 1
 				Case 2241 : qStr = "下記のとおりご請求申しあげます。" & vbCrLf _
@@ -379,9 +387,9 @@ Bye01:
 		Dim qIdz As String = ""
 		Dim qUpd As String = ""
 		Dim TRN As OleDbTransaction = Nothing
+		Dim CON As New OleDbConnection
 
 		Try
-			Dim CON As New OleDbConnection
 			Dim CMD As New OleDbCommand
 
 			' ファイル接続
@@ -441,6 +449,8 @@ Bye01:
 		Catch ex As Exception
 		End Try
 
+		If Not bRet Then CON.Dispose()
+
 		Return bRet
 
 	End Function
@@ -455,9 +465,9 @@ Bye01:
 		Dim TRN As OleDbTransaction = Nothing
 		Dim qIdz As String = ""
 		Dim qSnt As String = ""
+		Dim CON As New OleDbConnection
 
 		Try
-			Dim CON As New OleDbConnection
 			Dim CMD As New OleDbCommand
 
 			' ファイル接続
@@ -522,6 +532,8 @@ Bye01:
 			End With
 		Catch ex As Exception
 		End Try
+
+		If Not bRet Then CON.Dispose()
 
 		Return bRet
 
