@@ -143,6 +143,13 @@ Partial Module BillingLoader
                 nRetErr = .Number
                 qRetErr = .Description
             End With
+            If cStrem IsNot Nothing Then
+                Try
+                    cStrem.Dispose()
+                Catch
+                    'なにもしない
+                End Try
+            End If
             Exit Function
 
         End Try
@@ -207,6 +214,7 @@ Partial Module BillingLoader
                 If bRet Then
                     nRetErr = -1
                     qRetErr = "独自セキュリティエラーが発生しました。"
+                    Exit Function
                 End If
             End With
 
@@ -279,6 +287,14 @@ Partial Module BillingLoader
             End Try
         End If
 
+        If Not bRtn AndAlso cKnnMib6pwd IsNot Nothing Then
+            Try
+                cKnnMib6pwd.Dispose()
+            Catch
+                'なにもしない
+            End Try
+        End If
+
         SavePrintSettings = bRtn
     End Function
 
@@ -327,6 +343,14 @@ Partial Module BillingLoader
                     If Not bRtn Then .Rollback()
                     .Dispose()
                 End With
+            Catch
+                'なにもしない
+            End Try
+        End If
+
+        If Not bRtn AndAlso cKnnMib6pwd IsNot Nothing Then
+            Try
+                cKnnMib6pwd.Dispose()
             Catch
                 'なにもしない
             End Try
@@ -517,6 +541,12 @@ Partial Module BillingLoader
                 nRetErr = .Number
                 qRetErr = .Description
             End With
+            Try
+                If rsData IsNot Nothing Then rsData.Close()
+                If cKnn IsNot Nothing Then cKnn.Dispose()
+            Catch
+                'なにもしない
+            End Try
             Exit Function
 
         End Try
@@ -555,6 +585,7 @@ Partial Module BillingLoader
         Dim qWhere As String : qWhere = ""
         Dim bPrm As Boolean : bPrm = False
         Dim cTrn As OleDbTransaction : cTrn = Nothing
+        Dim cKnn As OleDbConnection : cKnn = Nothing
         Dim cExcept As Exception
 
         Try
@@ -567,7 +598,7 @@ Partial Module BillingLoader
                 Case Else : qWhere = " WHERE [qKnd]='aax' AND [qDat]=?;" : bPrm = True
             End Select
 
-            Dim cKnn As New OleDbConnection
+            cKnn = New OleDbConnection
             Dim cCmd As New OleDbCommand
             If Not bMdb_Open(cKnn, FileNames(0), "mib6pwd", nRetErr, qRetErr) Then Exit Try
             With cCmd
@@ -620,6 +651,14 @@ Partial Module BillingLoader
                     If Not bRtn Then .Rollback()
                     .Dispose()
                 End With
+            Catch
+                'なにもしない
+            End Try
+        End If
+
+        If Not bRtn AndAlso cKnn IsNot Nothing Then
+            Try
+                cKnn.Dispose()
             Catch
                 'なにもしない
             End Try
