@@ -200,9 +200,9 @@ Partial Module BillingLoader
         qCol &= ",[qPrpKil]"
         qVal &= ",'" & q_RplApo(Ini.qPrpKil) & "'"
         qCol &= ",[dRteZap]"
-        ' ToString uses the current culture, and where the decimal separator is a comma this value
-        ' would break the comma-separated list.
-        qVal &= "," & Ini.dRteZap.ToString
+        ' ToString uses the invariant culture, because where the decimal separator is a comma this
+        ' value would break the comma-separated list.
+        qVal &= "," & Ini.dRteZap.ToString(System.Globalization.CultureInfo.InvariantCulture)
         qCol &= ",[qClpCtg]"
         qVal &= ",'" & q_RplApo(Ini.qClpCtg) & "'"
         qCol &= ",[qExt]"
