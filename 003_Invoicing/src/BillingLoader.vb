@@ -449,13 +449,14 @@ Pr_Exit:
                         ' returns nRetUse = 0. Any other value is left as it is and handed back to
                         ' the caller.
                         If (nRetUse = 0) Then
-                            ' The save result goes into b0Dmy and is not checked. A failed write
-                            ' of the holder record therefore neither prompts a retry nor changes
-                            ' the True result.
-                            MessageDialogs.b0Dmy = SaveExclusiveWarning(qKnd,
+                            ' A failed write of the holder record falls through to the retry
+                            ' prompt below.
+                            bRet = SaveExclusiveWarning(qKnd,
                                                       qDta, qComputer, nErr, qErr)
                         End If
-                        Exit While
+                        If (bRet = True) Then
+                            Exit While
+                        End If
                     End If
             End Select
 
