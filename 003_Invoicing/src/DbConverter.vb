@@ -218,16 +218,17 @@ Friend Module DbConverter
 
         nRow = n2GrjS(nGrp)
 
+        Dim oCon As New System.Data.OleDb.OleDbConnection
+        Dim oCon1 As New System.Data.OleDb.OleDbConnection
+        Dim oRdr As System.Data.OleDb.OleDbDataReader = Nothing
+
         Try
             qCmd1 = "SELECT" & _
                     " * FROM " & qCmd2 & _
                     " ORDER BY [qIdu];"
 
-            Dim oCon As New System.Data.OleDb.OleDbConnection
-            Dim oCon1 As New System.Data.OleDb.OleDbConnection
             Dim oCmd As New System.Data.OleDb.OleDbCommand
             Dim oCmd1 As New System.Data.OleDb.OleDbCommand
-            Dim oRdr As System.Data.OleDb.OleDbDataReader
 
             '==== 書類グループデータベース
             If Not AccessDb.bMdb_Open(oCon, qPthFil, z2PwdMdb4, 0, "") Then
@@ -297,6 +298,11 @@ Friend Module DbConverter
 
         bRet = True
 ExitSub:
+        If Not bRet Then
+            If oRdr IsNot Nothing Then oRdr.Close()
+            oCon.Close()
+            oCon1.Close()
+        End If
 
         Return bRet
 
@@ -898,6 +904,11 @@ exitProc:
 
             oRdr.Close()
             oCmd.Dispose()
+
+            With oCon
+                .Close()
+                .Dispose()
+            End With
 
             ScreenRouter.ShowScreen("xxv1", "ver4")
 
@@ -1729,6 +1740,11 @@ exitProc:
             oRdr.Close()
             oCmd.Dispose()
 
+            With oCon
+                .Close()
+                .Dispose()
+            End With
+
             ScreenRouter.ShowScreen("xxv1", "ver5")
 
             If Not bZzv_CnvMasNew() Then
@@ -1822,10 +1838,10 @@ exitProc:
         Dim bRet As Boolean = False
         Dim nCnt As Int32 = 0
         Dim oTrn As System.Data.OleDb.OleDbTransaction = Nothing
+        Dim oCon As New System.Data.OleDb.OleDbConnection
 
         Try
 
-            Dim oCon As New System.Data.OleDb.OleDbConnection
             Dim oCmd As New System.Data.OleDb.OleDbCommand
 
             '==== データベースをオープン
@@ -1917,6 +1933,14 @@ exitProc:
 
         bRet = True
 exitProc:
+        If Not bRet Then
+            Try
+                oTrn.Rollback()
+            Catch oEx As Exception
+                '==== No Treatment
+            End Try
+            oCon.Close()
+        End If
         Return bRet
 
     End Function
