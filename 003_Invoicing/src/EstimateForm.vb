@@ -292,10 +292,10 @@ Public Class EstimateForm
 
         If b1Kei = False Then Exit Sub
 
-        ' Sums column 5 of every row above this one, including earlier total rows. On row 1 the
+        ' Sums column 5 of every row above this one, skipping earlier total rows. On row 1 the
         ' loop is empty and the total is 0.
         For n_Dst = 1 To nRowNow - 1
-            n_Suu += jXta_Get(DataSheet, 5, n_Dst)
+            If qXta_Get(DataSheet, 3, n_Dst, 1, False) <> "【数量合計】" Then n_Suu += jXta_Get(DataSheet, 5, n_Dst)
         Next
 
         aXta_SetNum(DataSheet, 5, nRowNow, n_Suu.ToString)
