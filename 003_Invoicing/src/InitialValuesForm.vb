@@ -122,6 +122,10 @@ Public Class InitialValuesForm
         b2Chg = True
     End Sub
 
+    Private Sub TxtMal1_TextChanged(sender As Object, e As System.EventArgs) Handles TxtMal1.TextChanged
+        If TxtMal1.Modified Then b2Chg = True
+    End Sub
+
     Private Sub DocumentSheet_CellNotify(sender As Object, e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles DocumentSheet.CellNotify
 
         Dim b1UpdFlg As Boolean = False
