@@ -124,8 +124,14 @@ Partial Public Class MainForm
             ' were.
             Case FormWindowState.Maximized
                 o1App.nMdiWin = 2
-            ' Every state other than Maximized, including Minimized, records 1 and the current
-            ' bounds.
+            ' A minimized window records 1 and the bounds it returns to when restored.
+            Case FormWindowState.Minimized
+                o1App.nMdiWin = 1
+                o1App.MdiLeft = Me.RestoreBounds.Left
+                o1App.nMdiTop = Me.RestoreBounds.Top
+                o1App.MdiWidth = Me.RestoreBounds.Width
+                o1App.MdiHeight = Me.RestoreBounds.Height
+            ' Every other state records 1 and the current bounds.
             Case Else 'Normal（元に戻す）
                 o1App.nMdiWin = 1
                 o1App.MdiLeft = Me.Left
