@@ -406,7 +406,7 @@ Public Class MemoLineEditorForm
                     Exit For
                 End If
 
-                .CellPosition = New Position(2, n2CelRow - 1)
+                .CellPosition = New Position(1, n2CelRow - 1)
                 If .CellText <> AppStartup.AamPropTexts(6) Then
                     AppConfig.aZzc_AamPrpSet(ScreenRouter.MediaForm.DataSheet, _
                                              6, n2CelRow, _
