@@ -278,7 +278,7 @@ Public Class PageTotalForm
             '
             ' セル数値指定　数式入力
             '
-            For i = 1 To 9
+            For i = 1 To 10
                 ' Entry is limited to ±KetaAmountLimit. nTaxRtSel from the summary call is passed
                 ' on here.
                 Call SheetHelper.aXta_FmtNum(SummarySheet, i, -1, True, ErrFnc, AppStartup.KetaAmount, nTaxRtSel, _
