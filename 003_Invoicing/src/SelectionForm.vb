@@ -149,8 +149,8 @@ Public Class SelectionForm
 
             With Me.SelectionSheet
 
-                .KeyAction(KeyAction.MoveNext)
                 t2Pos = .ActivePosition
+                .KeyAction(KeyAction.MoveNext)
                 ' nSel is 1-based. For example, active row 0 gives nSel = 1.
                 nSel = t2Pos.Row + 1
                 .CellPosition = New Position(0, nSel - 1)
