@@ -195,7 +195,7 @@ Public Class SortForm
         Else
             nFld = enuAas.cod
         End If
-        SheetHelper.aXta_SetCbo(SortSheet, 1, 1, nFld)
+        SheetHelper.aXta_SetCbo(SortSheet, 1, 1, nSrt_CboIdx(nFld, nColA, nCboIdx))
 
         '------------------------------
         '  第１ソート条件順序
@@ -216,7 +216,7 @@ Public Class SortForm
         Else
             nFld = enuAas.cod
         End If
-        SheetHelper.aXta_SetCbo(SortSheet, 1, 2, nFld)
+        SheetHelper.aXta_SetCbo(SortSheet, 1, 2, nSrt_CboIdx(nFld, nColA, nCboIdx))
 
         '------------------------------
         '  第２ソート条件順序
@@ -236,7 +236,7 @@ Public Class SortForm
         Else
             nFld = enuAas.cod
         End If
-        SheetHelper.aXta_SetCbo(SortSheet, 1, 3, nFld)
+        SheetHelper.aXta_SetCbo(SortSheet, 1, 3, nSrt_CboIdx(nFld, nColA, nCboIdx))
 
         '------------------------------
         '  第３ソート条件順序
@@ -367,6 +367,19 @@ Public Class SortForm
         ' full length.
         ReDim Preserve qRetHedA(nRetIdx + 1)
         Return nRetIdx
+    End Function
+
+    ''' <summary>
+    ''' Returns the combo index for a stored sort field, the inverse of the mapping in aSrt_SetDat.
+    ''' </summary>
+    Private Function nSrt_CboIdx(ByVal nCol As Integer, ByVal nColA() As Integer, ByVal nCboIdx As Integer) As Integer
+        Dim i As Integer
+        If nCol = enuAas.cod Then Return 1
+        If nCol = enuAas.lnP Then Return 2
+        For i = 3 To nCboIdx
+            If nColA(i) = nCol Then Return i
+        Next
+        Return 1
     End Function
 
 #End Region
