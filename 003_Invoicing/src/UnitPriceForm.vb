@@ -386,7 +386,7 @@ Public Class UnitPriceForm
 
         End With
         '定価・率
-        aXta_FmtNum(XtaTnk1, 1, 1, True, bRvs(15), KetaQuantity, nPnt(7), -KetaQuantityLimit, KetaQuantityLimit, False, True, True, 1)
+        aXta_FmtNum(XtaTnk1, 1, 1, True, bRvs(15), KetaQuantity, nPnt(15), -KetaQuantityLimit, KetaQuantityLimit, False, True, True, 1)
         ' Rows 2 and 3 take their sign flag and decimal places from detail rows 18 and 20.
         aXta_FmtNum(XtaTnk1, 1, 2, True, bRvs(16), KetaQuantity, nPnt(16), -KetaQuantityLimit, KetaQuantityLimit, False, True, True, 1)
         aXta_FmtNum(XtaTnk1, 1, 3, True, bRvs(18), KetaQuantity, nPnt(18), -KetaQuantityLimit, KetaQuantityLimit, False, True, True, 1)
