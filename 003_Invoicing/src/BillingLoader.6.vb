@@ -547,9 +547,9 @@ Bye01:
 		Dim bRet As Boolean = False
 		Dim TRN As OleDbTransaction = Nothing
 		Dim qSnt As String = ""
+		Dim CON As New OleDbConnection
 
 		Try
-			Dim CON As New OleDbConnection
 			Dim CMD As New OleDbCommand
 
 			' ファイル接続
@@ -607,6 +607,8 @@ Bye01:
 		Catch ex As Exception
 		End Try
 
+		If Not bRet Then CON.Dispose()
+
 		Return bRet
 
 	End Function
@@ -619,9 +621,9 @@ Bye01:
 		Dim bRet As Boolean = False
 		Dim TRN As OleDbTransaction = Nothing
 		Dim qSnt As String = ""
+		Dim CON As New OleDbConnection
 
 		Try
-			Dim CON As New OleDbConnection
 			Dim CMD As New OleDbCommand
 
 			' ファイル接続
@@ -678,6 +680,8 @@ Bye01:
 			End With
 		Catch ex As Exception
 		End Try
+
+		If Not bRet Then CON.Dispose()
 
 		Return bRet
 	End Function
