@@ -50,7 +50,7 @@ Partial Module BillingLoader
 			qFld &= ",[bChkEra]" : qVal &= "," & Local.EraseEnabled.ToString
 			qFld &= ",[nCboTaxKnd]" : qVal &= "," & Local.TaxKindIndex.ToString
 			qFld &= ",[nCboTaxFra]" : qVal &= "," & Local.TaxFractionIndex.ToString
-			qFld &= ",[dRteTax]" : qVal &= "," & Local.TaxRate.ToString
+			qFld &= ",[dRteTax]" : qVal &= "," & Local.TaxRate.ToString( System.Globalization.CultureInfo.InvariantCulture )
 			qFld &= ",[nCboFraKnd]" : qVal &= "," & Local.FractionKindIndex.ToString
 			qFld &= ",[nCboFraMny]" : qVal &= "," & Local.FractionMoneyIndex.ToString
 			qFld &= ",[nSelPrf]" : qVal &= "," & Local.SelectedProfileIndex.ToString

@@ -522,7 +522,7 @@ Pr_Exit:
         qRetSqlFld = qRetSqlFld + ",[bChkEra]" : qRetSqlVal = qRetSqlVal + "," + oRdr("bChkEra").ToString()
         qRetSqlFld = qRetSqlFld + ",[nCboTaxKnd]" : qRetSqlVal = qRetSqlVal + "," + oRdr("nCboTaxKnd").ToString()
         qRetSqlFld = qRetSqlFld + ",[nCboTaxFra]" : qRetSqlVal = qRetSqlVal + "," + oRdr("nCboTaxFra").ToString()
-        qRetSqlFld = qRetSqlFld + ",[dRteTax]" : qRetSqlVal = qRetSqlVal + "," + oRdr("dRteTax").ToString()
+        qRetSqlFld = qRetSqlFld + ",[dRteTax]" : qRetSqlVal = qRetSqlVal + "," + Convert.ToString(oRdr("dRteTax"), System.Globalization.CultureInfo.InvariantCulture)
         qRetSqlFld = qRetSqlFld + ",[nCboFraKnd]" : qRetSqlVal = qRetSqlVal + "," + oRdr("nCboFraKnd").ToString()
         qRetSqlFld = qRetSqlFld + ",[nCboFraMny]" : qRetSqlVal = qRetSqlVal + "," + oRdr("nCboFraMny").ToString()
         qRetSqlFld = qRetSqlFld + ",[nSelPrf]" : qRetSqlVal = qRetSqlVal + "," + oRdr("nSelPrf").ToString()
