@@ -176,6 +176,13 @@ Partial Module BillingLoader
                 nRetErr = .Number
                 qRetErr = .Description
             End With
+            If cStrem IsNot Nothing Then
+                Try
+                    cStrem.Dispose()
+                Catch
+                    'なにもしない
+                End Try
+            End If
             Exit Function
 
         End Try
@@ -223,6 +230,13 @@ Partial Module BillingLoader
                 nRetErr = .Number
                 qRetErr = .Description
             End With
+            If cStrem IsNot Nothing Then
+                Try
+                    cStrem.Dispose()
+                Catch
+                    'なにもしない
+                End Try
+            End If
             Exit Function
 
         End Try
@@ -380,6 +394,13 @@ Partial Module BillingLoader
                 nRetErr = .Number
                 qRetErr = .Description
             End With
+            If cStrem IsNot Nothing Then
+                Try
+                    cStrem.Dispose()
+                Catch
+                    'なにもしない
+                End Try
+            End If
             Exit Function
 
         End Try
@@ -423,6 +444,7 @@ Partial Module BillingLoader
         Dim bRtn As Boolean : bRtn = False
         Dim qWhere As String : qWhere = ""
         Dim cTrn As OleDbTransaction : cTrn = Nothing
+        Dim cKnn As OleDbConnection : cKnn = Nothing
         Dim cExcept As Exception
 
         Try
@@ -442,7 +464,7 @@ Partial Module BillingLoader
                 End Select
             End If
 
-            Dim cKnn As New OleDbConnection
+            cKnn = New OleDbConnection
             Dim cCmd As New OleDbCommand
             If Not bMdb_Open(cKnn, FileNames(0), "mib6pwd", nRetErr, qRetErr) Then Exit Try
             With cCmd
@@ -475,6 +497,14 @@ Partial Module BillingLoader
                     If Not bRtn Then .Rollback()
                     .Dispose()
                 End With
+            Catch
+                'なにもしない
+            End Try
+        End If
+
+        If Not bRtn AndAlso cKnn IsNot Nothing Then
+            Try
+                cKnn.Dispose()
             Catch
                 'なにもしない
             End Try
