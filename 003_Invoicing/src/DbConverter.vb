@@ -1042,16 +1042,17 @@ exitProc:
 
         nRow = n2GrjS(nGrp)
 
+        Dim oCon As New System.Data.OleDb.OleDbConnection
+        Dim oCon1 As New System.Data.OleDb.OleDbConnection
+        Dim oRdr As System.Data.OleDb.OleDbDataReader = Nothing
+
         Try
             qCmd1 = "SELECT" & _
                     " * FROM " & qCmd2 & _
                     " ORDER BY [qIdu];"
 
-            Dim oCon As New System.Data.OleDb.OleDbConnection
-            Dim oCon1 As New System.Data.OleDb.OleDbConnection
             Dim oCmd As New System.Data.OleDb.OleDbCommand
             Dim oCmd1 As New System.Data.OleDb.OleDbCommand
-            Dim oRdr As System.Data.OleDb.OleDbDataReader
 
             '==== 書類グループデータベース
             If Not AccessDb.bMdb_Open(oCon, qPthFil, z2PwdMdb5, 0, "") Then
@@ -1121,6 +1122,12 @@ exitProc:
 
         bRet = True
 ExitSub:
+        If Not bRet Then
+            If oRdr IsNot Nothing Then oRdr.Close()
+            oCon.Close()
+            oCon1.Close()
+        End If
+
         Return bRet
 
     End Function
