@@ -510,4 +510,49 @@ Public Class DocumentTests
         Assert.Equal("aao", AppStartup.AaaKind)
     End Sub
 
+    ' A group holding more documents than the trial's 20 (as after a change to a smaller edition)
+    ' lists only the first 20, with no extra empty row.
+    <Fact>
+    Public Sub ListShowsAtMostTheGroupLimit()
+        OnList(3)
+        Dim qIdz = CurrentId()
+        For i = Count(3) + 1 To 22
+            Db(3, "INSERT INTO TblAax SELECT * FROM TblAax WHERE qIdz=?", qIdz)
+            Db(3, "UPDATE TblAax SET qIdz=? WHERE rowid=(SELECT MAX(rowid) FROM TblAax)", "99999999999999" & i.ToString("00"))
+        Next
+        Try
+            Assert.True(AppConfig.LoadGroupDocuments())
+            Assert.Equal(20, List.MaxRows)
+        Finally
+            Db(3, "DELETE FROM TblAax WHERE qIdz LIKE '99999999999999%'")
+            AppConfig.LoadGroupDocuments()
+        End Try
+    End Sub
+
+    ' A move to another group that fails on its second document (the target refuses that insert)
+    ' leaves both groups as they were: the first document is not lost from the source.
+    <Fact>
+    Public Sub FailedMoveToAnotherGroupKeepsTheDocuments()
+        Dim oMf = OnList(2)
+        Dim n2 = Count(2)
+        OnList(1)
+        AtLeast(oMf, 2)
+        Dim n1 = Count(1)
+        Dim qIdzA = {"", SheetHelper.qXta_Idz(List, 1), SheetHelper.qXta_Idz(List, 2)}
+        Dim qOld = CStr(Db(1, "SELECT qAnken FROM TblAax WHERE qIdz=?", qIdzA(2)))
+        Db(1, "UPDATE TblAax SET qAnken=? WHERE qIdz=?", "移動失敗", qIdzA(2))
+        Db(2, "CREATE TRIGGER tFail BEFORE INSERT ON TblAax WHEN NEW.qAnken='移動失敗' BEGIN SELECT RAISE(ABORT, 'full'); END")
+        Dim qRet() As String = Nothing
+        Try
+            DialogAnswerer.Answer("中止")
+            Assert.False(BillingLoader.CopyOrMoveFiles("mve", 1, 2, 2, qIdzA, qRet))
+        Finally
+            Db(2, "DROP TRIGGER tFail")
+            Db(1, "UPDATE TblAax SET qAnken=? WHERE qIdz=?", qOld, qIdzA(2))
+        End Try
+        Assert.Equal(n1, Count(1))
+        Assert.Equal(n2, Count(2))
+        Assert.Equal(1, Db(1, "SELECT COUNT(*) FROM TblAax WHERE qIdz=?", qIdzA(1)))
+    End Sub
+
 End Class
