@@ -376,4 +376,28 @@ Public Class SettingsTests
         End Try
     End Sub
 
+    ' The environment settings (TblIni) with a fractional rate where the decimal separator is a
+    ' comma: the save goes through and the rate is read back.
+    <Fact>
+    Public Sub FractionalRateIsSavedWithACommaDecimalSeparator()
+        ProgramFixture.StartTrial("hyp")
+        Dim oIni = BillingLoader.Ini
+        Dim oCul = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            BillingLoader.Ini.dRteZap = 12.5
+            DialogAnswerer.Reset()
+            DialogAnswerer.Answer("中止")
+            Assert.True(BillingLoader.SaveFile("ini", ""))
+            BillingLoader.Ini.dRteZap = 0
+            Assert.True(BillingLoader.LoadFile("ini", ""))
+            Assert.Equal(12.5, BillingLoader.Ini.dRteZap)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oCul
+            DialogAnswerer.Reset()
+            BillingLoader.Ini = oIni
+            BillingLoader.SaveFile("ini", "")
+        End Try
+    End Sub
+
 End Class

@@ -232,6 +232,11 @@ Public Class StartMenuTests
             Assert.StartsWith("旧グループ", BillingLoader.Ini.qClpGrp)
             Assert.Contains("旧品名", CStr(Sql(Path.Combine(qDb, "mib6x000.mdb"), "SELECT qClpDiv FROM TblMas WHERE nKnd=@p0 AND nCtg=@p1 AND nMasDivSs=@p2", CInt(AppConfig.MasKnd.aNor), 1, 1)))
             Assert.Equal(10800D, Sql(Path.Combine(qDb, "mib6x001.mdb"), "SELECT jSumInc FROM TblAax WHERE qAnken=@p0", "旧案件"))
+            ' The old files are closed again: this process holds none of them open.
+            Dim oLs As New ProcessStartInfo("ls", "-l /proc/" & Process.GetCurrentProcess().Id & "/fd") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+            Using oPrc = Process.Start(oLs)
+                Assert.DoesNotContain(qOld, oPrc.StandardOutput.ReadToEnd())
+            End Using
         Finally
             CloseMenu(oFrm)
         End Try

@@ -106,6 +106,8 @@ Public Class StartTests
             Next
             Assert.False(File.Exists(Path.Combine(qDir, "mib6x004.mdb")))
             Assert.NotEqual("", BillingLoader.Header.qAamHin1)
+            ' The default masters: the inspection document's first sentence is its row 3 master (2181).
+            Assert.Contains("検収を完了", MessageDialogs.q_PwdDec(File.ReadAllText(Path.Combine(qDir, "mib6xm2181.msx"))))
             Using oCon As New SqliteConnection("Data Source=" & Path.Combine(qDir, "mib6x000.mdb"))
                 oCon.Open()
                 For Each qTbl In {"TblIni", "TblHed", "TblPrs"}
