@@ -453,4 +453,48 @@ Public Class EditingTests
         Assert.Equal(qAdr, SheetHelper.qXta_Get(ScreenRouter.OptionsForm.DetailSheet, 1, 3, 1, False))
     End Sub
 
+    ' Job 3 with the margin rate from the gross profit: a row whose amount is zero but whose cost
+    ' is not clears its rate, and its subtotal is written and leaves the next one to start afresh.
+    <Fact>
+    Public Sub ZeroAmountRowWithCostKeepsRateAndSubtotalsRight()
+        Dim oMf = OpenDetail()
+        BillingLoader.Local.AraRateEnabled = True
+        Typ(3, 1, "ねじ") : Typ(5, 1, "10") : Typ(7, 1, "105") : Typ(16, 1, "80")
+        Assert.NotEqual("", Cel(20, 1))
+        Typ(7, 1, "0")
+        Assert.Equal({"", "800", "-800", ""}, {Cel(8, 1), Cel(17, 1), Cel(19, 1), Cel(20, 1)})
+        RowAt(2) : oMf.ToolbarSaveButton.PerformClick()                        '小計
+        Typ(3, 3, "Ｂ") : Typ(5, 3, "1") : Typ(7, 3, "100")
+        RowAt(4) : oMf.ToolbarSaveButton.PerformClick()                        '小計
+        Assert.Equal({"100", "100", "100"}, {Cel(8, 4), Cel(19, 4), Cel(20, 4)})
+    End Sub
+
+    ' Job 3: 合計端数処理 切上げ leaves a total that is already a multiple of the unit as it is and
+    ' raises any other total to the next unit.
+    <Fact>
+    Public Sub RoundingUpKeepsAnExactTotal()
+        For Each o In {New With {.Amt = 1200D, .Ret = 1200D}, New With {.Amt = 1201D, .Ret = 1300D}}
+            Dim jInc As Decimal = o.Amt, jNon, jTax As Decimal
+            AppConfig.aZzc_PutFra(3, 4, 3, 10, jInc, jNon, jTax)                '非課税, 切上げ, 100 円
+            Assert.Equal(o.Ret, jInc)
+        Next
+    End Sub
+
+    ' Job 1: 検索 on a detail screen without rows ends with nothing found.
+    <Fact>
+    Public Sub FindOnADetailScreenWithoutRowsEnds()
+        OpenDetail()
+        Dim oFnd = GetType(AppConfig).GetMethod("FindInAamSheet", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        Dim oRet As Object = Nothing
+        AppConfig.Find.FindText1 = "ねじ"
+        Try
+            Dim oThr As New Threading.Thread(Sub() oRet = oFnd.Invoke(Nothing, Nothing)) With {.IsBackground = True}
+            oThr.Start()
+            Assert.True(oThr.Join(20000), "the search did not end")
+            Assert.Equal(False, oRet)
+        Finally
+            AppConfig.Find.FindText1 = ""
+        End Try
+    End Sub
+
 End Class
