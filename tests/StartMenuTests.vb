@@ -323,4 +323,29 @@ Public Class StartMenuTests
         End Try
     End Sub
 
+    ' 2. Automatic restore: a master file that can't be copied back is reported instead of the
+    ' completion message, and the other master files are still brought back.
+    <Fact>
+    Public Sub AutomaticRestoreReportsAFailedCopy()
+        Dim qDb = NewFolder()
+        Dim oFrm = OpenMenu(qDb)
+        Try
+            AppConfig.o1App.UpdateLevel = 0
+            BillingLoader.Local.nCboBakAuto = 2                    'every 3 days
+            AppConfig.aZzc_BakResA("bak")
+            File.WriteAllText(Path.Combine(qDb, "mib6xm9998.bak"), "a")
+            File.WriteAllText(Path.Combine(qDb, "mib6xm9999.bak"), "b")
+            ' Folders stand where its copy goes (Mono copies onto a folder into it), so it fails.
+            Directory.CreateDirectory(Path.Combine(qDb, "mib6xm9998.msx", "mib6xm9998.bak"))
+            DialogAnswerer.Answer("ＯＫ", "ＯＫ", "ＯＫ")
+            oFrm.BtnRex1.PerformClick()
+            Assert.Contains("自動リストア（復元）中に、エラーがありました", DialogAnswerer.Seen(2))
+            Assert.True(File.Exists(Path.Combine(qDb, "mib6xm9999.msx")))
+        Finally
+            AppConfig.o1App.UpdateLevel = 0
+            AppStartup.aZza_RegSet(41)
+            CloseMenu(oFrm)
+        End Try
+    End Sub
+
 End Class
