@@ -555,4 +555,25 @@ Public Class DocumentTests
         Assert.Equal(1, Db(1, "SELECT COUNT(*) FROM TblAax WHERE qIdz=?", qIdzA(1)))
     End Sub
 
+    ' 並べ替え reopened: the saved key (名前１) shows as itself when a list column before it is hidden.
+    <Fact>
+    Public Sub SortShowsTheSavedKeyWithAColumnHidden()
+        Dim oMf = OnList()
+        Dim nOld = BillingLoader.Local.SortField1
+        Dim qKey = ""
+        List.Columns(3).Hidden = True                                          '覚書１
+        BillingLoader.Local.SortField1 = 10                                    '名前１
+        Try
+            OnModal(Of SortForm)(Sub(f)
+                                     qKey = SheetHelper.qXta_Get(f.SortSheet, 1, 1, 1, False)
+                                     f.BtnEsc1.PerformClick()
+                                 End Sub)
+            oMf.ViewSortMenuItem.PerformClick()
+            Assert.Equal("名前１", qKey)
+        Finally
+            List.Columns(3).Hidden = False
+            BillingLoader.Local.SortField1 = nOld
+        End Try
+    End Sub
+
 End Class
