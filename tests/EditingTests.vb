@@ -497,4 +497,22 @@ Public Class EditingTests
         End Try
     End Sub
 
+    ' 北星物産's quantity total: a second 【数量合計】 row adds the item rows above it, not the
+    ' first total again.
+    <Fact>
+    Public Sub SecondQuantityTotalCountsTheItemsOnce()
+        OpenDetail()
+        AppStartup.CustomerName = "北星物産"
+        Try
+            Typ(3, 1, "ねじ") : Typ(5, 1, "2")
+            Typ(3, 2, "ボルト") : Typ(5, 2, "3")
+            Typ(3, 3, "【数量合計】")
+            Typ(3, 4, "ナット") : Typ(5, 4, "4")
+            Typ(3, 5, "【数量合計】")
+            Assert.Equal({"5", "9"}, {Cel(5, 3), Cel(5, 5)})
+        Finally
+            AppStartup.CustomerName = ""
+        End Try
+    End Sub
+
 End Class
