@@ -400,4 +400,24 @@ Public Class SettingsTests
         End Try
     End Sub
 
+    ' 初期値設定: a mail body edited only with the Delete key (no KeyPress) asks to save on closing.
+    <Fact>
+    Public Sub MailBodyEditedWithDeleteAsksToSave()
+        Dim oMf = MainWindow("hyp")
+        DialogAnswerer.Reset()
+        WhenShown(Of InitialValuesForm)(Function(f) f.LocalSheet.Visible,
+            Sub(f)
+                f.TxtMal1.Text = "本文"
+                f.TxtMal1.Focus()
+                f.TxtMal1.Select(0, 0)
+                ' WM_KEYDOWN of Delete, as the key reaches the box.
+                Dim oMsg = Message.Create(f.TxtMal1.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero)
+                GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TxtMal1, {oMsg})
+                DialogAnswerer.Answer("いいえ")
+                f.BtnClo1.PerformClick()
+            End Sub)
+        oMf.SettingsInitMenu.PerformClick()
+        Said("まだ保存されていません")
+    End Sub
+
 End Class
