@@ -3,7 +3,7 @@ Imports GrapeCity.Win.ElTabelleSheet
 Imports Mono.Data.Sqlite
 Imports Invoicing
 
-' Documents and the main window (issue 12): the five screens, opening and moving between documents,
+' Documents and the main window: the five screens, opening and moving between documents,
 ' refresh, new, save, copy/move/delete, the unsaved-change guard, groups, page totals, sort, find and
 ' the edit menu. Each job runs from the main window's own menu items and toolbar buttons; what it
 ' wrote is read back from the group's TblAax.

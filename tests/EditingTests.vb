@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports GrapeCity.Win.ElTabelleSheet
 Imports Invoicing
 
-' Editing a document (issue 13): detail rows, special rows, amounts, tax and totals, memo lines,
+' Editing a document: detail rows, special rows, amounts, tax and totals, memo lines,
 ' pages, postcodes, run from the main window's toolbar buttons and menus as a user would.
 Public Class EditingTests
 
@@ -42,7 +42,7 @@ Public Class EditingTests
         SheetHelper.aXta_Mve(Aam, 3, nRow)
     End Sub
 
-    ' Job 3 with job 2: quantity × price, cost and gross profit per row; a discount row turns
+    ' Quantity × price, cost and gross profit per row; a discount row turns
     ' its price negative; the subtotal adds them; the document tax follows the sales method
     ' (外税 / 内税) and the rounding kind (1 切上げ, 2 四捨五入, 3 切捨て) of 書式入力.
     <Fact>
@@ -78,7 +78,7 @@ Public Class EditingTests
         Assert.Equal({"ねじ", "1050", "-45", "1005"}, {Cel(3, 1), Cel(8, 1), Cel(8, 2), Cel(8, 3)})
     End Sub
 
-    ' Job 2: 中計 adds all rows since the last 中計 or 大計 (subtotals not twice), 大計 all rows
+    ' 中計 adds all rows since the last 中計 or 大計 (subtotals not twice), 大計 all rows
     ' since the last 大計; below a 相殺 row the totals and the document total start again from
     ' zero; an edited quantity is carried into every total row; the rows come back after reload.
     <Fact>
@@ -107,7 +107,7 @@ Public Class EditingTests
         Assert.Equal({"M", "L", "0", "2250"}, {Cel(2, 4), Cel(2, 6), Cel(2, 7), Cel(8, 6)})
     End Sub
 
-    ' Job 2: a sundry row needs a total row above it; elsewhere the code's message says so and
+    ' A sundry row needs a total row above it; elsewhere the code's message says so and
     ' nothing is inserted. Below a subtotal it takes the sundry rate of the initial values.
     <Fact>
     Public Sub SundryRowOnlyBelowATotalRow()
@@ -125,7 +125,7 @@ Public Class EditingTests
         Assert.Equal("50", Cel(8, 3))
     End Sub
 
-    ' Job 1: delete asks first when 明細行入力削除確認 is ticked (キャンセル keeps the row), and not
+    ' Delete asks first when 明細行入力削除確認 is ticked (キャンセル keeps the row), and not
     ' when it is clear; copy and paste put a copy above the active row; cut takes the row out;
     ' clear empties it in place.
     <Fact>
@@ -155,7 +155,7 @@ Public Class EditingTests
         Assert.Equal(0, DialogAnswerer.Pending)
     End Sub
 
-    ' Job 4: メモ行編集 writes the editor's text back as memo rows of at most 100 bytes, one or more
+    ' メモ行編集 writes the editor's text back as memo rows of at most 100 bytes, one or more
     ' a line whether it ends in LF (Return in Mono's TextBox) or CR LF, adding the rows it needs
     ' (130 half-width letters take two rows).
     <Fact>
@@ -179,7 +179,7 @@ Public Class EditingTests
         Assert.All({Cel(2, 1), Cel(2, 2), Cel(2, 3), Cel(2, 4)}, Sub(q) Assert.Equal(AppStartup.AamPropTexts(6), q))
     End Sub
 
-    ' Job 5: 改ページ at row 2 pushes that row to the top of the next page with blank rows (after
+    ' 改ページ at row 2 pushes that row to the top of the next page with blank rows (after
     ' asking), and 最後の次行に移動 goes to the row after the last one in use.
     <Fact>
     Public Sub PageBreakAndPastTheLastRow()
@@ -196,7 +196,7 @@ Public Class EditingTests
         Assert.Equal(nPge + 2, Aam.ActivePosition.Row)
     End Sub
 
-    ' Job 7: 「備考入力」ページコピー copies the page of the active row, ページ貼り付け writes it over
+    ' 「備考入力」ページコピー copies the page of the active row, ページ貼り付け writes it over
     ' the page of the active row (after asking), ページクリア empties a page (after asking).
     <Fact>
     Public Sub RemarksPageCopyPasteClear()
@@ -217,7 +217,7 @@ Public Class EditingTests
         Assert.Equal(3, DialogAnswerer.Seen.Count)
     End Sub
 
-    ' Job 8: 日付全設定 copies the date of the document tab shown to all nine documents (with no
+    ' 日付全設定 copies the date of the document tab shown to all nine documents (with no
     ' date there it says so), 日付全消去 clears them all (after asking).
     <Fact>
     Public Sub SetAndClearAllDocumentDates()
@@ -243,7 +243,7 @@ Public Class EditingTests
         Assert.Equal(0, DialogAnswerer.Pending)
     End Sub
 
-    ' Job 9: 簡易自動連番 (this group) and 通し自動連番 (all groups) put the number after the largest
+    ' 簡易自動連番 (this group) and 通し自動連番 (all groups) put the number after the largest
     ' saved No. into this document's No. (after asking).
     <Fact>
     Public Sub AutoNumberTakesTheNextOfTheLargestSavedNumber()
@@ -265,7 +265,7 @@ Public Class EditingTests
         Assert.Equal(2, DialogAnswerer.Seen.Count)
     End Sub
 
-    ' Job 6: 単価反映 on all rows (全行 tab, 標準価格 × rate) writes each row's unit price and the
+    ' 単価反映 on all rows (全行 tab, 標準価格 × rate) writes each row's unit price and the
     ' amounts follow; on the current row (現在行 tab) it writes the unit price computed there.
     <Fact>
     Public Sub UnitPriceReflectOnAllRowsAndTheCurrentRow()
@@ -295,7 +295,7 @@ Public Class EditingTests
         Assert.Equal({"1600", "500", "1500"}, {Cel(7, 1), Cel(7, 2), Cel(8, 2)})
     End Sub
 
-    ' Job 1, several rows: 複数明細行削除 and 複数明細行クリア act on the rows picked in
+    ' Several rows: 複数明細行削除 and 複数明細行クリア act on the rows picked in
     ' MultiDetailSelectForm (each asks first when 明細行入力削除確認 is ticked).
     <Fact>
     Public Sub SeveralRowsDeleteAndClearThroughTheRowPicker()
@@ -326,7 +326,7 @@ Public Class EditingTests
         Assert.Equal(2, DialogAnswerer.Seen.Count)
     End Sub
 
-    ' Job 11, freight: for the customer named in mib6x.cst that has the freight toolbar, 運設 sets
+    ' Freight: for the customer named in mib6x.cst that has the freight toolbar, 運設 sets
     ' the freight row's label and rate, and 運交 below a total row inserts a sundry row of
     ' total × rate %.
     <Fact>
@@ -354,7 +354,7 @@ Public Class EditingTests
         End Try
     End Sub
 
-    ' Job 11, special input: for the customer named in mib6x.cst that has 特殊処理, the values of
+    ' Special input: for the customer named in mib6x.cst that has 特殊処理, the values of
     ' the special input form go with the document, are saved and loaded with it, and the PDF shows
     ' them in the machine block with the labour amount (3,000 and its 10 % tax added to the 1,000
     ' presented).
@@ -405,7 +405,7 @@ Public Class EditingTests
         End Try
     End Sub
 
-    ' Job 11, assembly fee: for the customer named in mib6x.cst that has the 組込費 buttons, a row's
+    ' Assembly fee: for the customer named in mib6x.cst that has the 組込費 buttons, a row's
     ' amount adds quantity × fee (column 15); 除去再計算 takes the fees out of all rows, 付加再計算
     ' puts them back (キャンセル changes nothing), 一括削除 clears the fees.
     <Fact>
@@ -438,7 +438,7 @@ Public Class EditingTests
         End Try
     End Sub
 
-    ' Job 10: with no postcode dictionary (zip21.mde to zip99.mde) beside the program, 郵便番号→住所変換
+    ' With no postcode dictionary (zip21.mde to zip99.mde) beside the program, 郵便番号→住所変換
     ' on 表書入力 ends with the code's own message and changes nothing.
     <Fact>
     Public Sub PostcodeToAddressWithoutDictionaryTellsSo()
@@ -453,7 +453,7 @@ Public Class EditingTests
         Assert.Equal(qAdr, SheetHelper.qXta_Get(ScreenRouter.OptionsForm.DetailSheet, 1, 3, 1, False))
     End Sub
 
-    ' Job 3 with the margin rate from the gross profit: a row whose amount is zero but whose cost
+    ' With the margin rate from the gross profit: a row whose amount is zero but whose cost
     ' is not clears its rate, and its subtotal is written and leaves the next one to start afresh.
     <Fact>
     Public Sub ZeroAmountRowWithCostKeepsRateAndSubtotalsRight()
@@ -469,7 +469,7 @@ Public Class EditingTests
         Assert.Equal({"100", "100", "100"}, {Cel(8, 4), Cel(19, 4), Cel(20, 4)})
     End Sub
 
-    ' Job 3: 合計端数処理 切上げ leaves a total that is already a multiple of the unit as it is and
+    ' 合計端数処理 切上げ leaves a total that is already a multiple of the unit as it is and
     ' raises any other total to the next unit.
     <Fact>
     Public Sub RoundingUpKeepsAnExactTotal()
@@ -480,7 +480,7 @@ Public Class EditingTests
         Next
     End Sub
 
-    ' Job 1: 検索 on a detail screen without rows ends with nothing found.
+    ' 検索 on a detail screen without rows ends with nothing found.
     <Fact>
     Public Sub FindOnADetailScreenWithoutRowsEnds()
         OpenDetail()

@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 Imports GrapeCity.Win.ElTabelleSheet
 Imports Invoicing
 
-' Mail and web pages (issue 19): 独自メーラ起動 (MailForm sending through SMTP), メーラ起動 and
+' Mail and web pages: 独自メーラ起動 (MailForm sending through SMTP), メーラ起動 and
 ' ブラウザ起動 (the desktop's mail program and browser) and the help menu's site pages.
 Public Class MailTests
 

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports GrapeCity.Win.ElTabelleSheet
 Imports Invoicing
 
-' Masters (issue 14): register, call and edit from the main window's menus and toolbar, the
+' Masters: register, call and edit from the main window's menus and toolbar, the
 ' master list screen (MasterForm) and its buttons, the .msx files and TblMas, the trial's limit.
 Public Class MasterTests
 
@@ -56,7 +56,7 @@ Public Class MasterTests
         Return SheetHelper.qXta_Clp(oXta, 1, 1, 1, oXta.MaxRows, 1)
     End Function
 
-    ' Job 3 with job 1's register: マスタ登録 (Shift+F4) on the format screen's 書類案件名 puts the
+    ' Register: マスタ登録 (Shift+F4) on the format screen's 書類案件名 puts the
     ' cell's text in front of the master and writes it encoded to mib6xm1000.msx; after a restart
     ' the master is read back from that file. Without a file the master comes from TblMas.
     <Fact>
@@ -125,7 +125,7 @@ Public Class MasterTests
         Assert.DoesNotContain("五十一", Decoded(Msx(1002)))
     End Sub
 
-    ' Job 2's pick with job 1's call: the row's 呼出 button and F4 (menu) open the list; a
+    ' Call and pick: the row's 呼出 button and F4 (menu) open the list; a
     ' filter keeps the matching row and 決定 puts it into the calling cell; clearing the filter
     ' and a double-click on another row pick that one; 取消 leaves the cell alone; an empty
     ' master says so and opens nothing.
@@ -174,7 +174,7 @@ Public Class MasterTests
         DialogAnswerer.Reset()
     End Sub
 
-    ' Job 2's editing with job 1's edit (Ctrl+M): sort, tidy (blanks and repeats), add, move up,
+    ' Editing (Ctrl+M): sort, tidy (blanks and repeats), add, move up,
     ' delete, sort descending, save; then delete all and close without saving keeps the file.
     <Fact>
     Public Sub EditScreenButtonsChangeAndSaveTheMaster()
@@ -212,7 +212,7 @@ Public Class MasterTests
         Assert.Equal("d" & vbTab & vbCrLf & "c" & vbTab & vbCrLf & "b" & vbTab & vbCrLf, Decoded(Msx(1001)))
     End Sub
 
-    ' Job 2's export and import: the list goes out as Shift-JIS text through the data in/out
+    ' Export and import: the list goes out as Shift-JIS text through the data in/out
     ' dialog and comes back in after the rows were deleted.
     <Fact>
     Public Sub ExportAndImportAMasterAsShiftJisText()
@@ -244,7 +244,7 @@ Public Class MasterTests
         Assert.Equal("請求甲" & vbTab & vbCrLf & "請求乙" & vbTab & vbCrLf, Decoded(Msx(1003)))
     End Sub
 
-    ' Job 1 on the detail screen with categories: マスタ登録 asks for the category and keeps the
+    ' On the detail screen with categories: マスタ登録 asks for the category and keeps the
     ' row in that category's file; マスタ呼出 asks again and pastes the row into the current row.
     <Fact>
     Public Sub DetailRowRegisteredInACategoryIsCalledIntoAnotherRow()
@@ -280,7 +280,7 @@ Public Class MasterTests
         Return oAam
     End Function
 
-    ' Job 1's detail buttons: columns 24, 25 and 26 are 呼出, 登録 and 編集 of the master that
+    ' The detail buttons: columns 24, 25 and 26 are 呼出, 登録 and 編集 of the master that
     ' the row's property picks (a discount row: 商品マスタ－値引行, kind 3002).
     <Fact>
     Public Sub DetailButtonsWorkOnTheMasterOfTheRowsProperty()
@@ -331,7 +331,7 @@ Public Class MasterTests
         Assert.Equal(qVal, Enumerable.Range(1, 12).Select(Function(n) SheetHelper.qXta_Get(oAao, 1, n, 1, False)).ToArray)
     End Sub
 
-    ' マ編 after a save on 明細入力 (issue 37): the save puts the focus on the main window's left
+    ' マ編 after a save on 明細入力: the save puts the focus on the main window's left
     ' panel, and the detail sheet must still be the screen's active control that マ編 reads.
     <Fact>
     Public Sub MasterEditOpensAfterASave()
@@ -349,7 +349,7 @@ Public Class MasterTests
         Assert.True(bOpn)
     End Sub
 
-    ' Job 1's other entry points: each sheet's 呼出 button, and マ呼 on the toolbar where the
+    ' Other entry points: each sheet's 呼出 button, and マ呼 on the toolbar where the
     ' screen has its own branch of RunMasterAction, opens the master of its own kind, and 決定
     ' on the second row puts that row into the calling cell. The customer buttons (顧客呼出) of
     ' the cover and the combined invoice were locked by their column and did nothing.

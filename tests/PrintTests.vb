@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports GrapeCity.Win.ElTabelleSheet
 Imports Invoicing
 
-' Print, preview and PDF (issue 16): 印刷 / 印刷プレビュ / ＰＤＦ出力 through PrintOptionsForm, the list
+' Print, preview and PDF: 印刷 / 印刷プレビュ / ＰＤＦ出力 through PrintOptionsForm, the list
 ' and budget sheet, 印刷値設定 and the combined invoice.
 Public Class PrintTests
 

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports GrapeCity.Win.ElTabelleSheet
 Imports Invoicing
 
-' Settings, password, help and information (issue 17): 初期値設定, 項目設定, 簡易パスワード設定,
+' Settings, password, help and information: 初期値設定, 項目設定, 簡易パスワード設定,
 ' the format screen's choices, バージョン情報, データ容量表示, help, folders and e-stamps.
 Public Class SettingsTests
 

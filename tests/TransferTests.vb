@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports GrapeCity.Win.ElTabelleSheet
 Imports Invoicing
 
-' The file transfers of the ファイル menu (issue 15): 「一覧選択」エクスポート, 「明細入力」エクスポート and
+' The file transfers of the ファイル menu: 「一覧選択」エクスポート, 「明細入力」エクスポート and
 ' 「明細入力」インポート, each through データ入出力 (DataIoForm) as a user runs them.
 Public Class TransferTests
 
@@ -139,7 +139,7 @@ Public Class TransferTests
         Return Enumerable.Range(2, 22).Where(Function(c) Not Aam.Columns(c - 1).Hidden).ToArray()
     End Function
 
-    ' Job 1: 「一覧選択」エクスポート writes every row of the list, columns 3 to 19, in Shift-JIS with
+    ' 「一覧選択」エクスポート writes every row of the list, columns 3 to 19, in Shift-JIS with
     ' comma and double quote, the captions first and the commas of the amounts taken out.
     <Fact>
     Public Sub ListExportWritesTheListAsShown()
@@ -158,7 +158,7 @@ Public Class TransferTests
         Assert.Equal(oSjis.GetBytes(qWant), File.ReadAllBytes(qFil))
     End Sub
 
-    ' Job 2: 「明細入力」エクスポート writes the document's filled detail rows, visible columns, in
+    ' 「明細入力」エクスポート writes the document's filled detail rows, visible columns, in
     ' Shift-JIS with tabs and no data mark, the captions first; the file is chosen with 参照 in the
     ' save dialog.
     <Fact>
@@ -173,7 +173,7 @@ Public Class TransferTests
         Assert.Equal(oSjis.GetBytes(qWant), File.ReadAllBytes(qFil))
     End Sub
 
-    ' Job 3: 「明細入力」インポート of an empty file (chosen in the open dialog) adds nothing; of an
+    ' 「明細入力」インポート of an empty file (chosen in the open dialog) adds nothing; of an
     ' export (full-width space, single quote) it asks, then appends the same rows again.
     <Fact>
     Public Sub DetailImportReadsBackAnExport()
