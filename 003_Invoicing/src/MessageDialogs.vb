@@ -1,7 +1,8 @@
 ' The common helper library of the program: shared work fields, the message box, the registry and
 ' the string, number and date converters. The screen, file and path helpers that the launcher
-' shares are in MessageDialogs.2.vb, the dialog and form helpers in MessageDialogs.3.vb, and the
-' file, web, mail, printer and start-up helpers in MessageDialogs.4.vb.
+' shares are in MessageDialogs.ScreenAndPaths.vb, the dialog and form helpers in
+' MessageDialogs.FormsAndFileDialogs.vb, and the file, web, mail, printer and start-up helpers in
+' MessageDialogs.FilesWebMail.vb.
 Partial Public Module MessageDialogs
 
 #Region "Fields"
