@@ -1,5 +1,6 @@
 Partial Class MainForm
     Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
 
     'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
     'Windows フォーム デザイナーを使用して変更できます。 
@@ -2603,5 +2604,6 @@ Partial Class MainForm
         Me.PerformLayout()
 
     End Sub
+#End Region
 
 End Class
