@@ -1,4 +1,4 @@
-' The launcher (001_setup1): setup1.exe starts the program named on the first line of setup.lst.
+' The launcher (setup1): setup1.exe starts the program named on the first line of setup.lst.
 Public Class LauncherTests
 
     ' Copies setup1.exe into a folder of its own and runs it there under Mono, as a user would.

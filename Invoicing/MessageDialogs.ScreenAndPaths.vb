@@ -1,7 +1,7 @@
 Imports System.IO
 Imports VB = Microsoft.VisualBasic
 
-' Screen, file and path helpers of the common helper library. The launcher (001_setup1) compiles this
+' Screen, file and path helpers of the common helper library. The launcher (setup1) compiles this
 ' file too, so both programs share one copy.
 Partial Public Module MessageDialogs
 
