@@ -23,12 +23,12 @@ Partial Public Class MainForm
     Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents MnuEAll As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ViewMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents HelpMenu2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuStrip As System.Windows.Forms.MenuStrip
-    Friend WithEvents ToolsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ScreenMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UtilityMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MacroMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MoveMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowEditMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SettingsMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolsItem1MenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
@@ -203,7 +203,7 @@ Partial Public Class MainForm
     Friend WithEvents SettingsPrintMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SettingsUclSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents SettingsUclMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents HelpMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpContentsMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator42 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents HelpSiteMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator43 As System.Windows.Forms.ToolStripSeparator

@@ -55,8 +55,8 @@ Partial Class MainForm
         Me.ViewGroupMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator25 = New System.Windows.Forms.ToolStripSeparator()
         Me.ViewSampleMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.HelpMenu2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpContentsMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator42 = New System.Windows.Forms.ToolStripSeparator()
         Me.HelpSiteMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpUpdateMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -71,7 +71,7 @@ Partial Class MainForm
         Me.ToolStripSeparator45 = New System.Windows.Forms.ToolStripSeparator()
         Me.HelpDataCapacityMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip = New System.Windows.Forms.MenuStrip()
-        Me.ToolsMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ScreenMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolsItem1MenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator9 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolsItem2MenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -106,7 +106,7 @@ Partial Class MainForm
         Me.UtilityDataCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.TankSeparator = New System.Windows.Forms.ToolStripSeparator()
         Me.UtilityTankMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.MacroMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MoveMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.MarkFirstMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MarkJumpBackMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MarkPreviousMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -117,7 +117,7 @@ Partial Class MainForm
         Me.SearchSeparator = New System.Windows.Forms.ToolStripSeparator()
         Me.MarkScanMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MarkScanUpMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReportMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowEditMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.RecordCountMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RecordCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ReportPrintMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -660,21 +660,21 @@ Partial Class MainForm
         Me.ViewSampleMenuItem.Size = New System.Drawing.Size(212, 22)
         Me.ViewSampleMenuItem.Text = "ページ合計額表示(&P)"
         '
-        'HelpMenu2
-        '
-        Me.HelpMenu2.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.HelpMenu, Me.ToolStripSeparator42, Me.HelpSiteMenu, Me.HelpUpdateMenuItem, Me.HelpUserRegistrationMenuItem, Me.ToolStripSeparator43, Me.HelpVersionMenu, Me.HelpAboutMenu, Me.ToolStripSeparator44, Me.HelpFolderMenu, Me.HelpExeFolderMenuItem, Me.HelpNotifyMenu, Me.ToolStripSeparator45, Me.HelpDataCapacityMenuItem})
-        Me.HelpMenu2.Name = "MnuH"
-        Me.HelpMenu2.Size = New System.Drawing.Size(75, 22)
-        Me.HelpMenu2.Text = "ヘルプ(&H)"
-        '
         'HelpMenu
         '
-        Me.HelpMenu.Image = CType(resources.GetObject("MnuHHlp.Image"), System.Drawing.Image)
-        Me.HelpMenu.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.HelpMenu.Name = "MnuHHlp"
-        Me.HelpMenu.ShortcutKeys = System.Windows.Forms.Keys.F1
-        Me.HelpMenu.Size = New System.Drawing.Size(286, 22)
-        Me.HelpMenu.Text = "『見積番 6.0』ヘルプ(&H)"
+        Me.HelpMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.HelpContentsMenu, Me.ToolStripSeparator42, Me.HelpSiteMenu, Me.HelpUpdateMenuItem, Me.HelpUserRegistrationMenuItem, Me.ToolStripSeparator43, Me.HelpVersionMenu, Me.HelpAboutMenu, Me.ToolStripSeparator44, Me.HelpFolderMenu, Me.HelpExeFolderMenuItem, Me.HelpNotifyMenu, Me.ToolStripSeparator45, Me.HelpDataCapacityMenuItem})
+        Me.HelpMenu.Name = "MnuH"
+        Me.HelpMenu.Size = New System.Drawing.Size(75, 22)
+        Me.HelpMenu.Text = "ヘルプ(&H)"
+        '
+        'HelpContentsMenu
+        '
+        Me.HelpContentsMenu.Image = CType(resources.GetObject("MnuHHlp.Image"), System.Drawing.Image)
+        Me.HelpContentsMenu.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.HelpContentsMenu.Name = "MnuHHlp"
+        Me.HelpContentsMenu.ShortcutKeys = System.Windows.Forms.Keys.F1
+        Me.HelpContentsMenu.Size = New System.Drawing.Size(286, 22)
+        Me.HelpContentsMenu.Text = "『見積番 6.0』ヘルプ(&H)"
         '
         'ToolStripSeparator42
         '
@@ -770,7 +770,7 @@ Partial Class MainForm
         'MenuStrip
         '
         Me.MenuStrip.BackColor = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(255, Byte), Integer))
-        Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolsMenu, Me.FileMenu, Me.EditMenu, Me.ViewMenu, Me.UtilityMenu, Me.MacroMenu, Me.ReportMenu, Me.SettingsMenu, Me.HelpMenu2})
+        Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ScreenMenu, Me.FileMenu, Me.EditMenu, Me.ViewMenu, Me.UtilityMenu, Me.MoveMenu, Me.RowEditMenu, Me.SettingsMenu, Me.HelpMenu})
         Me.MenuStrip.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip.Name = "MenuStrip"
         Me.MenuStrip.Padding = New System.Windows.Forms.Padding(7, 2, 0, 2)
@@ -778,12 +778,12 @@ Partial Class MainForm
         Me.MenuStrip.TabIndex = 5
         Me.MenuStrip.Text = "MenuStrip"
         '
-        'ToolsMenu
+        'ScreenMenu
         '
-        Me.ToolsMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolsItem1MenuItem, Me.ToolStripSeparator9, Me.ToolsItem2MenuItem, Me.ToolsItem3MenuItem, Me.ToolsItem4MenuItem, Me.ToolsItem5MenuItem, Me.ToolStripSeparator15, Me.MnuAEnd})
-        Me.ToolsMenu.Name = "MnuA"
-        Me.ToolsMenu.Size = New System.Drawing.Size(62, 22)
-        Me.ToolsMenu.Text = "画面(&A)"
+        Me.ScreenMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolsItem1MenuItem, Me.ToolStripSeparator9, Me.ToolsItem2MenuItem, Me.ToolsItem3MenuItem, Me.ToolsItem4MenuItem, Me.ToolsItem5MenuItem, Me.ToolStripSeparator15, Me.MnuAEnd})
+        Me.ScreenMenu.Name = "MnuA"
+        Me.ScreenMenu.Size = New System.Drawing.Size(62, 22)
+        Me.ScreenMenu.Text = "画面(&A)"
         '
         'ToolsItem1MenuItem
         '
@@ -1034,12 +1034,12 @@ Partial Class MainForm
         Me.UtilityTankMenuItem.Size = New System.Drawing.Size(261, 22)
         Me.UtilityTankMenuItem.Text = "単価反映(&N)"
         '
-        'MacroMenu
+        'MoveMenu
         '
-        Me.MacroMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MarkFirstMenuItem, Me.MarkJumpBackMenuItem, Me.MarkPreviousMenuItem, Me.ToolStripSeparator32, Me.MarkNextMenuItem, Me.MarkJumpAheadMenuItem, Me.MarkLastMenuItem, Me.SearchSeparator, Me.MarkScanMenuItem, Me.MarkScanUpMenuItem})
-        Me.MacroMenu.Name = "MnuM"
-        Me.MacroMenu.Size = New System.Drawing.Size(64, 22)
-        Me.MacroMenu.Text = "移動(&M)"
+        Me.MoveMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MarkFirstMenuItem, Me.MarkJumpBackMenuItem, Me.MarkPreviousMenuItem, Me.ToolStripSeparator32, Me.MarkNextMenuItem, Me.MarkJumpAheadMenuItem, Me.MarkLastMenuItem, Me.SearchSeparator, Me.MarkScanMenuItem, Me.MarkScanUpMenuItem})
+        Me.MoveMenu.Name = "MnuM"
+        Me.MoveMenu.Size = New System.Drawing.Size(64, 22)
+        Me.MoveMenu.Text = "移動(&M)"
         '
         'MarkFirstMenuItem
         '
@@ -1107,12 +1107,12 @@ Partial Class MainForm
         Me.MarkScanUpMenuItem.Size = New System.Drawing.Size(288, 22)
         Me.MarkScanUpMenuItem.Text = "後の条件検索に合致した書類に移動(&U)"
         '
-        'ReportMenu
+        'RowEditMenu
         '
-        Me.ReportMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RecordCountMenuItem, Me.RecordCopyMenuItem, Me.ReportPrintMenu, Me.ReportDeleteMenu, Me.ReportCloseMenu, Me.ToolStripSeparator34, Me.ReportOptionsMenu, Me.ToolStripSeparator35, Me.ReportNotesMenu, Me.ReportMailMenu, Me.ReportSaveSnapshotMenu, Me.ReportSaveMenu, Me.ReportSaveLayoutMenu, Me.ReportMergeMenu, Me.ReportZipMenu, Me.ReportKeepLinkMenu, Me.ToolStripSeparator38, Me.ReportMaxMenu, Me.ToolStripSeparator39, Me.ReportNextPageMenu, Me.ToolStripSeparator37, Me.ReportNextRecordMenu})
-        Me.ReportMenu.Name = "MnuR"
-        Me.ReportMenu.Size = New System.Drawing.Size(74, 22)
-        Me.ReportMenu.Text = "行編集(&R)"
+        Me.RowEditMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RecordCountMenuItem, Me.RecordCopyMenuItem, Me.ReportPrintMenu, Me.ReportDeleteMenu, Me.ReportCloseMenu, Me.ToolStripSeparator34, Me.ReportOptionsMenu, Me.ToolStripSeparator35, Me.ReportNotesMenu, Me.ReportMailMenu, Me.ReportSaveSnapshotMenu, Me.ReportSaveMenu, Me.ReportSaveLayoutMenu, Me.ReportMergeMenu, Me.ReportZipMenu, Me.ReportKeepLinkMenu, Me.ToolStripSeparator38, Me.ReportMaxMenu, Me.ToolStripSeparator39, Me.ReportNextPageMenu, Me.ToolStripSeparator37, Me.ReportNextRecordMenu})
+        Me.RowEditMenu.Name = "MnuR"
+        Me.RowEditMenu.Size = New System.Drawing.Size(74, 22)
+        Me.RowEditMenu.Text = "行編集(&R)"
         '
         'RecordCountMenuItem
         '

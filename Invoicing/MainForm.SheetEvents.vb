@@ -409,7 +409,7 @@ Partial Public Class MainForm
         UtilityDataCopyMenuItem.Enabled = (o1Aao)
         UtilityTankMenuItem.Enabled = (o1Aam)
 
-        ReportMenu.Enabled = (o1Aam Or o1Aar)
+        RowEditMenu.Enabled = (o1Aam Or o1Aar)
         RecordCountMenuItem.Enabled = (o1Aam)
         RecordCopyMenuItem.Enabled = (o1Aam)
         ReportPrintMenu.Enabled = (o1Aam)

@@ -550,7 +550,7 @@ Partial Public Class MainForm
     ''' A kind other than the five listed leaves sJpg empty, and ShowHelpTopic is still called with
     ''' the empty name.
     ''' </summary>
-    Private Sub MnuHHlp_Click(sender As Object, e As EventArgs) Handles HelpMenu.Click
+    Private Sub MnuHHlp_Click(sender As Object, e As EventArgs) Handles HelpContentsMenu.Click
         Dim sJpg As String = ""
         Select Case AaaKind
             Case "aas"

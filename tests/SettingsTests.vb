@@ -345,7 +345,7 @@ Public Class SettingsTests
             CloseMainWindow()
             Dim oMf = ProgramFixture.ShowMainWindow()
             ' F1: the HTML Help hand-over, which Mono passes over without a viewer.
-            oMf.HelpMenu.PerformClick()
+            oMf.HelpContentsMenu.PerformClick()
             ' This customer's 角印作成 starts esb1.exe beside the program with /kak; the program goes on.
             Dim qEsb = Beside("esb1.exe")
             oMf.EsbKakMenuItem.PerformClick()
