@@ -30,12 +30,12 @@ Partial Public Class MainForm
     Friend WithEvents MoveMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RowEditMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SettingsMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolsItem1MenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ScreenListMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolsItem2MenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolsItem3MenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolsItem4MenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolsItem5MenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ScreenFormatMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ScreenCoverMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ScreenDetailMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ScreenRemarksMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents MnuAEnd As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PnlTop1 As System.Windows.Forms.Panel

@@ -72,12 +72,12 @@ Partial Class MainForm
         Me.HelpDataCapacityMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip = New System.Windows.Forms.MenuStrip()
         Me.ScreenMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolsItem1MenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ScreenListMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator9 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolsItem2MenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolsItem3MenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolsItem4MenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolsItem5MenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ScreenFormatMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ScreenCoverMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ScreenDetailMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ScreenRemarksMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator15 = New System.Windows.Forms.ToolStripSeparator()
         Me.MnuAEnd = New System.Windows.Forms.ToolStripMenuItem()
         Me.UtilityMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -780,56 +780,56 @@ Partial Class MainForm
         '
         'ScreenMenu
         '
-        Me.ScreenMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolsItem1MenuItem, Me.ToolStripSeparator9, Me.ToolsItem2MenuItem, Me.ToolsItem3MenuItem, Me.ToolsItem4MenuItem, Me.ToolsItem5MenuItem, Me.ToolStripSeparator15, Me.MnuAEnd})
+        Me.ScreenMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ScreenListMenuItem, Me.ToolStripSeparator9, Me.ScreenFormatMenuItem, Me.ScreenCoverMenuItem, Me.ScreenDetailMenuItem, Me.ScreenRemarksMenuItem, Me.ToolStripSeparator15, Me.MnuAEnd})
         Me.ScreenMenu.Name = "MnuA"
         Me.ScreenMenu.Size = New System.Drawing.Size(62, 22)
         Me.ScreenMenu.Text = "画面(&A)"
         '
-        'ToolsItem1MenuItem
+        'ScreenListMenuItem
         '
-        Me.ToolsItem1MenuItem.Image = CType(resources.GetObject("MnuAAas.Image"), System.Drawing.Image)
-        Me.ToolsItem1MenuItem.Name = "MnuAAas"
-        Me.ToolsItem1MenuItem.ShortcutKeys = System.Windows.Forms.Keys.F11
-        Me.ToolsItem1MenuItem.Size = New System.Drawing.Size(239, 22)
-        Me.ToolsItem1MenuItem.Text = "一覧選択(&S)"
+        Me.ScreenListMenuItem.Image = CType(resources.GetObject("MnuAAas.Image"), System.Drawing.Image)
+        Me.ScreenListMenuItem.Name = "MnuAAas"
+        Me.ScreenListMenuItem.ShortcutKeys = System.Windows.Forms.Keys.F11
+        Me.ScreenListMenuItem.Size = New System.Drawing.Size(239, 22)
+        Me.ScreenListMenuItem.Text = "一覧選択(&S)"
         '
         'ToolStripSeparator9
         '
         Me.ToolStripSeparator9.Name = "ToolStripSeparator9"
         Me.ToolStripSeparator9.Size = New System.Drawing.Size(236, 6)
         '
-        'ToolsItem2MenuItem
+        'ScreenFormatMenuItem
         '
-        Me.ToolsItem2MenuItem.Image = CType(resources.GetObject("MnuAAaf.Image"), System.Drawing.Image)
-        Me.ToolsItem2MenuItem.Name = "MnuAAaf"
-        Me.ToolsItem2MenuItem.ShortcutKeys = System.Windows.Forms.Keys.F12
-        Me.ToolsItem2MenuItem.Size = New System.Drawing.Size(239, 22)
-        Me.ToolsItem2MenuItem.Text = "書式入力(&F)"
+        Me.ScreenFormatMenuItem.Image = CType(resources.GetObject("MnuAAaf.Image"), System.Drawing.Image)
+        Me.ScreenFormatMenuItem.Name = "MnuAAaf"
+        Me.ScreenFormatMenuItem.ShortcutKeys = System.Windows.Forms.Keys.F12
+        Me.ScreenFormatMenuItem.Size = New System.Drawing.Size(239, 22)
+        Me.ScreenFormatMenuItem.Text = "書式入力(&F)"
         '
-        'ToolsItem3MenuItem
+        'ScreenCoverMenuItem
         '
-        Me.ToolsItem3MenuItem.Image = CType(resources.GetObject("MnuAAao.Image"), System.Drawing.Image)
-        Me.ToolsItem3MenuItem.Name = "MnuAAao"
-        Me.ToolsItem3MenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.F12), System.Windows.Forms.Keys)
-        Me.ToolsItem3MenuItem.Size = New System.Drawing.Size(239, 22)
-        Me.ToolsItem3MenuItem.Text = "表書入力(&O)"
+        Me.ScreenCoverMenuItem.Image = CType(resources.GetObject("MnuAAao.Image"), System.Drawing.Image)
+        Me.ScreenCoverMenuItem.Name = "MnuAAao"
+        Me.ScreenCoverMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.F12), System.Windows.Forms.Keys)
+        Me.ScreenCoverMenuItem.Size = New System.Drawing.Size(239, 22)
+        Me.ScreenCoverMenuItem.Text = "表書入力(&O)"
         '
-        'ToolsItem4MenuItem
+        'ScreenDetailMenuItem
         '
-        Me.ToolsItem4MenuItem.Image = CType(resources.GetObject("MnuAAam.Image"), System.Drawing.Image)
-        Me.ToolsItem4MenuItem.Name = "MnuAAam"
-        Me.ToolsItem4MenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F12), System.Windows.Forms.Keys)
-        Me.ToolsItem4MenuItem.Size = New System.Drawing.Size(239, 22)
-        Me.ToolsItem4MenuItem.Text = "明細入力(&M)"
+        Me.ScreenDetailMenuItem.Image = CType(resources.GetObject("MnuAAam.Image"), System.Drawing.Image)
+        Me.ScreenDetailMenuItem.Name = "MnuAAam"
+        Me.ScreenDetailMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F12), System.Windows.Forms.Keys)
+        Me.ScreenDetailMenuItem.Size = New System.Drawing.Size(239, 22)
+        Me.ScreenDetailMenuItem.Text = "明細入力(&M)"
         '
-        'ToolsItem5MenuItem
+        'ScreenRemarksMenuItem
         '
-        Me.ToolsItem5MenuItem.Image = CType(resources.GetObject("MnuAAar.Image"), System.Drawing.Image)
-        Me.ToolsItem5MenuItem.Name = "MnuAAar"
-        Me.ToolsItem5MenuItem.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
+        Me.ScreenRemarksMenuItem.Image = CType(resources.GetObject("MnuAAar.Image"), System.Drawing.Image)
+        Me.ScreenRemarksMenuItem.Name = "MnuAAar"
+        Me.ScreenRemarksMenuItem.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
             Or System.Windows.Forms.Keys.F12), System.Windows.Forms.Keys)
-        Me.ToolsItem5MenuItem.Size = New System.Drawing.Size(239, 22)
-        Me.ToolsItem5MenuItem.Text = "備考入力(&R)"
+        Me.ScreenRemarksMenuItem.Size = New System.Drawing.Size(239, 22)
+        Me.ScreenRemarksMenuItem.Text = "備考入力(&R)"
         '
         'ToolStripSeparator15
         '

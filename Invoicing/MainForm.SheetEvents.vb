@@ -359,11 +359,11 @@ Partial Public Class MainForm
         ' Items set with Not (...) belong to every entry screen and are off on the list. Items set
         ' to a single flag belong only to that screen. The toolbar block below follows the same
         ' rules and must be kept in step with this one.
-        ToolsItem1MenuItem.Enabled = Not (o1Aas)
-        ToolsItem2MenuItem.Enabled = Not (o1Aaf)
-        ToolsItem3MenuItem.Enabled = Not (o1Aao)
-        ToolsItem4MenuItem.Enabled = Not (o1Aam)
-        ToolsItem5MenuItem.Enabled = Not (o1Aar)
+        ScreenListMenuItem.Enabled = Not (o1Aas)
+        ScreenFormatMenuItem.Enabled = Not (o1Aaf)
+        ScreenCoverMenuItem.Enabled = Not (o1Aao)
+        ScreenDetailMenuItem.Enabled = Not (o1Aam)
+        ScreenRemarksMenuItem.Enabled = Not (o1Aar)
         FileSaveMenuItem.Enabled = Not (o1Aas)
         FileGroupMenuItem.Enabled = (o1Aas)
         FileCopyMenuItem.Enabled = (o1Aas)

@@ -131,23 +131,23 @@ Partial Public Class MainForm
         End Select
     End Sub
 
-    Private Sub MnuAAaf_Click(sender As Object, e As EventArgs) Handles ToolsItem2MenuItem.Click
+    Private Sub MnuAAaf_Click(sender As Object, e As EventArgs) Handles ScreenFormatMenuItem.Click
         SwitchEditMode("aaf") : Exit Sub
     End Sub
 
-    Private Sub MnuAAam_Click(sender As Object, e As EventArgs) Handles ToolsItem4MenuItem.Click
+    Private Sub MnuAAam_Click(sender As Object, e As EventArgs) Handles ScreenDetailMenuItem.Click
         SwitchEditMode("aam") : Exit Sub
     End Sub
 
-    Private Sub MnuAAao_Click(sender As Object, e As EventArgs) Handles ToolsItem3MenuItem.Click
+    Private Sub MnuAAao_Click(sender As Object, e As EventArgs) Handles ScreenCoverMenuItem.Click
         SwitchEditMode("aao") : Exit Sub
     End Sub
 
-    Private Sub MnuAAar_Click(sender As Object, e As EventArgs) Handles ToolsItem5MenuItem.Click
+    Private Sub MnuAAar_Click(sender As Object, e As EventArgs) Handles ScreenRemarksMenuItem.Click
         SwitchEditMode("aar") : Exit Sub
     End Sub
 
-    Private Sub MnuAAas_Click(sender As Object, e As EventArgs) Handles ToolsItem1MenuItem.Click
+    Private Sub MnuAAas_Click(sender As Object, e As EventArgs) Handles ScreenListMenuItem.Click
         ' Only the switch back to the starter ("aas") asks about unsaved changes first. The other
         ' kind switches above change mode without asking.
         If ConfirmDiscardChanges() Then SwitchEditMode("aas") : Exit Sub

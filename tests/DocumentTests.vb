@@ -14,7 +14,7 @@ Public Class DocumentTests
         ProgramFixture.StartTrial("hyp")
         Dim oMf = ProgramFixture.ShowMainWindow()
         AppStartup.Changed = False
-        If AppStartup.AaaKind <> "aas" Then oMf.ToolsItem1MenuItem.PerformClick()
+        If AppStartup.AaaKind <> "aas" Then oMf.ScreenListMenuItem.PerformClick()
         ' An empty group gets its first document with a message.
         DialogAnswerer.Answer("ＯＫ")
         AppConfig.o1App.nGrpNow = nGrp
@@ -80,9 +80,9 @@ Public Class DocumentTests
         Dim oMf = OnList()
         Dim qIdz = CurrentId()
         Dim qCase = "件名" & (Now.Ticks Mod 1000000).ToString()
-        oMf.ToolsItem2MenuItem.PerformClick()
+        oMf.ScreenFormatMenuItem.PerformClick()
         SheetHelper.aXta_SetTxt(ScreenRouter.FilterForm.GeneralSheet, 1, 1, qCase, 1)
-        oMf.ToolsItem4MenuItem.PerformClick()
+        oMf.ScreenDetailMenuItem.PerformClick()
         SheetHelper.aXta_SetTxt(ScreenRouter.MediaForm.DataSheet, 3, 1, "六角ボルト", 1)
         AppStartup.Changed = True
 
@@ -96,11 +96,11 @@ Public Class DocumentTests
         ' Back to the list and in again: the screens are filled from the row just written.
         SheetHelper.aXta_SetTxt(ScreenRouter.FilterForm.GeneralSheet, 1, 1, "", 1)
         SheetHelper.aXta_SetTxt(ScreenRouter.MediaForm.DataSheet, 3, 1, "", 1)
-        oMf.ToolsItem1MenuItem.PerformClick()
-        oMf.ToolsItem2MenuItem.PerformClick()
+        oMf.ScreenListMenuItem.PerformClick()
+        oMf.ScreenFormatMenuItem.PerformClick()
         Assert.Equal(qCase, SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, 1, 1, False))
         Assert.Equal("六角ボルト", SheetHelper.qXta_Get(ScreenRouter.MediaForm.DataSheet, 3, 1, 1, False))
-        oMf.ToolsItem1MenuItem.PerformClick()
+        oMf.ScreenListMenuItem.PerformClick()
     End Sub
 
     ' 5. 書類ファイル新規作成 adds a row to TblAax and the list up to the trial's 20 per group; the
@@ -129,11 +129,11 @@ Public Class DocumentTests
     <Fact>
     Public Sub ScreenMenuSwitchesBetweenTheFiveScreens()
         Dim oMf = OnList()
-        Dim oScr = {(oMf.ToolsItem2MenuItem, "aaf", CType(ScreenRouter.FilterForm, Form)),
-                    (oMf.ToolsItem3MenuItem, "aao", CType(ScreenRouter.OptionsForm, Form)),
-                    (oMf.ToolsItem4MenuItem, "aam", CType(ScreenRouter.MediaForm, Form)),
-                    (oMf.ToolsItem5MenuItem, "aar", CType(ScreenRouter.RouteForm, Form)),
-                    (oMf.ToolsItem1MenuItem, "aas", CType(ScreenRouter.SearchForm, Form))}
+        Dim oScr = {(oMf.ScreenFormatMenuItem, "aaf", CType(ScreenRouter.FilterForm, Form)),
+                    (oMf.ScreenCoverMenuItem, "aao", CType(ScreenRouter.OptionsForm, Form)),
+                    (oMf.ScreenDetailMenuItem, "aam", CType(ScreenRouter.MediaForm, Form)),
+                    (oMf.ScreenRemarksMenuItem, "aar", CType(ScreenRouter.RouteForm, Form)),
+                    (oMf.ScreenListMenuItem, "aas", CType(ScreenRouter.SearchForm, Form))}
         For Each s In oScr
             s.Item1.PerformClick()
             Assert.Equal(s.Item2, AppStartup.AaaKind)
@@ -165,7 +165,7 @@ Public Class DocumentTests
         Assert.Equal(qIdz, CurrentId())
         Assert.Equal(CStr(Db(1, "SELECT qAnken FROM TblAax WHERE qIdz=?", qIdz)),
                      SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, 1, 1, False))
-        oMf.ToolsItem1MenuItem.PerformClick()
+        oMf.ScreenListMenuItem.PerformClick()
     End Sub
 
     ' 2. Enter on the list opens the document under the cursor as a double-click does; the list's
@@ -186,7 +186,7 @@ Public Class DocumentTests
         Assert.Equal("aaf", AppStartup.AaaKind)
         Assert.Equal("一番目", SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, 1, 1, False))
         Assert.Equal("1/" & List.MaxRows, Nav())
-        oMf.ToolsItem1MenuItem.PerformClick()
+        oMf.ScreenListMenuItem.PerformClick()
         Assert.Equal(qIdz, CurrentId())
         Assert.Equal("1/" & List.MaxRows, Nav())
     End Sub
@@ -199,7 +199,7 @@ Public Class DocumentTests
         AtLeast(oMf, 3)
         Dim n = List.MaxRows
         SheetHelper.aXta_Mve(List, 3, 1)
-        oMf.ToolsItem2MenuItem.PerformClick()
+        oMf.ScreenFormatMenuItem.PerformClick()
         Dim Nav = Function() SheetHelper.qXta_Get(oMf.XtaNav1, 4, 1, 1, False)
         Dim Shown = Function() SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, 1, 1, False)
 
@@ -219,7 +219,7 @@ Public Class DocumentTests
         Assert.Equal("1/" & n, Nav())
         oMf.MarkJumpAheadMenuItem.PerformClick()
         Assert.Equal(Math.Min(n, 1 + BillingLoader.Local.JumpTargetAas) & "/" & n, Nav())
-        oMf.ToolsItem1MenuItem.PerformClick()
+        oMf.ScreenListMenuItem.PerformClick()
     End Sub
 
     ' 7. Copy and move a document to group 2, delete one with and without the confirmation.
@@ -307,7 +307,7 @@ Public Class DocumentTests
         Dim oMf = OnList()
         Dim qIdz = CurrentId()
         Dim qOld = CStr(Db(1, "SELECT qAnken FROM TblAax WHERE qIdz=?", qIdz))
-        oMf.ToolsItem2MenuItem.PerformClick()
+        oMf.ScreenFormatMenuItem.PerformClick()
         Dim Edit = Sub(q As String)
                        SheetHelper.aXta_SetTxt(ScreenRouter.FilterForm.GeneralSheet, 1, 1, q, 1)
                        AppStartup.Changed = True
@@ -315,20 +315,20 @@ Public Class DocumentTests
 
         Edit("取消")
         DialogAnswerer.Answer("キャンセル")
-        oMf.ToolsItem1MenuItem.PerformClick()
+        oMf.ScreenListMenuItem.PerformClick()
         Assert.Equal("aaf", AppStartup.AaaKind)
         Assert.True(AppStartup.Changed)
         Assert.Contains("保存しますか", DialogAnswerer.Seen.Last())
 
         DialogAnswerer.Answer("いいえ")
-        oMf.ToolsItem1MenuItem.PerformClick()
+        oMf.ScreenListMenuItem.PerformClick()
         Assert.Equal("aas", AppStartup.AaaKind)
         Assert.Equal(qOld, Db(1, "SELECT qAnken FROM TblAax WHERE qIdz=?", qIdz))
 
-        oMf.ToolsItem2MenuItem.PerformClick()
+        oMf.ScreenFormatMenuItem.PerformClick()
         Edit("保存済")
         DialogAnswerer.Answer("はい")
-        oMf.ToolsItem1MenuItem.PerformClick()
+        oMf.ScreenListMenuItem.PerformClick()
         Assert.Equal("aas", AppStartup.AaaKind)
         Assert.False(AppStartup.Changed)
         Assert.Equal("保存済", Db(1, "SELECT qAnken FROM TblAax WHERE qIdz=?", qIdz))
@@ -363,10 +363,10 @@ Public Class DocumentTests
     <Fact>
     Public Sub EditMenuWorksOnEachScreensSheet()
         Dim oMf = OnList()
-        For Each s In {(oMf.ToolsItem2MenuItem, CType(ScreenRouter.FilterForm, Form), ScreenRouter.FilterForm.GeneralSheet, 1),
-                       (oMf.ToolsItem3MenuItem, CType(ScreenRouter.OptionsForm, Form), ScreenRouter.OptionsForm.DetailSheet, 1),
-                       (oMf.ToolsItem4MenuItem, CType(ScreenRouter.MediaForm, Form), ScreenRouter.MediaForm.DataSheet, 3),
-                       (oMf.ToolsItem5MenuItem, CType(ScreenRouter.RouteForm, Form), ScreenRouter.RouteForm.ReportSheet, 2)}
+        For Each s In {(oMf.ScreenFormatMenuItem, CType(ScreenRouter.FilterForm, Form), ScreenRouter.FilterForm.GeneralSheet, 1),
+                       (oMf.ScreenCoverMenuItem, CType(ScreenRouter.OptionsForm, Form), ScreenRouter.OptionsForm.DetailSheet, 1),
+                       (oMf.ScreenDetailMenuItem, CType(ScreenRouter.MediaForm, Form), ScreenRouter.MediaForm.DataSheet, 3),
+                       (oMf.ScreenRemarksMenuItem, CType(ScreenRouter.RouteForm, Form), ScreenRouter.RouteForm.ReportSheet, 2)}
             Dim oXta = s.Item3, c = s.Item4
             Dim Cell = Function(r As Integer) SheetHelper.qXta_Get(oXta, c, r, 1, False)
             s.Item1.PerformClick()
@@ -389,14 +389,14 @@ Public Class DocumentTests
             Assert.Equal(oXta.MaxRows * oXta.MaxColumns, DirectCast(oXta, DataGridView).SelectedCells.Count)
         Next
         AppStartup.Changed = False
-        oMf.ToolsItem1MenuItem.PerformClick()
+        oMf.ScreenListMenuItem.PerformClick()
     End Sub
 
     ' 10. 頁計 on 明細入力: PageTotalForm lists each page's amounts and the total row.
     <Fact>
     Public Sub PageTotalsShowTheDetailAmounts()
         Dim oMf = OnList()
-        oMf.ToolsItem4MenuItem.PerformClick()
+        oMf.ScreenDetailMenuItem.PerformClick()
         Dim oAam = ScreenRouter.MediaForm.DataSheet
         SheetHelper.aXta_SetTxt(oAam, 3, 1, "ねじ", 1)
         SheetHelper.aXta_SetNum(oAam, 5, 1, "3")
@@ -415,7 +415,7 @@ Public Class DocumentTests
         ' One page and the ＜全＞ row; 3 × 100 is the amount of both.
         Assert.Equal("2:300,300", qRow)
         AppStartup.Changed = False
-        oMf.ToolsItem1MenuItem.PerformClick()
+        oMf.ScreenListMenuItem.PerformClick()
     End Sub
 
     ' 10. 並べ替え: SortForm's first key (案件名, ascending) orders the list by TblAax.qAnken.

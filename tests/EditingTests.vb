@@ -11,7 +11,7 @@ Public Class EditingTests
     Private Shared Function OpenDetail() As MainForm
         ProgramFixture.StartTrial("hyp")
         Dim oMf = ProgramFixture.ShowMainWindow()
-        oMf.ToolsItem4MenuItem.PerformClick()                                  '明細入力
+        oMf.ScreenDetailMenuItem.PerformClick()                                  '明細入力
         Application.DoEvents()
         Assert.Equal("aam", AppStartup.AaaKind)
         oMf.DelimitedCheckBox.Checked = False
@@ -201,7 +201,7 @@ Public Class EditingTests
     <Fact>
     Public Sub RemarksPageCopyPasteClear()
         Dim oMf = OpenDetail()
-        oMf.ToolsItem5MenuItem.PerformClick()                                  '備考入力
+        oMf.ScreenRemarksMenuItem.PerformClick()                                  '備考入力
         Application.DoEvents()
         Dim oAar = ScreenRouter.RouteForm.ReportSheet
         Dim nRowS = AppConfig.o1Max.nAarOneRowS
@@ -222,7 +222,7 @@ Public Class EditingTests
     <Fact>
     Public Sub SetAndClearAllDocumentDates()
         Dim oMf = OpenDetail()
-        oMf.ToolsItem3MenuItem.PerformClick()                                  '表書入力
+        oMf.ScreenCoverMenuItem.PerformClick()                                  '表書入力
         Application.DoEvents()
         Dim oAao = ScreenRouter.OptionsForm
         Dim nTab = oAao.DocumentTabs.SelectedIndex + 1
@@ -248,7 +248,7 @@ Public Class EditingTests
     <Fact>
     Public Sub AutoNumberTakesTheNextOfTheLargestSavedNumber()
         Dim oMf = OpenDetail()
-        oMf.ToolsItem3MenuItem.PerformClick()                                  '表書入力
+        oMf.ScreenCoverMenuItem.PerformClick()                                  '表書入力
         Application.DoEvents()
         Dim oAao = ScreenRouter.OptionsForm.DetailSheet
         SheetHelper.aXta_SetTxt(oAao, 1, 1, "ｚｚ-0099", 1)
@@ -336,7 +336,7 @@ Public Class EditingTests
         RowAt(2) : oMf.ToolbarSaveButton.PerformClick()                        '小計
         AppStartup.CustomerName = "株式会社ひかり工業"
         Try
-            oMf.ToolsItem4MenuItem.PerformClick()                              'the customer's buttons
+            oMf.ScreenDetailMenuItem.PerformClick()                              'the customer's buttons
             Assert.True(oMf.TolRunZ.Enabled AndAlso oMf.RusToolButton.Enabled)
             WhenShown(Of BankTransferSettingsForm)(Function(f) f.XtaRow1.Visible,
                 Sub(f)
@@ -350,7 +350,7 @@ Public Class EditingTests
             Assert.Equal({AppStartup.AamPropTexts(8), "運送費", "50"}, {Cel(2, 3), Cel(3, 3), Cel(8, 3)})
         Finally
             AppStartup.CustomerName = ""
-            oMf.ToolsItem4MenuItem.PerformClick()
+            oMf.ScreenDetailMenuItem.PerformClick()
         End Try
     End Sub
 
@@ -366,7 +366,7 @@ Public Class EditingTests
         Try
             ' The button is laid out for the customer when the main window starts.
             GetType(MainForm).GetMethod("ConfigureLayout", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oMf, Nothing)
-            oMf.ToolsItem4MenuItem.PerformClick()
+            oMf.ScreenDetailMenuItem.PerformClick()
             Assert.True(oMf.BtnCst1.Visible AndAlso oMf.BtnCst1.Enabled)
             WhenShown(Of SpecialInputForm)(Function(f) f.EditSheet.Visible,
                 Sub(f)
@@ -401,7 +401,7 @@ Public Class EditingTests
             Next
         Finally
             AppStartup.CustomerName = ""
-            oMf.ToolsItem4MenuItem.PerformClick()
+            oMf.ScreenDetailMenuItem.PerformClick()
         End Try
     End Sub
 
@@ -443,7 +443,7 @@ Public Class EditingTests
     <Fact>
     Public Sub PostcodeToAddressWithoutDictionaryTellsSo()
         Dim oMf = OpenDetail()
-        oMf.ToolsItem3MenuItem.PerformClick()                                  '表書入力
+        oMf.ScreenCoverMenuItem.PerformClick()                                  '表書入力
         Application.DoEvents()
         Dim qAdr = SheetHelper.qXta_Get(ScreenRouter.OptionsForm.DetailSheet, 1, 3, 1, False)
         DialogAnswerer.Reset()

@@ -135,7 +135,7 @@ Public Class MailTests
     Private Shared Function OpenDocument(qTo As String) As MainForm
         ProgramFixture.StartTrial("hyp")
         Dim oMf = ProgramFixture.ShowMainWindow()
-        oMf.ToolsItem3MenuItem.PerformClick()
+        oMf.ScreenCoverMenuItem.PerformClick()
         Application.DoEvents()
         SheetHelper.aXta_SetTxt(ScreenRouter.OptionsForm.DetailSheet, 1, 6, "見本一郎", 1)
         SheetHelper.aXta_SetTxt(ScreenRouter.OptionsForm.DetailSheet, 1, 10, qTo, 1)

@@ -13,8 +13,8 @@ Public Class MasterTests
         ProgramFixture.StartTrial("hyp")
         Dim oMf = ProgramFixture.ShowMainWindow()
         Select Case qKnd
-            Case "aaf" : oMf.ToolsItem2MenuItem.PerformClick()
-            Case "aam" : oMf.ToolsItem4MenuItem.PerformClick()
+            Case "aaf" : oMf.ScreenFormatMenuItem.PerformClick()
+            Case "aam" : oMf.ScreenDetailMenuItem.PerformClick()
         End Select
         Application.DoEvents()
         DialogAnswerer.Reset()
@@ -312,7 +312,7 @@ Public Class MasterTests
     <Fact>
     Public Sub CustomerMasterKeepsAndRestoresTheCoverRows()
         Dim oMf = Open("aam")
-        oMf.ToolsItem3MenuItem.PerformClick()                                   '表書入力
+        oMf.ScreenCoverMenuItem.PerformClick()                                   '表書入力
         Application.DoEvents()
         Dim oAao = ScreenRouter.OptionsForm.DetailSheet
         File.Delete(Msx(2000))
@@ -356,7 +356,7 @@ Public Class MasterTests
     <Fact>
     Public Sub EachEntryPointPutsThePickedRowIntoItsCell()
         Dim oMf = Open("aam")
-        oMf.ToolsItem3MenuItem.PerformClick() : Application.DoEvents()          '表書入力
+        oMf.ScreenCoverMenuItem.PerformClick() : Application.DoEvents()          '表書入力
         Dim oAao = ScreenRouter.OptionsForm
         Picks(2004, oAao.DetailSheet, 1, 3, Sub() Press(oAao.DetailSheet, 2, 3))
         Picks(2000, oAao.DetailSheet, 1, 1, Sub() Press(oAao.DetailSheet, 6, 6))
@@ -364,7 +364,7 @@ Public Class MasterTests
         oAao.ActiveControl = oAao.ItemSheet
         SheetHelper.aXta_Mve(oAao.ItemSheet, 1, 4)
         Picks(2112, oAao.ItemSheet, 1, 4, Sub() oMf.MiscButton.PerformClick())  'マ呼
-        oMf.ToolsItem5MenuItem.PerformClick() : Application.DoEvents()          '備考入力
+        oMf.ScreenRemarksMenuItem.PerformClick() : Application.DoEvents()          '備考入力
         Dim oAar = ScreenRouter.RouteForm.ReportSheet
         Picks(4002, oAar, 2, 2, Sub() Press(oAar, 3, 2))
         ScreenRouter.RouteForm.ActiveControl = oAar

@@ -10,7 +10,7 @@ Public Class PrintTests
     Private Shared Function OpenDocument() As MainForm
         ProgramFixture.StartTrial("hyp")
         Dim oMf = ProgramFixture.ShowMainWindow()
-        oMf.ToolsItem4MenuItem.PerformClick()
+        oMf.ScreenDetailMenuItem.PerformClick()
         Application.DoEvents()
         Dim oAam = ScreenRouter.MediaForm.DataSheet
         SheetHelper.aXta_SetTxt(oAam, 3, 1, "六角ボルト", 1)
@@ -254,7 +254,7 @@ Public Class PrintTests
         Dim oMf = OpenDocument()
         SheetHelper.aXta_SetTxt(ScreenRouter.FilterForm.GeneralSheet, 1, 4, qBil, 1)
         oMf.FileSaveMenuItem.PerformClick()
-        oMf.ToolsItem1MenuItem.PerformClick()
+        oMf.ScreenListMenuItem.PerformClick()
         Application.DoEvents()
         BillingLoader.Local.DialogFinished = True
         NewFolder()
@@ -384,7 +384,7 @@ Public Class PrintTests
         For Each q In {"実行予算書", "六角ボルト", "平座金", "体験版 印字サンプル"}
             Assert.True(qBgt.Contains(q), "budget sheet: missing """ & q & """ in:" & vbLf & qBgt)
         Next
-        oMf.ToolsItem1MenuItem.PerformClick()
+        oMf.ScreenListMenuItem.PerformClick()
         Application.DoEvents()
         Dim qIti = PdfOf(oMf, 10, 0, 99999)
         For Each q In {"見本商事株式会社", "510", "体験版 印字サンプル"}

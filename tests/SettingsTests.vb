@@ -194,10 +194,10 @@ Public Class SettingsTests
             ' A new document takes the chosen print format and company information, and its
             ' detail rows are taxed outside (外税) at the new rate.
             oMf.FileNewMenuItem.PerformClick() : Application.DoEvents()
-            oMf.ToolsItem2MenuItem.PerformClick() : Application.DoEvents()
+            oMf.ScreenFormatMenuItem.PerformClick() : Application.DoEvents()
             Assert.Equal(2, SheetHelper.nXta_Tag(ScreenRouter.FilterForm.GeneralSheet, 1, 11))
             Assert.Equal(2, SheetHelper.nXta_Tag(ScreenRouter.FilterForm.GeneralSheet, 1, 13))
-            oMf.ToolsItem4MenuItem.PerformClick() : Application.DoEvents()
+            oMf.ScreenDetailMenuItem.PerformClick() : Application.DoEvents()
             SheetHelper.aXta_SetNum(ScreenRouter.MediaForm.DataSheet, 5, 1, "1")
             SheetHelper.aXta_SetNum(ScreenRouter.MediaForm.DataSheet, 7, 1, "1000")
             Dim jInc, jNon, jTax As Decimal
@@ -205,7 +205,7 @@ Public Class SettingsTests
             Assert.Equal(100D, jTax)
             ' The other tests take the list's last document: remove this one.
             AppStartup.Changed = False
-            oMf.ToolsItem1MenuItem.PerformClick() : Application.DoEvents()
+            oMf.ScreenListMenuItem.PerformClick() : Application.DoEvents()
             Assert.True(AppConfig.bZzc_FilDel(False))
         Finally
             CloseMainWindow()
@@ -318,7 +318,7 @@ Public Class SettingsTests
     Public Sub FormatChoicesAreSavedWithTheDocument()
         Dim oMf = MainWindow("hyp")
         oMf.FileNewMenuItem.PerformClick() : Application.DoEvents()
-        oMf.ToolsItem2MenuItem.PerformClick() : Application.DoEvents()
+        oMf.ScreenFormatMenuItem.PerformClick() : Application.DoEvents()
         Dim oAaf = ScreenRouter.FilterForm.GeneralSheet
         ' 印刷書式 (row 11) and 自社情報 (row 13): the second of each.
         Dim qPrf = Choose(oAaf, 11, 2)
@@ -327,9 +327,9 @@ Public Class SettingsTests
         Assert.Equal(qCop, SheetHelper.qXta_Get(oAaf, 1, 13, 1, False))
         oMf.FileSaveMenuItem.PerformClick() : Application.DoEvents()
         ' Back to the list and into the document again: read from its saved row.
-        oMf.ToolsItem1MenuItem.PerformClick() : Application.DoEvents()
+        oMf.ScreenListMenuItem.PerformClick() : Application.DoEvents()
         SheetHelper.aXta_SetTag(oAaf, 1, 11, 1, "") : SheetHelper.aXta_SetTag(oAaf, 1, 13, 1, "")
-        oMf.ToolsItem2MenuItem.PerformClick() : Application.DoEvents()
+        oMf.ScreenFormatMenuItem.PerformClick() : Application.DoEvents()
         Assert.Equal(2, SheetHelper.nXta_Tag(oAaf, 1, 11))
         Assert.Equal(qPrf, SheetHelper.qXta_Get(oAaf, 1, 11, 1, False))
         Assert.Equal(2, SheetHelper.nXta_Tag(oAaf, 1, 13))

@@ -101,9 +101,9 @@ Public Class TransferTests
         Dim oMf = ProgramFixture.ShowMainWindow()
         AppStartup.Changed = False                          ' what an earlier test left unsaved
         oMf.FileNewMenuItem.PerformClick() : Application.DoEvents()
-        oMf.ToolsItem2MenuItem.PerformClick() : Application.DoEvents()
+        oMf.ScreenFormatMenuItem.PerformClick() : Application.DoEvents()
         SheetHelper.aXta_SetTxt(ScreenRouter.FilterForm.GeneralSheet, 1, 1, qCase, 1)
-        oMf.ToolsItem4MenuItem.PerformClick() : Application.DoEvents()
+        oMf.ScreenDetailMenuItem.PerformClick() : Application.DoEvents()
         Assert.Equal("aam", AppStartup.AaaKind)
         SheetHelper.aXta_SetTxt(Aam, 3, 1, "ねじ", 1) : SheetHelper.aXta_SetTxt(Aam, 5, 1, "10", 1)
         SheetHelper.aXta_SetTxt(Aam, 6, 1, "本", 1) : SheetHelper.aXta_SetTxt(Aam, 7, 1, "105", 1)
@@ -144,7 +144,7 @@ Public Class TransferTests
     <Fact>
     Public Sub ListExportWritesTheListAsShown()
         Dim oMf = OpenDetailWithTwoRows("一覧案件")
-        oMf.ToolsItem1MenuItem.PerformClick() : Application.DoEvents()
+        oMf.ScreenListMenuItem.PerformClick() : Application.DoEvents()
         Dim oAas = ScreenRouter.SearchForm.DataSheet
         Assert.True(oAas.MaxRows >= 2)
         Dim nOur = Enumerable.Range(1, oAas.MaxRows).First(Function(r) Cel(oAas, 3, r) = "一覧案件")
