@@ -13,7 +13,7 @@ Partial Public Class MainForm
     Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents FilePrintMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents FilePrintPreviewMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FileSaveAsMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileExportListMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EditMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EditUndoMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
@@ -46,16 +46,16 @@ Partial Public Class MainForm
     Friend WithEvents PrintPreviewToolButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents TolPdf As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator02 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents NewWindowToolButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents FileNewToolButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator03 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents FileCopyToolButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents FileMoveToolButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents FileDownloadToolButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents FileDeleteToolButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator04 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents FlexSplitButton As System.Windows.Forms.ToolStripSplitButton
-    Friend WithEvents ExtraToolMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExtraToolMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExtraToolMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMultiSplitButton As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents FileMultiCopyToolMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMultiMoveToolMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMultiDeleteToolMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator05 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents CutToolButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents CopyToolButton As System.Windows.Forms.ToolStripButton
@@ -99,13 +99,13 @@ Partial Public Class MainForm
     Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents FileCopyMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents FileMoveMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FileDownloadMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FileLoadMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FileCancelMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FileMaxMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FileDeleteExtMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FileAmendMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FileAmendNamesMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileDeleteMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMultiMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMultiCopyMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMultiMoveMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMultiDeleteMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileImportDetailMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileExportDetailMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuEDel As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents EditFindMenuItem As System.Windows.Forms.ToolStripMenuItem

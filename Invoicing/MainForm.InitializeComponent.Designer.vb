@@ -21,16 +21,16 @@ Partial Class MainForm
         Me.FileNewMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.FileCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.FileMoveMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.FileDownloadMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileDeleteMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
-        Me.FileLoadMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.FileCancelMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.FileMaxMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.FileDeleteExtMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileMultiMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileMultiCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileMultiMoveMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileMultiDeleteMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
-        Me.FileSaveAsMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.FileAmendMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.FileAmendNamesMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileExportListMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileImportDetailMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileExportDetailMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.EditMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.EditUndoMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator6 = New System.Windows.Forms.ToolStripSeparator()
@@ -211,16 +211,16 @@ Partial Class MainForm
         Me.PrintPreviewToolButton = New System.Windows.Forms.ToolStripButton()
         Me.TolPdf = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator02 = New System.Windows.Forms.ToolStripSeparator()
-        Me.NewWindowToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.FileNewToolButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator03 = New System.Windows.Forms.ToolStripSeparator()
         Me.FileCopyToolButton = New System.Windows.Forms.ToolStripButton()
         Me.FileMoveToolButton = New System.Windows.Forms.ToolStripButton()
-        Me.FileDownloadToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.FileDeleteToolButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator04 = New System.Windows.Forms.ToolStripSeparator()
-        Me.FlexSplitButton = New System.Windows.Forms.ToolStripSplitButton()
-        Me.ExtraToolMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ExtraToolMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ExtraToolMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileMultiSplitButton = New System.Windows.Forms.ToolStripSplitButton()
+        Me.FileMultiCopyToolMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileMultiMoveToolMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileMultiDeleteToolMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator05 = New System.Windows.Forms.ToolStripSeparator()
         Me.CutToolButton = New System.Windows.Forms.ToolStripButton()
         Me.CopyToolButton = New System.Windows.Forms.ToolStripButton()
@@ -321,7 +321,7 @@ Partial Class MainForm
         '
         'FileMenu
         '
-        Me.FileMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileSaveMenuItem, Me.ToolStripSeparator1, Me.FilePrintMenuItem, Me.FilePrintPreviewMenuItem, Me.FileExportPdfMenuItem, Me.GroupMenuSeparator, Me.FileGroupMenuItem, Me.ToolStripSeparator22, Me.FileNewMenuItem, Me.FileCopyMenuItem, Me.FileMoveMenuItem, Me.FileDownloadMenuItem, Me.ToolStripSeparator3, Me.FileLoadMenuItem, Me.ToolStripSeparator4, Me.FileSaveAsMenuItem, Me.FileAmendMenuItem, Me.FileAmendNamesMenuItem})
+        Me.FileMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileSaveMenuItem, Me.ToolStripSeparator1, Me.FilePrintMenuItem, Me.FilePrintPreviewMenuItem, Me.FileExportPdfMenuItem, Me.GroupMenuSeparator, Me.FileGroupMenuItem, Me.ToolStripSeparator22, Me.FileNewMenuItem, Me.FileCopyMenuItem, Me.FileMoveMenuItem, Me.FileDeleteMenuItem, Me.ToolStripSeparator3, Me.FileMultiMenuItem, Me.ToolStripSeparator4, Me.FileExportListMenuItem, Me.FileImportDetailMenuItem, Me.FileExportDetailMenuItem})
         Me.FileMenu.ImageTransparentColor = System.Drawing.SystemColors.ActiveBorder
         Me.FileMenu.Name = "MnuF"
         Me.FileMenu.Size = New System.Drawing.Size(85, 22)
@@ -410,81 +410,81 @@ Partial Class MainForm
         Me.FileMoveMenuItem.Size = New System.Drawing.Size(263, 22)
         Me.FileMoveMenuItem.Text = "書類ファイル移動(&M)"
         '
-        'FileDownloadMenuItem
+        'FileDeleteMenuItem
         '
-        Me.FileDownloadMenuItem.Image = CType(resources.GetObject("MnuFFdl.Image"), System.Drawing.Image)
-        Me.FileDownloadMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.FileDownloadMenuItem.Name = "MnuFFdl"
-        Me.FileDownloadMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.L), System.Windows.Forms.Keys)
-        Me.FileDownloadMenuItem.Size = New System.Drawing.Size(263, 22)
-        Me.FileDownloadMenuItem.Text = "書類ファイル削除(&D)"
+        Me.FileDeleteMenuItem.Image = CType(resources.GetObject("MnuFFdl.Image"), System.Drawing.Image)
+        Me.FileDeleteMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileDeleteMenuItem.Name = "MnuFFdl"
+        Me.FileDeleteMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.L), System.Windows.Forms.Keys)
+        Me.FileDeleteMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileDeleteMenuItem.Text = "書類ファイル削除(&D)"
         '
         'ToolStripSeparator3
         '
         Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
         Me.ToolStripSeparator3.Size = New System.Drawing.Size(260, 6)
         '
-        'FileLoadMenuItem
+        'FileMultiMenuItem
         '
-        Me.FileLoadMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileCancelMenuItem, Me.FileMaxMenuItem, Me.FileDeleteExtMenuItem})
-        Me.FileLoadMenuItem.Image = CType(resources.GetObject("MnuFFlx.Image"), System.Drawing.Image)
-        Me.FileLoadMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.FileLoadMenuItem.Name = "MnuFFlx"
-        Me.FileLoadMenuItem.Size = New System.Drawing.Size(263, 22)
-        Me.FileLoadMenuItem.Text = "複数書類ファイル処理(&X)"
+        Me.FileMultiMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMultiCopyMenuItem, Me.FileMultiMoveMenuItem, Me.FileMultiDeleteMenuItem})
+        Me.FileMultiMenuItem.Image = CType(resources.GetObject("MnuFFlx.Image"), System.Drawing.Image)
+        Me.FileMultiMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileMultiMenuItem.Name = "MnuFFlx"
+        Me.FileMultiMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileMultiMenuItem.Text = "複数書類ファイル処理(&X)"
         '
-        'FileCancelMenuItem
+        'FileMultiCopyMenuItem
         '
-        Me.FileCancelMenuItem.Image = CType(resources.GetObject("MnuFFcx2.Image"), System.Drawing.Image)
-        Me.FileCancelMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.FileCancelMenuItem.Name = "MnuFFcx2"
-        Me.FileCancelMenuItem.Size = New System.Drawing.Size(226, 22)
-        Me.FileCancelMenuItem.Text = "複数書類ファイルコピー(&C)"
+        Me.FileMultiCopyMenuItem.Image = CType(resources.GetObject("MnuFFcx2.Image"), System.Drawing.Image)
+        Me.FileMultiCopyMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileMultiCopyMenuItem.Name = "MnuFFcx2"
+        Me.FileMultiCopyMenuItem.Size = New System.Drawing.Size(226, 22)
+        Me.FileMultiCopyMenuItem.Text = "複数書類ファイルコピー(&C)"
         '
-        'FileMaxMenuItem
+        'FileMultiMoveMenuItem
         '
-        Me.FileMaxMenuItem.Image = CType(resources.GetObject("MnuFFmx2.Image"), System.Drawing.Image)
-        Me.FileMaxMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.FileMaxMenuItem.Name = "MnuFFmx2"
-        Me.FileMaxMenuItem.Size = New System.Drawing.Size(226, 22)
-        Me.FileMaxMenuItem.Text = "複数書類ファイル移動(&M)"
+        Me.FileMultiMoveMenuItem.Image = CType(resources.GetObject("MnuFFmx2.Image"), System.Drawing.Image)
+        Me.FileMultiMoveMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileMultiMoveMenuItem.Name = "MnuFFmx2"
+        Me.FileMultiMoveMenuItem.Size = New System.Drawing.Size(226, 22)
+        Me.FileMultiMoveMenuItem.Text = "複数書類ファイル移動(&M)"
         '
-        'FileDeleteExtMenuItem
+        'FileMultiDeleteMenuItem
         '
-        Me.FileDeleteExtMenuItem.Image = CType(resources.GetObject("MnuFFdx2.Image"), System.Drawing.Image)
-        Me.FileDeleteExtMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.FileDeleteExtMenuItem.Name = "MnuFFdx2"
-        Me.FileDeleteExtMenuItem.Size = New System.Drawing.Size(226, 22)
-        Me.FileDeleteExtMenuItem.Text = "複数書類ファイル削除(&D)"
+        Me.FileMultiDeleteMenuItem.Image = CType(resources.GetObject("MnuFFdx2.Image"), System.Drawing.Image)
+        Me.FileMultiDeleteMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileMultiDeleteMenuItem.Name = "MnuFFdx2"
+        Me.FileMultiDeleteMenuItem.Size = New System.Drawing.Size(226, 22)
+        Me.FileMultiDeleteMenuItem.Text = "複数書類ファイル削除(&D)"
         '
         'ToolStripSeparator4
         '
         Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
         Me.ToolStripSeparator4.Size = New System.Drawing.Size(260, 6)
         '
-        'FileSaveAsMenuItem
+        'FileExportListMenuItem
         '
-        Me.FileSaveAsMenuItem.Image = CType(resources.GetObject("MnuFAse.Image"), System.Drawing.Image)
-        Me.FileSaveAsMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.FileSaveAsMenuItem.Name = "MnuFAse"
-        Me.FileSaveAsMenuItem.Size = New System.Drawing.Size(263, 22)
-        Me.FileSaveAsMenuItem.Text = "「一覧選択」エクスポート(&E)"
+        Me.FileExportListMenuItem.Image = CType(resources.GetObject("MnuFAse.Image"), System.Drawing.Image)
+        Me.FileExportListMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileExportListMenuItem.Name = "MnuFAse"
+        Me.FileExportListMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileExportListMenuItem.Text = "「一覧選択」エクスポート(&E)"
         '
-        'FileAmendMenuItem
+        'FileImportDetailMenuItem
         '
-        Me.FileAmendMenuItem.Image = CType(resources.GetObject("MnuFAmi.Image"), System.Drawing.Image)
-        Me.FileAmendMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.FileAmendMenuItem.Name = "MnuFAmi"
-        Me.FileAmendMenuItem.Size = New System.Drawing.Size(263, 22)
-        Me.FileAmendMenuItem.Text = "「明細入力」インポート(&I)"
+        Me.FileImportDetailMenuItem.Image = CType(resources.GetObject("MnuFAmi.Image"), System.Drawing.Image)
+        Me.FileImportDetailMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileImportDetailMenuItem.Name = "MnuFAmi"
+        Me.FileImportDetailMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileImportDetailMenuItem.Text = "「明細入力」インポート(&I)"
         '
-        'FileAmendNamesMenuItem
+        'FileExportDetailMenuItem
         '
-        Me.FileAmendNamesMenuItem.Image = CType(resources.GetObject("MnuFAme.Image"), System.Drawing.Image)
-        Me.FileAmendNamesMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.FileAmendNamesMenuItem.Name = "MnuFAme"
-        Me.FileAmendNamesMenuItem.Size = New System.Drawing.Size(263, 22)
-        Me.FileAmendNamesMenuItem.Text = "「明細入力」エクスポート(&O)"
+        Me.FileExportDetailMenuItem.Image = CType(resources.GetObject("MnuFAme.Image"), System.Drawing.Image)
+        Me.FileExportDetailMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.FileExportDetailMenuItem.Name = "MnuFAme"
+        Me.FileExportDetailMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.FileExportDetailMenuItem.Text = "「明細入力」エクスポート(&O)"
         '
         'EditMenu
         '
@@ -1845,7 +1845,7 @@ Partial Class MainForm
         Me.ToolBar.AutoSize = False
         Me.ToolBar.BackColor = System.Drawing.Color.Lavender
         Me.ToolBar.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.ToolBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SaveToolButton, Me.ToolStripSeparator01, Me.PrintToolButton, Me.PrintPreviewToolButton, Me.TolPdf, Me.ToolStripSeparator02, Me.NewWindowToolButton, Me.ToolStripSeparator03, Me.FileCopyToolButton, Me.FileMoveToolButton, Me.FileDownloadToolButton, Me.ToolStripSeparator04, Me.FlexSplitButton, Me.ToolStripSeparator05, Me.CutToolButton, Me.CopyToolButton, Me.PasteToolButton, Me.toolStripSeparator06, Me.FindToolButton, Me.FindNextToolButton, Me.ToolStripSeparator07, Me.GroupButton, Me.SampleButton, Me.ToolStripSeparator08, Me.MiscButton, Me.MeasureButton, Me.MouseButton, Me.ToolStripSeparator09, Me.InitializeButton, Me.PrintButton, Me.ToolStripSeparator10})
+        Me.ToolBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SaveToolButton, Me.ToolStripSeparator01, Me.PrintToolButton, Me.PrintPreviewToolButton, Me.TolPdf, Me.ToolStripSeparator02, Me.FileNewToolButton, Me.ToolStripSeparator03, Me.FileCopyToolButton, Me.FileMoveToolButton, Me.FileDeleteToolButton, Me.ToolStripSeparator04, Me.FileMultiSplitButton, Me.ToolStripSeparator05, Me.CutToolButton, Me.CopyToolButton, Me.PasteToolButton, Me.toolStripSeparator06, Me.FindToolButton, Me.FindNextToolButton, Me.ToolStripSeparator07, Me.GroupButton, Me.SampleButton, Me.ToolStripSeparator08, Me.MiscButton, Me.MeasureButton, Me.MouseButton, Me.ToolStripSeparator09, Me.InitializeButton, Me.PrintButton, Me.ToolStripSeparator10})
         Me.ToolBar.Location = New System.Drawing.Point(0, 0)
         Me.ToolBar.Name = "TolAaa1"
         Me.ToolBar.Padding = New System.Windows.Forms.Padding(0)
@@ -1902,15 +1902,15 @@ Partial Class MainForm
         Me.ToolStripSeparator02.Name = "ToolStripSeparator02"
         Me.ToolStripSeparator02.Size = New System.Drawing.Size(6, 43)
         '
-        'NewWindowToolButton
+        'FileNewToolButton
         '
-        Me.NewWindowToolButton.Image = CType(resources.GetObject("TolFnw.Image"), System.Drawing.Image)
-        Me.NewWindowToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.NewWindowToolButton.Name = "TolFnw"
-        Me.NewWindowToolButton.Size = New System.Drawing.Size(36, 40)
-        Me.NewWindowToolButton.Text = "書新"
-        Me.NewWindowToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.NewWindowToolButton.ToolTipText = "書類ファイル新規作成 (Ctrl+N)"
+        Me.FileNewToolButton.Image = CType(resources.GetObject("TolFnw.Image"), System.Drawing.Image)
+        Me.FileNewToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.FileNewToolButton.Name = "TolFnw"
+        Me.FileNewToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.FileNewToolButton.Text = "書新"
+        Me.FileNewToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.FileNewToolButton.ToolTipText = "書類ファイル新規作成 (Ctrl+N)"
         '
         'ToolStripSeparator03
         '
@@ -1937,55 +1937,55 @@ Partial Class MainForm
         Me.FileMoveToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         Me.FileMoveToolButton.ToolTipText = "書類ファイル移動"
         '
-        'FileDownloadToolButton
+        'FileDeleteToolButton
         '
-        Me.FileDownloadToolButton.Image = CType(resources.GetObject("TolFdl.Image"), System.Drawing.Image)
-        Me.FileDownloadToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.FileDownloadToolButton.Name = "TolFdl"
-        Me.FileDownloadToolButton.Size = New System.Drawing.Size(36, 40)
-        Me.FileDownloadToolButton.Text = "書削"
-        Me.FileDownloadToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.FileDownloadToolButton.ToolTipText = "書類ファイル削除 (Ctrl+L)"
+        Me.FileDeleteToolButton.Image = CType(resources.GetObject("TolFdl.Image"), System.Drawing.Image)
+        Me.FileDeleteToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.FileDeleteToolButton.Name = "TolFdl"
+        Me.FileDeleteToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.FileDeleteToolButton.Text = "書削"
+        Me.FileDeleteToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.FileDeleteToolButton.ToolTipText = "書類ファイル削除 (Ctrl+L)"
         '
         'ToolStripSeparator04
         '
         Me.ToolStripSeparator04.Name = "ToolStripSeparator04"
         Me.ToolStripSeparator04.Size = New System.Drawing.Size(6, 43)
         '
-        'FlexSplitButton
+        'FileMultiSplitButton
         '
-        Me.FlexSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExtraToolMenuItem1, Me.ExtraToolMenuItem2, Me.ExtraToolMenuItem3})
-        Me.FlexSplitButton.Image = CType(resources.GetObject("TolFlx.Image"), System.Drawing.Image)
-        Me.FlexSplitButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.FlexSplitButton.Name = "TolFlx"
-        Me.FlexSplitButton.Size = New System.Drawing.Size(48, 40)
-        Me.FlexSplitButton.Text = "複書"
-        Me.FlexSplitButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.FlexSplitButton.ToolTipText = "複数書類ファイル処理"
+        Me.FileMultiSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMultiCopyToolMenuItem, Me.FileMultiMoveToolMenuItem, Me.FileMultiDeleteToolMenuItem})
+        Me.FileMultiSplitButton.Image = CType(resources.GetObject("TolFlx.Image"), System.Drawing.Image)
+        Me.FileMultiSplitButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.FileMultiSplitButton.Name = "TolFlx"
+        Me.FileMultiSplitButton.Size = New System.Drawing.Size(48, 40)
+        Me.FileMultiSplitButton.Text = "複書"
+        Me.FileMultiSplitButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.FileMultiSplitButton.ToolTipText = "複数書類ファイル処理"
         '
-        'ExtraToolMenuItem1
+        'FileMultiCopyToolMenuItem
         '
-        Me.ExtraToolMenuItem1.BackColor = System.Drawing.Color.Lavender
-        Me.ExtraToolMenuItem1.Image = CType(resources.GetObject("TolFcx2.Image"), System.Drawing.Image)
-        Me.ExtraToolMenuItem1.Name = "TolFcx2"
-        Me.ExtraToolMenuItem1.Size = New System.Drawing.Size(208, 22)
-        Me.ExtraToolMenuItem1.Text = "複数書類ファイルコピー"
+        Me.FileMultiCopyToolMenuItem.BackColor = System.Drawing.Color.Lavender
+        Me.FileMultiCopyToolMenuItem.Image = CType(resources.GetObject("TolFcx2.Image"), System.Drawing.Image)
+        Me.FileMultiCopyToolMenuItem.Name = "TolFcx2"
+        Me.FileMultiCopyToolMenuItem.Size = New System.Drawing.Size(208, 22)
+        Me.FileMultiCopyToolMenuItem.Text = "複数書類ファイルコピー"
         '
-        'ExtraToolMenuItem2
+        'FileMultiMoveToolMenuItem
         '
-        Me.ExtraToolMenuItem2.BackColor = System.Drawing.Color.Lavender
-        Me.ExtraToolMenuItem2.Image = CType(resources.GetObject("TolFmx2.Image"), System.Drawing.Image)
-        Me.ExtraToolMenuItem2.Name = "TolFmx2"
-        Me.ExtraToolMenuItem2.Size = New System.Drawing.Size(208, 22)
-        Me.ExtraToolMenuItem2.Text = "複数書類ファイル移動"
+        Me.FileMultiMoveToolMenuItem.BackColor = System.Drawing.Color.Lavender
+        Me.FileMultiMoveToolMenuItem.Image = CType(resources.GetObject("TolFmx2.Image"), System.Drawing.Image)
+        Me.FileMultiMoveToolMenuItem.Name = "TolFmx2"
+        Me.FileMultiMoveToolMenuItem.Size = New System.Drawing.Size(208, 22)
+        Me.FileMultiMoveToolMenuItem.Text = "複数書類ファイル移動"
         '
-        'ExtraToolMenuItem3
+        'FileMultiDeleteToolMenuItem
         '
-        Me.ExtraToolMenuItem3.BackColor = System.Drawing.Color.Lavender
-        Me.ExtraToolMenuItem3.Image = CType(resources.GetObject("TolFdx2.Image"), System.Drawing.Image)
-        Me.ExtraToolMenuItem3.Name = "TolFdx2"
-        Me.ExtraToolMenuItem3.Size = New System.Drawing.Size(208, 22)
-        Me.ExtraToolMenuItem3.Text = "複数書類ファイル削除"
+        Me.FileMultiDeleteToolMenuItem.BackColor = System.Drawing.Color.Lavender
+        Me.FileMultiDeleteToolMenuItem.Image = CType(resources.GetObject("TolFdx2.Image"), System.Drawing.Image)
+        Me.FileMultiDeleteToolMenuItem.Name = "TolFdx2"
+        Me.FileMultiDeleteToolMenuItem.Size = New System.Drawing.Size(208, 22)
+        Me.FileMultiDeleteToolMenuItem.Text = "複数書類ファイル削除"
         '
         'ToolStripSeparator05
         '

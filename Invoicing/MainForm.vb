@@ -205,17 +205,17 @@ Partial Public Class MainForm
     End Sub
 
     'ファイルメニュー
-    Private Sub MnuFAme_Click(sender As Object, e As EventArgs) Handles FileAmendNamesMenuItem.Click
+    Private Sub MnuFAme_Click(sender As Object, e As EventArgs) Handles FileExportDetailMenuItem.Click
         ' RunFileTransfer is called with 22, 21 and 12 from the three transfer items. The codes
         ' must stay distinct.
         RunFileTransfer(22) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFAmi_Click(sender As Object, e As EventArgs) Handles FileAmendMenuItem.Click
+    Private Sub MnuFAmi_Click(sender As Object, e As EventArgs) Handles FileImportDetailMenuItem.Click
         RunFileTransfer(21) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFAse_Click(sender As Object, e As EventArgs) Handles FileSaveAsMenuItem.Click
+    Private Sub MnuFAse_Click(sender As Object, e As EventArgs) Handles FileExportListMenuItem.Click
         RunFileTransfer(12) : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -225,17 +225,17 @@ Partial Public Class MainForm
         b0Dmy = CopyDocumentFile() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFFcx2_Click(sender As Object, e As EventArgs) Handles FileCancelMenuItem.Click
+    Private Sub MnuFFcx2_Click(sender As Object, e As EventArgs) Handles FileMultiCopyMenuItem.Click
         b0Dmy = CopyDocuments() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFFdl_Click(sender As Object, e As EventArgs) Handles FileDownloadMenuItem.Click
+    Private Sub MnuFFdl_Click(sender As Object, e As EventArgs) Handles FileDeleteMenuItem.Click
         ' The delete uses the current state of DelimiterSetCheckBox at click time. The toolbar
         ' delete passes the same flag.
         b0Dmy = bZzc_FilDel(DelimiterSetCheckBox.Checked) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFFdx2_Click(sender As Object, e As EventArgs) Handles FileDeleteExtMenuItem.Click
+    Private Sub MnuFFdx2_Click(sender As Object, e As EventArgs) Handles FileMultiDeleteMenuItem.Click
         b0Dmy = bZzc_FlxDel() : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -243,7 +243,7 @@ Partial Public Class MainForm
         b0Dmy = MoveDocumentFile() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuFFmx2_Click(sender As Object, e As EventArgs) Handles FileMaxMenuItem.Click
+    Private Sub MnuFFmx2_Click(sender As Object, e As EventArgs) Handles FileMultiMoveMenuItem.Click
         b0Dmy = MoveDocuments() : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -611,17 +611,17 @@ Partial Public Class MainForm
         b0Dmy = CopyDocumentFile() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolFcx2_Click(sender As Object, e As EventArgs) Handles ExtraToolMenuItem1.Click
+    Private Sub TolFcx2_Click(sender As Object, e As EventArgs) Handles FileMultiCopyToolMenuItem.Click
         b0Dmy = CopyDocuments() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolFdl_Click(sender As Object, e As EventArgs) Handles FileDownloadToolButton.Click
+    Private Sub TolFdl_Click(sender As Object, e As EventArgs) Handles FileDeleteToolButton.Click
         ' This delete must pass the same DelimiterSetCheckBox flag as the menu delete so that both
         ' behave the same.
         b0Dmy = bZzc_FilDel(DelimiterSetCheckBox.Checked) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolFdx2_Click(sender As Object, e As EventArgs) Handles ExtraToolMenuItem3.Click
+    Private Sub TolFdx2_Click(sender As Object, e As EventArgs) Handles FileMultiDeleteToolMenuItem.Click
         b0Dmy = bZzc_FlxDel() : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -629,7 +629,7 @@ Partial Public Class MainForm
         b0Dmy = MoveDocumentFile() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolFmx2_Click(sender As Object, e As EventArgs) Handles ExtraToolMenuItem2.Click
+    Private Sub TolFmx2_Click(sender As Object, e As EventArgs) Handles FileMultiMoveToolMenuItem.Click
         b0Dmy = MoveDocuments() : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -642,7 +642,7 @@ Partial Public Class MainForm
         FindText(False) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolFnw_Click(sender As Object, e As EventArgs) Handles NewWindowToolButton.Click
+    Private Sub TolFnw_Click(sender As Object, e As EventArgs) Handles FileNewToolButton.Click
         ' The fallback to the starter mode on a false result is the same as for the File > New
         ' menu item. Keep the two handlers in sync.
         If Not bZzc_FilNew() Then SwitchEditMode("aas")

@@ -69,7 +69,7 @@ Public Class DocumentTests
     ' Makes group 1 hold at least n documents, by 書新 on the list.
     Private Shared Sub AtLeast(oMf As MainForm, n As Integer)
         While List.MaxRows < n
-            oMf.NewWindowToolButton.PerformClick()
+            oMf.FileNewToolButton.PerformClick()
         End While
     End Sub
 
@@ -118,7 +118,7 @@ Public Class DocumentTests
         End While
 
         DialogAnswerer.Answer("ＯＫ")
-        oMf.NewWindowToolButton.PerformClick()
+        oMf.FileNewToolButton.PerformClick()
 
         Assert.Equal(20, List.MaxRows)
         Assert.Equal(20, Count(3))
@@ -253,15 +253,15 @@ Public Class DocumentTests
         oMf.DelimiterSetCheckBox.Checked = True
         qIdz = CurrentId()
         DialogAnswerer.Answer("キャンセル")
-        oMf.FileDownloadMenuItem.PerformClick()
+        oMf.FileDeleteMenuItem.PerformClick()
         Assert.Equal(n1 - 1, Count(1))
         DialogAnswerer.Answer("ＯＫ")
-        oMf.FileDownloadMenuItem.PerformClick()
+        oMf.FileDeleteMenuItem.PerformClick()
         Assert.Equal(n1 - 2, Count(1))
         Assert.Equal(0, Db(1, "SELECT COUNT(*) FROM TblAax WHERE qIdz=?", qIdz))
         DialogAnswerer.Reset()
         oMf.DelimiterSetCheckBox.Checked = False
-        oMf.FileDownloadToolButton.PerformClick()
+        oMf.FileDeleteToolButton.PerformClick()
         Assert.Equal(n1 - 3, Count(1))
         Assert.Empty(DialogAnswerer.Seen)
         Assert.Equal(n1 - 3, List.MaxRows)
@@ -283,20 +283,20 @@ Public Class DocumentTests
         PickRows()
         PickInSelection(2)
         DialogAnswerer.Answer("ＯＫ")
-        oMf.FileCancelMenuItem.PerformClick()
+        oMf.FileMultiCopyMenuItem.PerformClick()
         Assert.Equal(n1, Count(1))
         Assert.Equal(n2 + 2, Count(2))
 
         PickRows()
         PickInSelection(2)
         DialogAnswerer.Answer("ＯＫ")
-        oMf.FileMaxMenuItem.PerformClick()
+        oMf.FileMultiMoveMenuItem.PerformClick()
         Assert.Equal(n1 - 2, Count(1))
         Assert.Equal(n2 + 4, Count(2))
 
         PickRows()
         DialogAnswerer.Answer("ＯＫ")
-        oMf.FileDeleteExtMenuItem.PerformClick()
+        oMf.FileMultiDeleteMenuItem.PerformClick()
         Assert.Equal(n1 - 4, Count(1))
         Assert.Equal(n1 - 4, List.MaxRows)
     End Sub

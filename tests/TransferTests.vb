@@ -151,7 +151,7 @@ Public Class TransferTests
         Dim qInc = Cel(oAas, 16, nOur)                                          '税込合計, e.g. 3,450
         Assert.Contains(",", qInc)
         Dim qFil = NewFile("list.csv")
-        RunItem(oMf.FileSaveAsMenuItem, qFil, 2, 2, True, False, "ＯＫ")
+        RunItem(oMf.FileExportListMenuItem, qFil, 2, 2, True, False, "ＯＫ")
         Assert.Contains("エクスポート処理を完了しました。", String.Join("", DialogAnswerer.Seen))
         Dim qWant = Shown(oAas, Enumerable.Range(3, 17), Enumerable.Range(1, oAas.MaxRows), ",", """", True, {15, 16, 17, 18})
         Assert.Contains("""一覧案件"",", qWant) : Assert.Contains(",""" & qInc.Replace(",", "") & """,", qWant)
@@ -165,7 +165,7 @@ Public Class TransferTests
     Public Sub DetailExportWritesTheRowsAsShown()
         Dim oMf = OpenDetailWithTwoRows("明細出力案件")
         Dim qFil = NewFile("detail.txt")
-        RunItem(oMf.FileAmendNamesMenuItem, qFil, 1, 1, True, True, "ＯＫ")
+        RunItem(oMf.FileExportDetailMenuItem, qFil, 1, 1, True, True, "ＯＫ")
         Assert.Equal(qFil, BillingLoader.Local.FilePath)
         Assert.Contains("エクスポート処理を完了しました。", String.Join("", DialogAnswerer.Seen))
         Dim qWant = Shown(Aam, AamCols(), {1, 2}, vbTab, "", True, {5, 7, 8, 10, 14, 15, 16, 17, 18, 19, 20})
@@ -180,7 +180,7 @@ Public Class TransferTests
         Dim oMf = OpenDetailWithTwoRows("明細入力案件")
         Dim oRows = Shown(Aam, AamCols(), {1, 2}, "|", "", False, {})
         Dim qFil = NewFile("detail-zen.txt")
-        RunItem(oMf.FileAmendNamesMenuItem, qFil, 5, 3, False, False, "ＯＫ")
+        RunItem(oMf.FileExportDetailMenuItem, qFil, 5, 3, False, False, "ＯＫ")
         Assert.Contains("'　'ねじ'　''　'10'　'本'　'105'　'1050'　", File.ReadAllText(qFil, oSjis))
         oMf.DelimitedCheckBox.Checked = False
         For i = 1 To 2
@@ -190,12 +190,12 @@ Public Class TransferTests
 
         Dim qEmp = NewFile("empty.txt")
         File.WriteAllBytes(qEmp, {})
-        RunItem(oMf.FileAmendMenuItem, qEmp, 5, 3, False, True, "ＯＫ")
+        RunItem(oMf.FileImportDetailMenuItem, qEmp, 5, 3, False, True, "ＯＫ")
         Assert.Equal(1, DialogAnswerer.Seen.Count)
         Assert.Contains("インポート処理を完了しました。", DialogAnswerer.Seen(0))
         Assert.Equal(0, AppConfig.nZzc_AamRowS(False))
 
-        RunItem(oMf.FileAmendMenuItem, qFil, 5, 3, False, False, "ＯＫ", "ＯＫ")
+        RunItem(oMf.FileImportDetailMenuItem, qFil, 5, 3, False, False, "ＯＫ", "ＯＫ")
         Assert.Contains("2行のインポートデータを追加します", String.Join("", DialogAnswerer.Seen))
         Assert.Equal(2, AppConfig.nZzc_AamRowS(False))
         Assert.Equal(oRows, Shown(Aam, AamCols(), {1, 2}, "|", "", False, {}))
