@@ -64,8 +64,8 @@ Partial Public Class MainForm
     Friend WithEvents FindToolButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents FindNextToolButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator07 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents GroupButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents SampleButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GroupInfoToolButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PageTotalToolButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator08 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents MiscButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents MeasureButton As System.Windows.Forms.ToolStripButton
@@ -132,7 +132,7 @@ Partial Public Class MainForm
     Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ViewGroupMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ViewSampleMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewPageTotalMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UtilityScanMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UtilityReadMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UtilitySearchMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -54,7 +54,7 @@ Partial Class MainForm
         Me.ToolStripSeparator24 = New System.Windows.Forms.ToolStripSeparator()
         Me.ViewGroupMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator25 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ViewSampleMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ViewPageTotalMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpContentsMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator42 = New System.Windows.Forms.ToolStripSeparator()
@@ -229,8 +229,8 @@ Partial Class MainForm
         Me.FindToolButton = New System.Windows.Forms.ToolStripButton()
         Me.FindNextToolButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator07 = New System.Windows.Forms.ToolStripSeparator()
-        Me.GroupButton = New System.Windows.Forms.ToolStripButton()
-        Me.SampleButton = New System.Windows.Forms.ToolStripButton()
+        Me.GroupInfoToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.PageTotalToolButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator08 = New System.Windows.Forms.ToolStripSeparator()
         Me.MiscButton = New System.Windows.Forms.ToolStripButton()
         Me.MeasureButton = New System.Windows.Forms.ToolStripButton()
@@ -607,7 +607,7 @@ Partial Class MainForm
         '
         'ViewMenu
         '
-        Me.ViewMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ViewSortMenuItem, Me.ToolStripSeparator23, Me.ViewRefreshMenuItem, Me.ToolStripSeparator24, Me.ViewGroupMenuItem, Me.ToolStripSeparator25, Me.ViewSampleMenuItem})
+        Me.ViewMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ViewSortMenuItem, Me.ToolStripSeparator23, Me.ViewRefreshMenuItem, Me.ToolStripSeparator24, Me.ViewGroupMenuItem, Me.ToolStripSeparator25, Me.ViewPageTotalMenuItem})
         Me.ViewMenu.Name = "MnuV"
         Me.ViewMenu.Size = New System.Drawing.Size(62, 22)
         Me.ViewMenu.Text = "表示(&V)"
@@ -652,13 +652,13 @@ Partial Class MainForm
         Me.ToolStripSeparator25.Name = "ToolStripSeparator25"
         Me.ToolStripSeparator25.Size = New System.Drawing.Size(209, 6)
         '
-        'ViewSampleMenuItem
+        'ViewPageTotalMenuItem
         '
-        Me.ViewSampleMenuItem.Image = CType(resources.GetObject("MnuVSmp.Image"), System.Drawing.Image)
-        Me.ViewSampleMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ViewSampleMenuItem.Name = "MnuVSmp"
-        Me.ViewSampleMenuItem.Size = New System.Drawing.Size(212, 22)
-        Me.ViewSampleMenuItem.Text = "ページ合計額表示(&P)"
+        Me.ViewPageTotalMenuItem.Image = CType(resources.GetObject("MnuVSmp.Image"), System.Drawing.Image)
+        Me.ViewPageTotalMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ViewPageTotalMenuItem.Name = "MnuVSmp"
+        Me.ViewPageTotalMenuItem.Size = New System.Drawing.Size(212, 22)
+        Me.ViewPageTotalMenuItem.Text = "ページ合計額表示(&P)"
         '
         'HelpMenu
         '
@@ -1845,7 +1845,7 @@ Partial Class MainForm
         Me.ToolBar.AutoSize = False
         Me.ToolBar.BackColor = System.Drawing.Color.Lavender
         Me.ToolBar.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.ToolBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SaveToolButton, Me.ToolStripSeparator01, Me.PrintToolButton, Me.PrintPreviewToolButton, Me.TolPdf, Me.ToolStripSeparator02, Me.FileNewToolButton, Me.ToolStripSeparator03, Me.FileCopyToolButton, Me.FileMoveToolButton, Me.FileDeleteToolButton, Me.ToolStripSeparator04, Me.FileMultiSplitButton, Me.ToolStripSeparator05, Me.CutToolButton, Me.CopyToolButton, Me.PasteToolButton, Me.toolStripSeparator06, Me.FindToolButton, Me.FindNextToolButton, Me.ToolStripSeparator07, Me.GroupButton, Me.SampleButton, Me.ToolStripSeparator08, Me.MiscButton, Me.MeasureButton, Me.MouseButton, Me.ToolStripSeparator09, Me.InitializeButton, Me.PrintButton, Me.ToolStripSeparator10})
+        Me.ToolBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SaveToolButton, Me.ToolStripSeparator01, Me.PrintToolButton, Me.PrintPreviewToolButton, Me.TolPdf, Me.ToolStripSeparator02, Me.FileNewToolButton, Me.ToolStripSeparator03, Me.FileCopyToolButton, Me.FileMoveToolButton, Me.FileDeleteToolButton, Me.ToolStripSeparator04, Me.FileMultiSplitButton, Me.ToolStripSeparator05, Me.CutToolButton, Me.CopyToolButton, Me.PasteToolButton, Me.toolStripSeparator06, Me.FindToolButton, Me.FindNextToolButton, Me.ToolStripSeparator07, Me.GroupInfoToolButton, Me.PageTotalToolButton, Me.ToolStripSeparator08, Me.MiscButton, Me.MeasureButton, Me.MouseButton, Me.ToolStripSeparator09, Me.InitializeButton, Me.PrintButton, Me.ToolStripSeparator10})
         Me.ToolBar.Location = New System.Drawing.Point(0, 0)
         Me.ToolBar.Name = "TolAaa1"
         Me.ToolBar.Padding = New System.Windows.Forms.Padding(0)
@@ -2052,25 +2052,25 @@ Partial Class MainForm
         Me.ToolStripSeparator07.Name = "ToolStripSeparator07"
         Me.ToolStripSeparator07.Size = New System.Drawing.Size(6, 43)
         '
-        'GroupButton
+        'GroupInfoToolButton
         '
-        Me.GroupButton.Image = CType(resources.GetObject("TolGrj.Image"), System.Drawing.Image)
-        Me.GroupButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.GroupButton.Name = "TolGrj"
-        Me.GroupButton.Size = New System.Drawing.Size(36, 40)
-        Me.GroupButton.Text = "グ情"
-        Me.GroupButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.GroupButton.ToolTipText = "グループ情報表示"
+        Me.GroupInfoToolButton.Image = CType(resources.GetObject("TolGrj.Image"), System.Drawing.Image)
+        Me.GroupInfoToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.GroupInfoToolButton.Name = "TolGrj"
+        Me.GroupInfoToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.GroupInfoToolButton.Text = "グ情"
+        Me.GroupInfoToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.GroupInfoToolButton.ToolTipText = "グループ情報表示"
         '
-        'SampleButton
+        'PageTotalToolButton
         '
-        Me.SampleButton.Image = CType(resources.GetObject("TolSmp.Image"), System.Drawing.Image)
-        Me.SampleButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.SampleButton.Name = "TolSmp"
-        Me.SampleButton.Size = New System.Drawing.Size(36, 40)
-        Me.SampleButton.Text = "頁計"
-        Me.SampleButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.SampleButton.ToolTipText = "ページ合計額表示"
+        Me.PageTotalToolButton.Image = CType(resources.GetObject("TolSmp.Image"), System.Drawing.Image)
+        Me.PageTotalToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.PageTotalToolButton.Name = "TolSmp"
+        Me.PageTotalToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.PageTotalToolButton.Text = "頁計"
+        Me.PageTotalToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.PageTotalToolButton.ToolTipText = "ページ合計額表示"
         '
         'ToolStripSeparator08
         '

@@ -112,7 +112,7 @@ Partial Public Class MainForm
         RestoreActiveFocus()
     End Sub
 
-    Private Sub TolSmp_Click(sender As Object, e As EventArgs) Handles SampleButton.Click
+    Private Sub TolSmp_Click(sender As Object, e As EventArgs) Handles PageTotalToolButton.Click
         ScreenRouter.ShowScreen("smp1", "")
         RestoreActiveFocus()
     End Sub
@@ -388,7 +388,7 @@ Partial Public Class MainForm
 
         ViewSortMenuItem.Enabled = (o1Aas)
         ViewRefreshMenuItem.Enabled = (o1Aas)
-        ViewSampleMenuItem.Enabled = Not (o1Aas)
+        ViewPageTotalMenuItem.Enabled = Not (o1Aas)
 
         MenuUBipItem.Enabled = (o1Aas)
         MenuUBiiItem.Enabled = (o1Aas)
@@ -453,7 +453,7 @@ Partial Public Class MainForm
         PasteToolButton.Enabled = Not (o1Aas)
         FindToolButton.Enabled = (o1Aas Or o1Aam Or o1Aar)
         FindNextToolButton.Enabled = (o1Aas Or o1Aam Or o1Aar)
-        SampleButton.Enabled = Not (o1Aas)
+        PageTotalToolButton.Enabled = Not (o1Aas)
         MiscButton.Enabled = Not (o1Aas)
         MeasureButton.Enabled = Not (o1Aas)
         MouseButton.Enabled = Not (o1Aas)
@@ -583,8 +583,8 @@ Partial Public Class MainForm
         ' the list.
         Select Case AppStartup.CustomerName
             Case "架空物産合同会社"
-                ViewSampleMenuItem.Visible = False
-                SampleButton.Visible = False
+                ViewPageTotalMenuItem.Visible = False
+                PageTotalToolButton.Visible = False
             Case "長内重機サービス"
                 BtnCst1.Enabled = Not (qKnd = "aas")
             Case Else

@@ -521,7 +521,7 @@ Partial Public Class MainForm
         RefreshDocuments() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuVSmp_Click(sender As Object, e As EventArgs) Handles ViewSampleMenuItem.Click
+    Private Sub MnuVSmp_Click(sender As Object, e As EventArgs) Handles ViewPageTotalMenuItem.Click
         ShowScreen("smp1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -649,7 +649,7 @@ Partial Public Class MainForm
         RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolGrj_Click(sender As Object, e As EventArgs) Handles GroupButton.Click
+    Private Sub TolGrj_Click(sender As Object, e As EventArgs) Handles GroupInfoToolButton.Click
         ' Unlike the other handlers this one has no Exit Sub. It behaves the same because this is
         ' the last statement.
         ShowScreen("grj1", "") : RestoreActiveFocus()

@@ -411,7 +411,7 @@ Public Class DocumentTests
                                    qRow = oSmp.MaxRows & ":" & SheetHelper.qXta_Get(oSmp, 1, 1, 1, False) & "," & SheetHelper.qXta_Get(oSmp, 1, oSmp.MaxRows, 1, False)
                                    CType(f, PageTotalForm).BtnClo1.PerformClick()
                                End Sub)
-        oMf.SampleButton.PerformClick()
+        oMf.PageTotalToolButton.PerformClick()
         ' One page and the ＜全＞ row; 3 × 100 is the amount of both.
         Assert.Equal("2:300,300", qRow)
         AppStartup.Changed = False
