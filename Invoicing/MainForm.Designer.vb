@@ -67,9 +67,9 @@ Partial Public Class MainForm
     Friend WithEvents GroupInfoToolButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents PageTotalToolButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator08 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents MiscButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents MeasureButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents MouseButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents MasterCallToolButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents MasterRegisterToolButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents MasterEditToolButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator09 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents InitializeButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents PrintButton As System.Windows.Forms.ToolStripButton
@@ -133,9 +133,9 @@ Partial Public Class MainForm
     Friend WithEvents ViewGroupMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ViewPageTotalMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents UtilityScanMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents UtilityReadMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents UtilitySearchMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilityMasterCallMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilityMasterRegisterMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilityMasterEditMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents NumberSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents UtilityBookmarkMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UtilityNotebookMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -143,9 +143,9 @@ Partial Public Class MainForm
     Friend WithEvents UtilityZipAddMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UtilityZipExtractMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents UtilityKeyCopyMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents UtilityKeyRemoveMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents UtilityKeyEditMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilityCustomerCallMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilityCustomerRegisterMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilityCustomerEditMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents UtilityMailMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UtilityBrowseMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -84,9 +84,9 @@ Partial Class MainForm
         Me.MenuUBipItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuUBiiItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuBilSeparator = New System.Windows.Forms.ToolStripSeparator()
-        Me.UtilityScanMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.UtilityReadMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.UtilitySearchMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityMasterCallMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityMasterRegisterMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityMasterEditMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.NumberSeparator = New System.Windows.Forms.ToolStripSeparator()
         Me.UtilityBookmarkMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UtilityNotebookMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -94,9 +94,9 @@ Partial Class MainForm
         Me.UtilityZipAddMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UtilityZipExtractMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator28 = New System.Windows.Forms.ToolStripSeparator()
-        Me.UtilityKeyCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.UtilityKeyRemoveMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.UtilityKeyEditMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityCustomerCallMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityCustomerRegisterMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityCustomerEditMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator29 = New System.Windows.Forms.ToolStripSeparator()
         Me.UtilityMailMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UtilityMailExportMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -232,9 +232,9 @@ Partial Class MainForm
         Me.GroupInfoToolButton = New System.Windows.Forms.ToolStripButton()
         Me.PageTotalToolButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator08 = New System.Windows.Forms.ToolStripSeparator()
-        Me.MiscButton = New System.Windows.Forms.ToolStripButton()
-        Me.MeasureButton = New System.Windows.Forms.ToolStripButton()
-        Me.MouseButton = New System.Windows.Forms.ToolStripButton()
+        Me.MasterCallToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.MasterRegisterToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.MasterEditToolButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator09 = New System.Windows.Forms.ToolStripSeparator()
         Me.InitializeButton = New System.Windows.Forms.ToolStripButton()
         Me.PrintButton = New System.Windows.Forms.ToolStripButton()
@@ -845,7 +845,7 @@ Partial Class MainForm
         '
         'UtilityMenu
         '
-        Me.UtilityMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuUBipItem, Me.MenuUBiiItem, Me.MenuBilSeparator, Me.UtilityScanMenuItem, Me.UtilityReadMenuItem, Me.UtilitySearchMenuItem, Me.NumberSeparator, Me.UtilityBookmarkMenuItem, Me.UtilityNotebookMenuItem, Me.MnuSepZip, Me.UtilityZipAddMenuItem, Me.UtilityZipExtractMenuItem, Me.ToolStripSeparator28, Me.UtilityKeyCopyMenuItem, Me.UtilityKeyRemoveMenuItem, Me.UtilityKeyEditMenuItem, Me.ToolStripSeparator29, Me.UtilityMailMenuItem, Me.UtilityMailExportMenuItem, Me.UtilityBrowseMenuItem, Me.ToolStripSeparator30, Me.UtilityDataSetMenuItem, Me.UtilityDataCopyMenuItem, Me.TankSeparator, Me.UtilityTankMenuItem})
+        Me.UtilityMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuUBipItem, Me.MenuUBiiItem, Me.MenuBilSeparator, Me.UtilityMasterCallMenuItem, Me.UtilityMasterRegisterMenuItem, Me.UtilityMasterEditMenuItem, Me.NumberSeparator, Me.UtilityBookmarkMenuItem, Me.UtilityNotebookMenuItem, Me.MnuSepZip, Me.UtilityZipAddMenuItem, Me.UtilityZipExtractMenuItem, Me.ToolStripSeparator28, Me.UtilityCustomerCallMenuItem, Me.UtilityCustomerRegisterMenuItem, Me.UtilityCustomerEditMenuItem, Me.ToolStripSeparator29, Me.UtilityMailMenuItem, Me.UtilityMailExportMenuItem, Me.UtilityBrowseMenuItem, Me.ToolStripSeparator30, Me.UtilityDataSetMenuItem, Me.UtilityDataCopyMenuItem, Me.TankSeparator, Me.UtilityTankMenuItem})
         Me.UtilityMenu.Name = "MnuU"
         Me.UtilityMenu.Size = New System.Drawing.Size(63, 22)
         Me.UtilityMenu.Text = "機能(&U)"
@@ -871,32 +871,32 @@ Partial Class MainForm
         Me.MenuBilSeparator.Name = "MnuSepBil"
         Me.MenuBilSeparator.Size = New System.Drawing.Size(258, 6)
         '
-        'UtilityScanMenuItem
+        'UtilityMasterCallMenuItem
         '
-        Me.UtilityScanMenuItem.Image = CType(resources.GetObject("MnuUMsc.Image"), System.Drawing.Image)
-        Me.UtilityScanMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.UtilityScanMenuItem.Name = "MnuUMsc"
-        Me.UtilityScanMenuItem.ShortcutKeys = System.Windows.Forms.Keys.F4
-        Me.UtilityScanMenuItem.Size = New System.Drawing.Size(261, 22)
-        Me.UtilityScanMenuItem.Text = "マスタ呼出(&C)"
+        Me.UtilityMasterCallMenuItem.Image = CType(resources.GetObject("MnuUMsc.Image"), System.Drawing.Image)
+        Me.UtilityMasterCallMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityMasterCallMenuItem.Name = "MnuUMsc"
+        Me.UtilityMasterCallMenuItem.ShortcutKeys = System.Windows.Forms.Keys.F4
+        Me.UtilityMasterCallMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityMasterCallMenuItem.Text = "マスタ呼出(&C)"
         '
-        'UtilityReadMenuItem
+        'UtilityMasterRegisterMenuItem
         '
-        Me.UtilityReadMenuItem.Image = CType(resources.GetObject("MnuUMsr.Image"), System.Drawing.Image)
-        Me.UtilityReadMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.UtilityReadMenuItem.Name = "MnuUMsr"
-        Me.UtilityReadMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.F4), System.Windows.Forms.Keys)
-        Me.UtilityReadMenuItem.Size = New System.Drawing.Size(261, 22)
-        Me.UtilityReadMenuItem.Text = "マスタ登録(&R)"
+        Me.UtilityMasterRegisterMenuItem.Image = CType(resources.GetObject("MnuUMsr.Image"), System.Drawing.Image)
+        Me.UtilityMasterRegisterMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityMasterRegisterMenuItem.Name = "MnuUMsr"
+        Me.UtilityMasterRegisterMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.F4), System.Windows.Forms.Keys)
+        Me.UtilityMasterRegisterMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityMasterRegisterMenuItem.Text = "マスタ登録(&R)"
         '
-        'UtilitySearchMenuItem
+        'UtilityMasterEditMenuItem
         '
-        Me.UtilitySearchMenuItem.Image = CType(resources.GetObject("MnuUMse.Image"), System.Drawing.Image)
-        Me.UtilitySearchMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.UtilitySearchMenuItem.Name = "MnuUMse"
-        Me.UtilitySearchMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.M), System.Windows.Forms.Keys)
-        Me.UtilitySearchMenuItem.Size = New System.Drawing.Size(261, 22)
-        Me.UtilitySearchMenuItem.Text = "マスタ編集(&E)"
+        Me.UtilityMasterEditMenuItem.Image = CType(resources.GetObject("MnuUMse.Image"), System.Drawing.Image)
+        Me.UtilityMasterEditMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityMasterEditMenuItem.Name = "MnuUMse"
+        Me.UtilityMasterEditMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.M), System.Windows.Forms.Keys)
+        Me.UtilityMasterEditMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityMasterEditMenuItem.Text = "マスタ編集(&E)"
         '
         'NumberSeparator
         '
@@ -947,29 +947,29 @@ Partial Class MainForm
         Me.ToolStripSeparator28.Name = "ToolStripSeparator28"
         Me.ToolStripSeparator28.Size = New System.Drawing.Size(258, 6)
         '
-        'UtilityKeyCopyMenuItem
+        'UtilityCustomerCallMenuItem
         '
-        Me.UtilityKeyCopyMenuItem.Image = CType(resources.GetObject("MnuUKmc.Image"), System.Drawing.Image)
-        Me.UtilityKeyCopyMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.UtilityKeyCopyMenuItem.Name = "MnuUKmc"
-        Me.UtilityKeyCopyMenuItem.Size = New System.Drawing.Size(261, 22)
-        Me.UtilityKeyCopyMenuItem.Text = "顧客マスタ呼出(&F)"
+        Me.UtilityCustomerCallMenuItem.Image = CType(resources.GetObject("MnuUKmc.Image"), System.Drawing.Image)
+        Me.UtilityCustomerCallMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityCustomerCallMenuItem.Name = "MnuUKmc"
+        Me.UtilityCustomerCallMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityCustomerCallMenuItem.Text = "顧客マスタ呼出(&F)"
         '
-        'UtilityKeyRemoveMenuItem
+        'UtilityCustomerRegisterMenuItem
         '
-        Me.UtilityKeyRemoveMenuItem.Image = CType(resources.GetObject("MnuUKmr.Image"), System.Drawing.Image)
-        Me.UtilityKeyRemoveMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.UtilityKeyRemoveMenuItem.Name = "MnuUKmr"
-        Me.UtilityKeyRemoveMenuItem.Size = New System.Drawing.Size(261, 22)
-        Me.UtilityKeyRemoveMenuItem.Text = "顧客マスタ登録(&G)"
+        Me.UtilityCustomerRegisterMenuItem.Image = CType(resources.GetObject("MnuUKmr.Image"), System.Drawing.Image)
+        Me.UtilityCustomerRegisterMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityCustomerRegisterMenuItem.Name = "MnuUKmr"
+        Me.UtilityCustomerRegisterMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityCustomerRegisterMenuItem.Text = "顧客マスタ登録(&G)"
         '
-        'UtilityKeyEditMenuItem
+        'UtilityCustomerEditMenuItem
         '
-        Me.UtilityKeyEditMenuItem.Image = CType(resources.GetObject("MnuUKme.Image"), System.Drawing.Image)
-        Me.UtilityKeyEditMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.UtilityKeyEditMenuItem.Name = "MnuUKme"
-        Me.UtilityKeyEditMenuItem.Size = New System.Drawing.Size(261, 22)
-        Me.UtilityKeyEditMenuItem.Text = "顧客マスタ編集(&H)"
+        Me.UtilityCustomerEditMenuItem.Image = CType(resources.GetObject("MnuUKme.Image"), System.Drawing.Image)
+        Me.UtilityCustomerEditMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityCustomerEditMenuItem.Name = "MnuUKme"
+        Me.UtilityCustomerEditMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityCustomerEditMenuItem.Text = "顧客マスタ編集(&H)"
         '
         'ToolStripSeparator29
         '
@@ -1845,7 +1845,7 @@ Partial Class MainForm
         Me.ToolBar.AutoSize = False
         Me.ToolBar.BackColor = System.Drawing.Color.Lavender
         Me.ToolBar.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.ToolBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SaveToolButton, Me.ToolStripSeparator01, Me.PrintToolButton, Me.PrintPreviewToolButton, Me.TolPdf, Me.ToolStripSeparator02, Me.FileNewToolButton, Me.ToolStripSeparator03, Me.FileCopyToolButton, Me.FileMoveToolButton, Me.FileDeleteToolButton, Me.ToolStripSeparator04, Me.FileMultiSplitButton, Me.ToolStripSeparator05, Me.CutToolButton, Me.CopyToolButton, Me.PasteToolButton, Me.toolStripSeparator06, Me.FindToolButton, Me.FindNextToolButton, Me.ToolStripSeparator07, Me.GroupInfoToolButton, Me.PageTotalToolButton, Me.ToolStripSeparator08, Me.MiscButton, Me.MeasureButton, Me.MouseButton, Me.ToolStripSeparator09, Me.InitializeButton, Me.PrintButton, Me.ToolStripSeparator10})
+        Me.ToolBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SaveToolButton, Me.ToolStripSeparator01, Me.PrintToolButton, Me.PrintPreviewToolButton, Me.TolPdf, Me.ToolStripSeparator02, Me.FileNewToolButton, Me.ToolStripSeparator03, Me.FileCopyToolButton, Me.FileMoveToolButton, Me.FileDeleteToolButton, Me.ToolStripSeparator04, Me.FileMultiSplitButton, Me.ToolStripSeparator05, Me.CutToolButton, Me.CopyToolButton, Me.PasteToolButton, Me.toolStripSeparator06, Me.FindToolButton, Me.FindNextToolButton, Me.ToolStripSeparator07, Me.GroupInfoToolButton, Me.PageTotalToolButton, Me.ToolStripSeparator08, Me.MasterCallToolButton, Me.MasterRegisterToolButton, Me.MasterEditToolButton, Me.ToolStripSeparator09, Me.InitializeButton, Me.PrintButton, Me.ToolStripSeparator10})
         Me.ToolBar.Location = New System.Drawing.Point(0, 0)
         Me.ToolBar.Name = "TolAaa1"
         Me.ToolBar.Padding = New System.Windows.Forms.Padding(0)
@@ -2077,35 +2077,35 @@ Partial Class MainForm
         Me.ToolStripSeparator08.Name = "ToolStripSeparator08"
         Me.ToolStripSeparator08.Size = New System.Drawing.Size(6, 43)
         '
-        'MiscButton
+        'MasterCallToolButton
         '
-        Me.MiscButton.Image = CType(resources.GetObject("TolMsc.Image"), System.Drawing.Image)
-        Me.MiscButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.MiscButton.Name = "TolMsc"
-        Me.MiscButton.Size = New System.Drawing.Size(36, 40)
-        Me.MiscButton.Text = "マ呼"
-        Me.MiscButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.MiscButton.ToolTipText = "マスタ呼出 (F4)"
+        Me.MasterCallToolButton.Image = CType(resources.GetObject("TolMsc.Image"), System.Drawing.Image)
+        Me.MasterCallToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.MasterCallToolButton.Name = "TolMsc"
+        Me.MasterCallToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.MasterCallToolButton.Text = "マ呼"
+        Me.MasterCallToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.MasterCallToolButton.ToolTipText = "マスタ呼出 (F4)"
         '
-        'MeasureButton
+        'MasterRegisterToolButton
         '
-        Me.MeasureButton.Image = CType(resources.GetObject("TolMsr.Image"), System.Drawing.Image)
-        Me.MeasureButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.MeasureButton.Name = "TolMsr"
-        Me.MeasureButton.Size = New System.Drawing.Size(36, 40)
-        Me.MeasureButton.Text = "マ登"
-        Me.MeasureButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.MeasureButton.ToolTipText = "マスタ登録 (Shift+F4)"
+        Me.MasterRegisterToolButton.Image = CType(resources.GetObject("TolMsr.Image"), System.Drawing.Image)
+        Me.MasterRegisterToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.MasterRegisterToolButton.Name = "TolMsr"
+        Me.MasterRegisterToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.MasterRegisterToolButton.Text = "マ登"
+        Me.MasterRegisterToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.MasterRegisterToolButton.ToolTipText = "マスタ登録 (Shift+F4)"
         '
-        'MouseButton
+        'MasterEditToolButton
         '
-        Me.MouseButton.Image = CType(resources.GetObject("TolMse.Image"), System.Drawing.Image)
-        Me.MouseButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.MouseButton.Name = "TolMse"
-        Me.MouseButton.Size = New System.Drawing.Size(36, 40)
-        Me.MouseButton.Text = "マ編"
-        Me.MouseButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.MouseButton.ToolTipText = "マスタ編集 (Ctrl+M)"
+        Me.MasterEditToolButton.Image = CType(resources.GetObject("TolMse.Image"), System.Drawing.Image)
+        Me.MasterEditToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.MasterEditToolButton.Name = "TolMse"
+        Me.MasterEditToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.MasterEditToolButton.Text = "マ編"
+        Me.MasterEditToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.MasterEditToolButton.ToolTipText = "マスタ編集 (Ctrl+M)"
         '
         'ToolStripSeparator09
         '

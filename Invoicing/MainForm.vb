@@ -460,16 +460,16 @@ Partial Public Class MainForm
         aZzc_DteAll(1) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUKmc_Click(sender As Object, e As EventArgs) Handles UtilityKeyCopyMenuItem.Click
+    Private Sub MnuUKmc_Click(sender As Object, e As EventArgs) Handles UtilityCustomerCallMenuItem.Click
         ' PasteMasterAao takes codes 1, 3 and 2 from these three items. Each code belongs to one
         ' menu entry.
         PasteMasterAao(1) : RestoreActiveFocus() : Exit Sub
     End Sub
-    Private Sub MnuUKme_Click(sender As Object, e As EventArgs) Handles UtilityKeyEditMenuItem.Click
+    Private Sub MnuUKme_Click(sender As Object, e As EventArgs) Handles UtilityCustomerEditMenuItem.Click
         PasteMasterAao(3) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUKmr_Click(sender As Object, e As EventArgs) Handles UtilityKeyRemoveMenuItem.Click
+    Private Sub MnuUKmr_Click(sender As Object, e As EventArgs) Handles UtilityCustomerRegisterMenuItem.Click
         PasteMasterAao(2) : RestoreActiveFocus() : Exit Sub
     End Sub
     Private Sub MnuUMal_Click(sender As Object, e As EventArgs) Handles UtilityMailMenuItem.Click
@@ -481,16 +481,16 @@ Partial Public Class MainForm
         LaunchMailer() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUMsc_Click(sender As Object, e As EventArgs) Handles UtilityScanMenuItem.Click
+    Private Sub MnuUMsc_Click(sender As Object, e As EventArgs) Handles UtilityMasterCallMenuItem.Click
         ' The RunMasterAction codes 1, 3 and 2 are shared with the TolMsc, TolMse and TolMsr
         ' toolbar buttons. Keep each pair matching.
         RunMasterAction(1) : RestoreActiveFocus() : Exit Sub
     End Sub
-    Private Sub MnuUMse_Click(sender As Object, e As EventArgs) Handles UtilitySearchMenuItem.Click
+    Private Sub MnuUMse_Click(sender As Object, e As EventArgs) Handles UtilityMasterEditMenuItem.Click
         RunMasterAction(3) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUMsr_Click(sender As Object, e As EventArgs) Handles UtilityReadMenuItem.Click
+    Private Sub MnuUMsr_Click(sender As Object, e As EventArgs) Handles UtilityMasterRegisterMenuItem.Click
         RunMasterAction(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -659,15 +659,15 @@ Partial Public Class MainForm
         ShowScreen("ini1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolMsc_Click(sender As Object, e As EventArgs) Handles MiscButton.Click
+    Private Sub TolMsc_Click(sender As Object, e As EventArgs) Handles MasterCallToolButton.Click
         RunMasterAction(1) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolMse_Click(sender As Object, e As EventArgs) Handles MouseButton.Click
+    Private Sub TolMse_Click(sender As Object, e As EventArgs) Handles MasterEditToolButton.Click
         RunMasterAction(3) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolMsr_Click(sender As Object, e As EventArgs) Handles MeasureButton.Click
+    Private Sub TolMsr_Click(sender As Object, e As EventArgs) Handles MasterRegisterToolButton.Click
         RunMasterAction(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 

@@ -70,7 +70,7 @@ Public Class MasterTests
             SheetHelper.aXta_SetTxt(oGen, 1, 1, q, 1)
             SheetHelper.aXta_Mve(oGen, 1, 1)
             DialogAnswerer.Answer("ＯＫ")
-            oMf.UtilityReadMenuItem.PerformClick()                              'マスタ登録
+            oMf.UtilityMasterRegisterMenuItem.PerformClick()                              'マスタ登録
         Next
         DialogAnswerer.Reset()
         Assert.DoesNotContain("案件", File.ReadAllText(qMsx))
@@ -159,17 +159,17 @@ Public Class MasterTests
                      GetType(DataGridView).GetMethod("OnCellMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance) _
                          .Invoke(f.XtaGen1, New Object() {New DataGridViewCellMouseEventArgs(0, 2, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0))})
                  End Sub)
-        oMf.UtilityScanMenuItem.PerformClick()                                  'マスタ呼出 F4
+        oMf.UtilityMasterCallMenuItem.PerformClick()                                  'マスタ呼出 F4
         Assert.Equal("丙", SheetHelper.qXta_Get(oGen, 1, 1, 1, False))
 
         OnMaster(Sub(f) f.BtnEsc1.PerformClick())                               '取消
-        oMf.UtilityScanMenuItem.PerformClick()
+        oMf.UtilityMasterCallMenuItem.PerformClick()
         Assert.False(BillingLoader.Master.bEnt)
         Assert.Equal("丙", SheetHelper.qXta_Get(oGen, 1, 1, 1, False))
 
         SheetHelper.aXta_Mve(oGen, 1, 2)
         DialogAnswerer.Answer("ＯＫ")
-        oMf.UtilityScanMenuItem.PerformClick()
+        oMf.UtilityMasterCallMenuItem.PerformClick()
         Assert.Contains(DialogAnswerer.Seen, Function(q) q.Contains("書類覚書１ のデータがありません"))
         DialogAnswerer.Reset()
     End Sub
@@ -207,7 +207,7 @@ Public Class MasterTests
                      Assert.Equal(vbCrLf, Rows(oXta))
                      f.BtnClo1.PerformClick()                                   '閉じる
                  End Sub)
-        oMf.UtilitySearchMenuItem.PerformClick()                                'マスタ編集 Ctrl+M
+        oMf.UtilityMasterEditMenuItem.PerformClick()                                'マスタ編集 Ctrl+M
         DialogAnswerer.Reset()
         Assert.Equal("d" & vbTab & vbCrLf & "c" & vbTab & vbCrLf & "b" & vbTab & vbCrLf, Decoded(Msx(1001)))
     End Sub
@@ -237,7 +237,7 @@ Public Class MasterTests
                      f.BtnSve1.PerformClick()
                      f.BtnClo1.PerformClick()
                  End Sub)
-        oMf.UtilitySearchMenuItem.PerformClick()
+        oMf.UtilityMasterEditMenuItem.PerformClick()
         DialogAnswerer.Reset()
         Dim qSjis = System.Text.Encoding.GetEncoding("shift_jis").GetString(File.ReadAllBytes(qTxt))
         Assert.StartsWith("請求甲" & vbTab & vbCrLf & "請求乙" & vbTab & vbCrLf, qSjis)
@@ -255,14 +255,14 @@ Public Class MasterTests
         SheetHelper.aXta_SetTxt(oAam, 7, 1, "105", 1)
         SheetHelper.aXta_Mve(oAam, 3, 1)
         DialogAnswerer.Answer("決定", "ＯＫ")                                   'category, done
-        oMf.UtilityReadMenuItem.PerformClick()                                  'マスタ登録
+        oMf.UtilityMasterRegisterMenuItem.PerformClick()                                  'マスタ登録
         DialogAnswerer.Reset()
         Assert.StartsWith("2" & vbTab & AppStartup.AamPropTexts(1) & vbTab & "ねじ", Decoded(Msx(3001, 2)))
 
         SheetHelper.aXta_Mve(oAam, 3, 2)
         DialogAnswerer.Answer("決定")
         OnMaster(Sub(f) f.BtnEnt1.PerformClick())
-        oMf.UtilityScanMenuItem.PerformClick()                                  'マスタ呼出
+        oMf.UtilityMasterCallMenuItem.PerformClick()                                  'マスタ呼出
         DialogAnswerer.Reset()
         Assert.Equal({"ねじ", "10", "105", "1050"}, {3, 5, 7, 8}.Select(Function(c) SheetHelper.qXta_Get(oAam, c, 2, 1, False)).ToArray)
     End Sub
@@ -321,13 +321,13 @@ Public Class MasterTests
             SheetHelper.aXta_SetTxt(oAao, 1, n, qVal(n - 1), 1)
         Next
         DialogAnswerer.Answer("ＯＫ")
-        oMf.UtilityKeyRemoveMenuItem.PerformClick()                             '顧客マスタ登録
+        oMf.UtilityCustomerRegisterMenuItem.PerformClick()                             '顧客マスタ登録
         DialogAnswerer.Reset()
         For n = 1 To 12
             SheetHelper.aXta_SetTxt(oAao, 1, n, "", 1)
         Next
         OnMaster(Sub(f) f.BtnEnt1.PerformClick())
-        oMf.UtilityKeyCopyMenuItem.PerformClick()                               '顧客マスタ呼出
+        oMf.UtilityCustomerCallMenuItem.PerformClick()                               '顧客マスタ呼出
         Assert.Equal(qVal, Enumerable.Range(1, 12).Select(Function(n) SheetHelper.qXta_Get(oAao, 1, n, 1, False)).ToArray)
     End Sub
 
@@ -344,7 +344,7 @@ Public Class MasterTests
                      bOpn = True
                      f.Close()
                  End Sub)
-        oMf.MouseButton.PerformClick()                                          'マ編
+        oMf.MasterEditToolButton.PerformClick()                                          'マ編
         DialogAnswerer.Reset()
         Assert.True(bOpn)
     End Sub
@@ -363,13 +363,13 @@ Public Class MasterTests
         Picks(2111, oAao.ItemSheet, 1, 3, Sub() Press(oAao.ItemSheet, 10, 3))
         oAao.ActiveControl = oAao.ItemSheet
         SheetHelper.aXta_Mve(oAao.ItemSheet, 1, 4)
-        Picks(2112, oAao.ItemSheet, 1, 4, Sub() oMf.MiscButton.PerformClick())  'マ呼
+        Picks(2112, oAao.ItemSheet, 1, 4, Sub() oMf.MasterCallToolButton.PerformClick())  'マ呼
         oMf.ScreenRemarksMenuItem.PerformClick() : Application.DoEvents()          '備考入力
         Dim oAar = ScreenRouter.RouteForm.ReportSheet
         Picks(4002, oAar, 2, 2, Sub() Press(oAar, 3, 2))
         ScreenRouter.RouteForm.ActiveControl = oAar
         SheetHelper.aXta_Mve(oAar, 2, 3)
-        Picks(4003, oAar, 2, 3, Sub() oMf.MiscButton.PerformClick())
+        Picks(4003, oAar, 2, 3, Sub() oMf.MasterCallToolButton.PerformClick())
         InDialog(Of InitialValuesForm)(Function(f) f.LocalSheet.Visible,
             Sub(f)
                 f.SettingsTabs.SelectedIndex = 3                                '印刷書類文, 請求書
