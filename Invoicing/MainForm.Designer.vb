@@ -71,8 +71,8 @@ Partial Public Class MainForm
     Friend WithEvents MasterRegisterToolButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents MasterEditToolButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator09 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents InitializeButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents PrintButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents InitialValuesToolButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PrintSettingsToolButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents LeftExpandPanel As GrapeCity.Win.Containers.GcContainer
     Friend WithEvents MainSheet As GrapeCity.Win.ElTabelleSheet.Sheet
@@ -201,8 +201,8 @@ Partial Public Class MainForm
     Friend WithEvents SettingsHeaderMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator40 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents SettingsPrintMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SettingsUclSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents SettingsUclMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingsClearLockWarningsSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SettingsClearLockWarningsMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpContentsMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator42 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents HelpSiteMenu As System.Windows.Forms.ToolStripMenuItem
@@ -276,8 +276,8 @@ Partial Public Class MainForm
     Friend WithEvents HelpExeFolderMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpUserRegistrationMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator41 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents EsbMitMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents EsbKakMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingsPersonalSealMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingsCompanySealMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator45 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents HelpDataCapacityMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BtnCst1 As System.Windows.Forms.Button

@@ -152,11 +152,11 @@ Partial Class MainForm
         Me.SettingsPrintMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuPwdSeparator = New System.Windows.Forms.ToolStripSeparator()
         Me.MenuPwdItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.SettingsUclSeparator = New System.Windows.Forms.ToolStripSeparator()
-        Me.SettingsUclMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SettingsClearLockWarningsSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.SettingsClearLockWarningsMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator41 = New System.Windows.Forms.ToolStripSeparator()
-        Me.EsbMitMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.EsbKakMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SettingsPersonalSealMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SettingsCompanySealMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PnlTop1 = New System.Windows.Forms.Panel()
         Me.GridContainer = New GrapeCity.Win.Containers.GcContainer()
         Me.SheetGrid = New GrapeCity.Win.ElTabelleSheet.Sheet()
@@ -236,8 +236,8 @@ Partial Class MainForm
         Me.MasterRegisterToolButton = New System.Windows.Forms.ToolStripButton()
         Me.MasterEditToolButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator09 = New System.Windows.Forms.ToolStripSeparator()
-        Me.InitializeButton = New System.Windows.Forms.ToolStripButton()
-        Me.PrintButton = New System.Windows.Forms.ToolStripButton()
+        Me.InitialValuesToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.PrintSettingsToolButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator10 = New System.Windows.Forms.ToolStripSeparator()
         Me.LeftExpandPanel = New GrapeCity.Win.Containers.GcContainer()
         Me.BtnCst1 = New System.Windows.Forms.Button()
@@ -1313,7 +1313,7 @@ Partial Class MainForm
         '
         'SettingsMenu
         '
-        Me.SettingsMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SettingsInitMenu, Me.ToolStripSeparator36, Me.SettingsHeaderMenu, Me.ToolStripSeparator40, Me.SettingsPrintMenu, Me.MenuPwdSeparator, Me.MenuPwdItem, Me.SettingsUclSeparator, Me.SettingsUclMenu, Me.ToolStripSeparator41, Me.EsbMitMenuItem, Me.EsbKakMenuItem})
+        Me.SettingsMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SettingsInitMenu, Me.ToolStripSeparator36, Me.SettingsHeaderMenu, Me.ToolStripSeparator40, Me.SettingsPrintMenu, Me.MenuPwdSeparator, Me.MenuPwdItem, Me.SettingsClearLockWarningsSeparator, Me.SettingsClearLockWarningsMenu, Me.ToolStripSeparator41, Me.SettingsPersonalSealMenuItem, Me.SettingsCompanySealMenuItem})
         Me.SettingsMenu.Name = "MnuS"
         Me.SettingsMenu.Size = New System.Drawing.Size(62, 22)
         Me.SettingsMenu.Text = "設定(&S)"
@@ -1365,37 +1365,37 @@ Partial Class MainForm
         Me.MenuPwdItem.Size = New System.Drawing.Size(208, 22)
         Me.MenuPwdItem.Text = "簡易パスワード設定(&W)"
         '
-        'SettingsUclSeparator
+        'SettingsClearLockWarningsSeparator
         '
-        Me.SettingsUclSeparator.Name = "MnuSepUcl"
-        Me.SettingsUclSeparator.Size = New System.Drawing.Size(205, 6)
+        Me.SettingsClearLockWarningsSeparator.Name = "MnuSepUcl"
+        Me.SettingsClearLockWarningsSeparator.Size = New System.Drawing.Size(205, 6)
         '
-        'SettingsUclMenu
+        'SettingsClearLockWarningsMenu
         '
-        Me.SettingsUclMenu.Image = CType(resources.GetObject("MnuSUcl.Image"), System.Drawing.Image)
-        Me.SettingsUclMenu.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.SettingsUclMenu.Name = "MnuSUcl"
-        Me.SettingsUclMenu.Size = New System.Drawing.Size(208, 22)
-        Me.SettingsUclMenu.Text = "排他警告全クリア(&C)"
+        Me.SettingsClearLockWarningsMenu.Image = CType(resources.GetObject("MnuSUcl.Image"), System.Drawing.Image)
+        Me.SettingsClearLockWarningsMenu.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.SettingsClearLockWarningsMenu.Name = "MnuSUcl"
+        Me.SettingsClearLockWarningsMenu.Size = New System.Drawing.Size(208, 22)
+        Me.SettingsClearLockWarningsMenu.Text = "排他警告全クリア(&C)"
         '
         'ToolStripSeparator41
         '
         Me.ToolStripSeparator41.Name = "ToolStripSeparator41"
         Me.ToolStripSeparator41.Size = New System.Drawing.Size(205, 6)
         '
-        'EsbMitMenuItem
+        'SettingsPersonalSealMenuItem
         '
-        Me.EsbMitMenuItem.Image = CType(resources.GetObject("MnuSEsbM.Image"), System.Drawing.Image)
-        Me.EsbMitMenuItem.Name = "MnuSEsbM"
-        Me.EsbMitMenuItem.Size = New System.Drawing.Size(208, 22)
-        Me.EsbMitMenuItem.Text = "『電子印鑑番』認印作成"
+        Me.SettingsPersonalSealMenuItem.Image = CType(resources.GetObject("MnuSEsbM.Image"), System.Drawing.Image)
+        Me.SettingsPersonalSealMenuItem.Name = "MnuSEsbM"
+        Me.SettingsPersonalSealMenuItem.Size = New System.Drawing.Size(208, 22)
+        Me.SettingsPersonalSealMenuItem.Text = "『電子印鑑番』認印作成"
         '
-        'EsbKakMenuItem
+        'SettingsCompanySealMenuItem
         '
-        Me.EsbKakMenuItem.Image = CType(resources.GetObject("MnuSEsbK.Image"), System.Drawing.Image)
-        Me.EsbKakMenuItem.Name = "MnuSEsbK"
-        Me.EsbKakMenuItem.Size = New System.Drawing.Size(208, 22)
-        Me.EsbKakMenuItem.Text = "『電子印鑑番』角印作成"
+        Me.SettingsCompanySealMenuItem.Image = CType(resources.GetObject("MnuSEsbK.Image"), System.Drawing.Image)
+        Me.SettingsCompanySealMenuItem.Name = "MnuSEsbK"
+        Me.SettingsCompanySealMenuItem.Size = New System.Drawing.Size(208, 22)
+        Me.SettingsCompanySealMenuItem.Text = "『電子印鑑番』角印作成"
         '
         'PnlTop1
         '
@@ -1845,7 +1845,7 @@ Partial Class MainForm
         Me.ToolBar.AutoSize = False
         Me.ToolBar.BackColor = System.Drawing.Color.Lavender
         Me.ToolBar.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.ToolBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SaveToolButton, Me.ToolStripSeparator01, Me.PrintToolButton, Me.PrintPreviewToolButton, Me.TolPdf, Me.ToolStripSeparator02, Me.FileNewToolButton, Me.ToolStripSeparator03, Me.FileCopyToolButton, Me.FileMoveToolButton, Me.FileDeleteToolButton, Me.ToolStripSeparator04, Me.FileMultiSplitButton, Me.ToolStripSeparator05, Me.CutToolButton, Me.CopyToolButton, Me.PasteToolButton, Me.toolStripSeparator06, Me.FindToolButton, Me.FindNextToolButton, Me.ToolStripSeparator07, Me.GroupInfoToolButton, Me.PageTotalToolButton, Me.ToolStripSeparator08, Me.MasterCallToolButton, Me.MasterRegisterToolButton, Me.MasterEditToolButton, Me.ToolStripSeparator09, Me.InitializeButton, Me.PrintButton, Me.ToolStripSeparator10})
+        Me.ToolBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SaveToolButton, Me.ToolStripSeparator01, Me.PrintToolButton, Me.PrintPreviewToolButton, Me.TolPdf, Me.ToolStripSeparator02, Me.FileNewToolButton, Me.ToolStripSeparator03, Me.FileCopyToolButton, Me.FileMoveToolButton, Me.FileDeleteToolButton, Me.ToolStripSeparator04, Me.FileMultiSplitButton, Me.ToolStripSeparator05, Me.CutToolButton, Me.CopyToolButton, Me.PasteToolButton, Me.toolStripSeparator06, Me.FindToolButton, Me.FindNextToolButton, Me.ToolStripSeparator07, Me.GroupInfoToolButton, Me.PageTotalToolButton, Me.ToolStripSeparator08, Me.MasterCallToolButton, Me.MasterRegisterToolButton, Me.MasterEditToolButton, Me.ToolStripSeparator09, Me.InitialValuesToolButton, Me.PrintSettingsToolButton, Me.ToolStripSeparator10})
         Me.ToolBar.Location = New System.Drawing.Point(0, 0)
         Me.ToolBar.Name = "TolAaa1"
         Me.ToolBar.Padding = New System.Windows.Forms.Padding(0)
@@ -2112,25 +2112,25 @@ Partial Class MainForm
         Me.ToolStripSeparator09.Name = "ToolStripSeparator09"
         Me.ToolStripSeparator09.Size = New System.Drawing.Size(6, 43)
         '
-        'InitializeButton
+        'InitialValuesToolButton
         '
-        Me.InitializeButton.Image = CType(resources.GetObject("TolIni.Image"), System.Drawing.Image)
-        Me.InitializeButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.InitializeButton.Name = "TolIni"
-        Me.InitializeButton.Size = New System.Drawing.Size(36, 40)
-        Me.InitializeButton.Text = "初設"
-        Me.InitializeButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.InitializeButton.ToolTipText = "初期値設定"
+        Me.InitialValuesToolButton.Image = CType(resources.GetObject("TolIni.Image"), System.Drawing.Image)
+        Me.InitialValuesToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.InitialValuesToolButton.Name = "TolIni"
+        Me.InitialValuesToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.InitialValuesToolButton.Text = "初設"
+        Me.InitialValuesToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.InitialValuesToolButton.ToolTipText = "初期値設定"
         '
-        'PrintButton
+        'PrintSettingsToolButton
         '
-        Me.PrintButton.Image = CType(resources.GetObject("TolPrs.Image"), System.Drawing.Image)
-        Me.PrintButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.PrintButton.Name = "TolPrs"
-        Me.PrintButton.Size = New System.Drawing.Size(36, 40)
-        Me.PrintButton.Text = "印設"
-        Me.PrintButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.PrintButton.ToolTipText = "印刷値設定"
+        Me.PrintSettingsToolButton.Image = CType(resources.GetObject("TolPrs.Image"), System.Drawing.Image)
+        Me.PrintSettingsToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.PrintSettingsToolButton.Name = "TolPrs"
+        Me.PrintSettingsToolButton.Size = New System.Drawing.Size(36, 40)
+        Me.PrintSettingsToolButton.Text = "印設"
+        Me.PrintSettingsToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.PrintSettingsToolButton.ToolTipText = "印刷値設定"
         '
         'ToolStripSeparator10
         '

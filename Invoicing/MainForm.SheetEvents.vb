@@ -430,7 +430,7 @@ Partial Public Class MainForm
 
         SettingsHeaderMenu.Enabled = (o1Aas)
         MenuPwdItem.Enabled = (o1Aas)
-        SettingsUclMenu.Enabled = (o1Aas)
+        SettingsClearLockWarningsMenu.Enabled = (o1Aas)
         ' The About menu depends on the application kind, not the screen. It is on only when
         ' nKndApp is 1 or 2.
         Select Case AppConfig.o1App.nKndApp

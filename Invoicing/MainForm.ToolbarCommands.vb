@@ -41,13 +41,13 @@ Partial Public Class MainForm
         ToolStripSeparator41.Visible = False
         ' These items are hidden for every customer and shown again only in the matching case
         ' below.
-        EsbMitMenuItem.Visible = False
-        EsbKakMenuItem.Visible = False
+        SettingsPersonalSealMenuItem.Visible = False
+        SettingsCompanySealMenuItem.Visible = False
         Select Case CustomerName
             Case "ミドリ商会"
                 ToolStripSeparator41.Visible = True
-                EsbMitMenuItem.Visible = True
-                EsbKakMenuItem.Visible = True
+                SettingsPersonalSealMenuItem.Visible = True
+                SettingsCompanySealMenuItem.Visible = True
             Case "株式会社ひかり工業"
                 'Z06 201701更新
                 Call aXta_IniStr(Color.Transparent, Color.Transparent, Color.Navy)
@@ -287,8 +287,8 @@ Partial Public Class MainForm
         MenuPwdSeparator.Visible = Features.bPwd
         MenuPwdItem.Visible = Features.bPwd
         'ユニークキー
-        SettingsUclSeparator.Visible = Features.bUnique
-        SettingsUclMenu.Visible = Features.bUnique
+        SettingsClearLockWarningsSeparator.Visible = Features.bUnique
+        SettingsClearLockWarningsMenu.Visible = Features.bUnique
         'ログインユーザ
         HelpNotifyMenu.Visible = o1App.UserCount > 1
         'TOOLBAR

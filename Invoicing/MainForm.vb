@@ -404,13 +404,13 @@ Partial Public Class MainForm
 
     '設定メニュー'
 
-    Private Sub MnuSEsbK_Click(sender As Object, e As EventArgs) Handles EsbKakMenuItem.Click
+    Private Sub MnuSEsbK_Click(sender As Object, e As EventArgs) Handles SettingsCompanySealMenuItem.Click
         ' Both settings items open the same "esb" screen. The second argument ("kak" or "mit")
         ' selects which variant it shows.
         ShowScreen("esb", "kak") : Exit Sub
     End Sub
 
-    Private Sub MnuSEsbM_Click(sender As Object, e As EventArgs) Handles EsbMitMenuItem.Click
+    Private Sub MnuSEsbM_Click(sender As Object, e As EventArgs) Handles SettingsPersonalSealMenuItem.Click
         ShowScreen("esb", "mit") : Exit Sub
     End Sub
 
@@ -432,7 +432,7 @@ Partial Public Class MainForm
         b0Dmy = HandlePassword("sve") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuSUcl_Click(sender As Object, e As EventArgs) Handles SettingsUclMenu.Click
+    Private Sub MnuSUcl_Click(sender As Object, e As EventArgs) Handles SettingsClearLockWarningsMenu.Click
         'データ複製
         b0Dmy = ProcessUnique(4, "", 0) : RestoreActiveFocus() : Exit Sub
     End Sub
@@ -655,7 +655,7 @@ Partial Public Class MainForm
         ShowScreen("grj1", "") : RestoreActiveFocus()
     End Sub
 
-    Private Sub TolIni_Click(sender As Object, e As EventArgs) Handles InitializeButton.Click
+    Private Sub TolIni_Click(sender As Object, e As EventArgs) Handles InitialValuesToolButton.Click
         ShowScreen("ini1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -698,7 +698,7 @@ Partial Public Class MainForm
         RemarksPageAction("pst") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolPrs_Click(sender As Object, e As EventArgs) Handles PrintButton.Click
+    Private Sub TolPrs_Click(sender As Object, e As EventArgs) Handles PrintSettingsToolButton.Click
         ShowScreen("prs1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 

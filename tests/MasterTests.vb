@@ -375,7 +375,7 @@ Public Class MasterTests
                 f.SettingsTabs.SelectedIndex = 3                                '印刷書類文, 請求書
                 f.DocumentTabs.SelectedIndex = 3
                 Picks(2143, f.DocumentSheet, 4, 5, Sub() Press(f.DocumentSheet, 10, 5))
-            End Sub, Sub() oMf.InitializeButton.PerformClick())
+            End Sub, Sub() oMf.InitialValuesToolButton.PerformClick())
         BillingLoader.CurrentBill.nKnd = 1                                      'a new one, as StartBilling(1) opens it
         InDialog(Of CombinedInvoiceForm)(Function(f) f.SelectionSheet.Visible,
             Sub(f)

@@ -348,7 +348,7 @@ Public Class SettingsTests
             oMf.HelpContentsMenu.PerformClick()
             ' This customer's 角印作成 starts esb1.exe beside the program with /kak; the program goes on.
             Dim qEsb = Beside("esb1.exe")
-            oMf.EsbKakMenuItem.PerformClick()
+            oMf.SettingsCompanySealMenuItem.PerformClick()
             Dim nIds = Running(qEsb & vbNullChar & "/kak")
             For Each nId In nIds
                 Process.GetProcessById(nId).Kill()
