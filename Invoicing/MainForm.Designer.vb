@@ -137,11 +137,11 @@ Partial Public Class MainForm
     Friend WithEvents UtilityMasterRegisterMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UtilityMasterEditMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents NumberSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents UtilityBookmarkMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents UtilityNotebookMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilitySimpleNumberingMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilitySerialNumberingMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSepZip As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents UtilityZipAddMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents UtilityZipExtractMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilityZipToAddressMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilityAddressToZipMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents UtilityCustomerCallMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UtilityCustomerRegisterMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -150,11 +150,11 @@ Partial Public Class MainForm
     Friend WithEvents UtilityMailMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UtilityBrowseMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents UtilityDataSetMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents UtilityDataCopyMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilitySetAllDatesMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilityClearAllDatesMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TankSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents UtilityTankMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents UtilityMailExportMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilityOwnMailerMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MarkFirstMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MarkJumpBackMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MarkPreviousMenuItem As System.Windows.Forms.ToolStripMenuItem

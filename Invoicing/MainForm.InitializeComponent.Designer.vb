@@ -88,22 +88,22 @@ Partial Class MainForm
         Me.UtilityMasterRegisterMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UtilityMasterEditMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.NumberSeparator = New System.Windows.Forms.ToolStripSeparator()
-        Me.UtilityBookmarkMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.UtilityNotebookMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilitySimpleNumberingMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilitySerialNumberingMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSepZip = New System.Windows.Forms.ToolStripSeparator()
-        Me.UtilityZipAddMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.UtilityZipExtractMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityZipToAddressMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityAddressToZipMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator28 = New System.Windows.Forms.ToolStripSeparator()
         Me.UtilityCustomerCallMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UtilityCustomerRegisterMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UtilityCustomerEditMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator29 = New System.Windows.Forms.ToolStripSeparator()
         Me.UtilityMailMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.UtilityMailExportMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityOwnMailerMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UtilityBrowseMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator30 = New System.Windows.Forms.ToolStripSeparator()
-        Me.UtilityDataSetMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.UtilityDataCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilitySetAllDatesMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityClearAllDatesMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.TankSeparator = New System.Windows.Forms.ToolStripSeparator()
         Me.UtilityTankMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MoveMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -845,7 +845,7 @@ Partial Class MainForm
         '
         'UtilityMenu
         '
-        Me.UtilityMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuUBipItem, Me.MenuUBiiItem, Me.MenuBilSeparator, Me.UtilityMasterCallMenuItem, Me.UtilityMasterRegisterMenuItem, Me.UtilityMasterEditMenuItem, Me.NumberSeparator, Me.UtilityBookmarkMenuItem, Me.UtilityNotebookMenuItem, Me.MnuSepZip, Me.UtilityZipAddMenuItem, Me.UtilityZipExtractMenuItem, Me.ToolStripSeparator28, Me.UtilityCustomerCallMenuItem, Me.UtilityCustomerRegisterMenuItem, Me.UtilityCustomerEditMenuItem, Me.ToolStripSeparator29, Me.UtilityMailMenuItem, Me.UtilityMailExportMenuItem, Me.UtilityBrowseMenuItem, Me.ToolStripSeparator30, Me.UtilityDataSetMenuItem, Me.UtilityDataCopyMenuItem, Me.TankSeparator, Me.UtilityTankMenuItem})
+        Me.UtilityMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuUBipItem, Me.MenuUBiiItem, Me.MenuBilSeparator, Me.UtilityMasterCallMenuItem, Me.UtilityMasterRegisterMenuItem, Me.UtilityMasterEditMenuItem, Me.NumberSeparator, Me.UtilitySimpleNumberingMenuItem, Me.UtilitySerialNumberingMenuItem, Me.MnuSepZip, Me.UtilityZipToAddressMenuItem, Me.UtilityAddressToZipMenuItem, Me.ToolStripSeparator28, Me.UtilityCustomerCallMenuItem, Me.UtilityCustomerRegisterMenuItem, Me.UtilityCustomerEditMenuItem, Me.ToolStripSeparator29, Me.UtilityMailMenuItem, Me.UtilityOwnMailerMenuItem, Me.UtilityBrowseMenuItem, Me.ToolStripSeparator30, Me.UtilitySetAllDatesMenuItem, Me.UtilityClearAllDatesMenuItem, Me.TankSeparator, Me.UtilityTankMenuItem})
         Me.UtilityMenu.Name = "MnuU"
         Me.UtilityMenu.Size = New System.Drawing.Size(63, 22)
         Me.UtilityMenu.Text = "機能(&U)"
@@ -903,44 +903,44 @@ Partial Class MainForm
         Me.NumberSeparator.Name = "MnuSepNbr"
         Me.NumberSeparator.Size = New System.Drawing.Size(258, 6)
         '
-        'UtilityBookmarkMenuItem
+        'UtilitySimpleNumberingMenuItem
         '
-        Me.UtilityBookmarkMenuItem.Image = CType(resources.GetObject("MnuUNbk.Image"), System.Drawing.Image)
-        Me.UtilityBookmarkMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.UtilityBookmarkMenuItem.Name = "MnuUNbk"
-        Me.UtilityBookmarkMenuItem.Size = New System.Drawing.Size(261, 22)
-        Me.UtilityBookmarkMenuItem.Text = "簡易自動連番(&K)"
+        Me.UtilitySimpleNumberingMenuItem.Image = CType(resources.GetObject("MnuUNbk.Image"), System.Drawing.Image)
+        Me.UtilitySimpleNumberingMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilitySimpleNumberingMenuItem.Name = "MnuUNbk"
+        Me.UtilitySimpleNumberingMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilitySimpleNumberingMenuItem.Text = "簡易自動連番(&K)"
         '
-        'UtilityNotebookMenuItem
+        'UtilitySerialNumberingMenuItem
         '
-        Me.UtilityNotebookMenuItem.Image = CType(resources.GetObject("MnuUNbt.Image"), System.Drawing.Image)
-        Me.UtilityNotebookMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.UtilityNotebookMenuItem.Name = "MnuUNbt"
-        Me.UtilityNotebookMenuItem.Size = New System.Drawing.Size(261, 22)
-        Me.UtilityNotebookMenuItem.Text = "通し自動連番(&T)"
+        Me.UtilitySerialNumberingMenuItem.Image = CType(resources.GetObject("MnuUNbt.Image"), System.Drawing.Image)
+        Me.UtilitySerialNumberingMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilitySerialNumberingMenuItem.Name = "MnuUNbt"
+        Me.UtilitySerialNumberingMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilitySerialNumberingMenuItem.Text = "通し自動連番(&T)"
         '
         'MnuSepZip
         '
         Me.MnuSepZip.Name = "MnuSepZip"
         Me.MnuSepZip.Size = New System.Drawing.Size(258, 6)
         '
-        'UtilityZipAddMenuItem
+        'UtilityZipToAddressMenuItem
         '
-        Me.UtilityZipAddMenuItem.Image = CType(resources.GetObject("MnuUZpa.Image"), System.Drawing.Image)
-        Me.UtilityZipAddMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.UtilityZipAddMenuItem.Name = "MnuUZpa"
-        Me.UtilityZipAddMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F5), System.Windows.Forms.Keys)
-        Me.UtilityZipAddMenuItem.Size = New System.Drawing.Size(261, 22)
-        Me.UtilityZipAddMenuItem.Text = "郵便番号→住所変換(&Z)"
+        Me.UtilityZipToAddressMenuItem.Image = CType(resources.GetObject("MnuUZpa.Image"), System.Drawing.Image)
+        Me.UtilityZipToAddressMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityZipToAddressMenuItem.Name = "MnuUZpa"
+        Me.UtilityZipToAddressMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F5), System.Windows.Forms.Keys)
+        Me.UtilityZipToAddressMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityZipToAddressMenuItem.Text = "郵便番号→住所変換(&Z)"
         '
-        'UtilityZipExtractMenuItem
+        'UtilityAddressToZipMenuItem
         '
-        Me.UtilityZipExtractMenuItem.Image = CType(resources.GetObject("MnuUZpz.Image"), System.Drawing.Image)
-        Me.UtilityZipExtractMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.UtilityZipExtractMenuItem.Name = "MnuUZpz"
-        Me.UtilityZipExtractMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.F5), System.Windows.Forms.Keys)
-        Me.UtilityZipExtractMenuItem.Size = New System.Drawing.Size(261, 22)
-        Me.UtilityZipExtractMenuItem.Text = "住所→郵便番号変換(&A)"
+        Me.UtilityAddressToZipMenuItem.Image = CType(resources.GetObject("MnuUZpz.Image"), System.Drawing.Image)
+        Me.UtilityAddressToZipMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityAddressToZipMenuItem.Name = "MnuUZpz"
+        Me.UtilityAddressToZipMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.F5), System.Windows.Forms.Keys)
+        Me.UtilityAddressToZipMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityAddressToZipMenuItem.Text = "住所→郵便番号変換(&A)"
         '
         'ToolStripSeparator28
         '
@@ -984,13 +984,13 @@ Partial Class MainForm
         Me.UtilityMailMenuItem.Size = New System.Drawing.Size(261, 22)
         Me.UtilityMailMenuItem.Text = "メーラ起動(&M)"
         '
-        'UtilityMailExportMenuItem
+        'UtilityOwnMailerMenuItem
         '
-        Me.UtilityMailExportMenuItem.Image = CType(resources.GetObject("MnuUMlx.Image"), System.Drawing.Image)
-        Me.UtilityMailExportMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.UtilityMailExportMenuItem.Name = "MnuUMlx"
-        Me.UtilityMailExportMenuItem.Size = New System.Drawing.Size(261, 22)
-        Me.UtilityMailExportMenuItem.Text = "独自メーラ起動(&U)"
+        Me.UtilityOwnMailerMenuItem.Image = CType(resources.GetObject("MnuUMlx.Image"), System.Drawing.Image)
+        Me.UtilityOwnMailerMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityOwnMailerMenuItem.Name = "MnuUMlx"
+        Me.UtilityOwnMailerMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityOwnMailerMenuItem.Text = "独自メーラ起動(&U)"
         '
         'UtilityBrowseMenuItem
         '
@@ -1005,21 +1005,21 @@ Partial Class MainForm
         Me.ToolStripSeparator30.Name = "ToolStripSeparator30"
         Me.ToolStripSeparator30.Size = New System.Drawing.Size(258, 6)
         '
-        'UtilityDataSetMenuItem
+        'UtilitySetAllDatesMenuItem
         '
-        Me.UtilityDataSetMenuItem.Image = CType(resources.GetObject("MnuUDts.Image"), System.Drawing.Image)
-        Me.UtilityDataSetMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.UtilityDataSetMenuItem.Name = "MnuUDts"
-        Me.UtilityDataSetMenuItem.Size = New System.Drawing.Size(261, 22)
-        Me.UtilityDataSetMenuItem.Text = "日付全設定(&D)"
+        Me.UtilitySetAllDatesMenuItem.Image = CType(resources.GetObject("MnuUDts.Image"), System.Drawing.Image)
+        Me.UtilitySetAllDatesMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilitySetAllDatesMenuItem.Name = "MnuUDts"
+        Me.UtilitySetAllDatesMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilitySetAllDatesMenuItem.Text = "日付全設定(&D)"
         '
-        'UtilityDataCopyMenuItem
+        'UtilityClearAllDatesMenuItem
         '
-        Me.UtilityDataCopyMenuItem.Image = CType(resources.GetObject("MnuUDtc.Image"), System.Drawing.Image)
-        Me.UtilityDataCopyMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.UtilityDataCopyMenuItem.Name = "MnuUDtc"
-        Me.UtilityDataCopyMenuItem.Size = New System.Drawing.Size(261, 22)
-        Me.UtilityDataCopyMenuItem.Text = "日付全消去(&L)"
+        Me.UtilityClearAllDatesMenuItem.Image = CType(resources.GetObject("MnuUDtc.Image"), System.Drawing.Image)
+        Me.UtilityClearAllDatesMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityClearAllDatesMenuItem.Name = "MnuUDtc"
+        Me.UtilityClearAllDatesMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityClearAllDatesMenuItem.Text = "日付全消去(&L)"
         '
         'TankSeparator
         '

@@ -257,20 +257,20 @@ Partial Public Class MainForm
         EditClearMenu.Visible = Features.bAarPge
         'Aao内訳
         NumberSeparator.Visible = Features.bNbx
-        UtilityBookmarkMenuItem.Visible = Features.bNbx
-        UtilityNotebookMenuItem.Visible = Features.bNbx
+        UtilitySimpleNumberingMenuItem.Visible = Features.bNbx
+        UtilitySerialNumberingMenuItem.Visible = Features.bNbx
         '単票
         MenuUBipItem.Visible = Features.bBil
         MenuUBiiItem.Visible = Features.bBil
         MenuBilSeparator.Visible = Features.bBil
         '郵便番号
         MnuSepZip.Visible = Features.bZipAdr
-        UtilityZipAddMenuItem.Visible = Features.bZipAdr
-        UtilityZipExtractMenuItem.Visible = Features.bZipAdr
+        UtilityZipToAddressMenuItem.Visible = Features.bZipAdr
+        UtilityAddressToZipMenuItem.Visible = Features.bZipAdr
         '封筒印刷
         UtilityMailMenuItem.Visible = Features.bMal
         'Excel返し
-        UtilityMailExportMenuItem.Visible = Features.bMlx
+        UtilityOwnMailerMenuItem.Visible = Features.bMlx
         'タンク
         TankSeparator.Visible = Features.bTnk
         UtilityTankMenuItem.Visible = Features.bTnk

@@ -452,11 +452,11 @@ Partial Public Class MainForm
         LaunchBrowser() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUDtc_Click(sender As Object, e As EventArgs) Handles UtilityDataCopyMenuItem.Click
+    Private Sub MnuUDtc_Click(sender As Object, e As EventArgs) Handles UtilityClearAllDatesMenuItem.Click
         aZzc_DteAll(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUDts_Click(sender As Object, e As EventArgs) Handles UtilityDataSetMenuItem.Click
+    Private Sub MnuUDts_Click(sender As Object, e As EventArgs) Handles UtilitySetAllDatesMenuItem.Click
         aZzc_DteAll(1) : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -477,7 +477,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub MnuUMlx_Click(sender As Object, e As EventArgs) Handles UtilityMailExportMenuItem.Click
+    Private Sub MnuUMlx_Click(sender As Object, e As EventArgs) Handles UtilityOwnMailerMenuItem.Click
         LaunchMailer() : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -494,10 +494,10 @@ Partial Public Class MainForm
         RunMasterAction(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUNbk_Click(sender As Object, e As EventArgs) Handles UtilityBookmarkMenuItem.Click
+    Private Sub MnuUNbk_Click(sender As Object, e As EventArgs) Handles UtilitySimpleNumberingMenuItem.Click
         AssignAutoNumber(1) : RestoreActiveFocus() : Exit Sub
     End Sub
-    Private Sub MnuUNbt_Click(sender As Object, e As EventArgs) Handles UtilityNotebookMenuItem.Click
+    Private Sub MnuUNbt_Click(sender As Object, e As EventArgs) Handles UtilitySerialNumberingMenuItem.Click
         AssignAutoNumber(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -505,10 +505,10 @@ Partial Public Class MainForm
         ApplyTaxToRows() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUZpa_Click(sender As Object, e As EventArgs) Handles UtilityZipAddMenuItem.Click
+    Private Sub MnuUZpa_Click(sender As Object, e As EventArgs) Handles UtilityZipToAddressMenuItem.Click
         aZzc_ZipAdr(1) : RestoreActiveFocus() : Exit Sub
     End Sub
-    Private Sub MnuUZpz_Click(sender As Object, e As EventArgs) Handles UtilityZipExtractMenuItem.Click
+    Private Sub MnuUZpz_Click(sender As Object, e As EventArgs) Handles UtilityAddressToZipMenuItem.Click
         aZzc_ZipAdr(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 

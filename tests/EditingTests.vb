@@ -229,16 +229,16 @@ Public Class EditingTests
         Dim Dts = Function() Enumerable.Range(1, oAao.DocumentTabs.TabCount).Select(Function(c) SheetHelper.qXta_Get(oAao.ItemSheet, c, 1, 1, True)).ToArray()
         DialogAnswerer.Reset()
         DialogAnswerer.Answer("ＯＫ", "ＯＫ", "ＯＫ", "ＯＫ")
-        oMf.UtilityDataCopyMenuItem.PerformClick()                             '日付全消去
-        oMf.UtilityDataSetMenuItem.PerformClick()                              '日付全設定 without a date
+        oMf.UtilityClearAllDatesMenuItem.PerformClick()                             '日付全消去
+        oMf.UtilitySetAllDatesMenuItem.PerformClick()                              '日付全設定 without a date
         Assert.Contains("設定する日付がありません", DialogAnswerer.Seen.Last())
         SheetHelper.aXta_SetTxt(oAao.ItemSheet, nTab, 1, "2026/12/15", 1)
         Dim qDte = SheetHelper.qXta_Get(oAao.ItemSheet, nTab, 1, 1, True)
         Assert.NotEqual("", qDte)
-        oMf.UtilityDataSetMenuItem.PerformClick()
+        oMf.UtilitySetAllDatesMenuItem.PerformClick()
         Assert.Equal(9, oAao.DocumentTabs.TabCount)
         Assert.All(Dts(), Sub(q) Assert.Equal(qDte, q))
-        oMf.UtilityDataCopyMenuItem.PerformClick()
+        oMf.UtilityClearAllDatesMenuItem.PerformClick()
         Assert.All(Dts(), Sub(q) Assert.Equal("", q))
         Assert.Equal(0, DialogAnswerer.Pending)
     End Sub
@@ -256,11 +256,11 @@ Public Class EditingTests
         SheetHelper.aXta_SetTxt(oAao, 1, 1, "", 1)
         DialogAnswerer.Reset()
         DialogAnswerer.Answer("ＯＫ")
-        oMf.UtilityBookmarkMenuItem.PerformClick()
+        oMf.UtilitySimpleNumberingMenuItem.PerformClick()
         Assert.Equal("ｚｚ-0100", SheetHelper.qXta_Get(oAao, 1, 1, 1, True))
         SheetHelper.aXta_SetTxt(oAao, 1, 1, "", 1)
         DialogAnswerer.Answer("ＯＫ")
-        oMf.UtilityNotebookMenuItem.PerformClick()
+        oMf.UtilitySerialNumberingMenuItem.PerformClick()
         Assert.Equal("ｚｚ-0100", SheetHelper.qXta_Get(oAao, 1, 1, 1, True))
         Assert.Equal(2, DialogAnswerer.Seen.Count)
     End Sub
@@ -448,7 +448,7 @@ Public Class EditingTests
         Dim qAdr = SheetHelper.qXta_Get(ScreenRouter.OptionsForm.DetailSheet, 1, 3, 1, False)
         DialogAnswerer.Reset()
         DialogAnswerer.Answer("ＯＫ")
-        oMf.UtilityZipAddMenuItem.PerformClick()
+        oMf.UtilityZipToAddressMenuItem.PerformClick()
         Assert.Contains("郵便番号辞書ファイルがないか", String.Join("", DialogAnswerer.Seen))
         Assert.Equal(qAdr, SheetHelper.qXta_Get(ScreenRouter.OptionsForm.DetailSheet, 1, 3, 1, False))
     End Sub

@@ -191,7 +191,7 @@ Public Class MailTests
                         qChosen = SheetHelper.qXta_Get(f.MessageSheet, 1, 8, 1, False)
                         f.BtnSnd1.PerformClick()
                     End Sub)
-                oMf.UtilityMailExportMenuItem.PerformClick()
+                oMf.UtilityOwnMailerMenuItem.PerformClick()
                 Assert.Equal(qTxt, qChosen)
                 Assert.True(oSmtp.Data IsNot Nothing, String.Join(" // ", DialogAnswerer.Seen))
                 Assert.Contains("送信しました", DialogAnswerer.Seen.Last())
@@ -245,7 +245,7 @@ Public Class MailTests
                 DialogAnswerer.Answer("ＯＫ", "ＯＫ")
                 f.BtnSnd1.PerformClick()
             End Sub)
-        oMf.UtilityMailExportMenuItem.PerformClick()
+        oMf.UtilityOwnMailerMenuItem.PerformClick()
         Try
             Assert.True(bOpen, "the form closed after the refused send")
             Assert.Contains("メール送信エラー", qSeen(2))
