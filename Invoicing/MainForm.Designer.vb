@@ -83,7 +83,7 @@ Partial Public Class MainForm
     Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents TankSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents UnitPriceSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents PageSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents XpnTop1 As GrapeCity.Win.Containers.GcContainer
     Friend WithEvents GroupLabel As System.Windows.Forms.Label
@@ -152,8 +152,8 @@ Partial Public Class MainForm
     Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents UtilitySetAllDatesMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UtilityClearAllDatesMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TankSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents UtilityTankMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UnitPriceSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents UtilityApplyUnitPriceMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UtilityOwnMailerMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MarkFirstMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MarkJumpBackMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -212,7 +212,7 @@ Partial Public Class MainForm
     Friend WithEvents ToolStripSeparator44 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents HelpFolderMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpNotifyMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolbarTankButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarApplyUnitPriceButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents PageSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents EditCopyPageMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EditPastePageMenu As System.Windows.Forms.ToolStripMenuItem
@@ -263,7 +263,7 @@ Partial Public Class MainForm
     Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolbarNxrZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolbarTnkZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarApplyUnitPriceZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolbarPcpZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolbarPpsZButton As System.Windows.Forms.ToolStripButton

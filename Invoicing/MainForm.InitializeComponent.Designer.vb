@@ -104,8 +104,8 @@ Partial Class MainForm
         Me.ToolStripSeparator30 = New System.Windows.Forms.ToolStripSeparator()
         Me.UtilitySetAllDatesMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UtilityClearAllDatesMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.TankSeparator = New System.Windows.Forms.ToolStripSeparator()
-        Me.UtilityTankMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UnitPriceSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.UtilityApplyUnitPriceMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MoveMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.MarkFirstMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MarkJumpBackMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -197,8 +197,8 @@ Partial Class MainForm
         Me.ToolbarNextPageButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator16 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolbarNextRecordButton = New System.Windows.Forms.ToolStripButton()
-        Me.TankSeparator2 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolbarTankButton = New System.Windows.Forms.ToolStripButton()
+        Me.UnitPriceSeparator2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolbarApplyUnitPriceButton = New System.Windows.Forms.ToolStripButton()
         Me.PageSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolbarCopyPageButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarPastePageButton = New System.Windows.Forms.ToolStripButton()
@@ -275,7 +275,7 @@ Partial Class MainForm
         Me.ToolStripSeparator21 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolbarNxrZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator26 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolbarTnkZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarApplyUnitPriceZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator27 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolbarPcpZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarPpsZButton = New System.Windows.Forms.ToolStripButton()
@@ -845,7 +845,7 @@ Partial Class MainForm
         '
         'UtilityMenu
         '
-        Me.UtilityMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuUBipItem, Me.MenuUBiiItem, Me.MenuBilSeparator, Me.UtilityMasterCallMenuItem, Me.UtilityMasterRegisterMenuItem, Me.UtilityMasterEditMenuItem, Me.NumberSeparator, Me.UtilitySimpleNumberingMenuItem, Me.UtilitySerialNumberingMenuItem, Me.MnuSepZip, Me.UtilityZipToAddressMenuItem, Me.UtilityAddressToZipMenuItem, Me.ToolStripSeparator28, Me.UtilityCustomerCallMenuItem, Me.UtilityCustomerRegisterMenuItem, Me.UtilityCustomerEditMenuItem, Me.ToolStripSeparator29, Me.UtilityMailMenuItem, Me.UtilityOwnMailerMenuItem, Me.UtilityBrowseMenuItem, Me.ToolStripSeparator30, Me.UtilitySetAllDatesMenuItem, Me.UtilityClearAllDatesMenuItem, Me.TankSeparator, Me.UtilityTankMenuItem})
+        Me.UtilityMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuUBipItem, Me.MenuUBiiItem, Me.MenuBilSeparator, Me.UtilityMasterCallMenuItem, Me.UtilityMasterRegisterMenuItem, Me.UtilityMasterEditMenuItem, Me.NumberSeparator, Me.UtilitySimpleNumberingMenuItem, Me.UtilitySerialNumberingMenuItem, Me.MnuSepZip, Me.UtilityZipToAddressMenuItem, Me.UtilityAddressToZipMenuItem, Me.ToolStripSeparator28, Me.UtilityCustomerCallMenuItem, Me.UtilityCustomerRegisterMenuItem, Me.UtilityCustomerEditMenuItem, Me.ToolStripSeparator29, Me.UtilityMailMenuItem, Me.UtilityOwnMailerMenuItem, Me.UtilityBrowseMenuItem, Me.ToolStripSeparator30, Me.UtilitySetAllDatesMenuItem, Me.UtilityClearAllDatesMenuItem, Me.UnitPriceSeparator, Me.UtilityApplyUnitPriceMenuItem})
         Me.UtilityMenu.Name = "MnuU"
         Me.UtilityMenu.Size = New System.Drawing.Size(63, 22)
         Me.UtilityMenu.Text = "機能(&U)"
@@ -1021,18 +1021,18 @@ Partial Class MainForm
         Me.UtilityClearAllDatesMenuItem.Size = New System.Drawing.Size(261, 22)
         Me.UtilityClearAllDatesMenuItem.Text = "日付全消去(&L)"
         '
-        'TankSeparator
+        'UnitPriceSeparator
         '
-        Me.TankSeparator.Name = "MnuSepTnk"
-        Me.TankSeparator.Size = New System.Drawing.Size(258, 6)
+        Me.UnitPriceSeparator.Name = "MnuSepTnk"
+        Me.UnitPriceSeparator.Size = New System.Drawing.Size(258, 6)
         '
-        'UtilityTankMenuItem
+        'UtilityApplyUnitPriceMenuItem
         '
-        Me.UtilityTankMenuItem.Image = CType(resources.GetObject("MnuUTnk.Image"), System.Drawing.Image)
-        Me.UtilityTankMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.UtilityTankMenuItem.Name = "MnuUTnk"
-        Me.UtilityTankMenuItem.Size = New System.Drawing.Size(261, 22)
-        Me.UtilityTankMenuItem.Text = "単価反映(&N)"
+        Me.UtilityApplyUnitPriceMenuItem.Image = CType(resources.GetObject("MnuUTnk.Image"), System.Drawing.Image)
+        Me.UtilityApplyUnitPriceMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityApplyUnitPriceMenuItem.Name = "MnuUTnk"
+        Me.UtilityApplyUnitPriceMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityApplyUnitPriceMenuItem.Text = "単価反映(&N)"
         '
         'MoveMenu
         '
@@ -1521,7 +1521,7 @@ Partial Class MainForm
         Me.SecondaryToolStrip.AutoSize = False
         Me.SecondaryToolStrip.BackColor = System.Drawing.Color.Lavender
         Me.SecondaryToolStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.SecondaryToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarBipButton, Me.ToolbarBiiButton, Me.ToolbarBilSeparator, Me.RectangleButton, Me.RecapButton, Me.RepeatButton, Me.ReadLinesButton, Me.ToolbarCloseButton, Me.ToolStripSeparator11, Me.ExtraSplitButton, Me.ToolStripSeparator12, Me.ToolbarNewButton, Me.ToolbarMinimizeButton, Me.ToolbarSaveButton, Me.ToolbarReportSaveButton, Me.ToolbarReportSaveLayoutButton, Me.ToolbarMenuButton, Me.ToolbarZoomButton, Me.ToolbarKeyButton, Me.ToolStripSeparator13, Me.ToolbarReportMaxButton, Me.ToolStripSeparator14, Me.ToolbarNextPageButton, Me.ToolStripSeparator16, Me.ToolbarNextRecordButton, Me.TankSeparator2, Me.ToolbarTankButton, Me.PageSeparator2, Me.ToolbarCopyPageButton, Me.ToolbarPastePageButton, Me.ToolbarPclButton, Me.ToolStripSeparator17})
+        Me.SecondaryToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarBipButton, Me.ToolbarBiiButton, Me.ToolbarBilSeparator, Me.RectangleButton, Me.RecapButton, Me.RepeatButton, Me.ReadLinesButton, Me.ToolbarCloseButton, Me.ToolStripSeparator11, Me.ExtraSplitButton, Me.ToolStripSeparator12, Me.ToolbarNewButton, Me.ToolbarMinimizeButton, Me.ToolbarSaveButton, Me.ToolbarReportSaveButton, Me.ToolbarReportSaveLayoutButton, Me.ToolbarMenuButton, Me.ToolbarZoomButton, Me.ToolbarKeyButton, Me.ToolStripSeparator13, Me.ToolbarReportMaxButton, Me.ToolStripSeparator14, Me.ToolbarNextPageButton, Me.ToolStripSeparator16, Me.ToolbarNextRecordButton, Me.UnitPriceSeparator2, Me.ToolbarApplyUnitPriceButton, Me.PageSeparator2, Me.ToolbarCopyPageButton, Me.ToolbarPastePageButton, Me.ToolbarPclButton, Me.ToolStripSeparator17})
         Me.SecondaryToolStrip.Location = New System.Drawing.Point(0, 43)
         Me.SecondaryToolStrip.Name = "TolAaa2"
         Me.SecondaryToolStrip.Padding = New System.Windows.Forms.Padding(0)
@@ -1785,20 +1785,20 @@ Partial Class MainForm
         Me.ToolbarNextRecordButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         Me.ToolbarNextRecordButton.ToolTipText = "最後の次行に移動"
         '
-        'TankSeparator2
+        'UnitPriceSeparator2
         '
-        Me.TankSeparator2.Name = "TolSepTnk"
-        Me.TankSeparator2.Size = New System.Drawing.Size(6, 43)
+        Me.UnitPriceSeparator2.Name = "TolSepTnk"
+        Me.UnitPriceSeparator2.Size = New System.Drawing.Size(6, 43)
         '
-        'ToolbarTankButton
+        'ToolbarApplyUnitPriceButton
         '
-        Me.ToolbarTankButton.Image = CType(resources.GetObject("TolTnk.Image"), System.Drawing.Image)
-        Me.ToolbarTankButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarTankButton.Name = "TolTnk"
-        Me.ToolbarTankButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarTankButton.Text = "単価"
-        Me.ToolbarTankButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarTankButton.ToolTipText = "単価反映"
+        Me.ToolbarApplyUnitPriceButton.Image = CType(resources.GetObject("TolTnk.Image"), System.Drawing.Image)
+        Me.ToolbarApplyUnitPriceButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarApplyUnitPriceButton.Name = "TolTnk"
+        Me.ToolbarApplyUnitPriceButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarApplyUnitPriceButton.Text = "単価"
+        Me.ToolbarApplyUnitPriceButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarApplyUnitPriceButton.ToolTipText = "単価反映"
         '
         'PageSeparator2
         '
@@ -2199,7 +2199,7 @@ Partial Class MainForm
         Me.MainToolStrip.AutoSize = False
         Me.MainToolStrip.BackColor = System.Drawing.Color.Lavender
         Me.MainToolStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.MainToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarBipZButton, Me.ToolbarBiiZButton, Me.ToolStripSeparator2, Me.ToolbarRctZButton, Me.ToolbarRcpZButton, Me.ToolbarRpsZButton, Me.ToolbarRdlZButton, Me.ToolbarRclZButton, Me.ToolStripSeparator8, Me.ToolbarRxxZSplitButton, Me.ToolStripSeparator18, Me.ToolbarRnoZButton, Me.ToolbarRmiZButton, Me.ToolbarRssZButton, Me.ToolbarRsmZButton, Me.ToolbarRslZButton, Me.ToolbarRmeZButton, Me.ToolbarRzpZButton, Me.ToolbarRklZButton, Me.ToolStripSeparator19, Me.ToolbarRmxZButton, Me.ToolStripSeparator20, Me.ToolbarNxpZButton, Me.ToolStripSeparator21, Me.ToolbarNxrZButton, Me.ToolStripSeparator26, Me.ToolbarTnkZButton, Me.ToolStripSeparator27, Me.ToolbarPcpZButton, Me.ToolbarPpsZButton, Me.ToolbarPclZButton, Me.ToolStripSeparator31, Me.TolRunZ, Me.RusToolButton, Me.ToolStripSeparator33})
+        Me.MainToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarBipZButton, Me.ToolbarBiiZButton, Me.ToolStripSeparator2, Me.ToolbarRctZButton, Me.ToolbarRcpZButton, Me.ToolbarRpsZButton, Me.ToolbarRdlZButton, Me.ToolbarRclZButton, Me.ToolStripSeparator8, Me.ToolbarRxxZSplitButton, Me.ToolStripSeparator18, Me.ToolbarRnoZButton, Me.ToolbarRmiZButton, Me.ToolbarRssZButton, Me.ToolbarRsmZButton, Me.ToolbarRslZButton, Me.ToolbarRmeZButton, Me.ToolbarRzpZButton, Me.ToolbarRklZButton, Me.ToolStripSeparator19, Me.ToolbarRmxZButton, Me.ToolStripSeparator20, Me.ToolbarNxpZButton, Me.ToolStripSeparator21, Me.ToolbarNxrZButton, Me.ToolStripSeparator26, Me.ToolbarApplyUnitPriceZButton, Me.ToolStripSeparator27, Me.ToolbarPcpZButton, Me.ToolbarPpsZButton, Me.ToolbarPclZButton, Me.ToolStripSeparator31, Me.TolRunZ, Me.RusToolButton, Me.ToolStripSeparator33})
         Me.MainToolStrip.Location = New System.Drawing.Point(0, 0)
         Me.MainToolStrip.Name = "TolZ061"
         Me.MainToolStrip.Padding = New System.Windows.Forms.Padding(0)
@@ -2467,15 +2467,15 @@ Partial Class MainForm
         Me.ToolStripSeparator26.Name = "ToolStripSeparator26"
         Me.ToolStripSeparator26.Size = New System.Drawing.Size(6, 43)
         '
-        'ToolbarTnkZButton
+        'ToolbarApplyUnitPriceZButton
         '
-        Me.ToolbarTnkZButton.Image = CType(resources.GetObject("TolTnkZ.Image"), System.Drawing.Image)
-        Me.ToolbarTnkZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarTnkZButton.Name = "TolTnkZ"
-        Me.ToolbarTnkZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarTnkZButton.Text = "単価"
-        Me.ToolbarTnkZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarTnkZButton.ToolTipText = "単価反映"
+        Me.ToolbarApplyUnitPriceZButton.Image = CType(resources.GetObject("TolTnkZ.Image"), System.Drawing.Image)
+        Me.ToolbarApplyUnitPriceZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarApplyUnitPriceZButton.Name = "TolTnkZ"
+        Me.ToolbarApplyUnitPriceZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarApplyUnitPriceZButton.Text = "単価"
+        Me.ToolbarApplyUnitPriceZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarApplyUnitPriceZButton.ToolTipText = "単価反映"
         '
         'ToolStripSeparator27
         '

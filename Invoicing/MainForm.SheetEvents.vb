@@ -128,7 +128,7 @@ Partial Public Class MainForm
         RestoreActiveFocus()
     End Sub
 
-    Private Sub TolTnk_Click_1(sender As Object, e As EventArgs) Handles ToolbarTankButton.Click
+    Private Sub TolTnk_Click_1(sender As Object, e As EventArgs) Handles ToolbarApplyUnitPriceButton.Click
         AppConfig.ApplyTaxToRows()
         RestoreActiveFocus()
     End Sub
@@ -407,7 +407,7 @@ Partial Public Class MainForm
         UtilityBrowseMenuItem.Enabled = (o1Aao)
         UtilitySetAllDatesMenuItem.Enabled = (o1Aao)
         UtilityClearAllDatesMenuItem.Enabled = (o1Aao)
-        UtilityTankMenuItem.Enabled = (o1Aam)
+        UtilityApplyUnitPriceMenuItem.Enabled = (o1Aam)
 
         RowEditMenu.Enabled = (o1Aam Or o1Aar)
         RecordCountMenuItem.Enabled = (o1Aam)
@@ -476,7 +476,7 @@ Partial Public Class MainForm
         ToolbarReportMaxButton.Enabled = (o1Aam)
         ToolbarNextPageButton.Enabled = (o1Aam)
         ToolbarNextRecordButton.Enabled = (o1Aam Or o1Aar)
-        ToolbarTankButton.Enabled = (o1Aam)
+        ToolbarApplyUnitPriceButton.Enabled = (o1Aam)
         ToolbarCopyPageButton.Enabled = (o1Aar)
         ToolbarPastePageButton.Enabled = (o1Aar)
         ToolbarPclButton.Enabled = (o1Aar)
@@ -504,7 +504,7 @@ Partial Public Class MainForm
                 ToolbarRmxZButton.Enabled = (o1Aam)
                 ToolbarNxpZButton.Enabled = (o1Aam)
                 ToolbarNxrZButton.Enabled = (o1Aam Or o1Aar)
-                ToolbarTnkZButton.Enabled = (o1Aam)
+                ToolbarApplyUnitPriceZButton.Enabled = (o1Aam)
                 ToolbarPcpZButton.Enabled = (o1Aar)
                 ToolbarPpsZButton.Enabled = (o1Aar)
                 ToolbarPclZButton.Enabled = (o1Aar)

@@ -272,8 +272,8 @@ Partial Public Class MainForm
         'Excel返し
         UtilityOwnMailerMenuItem.Visible = Features.bMlx
         'タンク
-        TankSeparator.Visible = Features.bTnk
-        UtilityTankMenuItem.Visible = Features.bTnk
+        UnitPriceSeparator.Visible = Features.bTnk
+        UtilityApplyUnitPriceMenuItem.Visible = Features.bTnk
         'ｽｹｼﾞｭｰﾙ
         SearchSeparator.Visible = Features.bSch
         MarkScanMenuItem.Visible = Features.bSch
@@ -299,8 +299,8 @@ Partial Public Class MainForm
         ToolbarBiiButton.Visible = Features.bBil
         ToolbarBilSeparator.Visible = Features.bBil
         'タンク
-        TankSeparator2.Visible = Features.bTnk
-        ToolbarTankButton.Visible = Features.bTnk
+        UnitPriceSeparator2.Visible = Features.bTnk
+        ToolbarApplyUnitPriceButton.Visible = Features.bTnk
         'アプリ／マスタ行操作
         ToolbarReportSaveButton.Visible = Features.bSumS
         ToolbarReportSaveLayoutButton.Visible = Features.bSumS
@@ -486,7 +486,7 @@ Partial Public Class MainForm
         Call DispatchToolbarCommand("nxr")
     End Sub
     'タンク
-    Private Sub TolTnkZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarTnkZButton.Click
+    Private Sub TolTnkZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarApplyUnitPriceZButton.Click
         Call DispatchToolbarCommand("tnk")
     End Sub
     'ページ操作／コピー

@@ -501,7 +501,7 @@ Partial Public Class MainForm
         AssignAutoNumber(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUTnk_Click(sender As Object, e As EventArgs) Handles UtilityTankMenuItem.Click
+    Private Sub MnuUTnk_Click(sender As Object, e As EventArgs) Handles UtilityApplyUnitPriceMenuItem.Click
         ApplyTaxToRows() : RestoreActiveFocus() : Exit Sub
     End Sub
 

@@ -281,7 +281,7 @@ Public Class EditingTests
                End Sub
         DialogAnswerer.Reset()
         WhenShown(Ready, oStp)
-        oMf.ToolbarTankButton.PerformClick()                                   '単価
+        oMf.ToolbarApplyUnitPriceButton.PerformClick()                                   '単価
         Assert.Equal({"1600", "3200", "800", "2400"}, {Cel(7, 1), Cel(8, 1), Cel(7, 2), Cel(8, 2)})
 
         oStp = Sub(oTnk)
@@ -291,7 +291,7 @@ Public Class EditingTests
                    Press(oTnk.XtaTnk1, 8, nRow)
                End Sub
         WhenShown(Ready, oStp)
-        RowAt(2) : oMf.ToolbarTankButton.PerformClick()
+        RowAt(2) : oMf.ToolbarApplyUnitPriceButton.PerformClick()
         Assert.Equal({"1600", "500", "1500"}, {Cel(7, 1), Cel(7, 2), Cel(8, 2)})
     End Sub
 
