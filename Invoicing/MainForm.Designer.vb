@@ -223,18 +223,18 @@ Partial Public Class MainForm
     Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents MenuPwdSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents MenuPwdItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolbarBipButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarBiiButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarCombinedInvoicePrintButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarCombinedInvoiceInputButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolbarBilSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents MenuUBipItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MenuUBiiItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilityCombinedInvoicePrintMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilityCombinedInvoiceInputMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuBilSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents GridContainer As GrapeCity.Win.Containers.GcContainer
     Friend WithEvents SheetGrid As GrapeCity.Win.ElTabelleSheet.Sheet
     Friend WithEvents BottomPanel As System.Windows.Forms.Panel
     Friend WithEvents MainToolStrip As System.Windows.Forms.ToolStrip
-    Friend WithEvents ToolbarBipZButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarBiiZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarCombinedInvoicePrintZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarCombinedInvoiceInputZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolbarRctZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolbarRcpZButton As System.Windows.Forms.ToolStripButton

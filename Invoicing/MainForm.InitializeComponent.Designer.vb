@@ -81,8 +81,8 @@ Partial Class MainForm
         Me.ToolStripSeparator15 = New System.Windows.Forms.ToolStripSeparator()
         Me.MnuAEnd = New System.Windows.Forms.ToolStripMenuItem()
         Me.UtilityMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.MenuUBipItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.MenuUBiiItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityCombinedInvoicePrintMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UtilityCombinedInvoiceInputMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuBilSeparator = New System.Windows.Forms.ToolStripSeparator()
         Me.UtilityMasterCallMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UtilityMasterRegisterMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -168,8 +168,8 @@ Partial Class MainForm
         Me.GroupPicture = New System.Windows.Forms.PictureBox()
         Me.GroupLabel = New System.Windows.Forms.Label()
         Me.SecondaryToolStrip = New System.Windows.Forms.ToolStrip()
-        Me.ToolbarBipButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarBiiButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarCombinedInvoicePrintButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarCombinedInvoiceInputButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarBilSeparator = New System.Windows.Forms.ToolStripSeparator()
         Me.RectangleButton = New System.Windows.Forms.ToolStripButton()
         Me.RecapButton = New System.Windows.Forms.ToolStripButton()
@@ -245,8 +245,8 @@ Partial Class MainForm
         Me.MainSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
         Me.BottomPanel = New System.Windows.Forms.Panel()
         Me.MainToolStrip = New System.Windows.Forms.ToolStrip()
-        Me.ToolbarBipZButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarBiiZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarCombinedInvoicePrintZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarCombinedInvoiceInputZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolbarRctZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarRcpZButton = New System.Windows.Forms.ToolStripButton()
@@ -845,26 +845,26 @@ Partial Class MainForm
         '
         'UtilityMenu
         '
-        Me.UtilityMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuUBipItem, Me.MenuUBiiItem, Me.MenuBilSeparator, Me.UtilityMasterCallMenuItem, Me.UtilityMasterRegisterMenuItem, Me.UtilityMasterEditMenuItem, Me.NumberSeparator, Me.UtilitySimpleNumberingMenuItem, Me.UtilitySerialNumberingMenuItem, Me.MnuSepZip, Me.UtilityZipToAddressMenuItem, Me.UtilityAddressToZipMenuItem, Me.ToolStripSeparator28, Me.UtilityCustomerCallMenuItem, Me.UtilityCustomerRegisterMenuItem, Me.UtilityCustomerEditMenuItem, Me.ToolStripSeparator29, Me.UtilityMailMenuItem, Me.UtilityOwnMailerMenuItem, Me.UtilityBrowseMenuItem, Me.ToolStripSeparator30, Me.UtilitySetAllDatesMenuItem, Me.UtilityClearAllDatesMenuItem, Me.UnitPriceSeparator, Me.UtilityApplyUnitPriceMenuItem})
+        Me.UtilityMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.UtilityCombinedInvoicePrintMenuItem, Me.UtilityCombinedInvoiceInputMenuItem, Me.MenuBilSeparator, Me.UtilityMasterCallMenuItem, Me.UtilityMasterRegisterMenuItem, Me.UtilityMasterEditMenuItem, Me.NumberSeparator, Me.UtilitySimpleNumberingMenuItem, Me.UtilitySerialNumberingMenuItem, Me.MnuSepZip, Me.UtilityZipToAddressMenuItem, Me.UtilityAddressToZipMenuItem, Me.ToolStripSeparator28, Me.UtilityCustomerCallMenuItem, Me.UtilityCustomerRegisterMenuItem, Me.UtilityCustomerEditMenuItem, Me.ToolStripSeparator29, Me.UtilityMailMenuItem, Me.UtilityOwnMailerMenuItem, Me.UtilityBrowseMenuItem, Me.ToolStripSeparator30, Me.UtilitySetAllDatesMenuItem, Me.UtilityClearAllDatesMenuItem, Me.UnitPriceSeparator, Me.UtilityApplyUnitPriceMenuItem})
         Me.UtilityMenu.Name = "MnuU"
         Me.UtilityMenu.Size = New System.Drawing.Size(63, 22)
         Me.UtilityMenu.Text = "機能(&U)"
         '
-        'MenuUBipItem
+        'UtilityCombinedInvoicePrintMenuItem
         '
-        Me.MenuUBipItem.Image = CType(resources.GetObject("MnuUBip.Image"), System.Drawing.Image)
-        Me.MenuUBipItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.MenuUBipItem.Name = "MnuUBip"
-        Me.MenuUBipItem.Size = New System.Drawing.Size(261, 22)
-        Me.MenuUBipItem.Text = "合計請求書印刷(&P)"
+        Me.UtilityCombinedInvoicePrintMenuItem.Image = CType(resources.GetObject("MnuUBip.Image"), System.Drawing.Image)
+        Me.UtilityCombinedInvoicePrintMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityCombinedInvoicePrintMenuItem.Name = "MnuUBip"
+        Me.UtilityCombinedInvoicePrintMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityCombinedInvoicePrintMenuItem.Text = "合計請求書印刷(&P)"
         '
-        'MenuUBiiItem
+        'UtilityCombinedInvoiceInputMenuItem
         '
-        Me.MenuUBiiItem.Image = CType(resources.GetObject("MnuUBii.Image"), System.Drawing.Image)
-        Me.MenuUBiiItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.MenuUBiiItem.Name = "MnuUBii"
-        Me.MenuUBiiItem.Size = New System.Drawing.Size(261, 22)
-        Me.MenuUBiiItem.Text = "合計請求書入力(&I)"
+        Me.UtilityCombinedInvoiceInputMenuItem.Image = CType(resources.GetObject("MnuUBii.Image"), System.Drawing.Image)
+        Me.UtilityCombinedInvoiceInputMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.UtilityCombinedInvoiceInputMenuItem.Name = "MnuUBii"
+        Me.UtilityCombinedInvoiceInputMenuItem.Size = New System.Drawing.Size(261, 22)
+        Me.UtilityCombinedInvoiceInputMenuItem.Text = "合計請求書入力(&I)"
         '
         'MenuBilSeparator
         '
@@ -1521,32 +1521,32 @@ Partial Class MainForm
         Me.SecondaryToolStrip.AutoSize = False
         Me.SecondaryToolStrip.BackColor = System.Drawing.Color.Lavender
         Me.SecondaryToolStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.SecondaryToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarBipButton, Me.ToolbarBiiButton, Me.ToolbarBilSeparator, Me.RectangleButton, Me.RecapButton, Me.RepeatButton, Me.ReadLinesButton, Me.ToolbarCloseButton, Me.ToolStripSeparator11, Me.ExtraSplitButton, Me.ToolStripSeparator12, Me.ToolbarNewButton, Me.ToolbarMinimizeButton, Me.ToolbarSaveButton, Me.ToolbarReportSaveButton, Me.ToolbarReportSaveLayoutButton, Me.ToolbarMenuButton, Me.ToolbarZoomButton, Me.ToolbarKeyButton, Me.ToolStripSeparator13, Me.ToolbarReportMaxButton, Me.ToolStripSeparator14, Me.ToolbarNextPageButton, Me.ToolStripSeparator16, Me.ToolbarNextRecordButton, Me.UnitPriceSeparator2, Me.ToolbarApplyUnitPriceButton, Me.PageSeparator2, Me.ToolbarCopyPageButton, Me.ToolbarPastePageButton, Me.ToolbarPclButton, Me.ToolStripSeparator17})
+        Me.SecondaryToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarCombinedInvoicePrintButton, Me.ToolbarCombinedInvoiceInputButton, Me.ToolbarBilSeparator, Me.RectangleButton, Me.RecapButton, Me.RepeatButton, Me.ReadLinesButton, Me.ToolbarCloseButton, Me.ToolStripSeparator11, Me.ExtraSplitButton, Me.ToolStripSeparator12, Me.ToolbarNewButton, Me.ToolbarMinimizeButton, Me.ToolbarSaveButton, Me.ToolbarReportSaveButton, Me.ToolbarReportSaveLayoutButton, Me.ToolbarMenuButton, Me.ToolbarZoomButton, Me.ToolbarKeyButton, Me.ToolStripSeparator13, Me.ToolbarReportMaxButton, Me.ToolStripSeparator14, Me.ToolbarNextPageButton, Me.ToolStripSeparator16, Me.ToolbarNextRecordButton, Me.UnitPriceSeparator2, Me.ToolbarApplyUnitPriceButton, Me.PageSeparator2, Me.ToolbarCopyPageButton, Me.ToolbarPastePageButton, Me.ToolbarPclButton, Me.ToolStripSeparator17})
         Me.SecondaryToolStrip.Location = New System.Drawing.Point(0, 43)
         Me.SecondaryToolStrip.Name = "TolAaa2"
         Me.SecondaryToolStrip.Padding = New System.Windows.Forms.Padding(0)
         Me.SecondaryToolStrip.Size = New System.Drawing.Size(1081, 43)
         Me.SecondaryToolStrip.TabIndex = 4
         '
-        'ToolbarBipButton
+        'ToolbarCombinedInvoicePrintButton
         '
-        Me.ToolbarBipButton.Image = CType(resources.GetObject("TolBip.Image"), System.Drawing.Image)
-        Me.ToolbarBipButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarBipButton.Name = "TolBip"
-        Me.ToolbarBipButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarBipButton.Text = "合印"
-        Me.ToolbarBipButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarBipButton.ToolTipText = "合計請求書印刷"
+        Me.ToolbarCombinedInvoicePrintButton.Image = CType(resources.GetObject("TolBip.Image"), System.Drawing.Image)
+        Me.ToolbarCombinedInvoicePrintButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarCombinedInvoicePrintButton.Name = "TolBip"
+        Me.ToolbarCombinedInvoicePrintButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarCombinedInvoicePrintButton.Text = "合印"
+        Me.ToolbarCombinedInvoicePrintButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarCombinedInvoicePrintButton.ToolTipText = "合計請求書印刷"
         '
-        'ToolbarBiiButton
+        'ToolbarCombinedInvoiceInputButton
         '
-        Me.ToolbarBiiButton.Image = CType(resources.GetObject("TolBii.Image"), System.Drawing.Image)
-        Me.ToolbarBiiButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarBiiButton.Name = "TolBii"
-        Me.ToolbarBiiButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarBiiButton.Text = "合入"
-        Me.ToolbarBiiButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarBiiButton.ToolTipText = "合計請求書入力"
+        Me.ToolbarCombinedInvoiceInputButton.Image = CType(resources.GetObject("TolBii.Image"), System.Drawing.Image)
+        Me.ToolbarCombinedInvoiceInputButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarCombinedInvoiceInputButton.Name = "TolBii"
+        Me.ToolbarCombinedInvoiceInputButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarCombinedInvoiceInputButton.Text = "合入"
+        Me.ToolbarCombinedInvoiceInputButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarCombinedInvoiceInputButton.ToolTipText = "合計請求書入力"
         '
         'ToolbarBilSeparator
         '
@@ -2199,32 +2199,32 @@ Partial Class MainForm
         Me.MainToolStrip.AutoSize = False
         Me.MainToolStrip.BackColor = System.Drawing.Color.Lavender
         Me.MainToolStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.MainToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarBipZButton, Me.ToolbarBiiZButton, Me.ToolStripSeparator2, Me.ToolbarRctZButton, Me.ToolbarRcpZButton, Me.ToolbarRpsZButton, Me.ToolbarRdlZButton, Me.ToolbarRclZButton, Me.ToolStripSeparator8, Me.ToolbarRxxZSplitButton, Me.ToolStripSeparator18, Me.ToolbarRnoZButton, Me.ToolbarRmiZButton, Me.ToolbarRssZButton, Me.ToolbarRsmZButton, Me.ToolbarRslZButton, Me.ToolbarRmeZButton, Me.ToolbarRzpZButton, Me.ToolbarRklZButton, Me.ToolStripSeparator19, Me.ToolbarRmxZButton, Me.ToolStripSeparator20, Me.ToolbarNxpZButton, Me.ToolStripSeparator21, Me.ToolbarNxrZButton, Me.ToolStripSeparator26, Me.ToolbarApplyUnitPriceZButton, Me.ToolStripSeparator27, Me.ToolbarPcpZButton, Me.ToolbarPpsZButton, Me.ToolbarPclZButton, Me.ToolStripSeparator31, Me.TolRunZ, Me.RusToolButton, Me.ToolStripSeparator33})
+        Me.MainToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarCombinedInvoicePrintZButton, Me.ToolbarCombinedInvoiceInputZButton, Me.ToolStripSeparator2, Me.ToolbarRctZButton, Me.ToolbarRcpZButton, Me.ToolbarRpsZButton, Me.ToolbarRdlZButton, Me.ToolbarRclZButton, Me.ToolStripSeparator8, Me.ToolbarRxxZSplitButton, Me.ToolStripSeparator18, Me.ToolbarRnoZButton, Me.ToolbarRmiZButton, Me.ToolbarRssZButton, Me.ToolbarRsmZButton, Me.ToolbarRslZButton, Me.ToolbarRmeZButton, Me.ToolbarRzpZButton, Me.ToolbarRklZButton, Me.ToolStripSeparator19, Me.ToolbarRmxZButton, Me.ToolStripSeparator20, Me.ToolbarNxpZButton, Me.ToolStripSeparator21, Me.ToolbarNxrZButton, Me.ToolStripSeparator26, Me.ToolbarApplyUnitPriceZButton, Me.ToolStripSeparator27, Me.ToolbarPcpZButton, Me.ToolbarPpsZButton, Me.ToolbarPclZButton, Me.ToolStripSeparator31, Me.TolRunZ, Me.RusToolButton, Me.ToolStripSeparator33})
         Me.MainToolStrip.Location = New System.Drawing.Point(0, 0)
         Me.MainToolStrip.Name = "TolZ061"
         Me.MainToolStrip.Padding = New System.Windows.Forms.Padding(0)
         Me.MainToolStrip.Size = New System.Drawing.Size(988, 43)
         Me.MainToolStrip.TabIndex = 5
         '
-        'ToolbarBipZButton
+        'ToolbarCombinedInvoicePrintZButton
         '
-        Me.ToolbarBipZButton.Image = CType(resources.GetObject("TolBipZ.Image"), System.Drawing.Image)
-        Me.ToolbarBipZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarBipZButton.Name = "TolBipZ"
-        Me.ToolbarBipZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarBipZButton.Text = "合印"
-        Me.ToolbarBipZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarBipZButton.ToolTipText = "合計請求書印刷"
+        Me.ToolbarCombinedInvoicePrintZButton.Image = CType(resources.GetObject("TolBipZ.Image"), System.Drawing.Image)
+        Me.ToolbarCombinedInvoicePrintZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarCombinedInvoicePrintZButton.Name = "TolBipZ"
+        Me.ToolbarCombinedInvoicePrintZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarCombinedInvoicePrintZButton.Text = "合印"
+        Me.ToolbarCombinedInvoicePrintZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarCombinedInvoicePrintZButton.ToolTipText = "合計請求書印刷"
         '
-        'ToolbarBiiZButton
+        'ToolbarCombinedInvoiceInputZButton
         '
-        Me.ToolbarBiiZButton.Image = CType(resources.GetObject("TolBiiZ.Image"), System.Drawing.Image)
-        Me.ToolbarBiiZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarBiiZButton.Name = "TolBiiZ"
-        Me.ToolbarBiiZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarBiiZButton.Text = "合入"
-        Me.ToolbarBiiZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarBiiZButton.ToolTipText = "合計請求書入力"
+        Me.ToolbarCombinedInvoiceInputZButton.Image = CType(resources.GetObject("TolBiiZ.Image"), System.Drawing.Image)
+        Me.ToolbarCombinedInvoiceInputZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarCombinedInvoiceInputZButton.Name = "TolBiiZ"
+        Me.ToolbarCombinedInvoiceInputZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarCombinedInvoiceInputZButton.Text = "合入"
+        Me.ToolbarCombinedInvoiceInputZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarCombinedInvoiceInputZButton.ToolTipText = "合計請求書入力"
         '
         'ToolStripSeparator2
         '

@@ -390,8 +390,8 @@ Partial Public Class MainForm
         ViewRefreshMenuItem.Enabled = (o1Aas)
         ViewPageTotalMenuItem.Enabled = Not (o1Aas)
 
-        MenuUBipItem.Enabled = (o1Aas)
-        MenuUBiiItem.Enabled = (o1Aas)
+        UtilityCombinedInvoicePrintMenuItem.Enabled = (o1Aas)
+        UtilityCombinedInvoiceInputMenuItem.Enabled = (o1Aas)
         UtilityMasterCallMenuItem.Enabled = Not (o1Aas)
         UtilityMasterRegisterMenuItem.Enabled = Not (o1Aas)
         UtilityMasterEditMenuItem.Enabled = Not (o1Aas)
@@ -457,8 +457,8 @@ Partial Public Class MainForm
         MasterCallToolButton.Enabled = Not (o1Aas)
         MasterRegisterToolButton.Enabled = Not (o1Aas)
         MasterEditToolButton.Enabled = Not (o1Aas)
-        ToolbarBipButton.Enabled = (o1Aas)
-        ToolbarBiiButton.Enabled = (o1Aas)
+        ToolbarCombinedInvoicePrintButton.Enabled = (o1Aas)
+        ToolbarCombinedInvoiceInputButton.Enabled = (o1Aas)
         RectangleButton.Enabled = (o1Aam)
         RecapButton.Enabled = (o1Aam)
         RepeatButton.Enabled = (o1Aam)
@@ -485,8 +485,8 @@ Partial Public Class MainForm
         ' keep whatever state they had.
         Select Case AppStartup.CustomerName
             Case "株式会社ひかり工業"
-                ToolbarBipZButton.Enabled = (o1Aas)
-                ToolbarBiiZButton.Enabled = (o1Aas)
+                ToolbarCombinedInvoicePrintZButton.Enabled = (o1Aas)
+                ToolbarCombinedInvoiceInputZButton.Enabled = (o1Aas)
                 ToolbarRctZButton.Enabled = (o1Aam)
                 ToolbarRcpZButton.Enabled = (o1Aam)
                 ToolbarRpsZButton.Enabled = (o1Aam)

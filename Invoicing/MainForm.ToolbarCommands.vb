@@ -260,8 +260,8 @@ Partial Public Class MainForm
         UtilitySimpleNumberingMenuItem.Visible = Features.bNbx
         UtilitySerialNumberingMenuItem.Visible = Features.bNbx
         '単票
-        MenuUBipItem.Visible = Features.bBil
-        MenuUBiiItem.Visible = Features.bBil
+        UtilityCombinedInvoicePrintMenuItem.Visible = Features.bBil
+        UtilityCombinedInvoiceInputMenuItem.Visible = Features.bBil
         MenuBilSeparator.Visible = Features.bBil
         '郵便番号
         MnuSepZip.Visible = Features.bZipAdr
@@ -295,8 +295,8 @@ Partial Public Class MainForm
         'PDF
         TolPdf.Visible = Features.bPdf
         '単票
-        ToolbarBipButton.Visible = Features.bBil
-        ToolbarBiiButton.Visible = Features.bBil
+        ToolbarCombinedInvoicePrintButton.Visible = Features.bBil
+        ToolbarCombinedInvoiceInputButton.Visible = Features.bBil
         ToolbarBilSeparator.Visible = Features.bBil
         'タンク
         UnitPriceSeparator2.Visible = Features.bTnk
@@ -398,11 +398,11 @@ Partial Public Class MainForm
 
 #Region "内訳 ---------------------------------------------------------------------------------"
     '運送単票1
-    Private Sub TolBipZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarBipZButton.Click
+    Private Sub TolBipZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarCombinedInvoicePrintZButton.Click
         Call DispatchToolbarCommand("bip")
     End Sub
     '運送単票2
-    Private Sub TolBiiZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarBiiZButton.Click
+    Private Sub TolBiiZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarCombinedInvoiceInputZButton.Click
         Call DispatchToolbarCommand("bii")
     End Sub
     '行選択／切り取り

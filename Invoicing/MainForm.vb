@@ -438,12 +438,12 @@ Partial Public Class MainForm
     End Sub
 
     '質問メニュー'
-    Private Sub MnuUBii_Click(sender As Object, e As EventArgs) Handles MenuUBiiItem.Click
+    Private Sub MnuUBii_Click(sender As Object, e As EventArgs) Handles UtilityCombinedInvoiceInputMenuItem.Click
         ' The menu item and toolbar button both call StartBilling(2). Change them together.
         StartBilling(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuUBip_Click(sender As Object, e As EventArgs) Handles MenuUBipItem.Click
+    Private Sub MnuUBip_Click(sender As Object, e As EventArgs) Handles UtilityCombinedInvoicePrintMenuItem.Click
         ' The menu item and toolbar button both call StartBilling(1). Change them together.
         StartBilling(1) : RestoreActiveFocus() : Exit Sub
     End Sub
@@ -590,10 +590,10 @@ Partial Public Class MainForm
     End Sub
 
     'ツールバー
-    Private Sub TolBii_Click(sender As Object, e As EventArgs) Handles ToolbarBiiButton.Click
+    Private Sub TolBii_Click(sender As Object, e As EventArgs) Handles ToolbarCombinedInvoiceInputButton.Click
         StartBilling(2) : RestoreActiveFocus() : Exit Sub
     End Sub
-    Private Sub TolBip_Click(sender As Object, e As EventArgs) Handles ToolbarBipButton.Click
+    Private Sub TolBip_Click(sender As Object, e As EventArgs) Handles ToolbarCombinedInvoicePrintButton.Click
         StartBilling(1) : RestoreActiveFocus() : Exit Sub
     End Sub
     Private Sub TolCpy_Click(sender As Object, e As EventArgs) Handles CopyToolButton.Click

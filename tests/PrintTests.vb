@@ -277,7 +277,7 @@ Public Class PrintTests
                 f.HeaderNextButton.PerformClick()
                 fAct(f)
             End Sub)
-        oMf.MenuUBipItem.PerformClick()
+        oMf.UtilityCombinedInvoicePrintMenuItem.PerformClick()
         Assert.False(Application.OpenForms.OfType(Of CombinedInvoiceForm)().Any(), "合計請求書 stayed open")
     End Sub
 
@@ -347,7 +347,7 @@ Public Class PrintTests
                 f.BtnSve2.PerformClick()
                 f.BtnClo4.PerformClick()
             End Sub)
-        oMf.MenuUBiiItem.PerformClick()
+        oMf.UtilityCombinedInvoiceInputMenuItem.PerformClick()
         Assert.Equal("510", qShown.Replace(",", ""))
         BillingLoader.CurrentBill.jInnMny = 0
         Assert.True(BillingLoader.LoadFile("bil", ""))
