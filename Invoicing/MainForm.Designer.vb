@@ -155,16 +155,16 @@ Partial Public Class MainForm
     Friend WithEvents UnitPriceSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents UtilityApplyUnitPriceMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UtilityOwnMailerMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MarkFirstMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MarkJumpBackMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MarkPreviousMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MoveFirstMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MoveJumpBackMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MovePreviousMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator32 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents MarkNextMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MarkJumpAheadMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MarkLastMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MoveNextMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MoveJumpAheadMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MoveLastMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SearchSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents MarkScanMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MarkScanUpMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MovePreviousMatchMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MoveNextMatchMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RecordCountMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RecordCopyMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ReportPrintMenu As System.Windows.Forms.ToolStripMenuItem

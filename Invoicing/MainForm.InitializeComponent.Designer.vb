@@ -107,16 +107,16 @@ Partial Class MainForm
         Me.UnitPriceSeparator = New System.Windows.Forms.ToolStripSeparator()
         Me.UtilityApplyUnitPriceMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MoveMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.MarkFirstMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.MarkJumpBackMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.MarkPreviousMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MoveFirstMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MoveJumpBackMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MovePreviousMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator32 = New System.Windows.Forms.ToolStripSeparator()
-        Me.MarkNextMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.MarkJumpAheadMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.MarkLastMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MoveNextMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MoveJumpAheadMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MoveLastMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SearchSeparator = New System.Windows.Forms.ToolStripSeparator()
-        Me.MarkScanMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.MarkScanUpMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MovePreviousMatchMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MoveNextMatchMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RowEditMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.RecordCountMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RecordCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -1036,76 +1036,76 @@ Partial Class MainForm
         '
         'MoveMenu
         '
-        Me.MoveMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MarkFirstMenuItem, Me.MarkJumpBackMenuItem, Me.MarkPreviousMenuItem, Me.ToolStripSeparator32, Me.MarkNextMenuItem, Me.MarkJumpAheadMenuItem, Me.MarkLastMenuItem, Me.SearchSeparator, Me.MarkScanMenuItem, Me.MarkScanUpMenuItem})
+        Me.MoveMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MoveFirstMenuItem, Me.MoveJumpBackMenuItem, Me.MovePreviousMenuItem, Me.ToolStripSeparator32, Me.MoveNextMenuItem, Me.MoveJumpAheadMenuItem, Me.MoveLastMenuItem, Me.SearchSeparator, Me.MovePreviousMatchMenuItem, Me.MoveNextMatchMenuItem})
         Me.MoveMenu.Name = "MnuM"
         Me.MoveMenu.Size = New System.Drawing.Size(64, 22)
         Me.MoveMenu.Text = "移動(&M)"
         '
-        'MarkFirstMenuItem
+        'MoveFirstMenuItem
         '
-        Me.MarkFirstMenuItem.Image = CType(resources.GetObject("MnuMFst.Image"), System.Drawing.Image)
-        Me.MarkFirstMenuItem.Name = "MnuMFst"
-        Me.MarkFirstMenuItem.Size = New System.Drawing.Size(288, 22)
-        Me.MarkFirstMenuItem.Text = "最初の書類に移動(&F)"
+        Me.MoveFirstMenuItem.Image = CType(resources.GetObject("MnuMFst.Image"), System.Drawing.Image)
+        Me.MoveFirstMenuItem.Name = "MnuMFst"
+        Me.MoveFirstMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MoveFirstMenuItem.Text = "最初の書類に移動(&F)"
         '
-        'MarkJumpBackMenuItem
+        'MoveJumpBackMenuItem
         '
-        Me.MarkJumpBackMenuItem.Image = CType(resources.GetObject("MnuMJpb.Image"), System.Drawing.Image)
-        Me.MarkJumpBackMenuItem.Name = "MnuMJpb"
-        Me.MarkJumpBackMenuItem.Size = New System.Drawing.Size(288, 22)
-        Me.MarkJumpBackMenuItem.Text = "前の書類にジャンプ移動(&B)"
+        Me.MoveJumpBackMenuItem.Image = CType(resources.GetObject("MnuMJpb.Image"), System.Drawing.Image)
+        Me.MoveJumpBackMenuItem.Name = "MnuMJpb"
+        Me.MoveJumpBackMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MoveJumpBackMenuItem.Text = "前の書類にジャンプ移動(&B)"
         '
-        'MarkPreviousMenuItem
+        'MovePreviousMenuItem
         '
-        Me.MarkPreviousMenuItem.Image = CType(resources.GetObject("MnuMPre.Image"), System.Drawing.Image)
-        Me.MarkPreviousMenuItem.Name = "MnuMPre"
-        Me.MarkPreviousMenuItem.Size = New System.Drawing.Size(288, 22)
-        Me.MarkPreviousMenuItem.Text = "前の書類に移動(&P)"
+        Me.MovePreviousMenuItem.Image = CType(resources.GetObject("MnuMPre.Image"), System.Drawing.Image)
+        Me.MovePreviousMenuItem.Name = "MnuMPre"
+        Me.MovePreviousMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MovePreviousMenuItem.Text = "前の書類に移動(&P)"
         '
         'ToolStripSeparator32
         '
         Me.ToolStripSeparator32.Name = "ToolStripSeparator32"
         Me.ToolStripSeparator32.Size = New System.Drawing.Size(285, 6)
         '
-        'MarkNextMenuItem
+        'MoveNextMenuItem
         '
-        Me.MarkNextMenuItem.Image = CType(resources.GetObject("MnuMNxt.Image"), System.Drawing.Image)
-        Me.MarkNextMenuItem.Name = "MnuMNxt"
-        Me.MarkNextMenuItem.Size = New System.Drawing.Size(288, 22)
-        Me.MarkNextMenuItem.Text = "後の書類に移動(&N)"
+        Me.MoveNextMenuItem.Image = CType(resources.GetObject("MnuMNxt.Image"), System.Drawing.Image)
+        Me.MoveNextMenuItem.Name = "MnuMNxt"
+        Me.MoveNextMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MoveNextMenuItem.Text = "後の書類に移動(&N)"
         '
-        'MarkJumpAheadMenuItem
+        'MoveJumpAheadMenuItem
         '
-        Me.MarkJumpAheadMenuItem.Image = CType(resources.GetObject("MnuMJpa.Image"), System.Drawing.Image)
-        Me.MarkJumpAheadMenuItem.Name = "MnuMJpa"
-        Me.MarkJumpAheadMenuItem.Size = New System.Drawing.Size(288, 22)
-        Me.MarkJumpAheadMenuItem.Text = "後の書類にジャンプ移動(&A)"
+        Me.MoveJumpAheadMenuItem.Image = CType(resources.GetObject("MnuMJpa.Image"), System.Drawing.Image)
+        Me.MoveJumpAheadMenuItem.Name = "MnuMJpa"
+        Me.MoveJumpAheadMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MoveJumpAheadMenuItem.Text = "後の書類にジャンプ移動(&A)"
         '
-        'MarkLastMenuItem
+        'MoveLastMenuItem
         '
-        Me.MarkLastMenuItem.Image = CType(resources.GetObject("MnuMLas.Image"), System.Drawing.Image)
-        Me.MarkLastMenuItem.Name = "MnuMLas"
-        Me.MarkLastMenuItem.Size = New System.Drawing.Size(288, 22)
-        Me.MarkLastMenuItem.Text = "最後の書類に移動)&L)"
+        Me.MoveLastMenuItem.Image = CType(resources.GetObject("MnuMLas.Image"), System.Drawing.Image)
+        Me.MoveLastMenuItem.Name = "MnuMLas"
+        Me.MoveLastMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MoveLastMenuItem.Text = "最後の書類に移動)&L)"
         '
         'SearchSeparator
         '
         Me.SearchSeparator.Name = "MnuSepSch"
         Me.SearchSeparator.Size = New System.Drawing.Size(285, 6)
         '
-        'MarkScanMenuItem
+        'MovePreviousMatchMenuItem
         '
-        Me.MarkScanMenuItem.Image = CType(resources.GetObject("MnuMScm.Image"), System.Drawing.Image)
-        Me.MarkScanMenuItem.Name = "MnuMScm"
-        Me.MarkScanMenuItem.Size = New System.Drawing.Size(288, 22)
-        Me.MarkScanMenuItem.Text = "前の条件検索に合致した書類に移動(&M)"
+        Me.MovePreviousMatchMenuItem.Image = CType(resources.GetObject("MnuMScm.Image"), System.Drawing.Image)
+        Me.MovePreviousMatchMenuItem.Name = "MnuMScm"
+        Me.MovePreviousMatchMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MovePreviousMatchMenuItem.Text = "前の条件検索に合致した書類に移動(&M)"
         '
-        'MarkScanUpMenuItem
+        'MoveNextMatchMenuItem
         '
-        Me.MarkScanUpMenuItem.Image = CType(resources.GetObject("MnuMScu.Image"), System.Drawing.Image)
-        Me.MarkScanUpMenuItem.Name = "MnuMScu"
-        Me.MarkScanUpMenuItem.Size = New System.Drawing.Size(288, 22)
-        Me.MarkScanUpMenuItem.Text = "後の条件検索に合致した書類に移動(&U)"
+        Me.MoveNextMatchMenuItem.Image = CType(resources.GetObject("MnuMScu.Image"), System.Drawing.Image)
+        Me.MoveNextMatchMenuItem.Name = "MnuMScu"
+        Me.MoveNextMatchMenuItem.Size = New System.Drawing.Size(288, 22)
+        Me.MoveNextMatchMenuItem.Text = "後の条件検索に合致した書類に移動(&U)"
         '
         'RowEditMenu
         '

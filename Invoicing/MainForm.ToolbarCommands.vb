@@ -276,8 +276,8 @@ Partial Public Class MainForm
         UtilityApplyUnitPriceMenuItem.Visible = Features.bTnk
         'ｽｹｼﾞｭｰﾙ
         SearchSeparator.Visible = Features.bSch
-        MarkScanMenuItem.Visible = Features.bSch
-        MarkScanUpMenuItem.Visible = Features.bSch
+        MovePreviousMatchMenuItem.Visible = Features.bSch
+        MoveNextMatchMenuItem.Visible = Features.bSch
         'アプリ／マスタ行操作
         ReportSaveMenu.Visible = Features.bSumS
         ReportSaveLayoutMenu.Visible = Features.bSumS

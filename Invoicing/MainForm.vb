@@ -285,36 +285,36 @@ Partial Public Class MainForm
     End Sub
 
     '操作メニュー'
-    Private Sub MnuMFst_Click(sender As Object, e As EventArgs) Handles MarkFirstMenuItem.Click
+    Private Sub MnuMFst_Click(sender As Object, e As EventArgs) Handles MoveFirstMenuItem.Click
         ' All navigation items share aZzc_NavMov, and only the code differs. Each code must stay
         ' unique to its item.
         aZzc_NavMov(11) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuMJpa_Click(sender As Object, e As EventArgs) Handles MarkJumpAheadMenuItem.Click
+    Private Sub MnuMJpa_Click(sender As Object, e As EventArgs) Handles MoveJumpAheadMenuItem.Click
         aZzc_NavMov(22) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuMJpb_Click(sender As Object, e As EventArgs) Handles MarkJumpBackMenuItem.Click
+    Private Sub MnuMJpb_Click(sender As Object, e As EventArgs) Handles MoveJumpBackMenuItem.Click
         aZzc_NavMov(12) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuMLas_Click(sender As Object, e As EventArgs) Handles MarkLastMenuItem.Click
+    Private Sub MnuMLas_Click(sender As Object, e As EventArgs) Handles MoveLastMenuItem.Click
         aZzc_NavMov(23) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuMNxt_Click(sender As Object, e As EventArgs) Handles MarkNextMenuItem.Click
+    Private Sub MnuMNxt_Click(sender As Object, e As EventArgs) Handles MoveNextMenuItem.Click
         aZzc_NavMov(21) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuMPre_Click(sender As Object, e As EventArgs) Handles MarkPreviousMenuItem.Click
+    Private Sub MnuMPre_Click(sender As Object, e As EventArgs) Handles MovePreviousMenuItem.Click
         aZzc_NavMov(13) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuMScm_Click(sender As Object, e As EventArgs) Handles MarkScanMenuItem.Click
+    Private Sub MnuMScm_Click(sender As Object, e As EventArgs) Handles MovePreviousMatchMenuItem.Click
         aZzc_NavMov(31) : RestoreActiveFocus() : Exit Sub
     End Sub
-    Private Sub MnuMScu_Click(sender As Object, e As EventArgs) Handles MarkScanUpMenuItem.Click
+    Private Sub MnuMScu_Click(sender As Object, e As EventArgs) Handles MoveNextMatchMenuItem.Click
         aZzc_NavMov(32) : RestoreActiveFocus() : Exit Sub
     End Sub
 
