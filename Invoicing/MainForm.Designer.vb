@@ -165,34 +165,34 @@ Partial Public Class MainForm
     Friend WithEvents SearchSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents MovePreviousMatchMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MoveNextMatchMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents RecordCountMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents RecordCopyMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportPrintMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportDeleteMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportCloseMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowCutMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowCopyMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowPasteMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowDeleteMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowClearMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator34 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ReportOptionsMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportExportTextMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportExportCsvMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportExportDocMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportExportExcelMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowMultiMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowMultiCutMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowMultiCopyMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowMultiDeleteMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowMultiClearMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator35 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ReportNotesMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportMailMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportSaveSnapshotMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportSaveMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportSaveLayoutMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportMergeMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportZipMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportKeepLinkMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReportNextPageMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowInsertNormalMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowInsertDiscountMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowInsertSubtotalMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowInsertMiddleTotalMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowInsertLargeTotalMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowInsertMemoMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowInsertSundriesMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowInsertOffsetMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowPageBreakMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator37 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ReportNextRecordMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowMoveAfterLastMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolbarReportSaveButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolbarReportSaveLayoutButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolbarReportMaxButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator38 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ReportMaxMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RowEditMemoMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator39 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolbarNextPageButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolbarNextRecordButton As System.Windows.Forms.ToolStripButton

@@ -118,32 +118,32 @@ Partial Class MainForm
         Me.MovePreviousMatchMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MoveNextMatchMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RowEditMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.RecordCountMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.RecordCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReportPrintMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReportDeleteMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReportCloseMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowCutMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowPasteMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowDeleteMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowClearMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator34 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ReportOptionsMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReportExportTextMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReportExportCsvMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReportExportDocMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReportExportExcelMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowMultiMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowMultiCutMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowMultiCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowMultiDeleteMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowMultiClearMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator35 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ReportNotesMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReportMailMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReportSaveSnapshotMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReportSaveMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReportSaveLayoutMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReportMergeMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReportZipMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReportKeepLinkMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowInsertNormalMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowInsertDiscountMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowInsertSubtotalMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowInsertMiddleTotalMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowInsertLargeTotalMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowInsertMemoMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowInsertSundriesMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowInsertOffsetMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator38 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ReportMaxMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowEditMemoMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator39 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ReportNextPageMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowPageBreakMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator37 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ReportNextRecordMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RowMoveAfterLastMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SettingsMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.SettingsInitMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator36 = New System.Windows.Forms.ToolStripSeparator()
@@ -1109,207 +1109,207 @@ Partial Class MainForm
         '
         'RowEditMenu
         '
-        Me.RowEditMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RecordCountMenuItem, Me.RecordCopyMenuItem, Me.ReportPrintMenu, Me.ReportDeleteMenu, Me.ReportCloseMenu, Me.ToolStripSeparator34, Me.ReportOptionsMenu, Me.ToolStripSeparator35, Me.ReportNotesMenu, Me.ReportMailMenu, Me.ReportSaveSnapshotMenu, Me.ReportSaveMenu, Me.ReportSaveLayoutMenu, Me.ReportMergeMenu, Me.ReportZipMenu, Me.ReportKeepLinkMenu, Me.ToolStripSeparator38, Me.ReportMaxMenu, Me.ToolStripSeparator39, Me.ReportNextPageMenu, Me.ToolStripSeparator37, Me.ReportNextRecordMenu})
+        Me.RowEditMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RowCutMenuItem, Me.RowCopyMenuItem, Me.RowPasteMenuItem, Me.RowDeleteMenuItem, Me.RowClearMenuItem, Me.ToolStripSeparator34, Me.RowMultiMenuItem, Me.ToolStripSeparator35, Me.RowInsertNormalMenuItem, Me.RowInsertDiscountMenuItem, Me.RowInsertSubtotalMenuItem, Me.RowInsertMiddleTotalMenuItem, Me.RowInsertLargeTotalMenuItem, Me.RowInsertMemoMenuItem, Me.RowInsertSundriesMenuItem, Me.RowInsertOffsetMenuItem, Me.ToolStripSeparator38, Me.RowEditMemoMenuItem, Me.ToolStripSeparator39, Me.RowPageBreakMenuItem, Me.ToolStripSeparator37, Me.RowMoveAfterLastMenuItem})
         Me.RowEditMenu.Name = "MnuR"
         Me.RowEditMenu.Size = New System.Drawing.Size(74, 22)
         Me.RowEditMenu.Text = "行編集(&R)"
         '
-        'RecordCountMenuItem
+        'RowCutMenuItem
         '
-        Me.RecordCountMenuItem.Image = CType(resources.GetObject("MnuRRct.Image"), System.Drawing.Image)
-        Me.RecordCountMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.RecordCountMenuItem.Name = "MnuRRct"
-        Me.RecordCountMenuItem.Size = New System.Drawing.Size(223, 22)
-        Me.RecordCountMenuItem.Text = "明細行切り取り(&T)"
+        Me.RowCutMenuItem.Image = CType(resources.GetObject("MnuRRct.Image"), System.Drawing.Image)
+        Me.RowCutMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowCutMenuItem.Name = "MnuRRct"
+        Me.RowCutMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowCutMenuItem.Text = "明細行切り取り(&T)"
         '
-        'RecordCopyMenuItem
+        'RowCopyMenuItem
         '
-        Me.RecordCopyMenuItem.Image = CType(resources.GetObject("MnuRRcp.Image"), System.Drawing.Image)
-        Me.RecordCopyMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.RecordCopyMenuItem.Name = "MnuRRcp"
-        Me.RecordCopyMenuItem.Size = New System.Drawing.Size(223, 22)
-        Me.RecordCopyMenuItem.Text = "明細行コピー(&C)"
+        Me.RowCopyMenuItem.Image = CType(resources.GetObject("MnuRRcp.Image"), System.Drawing.Image)
+        Me.RowCopyMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowCopyMenuItem.Name = "MnuRRcp"
+        Me.RowCopyMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowCopyMenuItem.Text = "明細行コピー(&C)"
         '
-        'ReportPrintMenu
+        'RowPasteMenuItem
         '
-        Me.ReportPrintMenu.Image = CType(resources.GetObject("MnuRRps.Image"), System.Drawing.Image)
-        Me.ReportPrintMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportPrintMenu.Name = "MnuRRps"
-        Me.ReportPrintMenu.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.E), System.Windows.Forms.Keys)
-        Me.ReportPrintMenu.Size = New System.Drawing.Size(223, 22)
-        Me.ReportPrintMenu.Text = "明細行貼り付け(&P)"
+        Me.RowPasteMenuItem.Image = CType(resources.GetObject("MnuRRps.Image"), System.Drawing.Image)
+        Me.RowPasteMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowPasteMenuItem.Name = "MnuRRps"
+        Me.RowPasteMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.E), System.Windows.Forms.Keys)
+        Me.RowPasteMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowPasteMenuItem.Text = "明細行貼り付け(&P)"
         '
-        'ReportDeleteMenu
+        'RowDeleteMenuItem
         '
-        Me.ReportDeleteMenu.Image = CType(resources.GetObject("MnuRRdl.Image"), System.Drawing.Image)
-        Me.ReportDeleteMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportDeleteMenu.Name = "MnuRRdl"
-        Me.ReportDeleteMenu.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.L), System.Windows.Forms.Keys)
-        Me.ReportDeleteMenu.Size = New System.Drawing.Size(223, 22)
-        Me.ReportDeleteMenu.Text = "明細行削除(&D)"
+        Me.RowDeleteMenuItem.Image = CType(resources.GetObject("MnuRRdl.Image"), System.Drawing.Image)
+        Me.RowDeleteMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowDeleteMenuItem.Name = "MnuRRdl"
+        Me.RowDeleteMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.L), System.Windows.Forms.Keys)
+        Me.RowDeleteMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowDeleteMenuItem.Text = "明細行削除(&D)"
         '
-        'ReportCloseMenu
+        'RowClearMenuItem
         '
-        Me.ReportCloseMenu.Image = CType(resources.GetObject("MnuRRcl.Image"), System.Drawing.Image)
-        Me.ReportCloseMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportCloseMenu.Name = "MnuRRcl"
-        Me.ReportCloseMenu.Size = New System.Drawing.Size(223, 22)
-        Me.ReportCloseMenu.Text = "明細行クリア(&E)"
+        Me.RowClearMenuItem.Image = CType(resources.GetObject("MnuRRcl.Image"), System.Drawing.Image)
+        Me.RowClearMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowClearMenuItem.Name = "MnuRRcl"
+        Me.RowClearMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowClearMenuItem.Text = "明細行クリア(&E)"
         '
         'ToolStripSeparator34
         '
         Me.ToolStripSeparator34.Name = "ToolStripSeparator34"
         Me.ToolStripSeparator34.Size = New System.Drawing.Size(220, 6)
         '
-        'ReportOptionsMenu
+        'RowMultiMenuItem
         '
-        Me.ReportOptionsMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ReportExportTextMenu, Me.ReportExportCsvMenu, Me.ReportExportDocMenu, Me.ReportExportExcelMenu})
-        Me.ReportOptionsMenu.Image = CType(resources.GetObject("MnuRRxx.Image"), System.Drawing.Image)
-        Me.ReportOptionsMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportOptionsMenu.Name = "MnuRRxx"
-        Me.ReportOptionsMenu.Size = New System.Drawing.Size(223, 22)
-        Me.ReportOptionsMenu.Text = "複数明細行処理(&X)"
+        Me.RowMultiMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RowMultiCutMenuItem, Me.RowMultiCopyMenuItem, Me.RowMultiDeleteMenuItem, Me.RowMultiClearMenuItem})
+        Me.RowMultiMenuItem.Image = CType(resources.GetObject("MnuRRxx.Image"), System.Drawing.Image)
+        Me.RowMultiMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowMultiMenuItem.Name = "MnuRRxx"
+        Me.RowMultiMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowMultiMenuItem.Text = "複数明細行処理(&X)"
         '
-        'ReportExportTextMenu
+        'RowMultiCutMenuItem
         '
-        Me.ReportExportTextMenu.Image = CType(resources.GetObject("MnuRRxt2.Image"), System.Drawing.Image)
-        Me.ReportExportTextMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportExportTextMenu.Name = "MnuRRxt2"
-        Me.ReportExportTextMenu.Size = New System.Drawing.Size(202, 22)
-        Me.ReportExportTextMenu.Text = "複数明細行切り取り(&T)"
+        Me.RowMultiCutMenuItem.Image = CType(resources.GetObject("MnuRRxt2.Image"), System.Drawing.Image)
+        Me.RowMultiCutMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowMultiCutMenuItem.Name = "MnuRRxt2"
+        Me.RowMultiCutMenuItem.Size = New System.Drawing.Size(202, 22)
+        Me.RowMultiCutMenuItem.Text = "複数明細行切り取り(&T)"
         '
-        'ReportExportCsvMenu
+        'RowMultiCopyMenuItem
         '
-        Me.ReportExportCsvMenu.Image = CType(resources.GetObject("MnuRRxc2.Image"), System.Drawing.Image)
-        Me.ReportExportCsvMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportExportCsvMenu.Name = "MnuRRxc2"
-        Me.ReportExportCsvMenu.Size = New System.Drawing.Size(202, 22)
-        Me.ReportExportCsvMenu.Text = "複数明細行コピー(&C)"
+        Me.RowMultiCopyMenuItem.Image = CType(resources.GetObject("MnuRRxc2.Image"), System.Drawing.Image)
+        Me.RowMultiCopyMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowMultiCopyMenuItem.Name = "MnuRRxc2"
+        Me.RowMultiCopyMenuItem.Size = New System.Drawing.Size(202, 22)
+        Me.RowMultiCopyMenuItem.Text = "複数明細行コピー(&C)"
         '
-        'ReportExportDocMenu
+        'RowMultiDeleteMenuItem
         '
-        Me.ReportExportDocMenu.Image = CType(resources.GetObject("MnuRRxd2.Image"), System.Drawing.Image)
-        Me.ReportExportDocMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportExportDocMenu.Name = "MnuRRxd2"
-        Me.ReportExportDocMenu.Size = New System.Drawing.Size(202, 22)
-        Me.ReportExportDocMenu.Text = "複数明細行削除(&D)"
+        Me.RowMultiDeleteMenuItem.Image = CType(resources.GetObject("MnuRRxd2.Image"), System.Drawing.Image)
+        Me.RowMultiDeleteMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowMultiDeleteMenuItem.Name = "MnuRRxd2"
+        Me.RowMultiDeleteMenuItem.Size = New System.Drawing.Size(202, 22)
+        Me.RowMultiDeleteMenuItem.Text = "複数明細行削除(&D)"
         '
-        'ReportExportExcelMenu
+        'RowMultiClearMenuItem
         '
-        Me.ReportExportExcelMenu.Image = CType(resources.GetObject("MnuRRxl2.Image"), System.Drawing.Image)
-        Me.ReportExportExcelMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportExportExcelMenu.Name = "MnuRRxl2"
-        Me.ReportExportExcelMenu.Size = New System.Drawing.Size(202, 22)
-        Me.ReportExportExcelMenu.Text = "複数明細行クリア(&E)"
+        Me.RowMultiClearMenuItem.Image = CType(resources.GetObject("MnuRRxl2.Image"), System.Drawing.Image)
+        Me.RowMultiClearMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowMultiClearMenuItem.Name = "MnuRRxl2"
+        Me.RowMultiClearMenuItem.Size = New System.Drawing.Size(202, 22)
+        Me.RowMultiClearMenuItem.Text = "複数明細行クリア(&E)"
         '
         'ToolStripSeparator35
         '
         Me.ToolStripSeparator35.Name = "ToolStripSeparator35"
         Me.ToolStripSeparator35.Size = New System.Drawing.Size(220, 6)
         '
-        'ReportNotesMenu
+        'RowInsertNormalMenuItem
         '
-        Me.ReportNotesMenu.Image = CType(resources.GetObject("MnuRRno.Image"), System.Drawing.Image)
-        Me.ReportNotesMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportNotesMenu.Name = "MnuRRno"
-        Me.ReportNotesMenu.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.I), System.Windows.Forms.Keys)
-        Me.ReportNotesMenu.Size = New System.Drawing.Size(223, 22)
-        Me.ReportNotesMenu.Text = "通常行挿入(&I)"
+        Me.RowInsertNormalMenuItem.Image = CType(resources.GetObject("MnuRRno.Image"), System.Drawing.Image)
+        Me.RowInsertNormalMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowInsertNormalMenuItem.Name = "MnuRRno"
+        Me.RowInsertNormalMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.I), System.Windows.Forms.Keys)
+        Me.RowInsertNormalMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowInsertNormalMenuItem.Text = "通常行挿入(&I)"
         '
-        'ReportMailMenu
+        'RowInsertDiscountMenuItem
         '
-        Me.ReportMailMenu.Image = CType(resources.GetObject("MnuRRmi.Image"), System.Drawing.Image)
-        Me.ReportMailMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportMailMenu.Name = "MnuRRmi"
-        Me.ReportMailMenu.Size = New System.Drawing.Size(223, 22)
-        Me.ReportMailMenu.Text = "値引行挿入(&N)"
+        Me.RowInsertDiscountMenuItem.Image = CType(resources.GetObject("MnuRRmi.Image"), System.Drawing.Image)
+        Me.RowInsertDiscountMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowInsertDiscountMenuItem.Name = "MnuRRmi"
+        Me.RowInsertDiscountMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowInsertDiscountMenuItem.Text = "値引行挿入(&N)"
         '
-        'ReportSaveSnapshotMenu
+        'RowInsertSubtotalMenuItem
         '
-        Me.ReportSaveSnapshotMenu.Image = CType(resources.GetObject("MnuRRss.Image"), System.Drawing.Image)
-        Me.ReportSaveSnapshotMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportSaveSnapshotMenu.Name = "MnuRRss"
-        Me.ReportSaveSnapshotMenu.Size = New System.Drawing.Size(223, 22)
-        Me.ReportSaveSnapshotMenu.Text = "小計行挿入(&S)"
+        Me.RowInsertSubtotalMenuItem.Image = CType(resources.GetObject("MnuRRss.Image"), System.Drawing.Image)
+        Me.RowInsertSubtotalMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowInsertSubtotalMenuItem.Name = "MnuRRss"
+        Me.RowInsertSubtotalMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowInsertSubtotalMenuItem.Text = "小計行挿入(&S)"
         '
-        'ReportSaveMenu
+        'RowInsertMiddleTotalMenuItem
         '
-        Me.ReportSaveMenu.Image = CType(resources.GetObject("MnuRRsm.Image"), System.Drawing.Image)
-        Me.ReportSaveMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportSaveMenu.Name = "MnuRRsm"
-        Me.ReportSaveMenu.Size = New System.Drawing.Size(223, 22)
-        Me.ReportSaveMenu.Text = "中計行挿入(&M)"
+        Me.RowInsertMiddleTotalMenuItem.Image = CType(resources.GetObject("MnuRRsm.Image"), System.Drawing.Image)
+        Me.RowInsertMiddleTotalMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowInsertMiddleTotalMenuItem.Name = "MnuRRsm"
+        Me.RowInsertMiddleTotalMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowInsertMiddleTotalMenuItem.Text = "中計行挿入(&M)"
         '
-        'ReportSaveLayoutMenu
+        'RowInsertLargeTotalMenuItem
         '
-        Me.ReportSaveLayoutMenu.Image = CType(resources.GetObject("MnuRRsl.Image"), System.Drawing.Image)
-        Me.ReportSaveLayoutMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportSaveLayoutMenu.Name = "MnuRRsl"
-        Me.ReportSaveLayoutMenu.Size = New System.Drawing.Size(223, 22)
-        Me.ReportSaveLayoutMenu.Text = "大計行挿入(&L)"
+        Me.RowInsertLargeTotalMenuItem.Image = CType(resources.GetObject("MnuRRsl.Image"), System.Drawing.Image)
+        Me.RowInsertLargeTotalMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowInsertLargeTotalMenuItem.Name = "MnuRRsl"
+        Me.RowInsertLargeTotalMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowInsertLargeTotalMenuItem.Text = "大計行挿入(&L)"
         '
-        'ReportMergeMenu
+        'RowInsertMemoMenuItem
         '
-        Me.ReportMergeMenu.Image = CType(resources.GetObject("MnuRRme.Image"), System.Drawing.Image)
-        Me.ReportMergeMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportMergeMenu.Name = "MnuRRme"
-        Me.ReportMergeMenu.Size = New System.Drawing.Size(223, 22)
-        Me.ReportMergeMenu.Text = "メモ行挿入(&O)"
+        Me.RowInsertMemoMenuItem.Image = CType(resources.GetObject("MnuRRme.Image"), System.Drawing.Image)
+        Me.RowInsertMemoMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowInsertMemoMenuItem.Name = "MnuRRme"
+        Me.RowInsertMemoMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowInsertMemoMenuItem.Text = "メモ行挿入(&O)"
         '
-        'ReportZipMenu
+        'RowInsertSundriesMenuItem
         '
-        Me.ReportZipMenu.Image = CType(resources.GetObject("MnuRRzp.Image"), System.Drawing.Image)
-        Me.ReportZipMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportZipMenu.Name = "MnuRRzp"
-        Me.ReportZipMenu.Size = New System.Drawing.Size(223, 22)
-        Me.ReportZipMenu.Text = "雑費行挿入(&Z)"
+        Me.RowInsertSundriesMenuItem.Image = CType(resources.GetObject("MnuRRzp.Image"), System.Drawing.Image)
+        Me.RowInsertSundriesMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowInsertSundriesMenuItem.Name = "MnuRRzp"
+        Me.RowInsertSundriesMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowInsertSundriesMenuItem.Text = "雑費行挿入(&Z)"
         '
-        'ReportKeepLinkMenu
+        'RowInsertOffsetMenuItem
         '
-        Me.ReportKeepLinkMenu.Image = CType(resources.GetObject("MnuRRkl.Image"), System.Drawing.Image)
-        Me.ReportKeepLinkMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportKeepLinkMenu.Name = "MnuRRkl"
-        Me.ReportKeepLinkMenu.Size = New System.Drawing.Size(223, 22)
-        Me.ReportKeepLinkMenu.Text = "相殺行挿入(&K)"
+        Me.RowInsertOffsetMenuItem.Image = CType(resources.GetObject("MnuRRkl.Image"), System.Drawing.Image)
+        Me.RowInsertOffsetMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowInsertOffsetMenuItem.Name = "MnuRRkl"
+        Me.RowInsertOffsetMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowInsertOffsetMenuItem.Text = "相殺行挿入(&K)"
         '
         'ToolStripSeparator38
         '
         Me.ToolStripSeparator38.Name = "ToolStripSeparator38"
         Me.ToolStripSeparator38.Size = New System.Drawing.Size(220, 6)
         '
-        'ReportMaxMenu
+        'RowEditMemoMenuItem
         '
-        Me.ReportMaxMenu.Image = CType(resources.GetObject("MnuRRmx.Image"), System.Drawing.Image)
-        Me.ReportMaxMenu.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ReportMaxMenu.Name = "MnuRRmx"
-        Me.ReportMaxMenu.Size = New System.Drawing.Size(223, 22)
-        Me.ReportMaxMenu.Text = "メモ行編集(&Q)"
+        Me.RowEditMemoMenuItem.Image = CType(resources.GetObject("MnuRRmx.Image"), System.Drawing.Image)
+        Me.RowEditMemoMenuItem.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.RowEditMemoMenuItem.Name = "MnuRRmx"
+        Me.RowEditMemoMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowEditMemoMenuItem.Text = "メモ行編集(&Q)"
         '
         'ToolStripSeparator39
         '
         Me.ToolStripSeparator39.Name = "ToolStripSeparator39"
         Me.ToolStripSeparator39.Size = New System.Drawing.Size(220, 6)
         '
-        'ReportNextPageMenu
+        'RowPageBreakMenuItem
         '
-        Me.ReportNextPageMenu.Image = CType(resources.GetObject("MnuRNxp.Image"), System.Drawing.Image)
-        Me.ReportNextPageMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportNextPageMenu.Name = "MnuRNxp"
-        Me.ReportNextPageMenu.Size = New System.Drawing.Size(223, 22)
-        Me.ReportNextPageMenu.Text = "改ページ(&G)"
+        Me.RowPageBreakMenuItem.Image = CType(resources.GetObject("MnuRNxp.Image"), System.Drawing.Image)
+        Me.RowPageBreakMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowPageBreakMenuItem.Name = "MnuRNxp"
+        Me.RowPageBreakMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowPageBreakMenuItem.Text = "改ページ(&G)"
         '
         'ToolStripSeparator37
         '
         Me.ToolStripSeparator37.Name = "ToolStripSeparator37"
         Me.ToolStripSeparator37.Size = New System.Drawing.Size(220, 6)
         '
-        'ReportNextRecordMenu
+        'RowMoveAfterLastMenuItem
         '
-        Me.ReportNextRecordMenu.Image = CType(resources.GetObject("MnuRNxr.Image"), System.Drawing.Image)
-        Me.ReportNextRecordMenu.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ReportNextRecordMenu.Name = "MnuRNxr"
-        Me.ReportNextRecordMenu.Size = New System.Drawing.Size(223, 22)
-        Me.ReportNextRecordMenu.Text = "最後の次行に移動(&V)"
+        Me.RowMoveAfterLastMenuItem.Image = CType(resources.GetObject("MnuRNxr.Image"), System.Drawing.Image)
+        Me.RowMoveAfterLastMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.RowMoveAfterLastMenuItem.Name = "MnuRNxr"
+        Me.RowMoveAfterLastMenuItem.Size = New System.Drawing.Size(223, 22)
+        Me.RowMoveAfterLastMenuItem.Text = "最後の次行に移動(&V)"
         '
         'SettingsMenu
         '

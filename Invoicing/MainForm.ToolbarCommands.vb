@@ -279,10 +279,10 @@ Partial Public Class MainForm
         MovePreviousMatchMenuItem.Visible = Features.bSch
         MoveNextMatchMenuItem.Visible = Features.bSch
         'アプリ／マスタ行操作
-        ReportSaveMenu.Visible = Features.bSumS
-        ReportSaveLayoutMenu.Visible = Features.bSumS
-        ReportZipMenu.Visible = Features.bRowZap
-        ReportKeepLinkMenu.Visible = Features.bRowKil
+        RowInsertMiddleTotalMenuItem.Visible = Features.bSumS
+        RowInsertLargeTotalMenuItem.Visible = Features.bSumS
+        RowInsertSundriesMenuItem.Visible = Features.bRowZap
+        RowInsertOffsetMenuItem.Visible = Features.bRowKil
         'パスワード
         MenuPwdSeparator.Visible = Features.bPwd
         MenuPwdItem.Visible = Features.bPwd

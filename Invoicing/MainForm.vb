@@ -319,86 +319,86 @@ Partial Public Class MainForm
     End Sub
 
     '行制御メニュー'
-    Private Sub MnuRNxp_Click(sender As Object, e As EventArgs) Handles ReportNextPageMenu.Click
+    Private Sub MnuRNxp_Click(sender As Object, e As EventArgs) Handles RowPageBreakMenuItem.Click
         aZzc_AamRowNxp() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRNxr_Click(sender As Object, e As EventArgs) Handles ReportNextRecordMenu.Click
+    Private Sub MnuRNxr_Click(sender As Object, e As EventArgs) Handles RowMoveAfterLastMenuItem.Click
         aZzc_RowLastMove() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRcl_Click(sender As Object, e As EventArgs) Handles ReportCloseMenu.Click
+    Private Sub MnuRRcl_Click(sender As Object, e As EventArgs) Handles RowClearMenuItem.Click
         aZzc_AamRowCls1() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRcp_Click(sender As Object, e As EventArgs) Handles RecordCopyMenuItem.Click
+    Private Sub MnuRRcp_Click(sender As Object, e As EventArgs) Handles RowCopyMenuItem.Click
         CopyActiveRow() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRct_Click(sender As Object, e As EventArgs) Handles RecordCountMenuItem.Click
+    Private Sub MnuRRct_Click(sender As Object, e As EventArgs) Handles RowCutMenuItem.Click
         aZzc_AamRowCut1() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRdl_Click(sender As Object, e As EventArgs) Handles ReportDeleteMenu.Click
+    Private Sub MnuRRdl_Click(sender As Object, e As EventArgs) Handles RowDeleteMenuItem.Click
         aZzc_AamRowDel1() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRkl_Click(sender As Object, e As EventArgs) Handles ReportKeepLinkMenu.Click
+    Private Sub MnuRRkl_Click(sender As Object, e As EventArgs) Handles RowInsertOffsetMenuItem.Click
         ' Every row-insert item calls aZzc_AamRowIns1, and only the numeric argument differs. Each
         ' number belongs to exactly one menu item.
         aZzc_AamRowIns1(9) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRme_Click(sender As Object, e As EventArgs) Handles ReportMergeMenu.Click
+    Private Sub MnuRRme_Click(sender As Object, e As EventArgs) Handles RowInsertMemoMenuItem.Click
         aZzc_AamRowIns1(6) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRmi_Click(sender As Object, e As EventArgs) Handles ReportMailMenu.Click
+    Private Sub MnuRRmi_Click(sender As Object, e As EventArgs) Handles RowInsertDiscountMenuItem.Click
 
         aZzc_AamRowIns1(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRmx_Click(sender As Object, e As EventArgs) Handles ReportMaxMenu.Click
+    Private Sub MnuRRmx_Click(sender As Object, e As EventArgs) Handles RowEditMemoMenuItem.Click
         ShowScreen("rmx1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRno_Click(sender As Object, e As EventArgs) Handles ReportNotesMenu.Click
+    Private Sub MnuRRno_Click(sender As Object, e As EventArgs) Handles RowInsertNormalMenuItem.Click
         aZzc_AamRowIns1(1) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRps_Click(sender As Object, e As EventArgs) Handles ReportPrintMenu.Click
+    Private Sub MnuRRps_Click(sender As Object, e As EventArgs) Handles RowPasteMenuItem.Click
         aZzc_AamRowPst() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRsl_Click(sender As Object, e As EventArgs) Handles ReportSaveLayoutMenu.Click
+    Private Sub MnuRRsl_Click(sender As Object, e As EventArgs) Handles RowInsertLargeTotalMenuItem.Click
         aZzc_AamRowIns1(5) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRsm_Click(sender As Object, e As EventArgs) Handles ReportSaveMenu.Click
+    Private Sub MnuRRsm_Click(sender As Object, e As EventArgs) Handles RowInsertMiddleTotalMenuItem.Click
         aZzc_AamRowIns1(4) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRss_Click(sender As Object, e As EventArgs) Handles ReportSaveSnapshotMenu.Click
+    Private Sub MnuRRss_Click(sender As Object, e As EventArgs) Handles RowInsertSubtotalMenuItem.Click
         aZzc_AamRowIns1(3) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRxc2_Click(sender As Object, e As EventArgs) Handles ReportExportCsvMenu.Click
+    Private Sub MnuRRxc2_Click(sender As Object, e As EventArgs) Handles RowMultiCopyMenuItem.Click
         b0Dmy = CopySelectedRows() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRxd2_Click(sender As Object, e As EventArgs) Handles ReportExportDocMenu.Click
+    Private Sub MnuRRxd2_Click(sender As Object, e As EventArgs) Handles RowMultiDeleteMenuItem.Click
         b0Dmy = bZzc_AmxDel() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRxl2_Click(sender As Object, e As EventArgs) Handles ReportExportExcelMenu.Click
+    Private Sub MnuRRxl2_Click(sender As Object, e As EventArgs) Handles RowMultiClearMenuItem.Click
         b0Dmy = ClearSelectedRows() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRxt2_Click(sender As Object, e As EventArgs) Handles ReportExportTextMenu.Click
+    Private Sub MnuRRxt2_Click(sender As Object, e As EventArgs) Handles RowMultiCutMenuItem.Click
         b0Dmy = CutSelectedRows() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuRRzp_Click(sender As Object, e As EventArgs) Handles ReportZipMenu.Click
+    Private Sub MnuRRzp_Click(sender As Object, e As EventArgs) Handles RowInsertSundriesMenuItem.Click
         aZzc_AamRowIns1(8) : RestoreActiveFocus() : Exit Sub
     End Sub
 

@@ -85,14 +85,14 @@ Public Class EditingTests
     Public Sub MiddleGrandTotalAndOffsetRows()
         Dim oMf = OpenDetail()
         Typ(3, 1, "Ａ") : Typ(5, 1, "10") : Typ(7, 1, "100")
-        RowAt(2) : oMf.ReportSaveSnapshotMenu.PerformClick()                   '小計
+        RowAt(2) : oMf.RowInsertSubtotalMenuItem.PerformClick()                   '小計
         Typ(3, 3, "Ｂ") : Typ(5, 3, "2") : Typ(7, 3, "100")
-        RowAt(4) : oMf.ReportSaveMenu.PerformClick()                           '中計
+        RowAt(4) : oMf.RowInsertMiddleTotalMenuItem.PerformClick()                           '中計
         Typ(3, 5, "Ｃ") : Typ(5, 5, "1") : Typ(7, 5, "50")
-        RowAt(6) : oMf.ReportSaveLayoutMenu.PerformClick()                     '大計
-        RowAt(7) : oMf.ReportKeepLinkMenu.PerformClick()                       '相殺
+        RowAt(6) : oMf.RowInsertLargeTotalMenuItem.PerformClick()                     '大計
+        RowAt(7) : oMf.RowInsertOffsetMenuItem.PerformClick()                       '相殺
         Typ(3, 8, "Ｄ") : Typ(5, 8, "3") : Typ(7, 8, "10")
-        RowAt(9) : oMf.ReportSaveSnapshotMenu.PerformClick()
+        RowAt(9) : oMf.RowInsertSubtotalMenuItem.PerformClick()
         Dim Tot = Function() {Cel(8, 2), Cel(8, 4), Cel(8, 6), Cel(8, 9)}
         Assert.Equal({"1000", "1200", "1250", "30"}, Tot())
         Typ(5, 1, "20")
@@ -188,11 +188,11 @@ Public Class EditingTests
         Dim nPge = MessageDialogs.n_Cchg(SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, 14, 1, True))  '縦行数
         DialogAnswerer.Reset()
         DialogAnswerer.Answer("ＯＫ")
-        RowAt(2) : oMf.ReportNextPageMenu.PerformClick()
+        RowAt(2) : oMf.RowPageBreakMenuItem.PerformClick()
         Assert.Contains("改ページします", String.Join("", DialogAnswerer.Seen))
         Assert.Equal({"Ａ", "", "Ｂ", "Ｃ"}, {Cel(3, 1), Cel(3, 2), Cel(3, nPge + 1), Cel(3, nPge + 2)})
         Assert.Equal(nPge, Aam.ActivePosition.Row)
-        oMf.ReportNextRecordMenu.PerformClick()
+        oMf.RowMoveAfterLastMenuItem.PerformClick()
         Assert.Equal(nPge + 2, Aam.ActivePosition.Row)
     End Sub
 
@@ -316,12 +316,12 @@ Public Class EditingTests
         DialogAnswerer.Reset()
         DialogAnswerer.Answer("ＯＫ")
         Pick({1, 3})
-        oMf.ReportExportDocMenu.PerformClick()                                 '複数明細行削除
+        oMf.RowMultiDeleteMenuItem.PerformClick()                                 '複数明細行削除
         Assert.Equal({"Ｂ", "Ｄ", ""}, {Cel(3, 1), Cel(3, 2), Cel(3, 3)})
         Assert.Equal(1, DialogAnswerer.Seen.Count)
         DialogAnswerer.Answer("ＯＫ")
         Pick({2})
-        oMf.ReportExportExcelMenu.PerformClick()                               '複数明細行クリア
+        oMf.RowMultiClearMenuItem.PerformClick()                               '複数明細行クリア
         Assert.Equal({"Ｂ", ""}, {Cel(3, 1), Cel(3, 2)})
         Assert.Equal(2, DialogAnswerer.Seen.Count)
     End Sub
