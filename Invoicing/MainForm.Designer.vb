@@ -110,22 +110,22 @@ Partial Public Class MainForm
     Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents EditFindMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EditFindNextMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents RectangleButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents RecapButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents RepeatButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ReadLinesButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ExtraSplitButton As System.Windows.Forms.ToolStripSplitButton
-    Friend WithEvents ToolbarTextMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolbarCutMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolbarDeleteMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolbarListMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolbarCloseButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarNewButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarMinimizeButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarSaveButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarMenuButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarZoomButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarKeyButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowCutButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowCopyButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowPasteButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowDeleteButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowMultiSplitButton As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ToolbarRowMultiCutMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolbarRowMultiCopyMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolbarRowMultiDeleteMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolbarRowMultiClearMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolbarRowClearButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertNormalButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertDiscountButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertSubtotalButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertMemoButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertSundriesButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertOffsetButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ViewSortMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ViewRefreshMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -188,14 +188,14 @@ Partial Public Class MainForm
     Friend WithEvents RowPageBreakMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator37 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents RowMoveAfterLastMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolbarReportSaveButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarReportSaveLayoutButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarReportMaxButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertMiddleTotalButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertLargeTotalButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowEditMemoButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator38 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents RowEditMemoMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator39 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolbarNextPageButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarNextRecordButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowPageBreakButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowMoveAfterLastButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents SettingsInitMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator36 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents SettingsHeaderMenu As System.Windows.Forms.ToolStripMenuItem

@@ -171,32 +171,32 @@ Partial Class MainForm
         Me.ToolbarCombinedInvoicePrintButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarCombinedInvoiceInputButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarBilSeparator = New System.Windows.Forms.ToolStripSeparator()
-        Me.RectangleButton = New System.Windows.Forms.ToolStripButton()
-        Me.RecapButton = New System.Windows.Forms.ToolStripButton()
-        Me.RepeatButton = New System.Windows.Forms.ToolStripButton()
-        Me.ReadLinesButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarCloseButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowCutButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowCopyButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowPasteButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowDeleteButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowClearButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator11 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ExtraSplitButton = New System.Windows.Forms.ToolStripSplitButton()
-        Me.ToolbarTextMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolbarCutMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolbarDeleteMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolbarListMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolbarRowMultiSplitButton = New System.Windows.Forms.ToolStripSplitButton()
+        Me.ToolbarRowMultiCutMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolbarRowMultiCopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolbarRowMultiDeleteMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolbarRowMultiClearMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator12 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolbarNewButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarMinimizeButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarSaveButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarReportSaveButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarReportSaveLayoutButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarMenuButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarZoomButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarKeyButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertNormalButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertDiscountButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertSubtotalButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertMiddleTotalButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertLargeTotalButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertMemoButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertSundriesButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertOffsetButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator13 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolbarReportMaxButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowEditMemoButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator14 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolbarNextPageButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowPageBreakButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator16 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolbarNextRecordButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowMoveAfterLastButton = New System.Windows.Forms.ToolStripButton()
         Me.UnitPriceSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolbarApplyUnitPriceButton = New System.Windows.Forms.ToolStripButton()
         Me.PageSeparator2 = New System.Windows.Forms.ToolStripSeparator()
@@ -1521,7 +1521,7 @@ Partial Class MainForm
         Me.SecondaryToolStrip.AutoSize = False
         Me.SecondaryToolStrip.BackColor = System.Drawing.Color.Lavender
         Me.SecondaryToolStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.SecondaryToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarCombinedInvoicePrintButton, Me.ToolbarCombinedInvoiceInputButton, Me.ToolbarBilSeparator, Me.RectangleButton, Me.RecapButton, Me.RepeatButton, Me.ReadLinesButton, Me.ToolbarCloseButton, Me.ToolStripSeparator11, Me.ExtraSplitButton, Me.ToolStripSeparator12, Me.ToolbarNewButton, Me.ToolbarMinimizeButton, Me.ToolbarSaveButton, Me.ToolbarReportSaveButton, Me.ToolbarReportSaveLayoutButton, Me.ToolbarMenuButton, Me.ToolbarZoomButton, Me.ToolbarKeyButton, Me.ToolStripSeparator13, Me.ToolbarReportMaxButton, Me.ToolStripSeparator14, Me.ToolbarNextPageButton, Me.ToolStripSeparator16, Me.ToolbarNextRecordButton, Me.UnitPriceSeparator2, Me.ToolbarApplyUnitPriceButton, Me.PageSeparator2, Me.ToolbarCopyPageButton, Me.ToolbarPastePageButton, Me.ToolbarPclButton, Me.ToolStripSeparator17})
+        Me.SecondaryToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarCombinedInvoicePrintButton, Me.ToolbarCombinedInvoiceInputButton, Me.ToolbarBilSeparator, Me.ToolbarRowCutButton, Me.ToolbarRowCopyButton, Me.ToolbarRowPasteButton, Me.ToolbarRowDeleteButton, Me.ToolbarRowClearButton, Me.ToolStripSeparator11, Me.ToolbarRowMultiSplitButton, Me.ToolStripSeparator12, Me.ToolbarRowInsertNormalButton, Me.ToolbarRowInsertDiscountButton, Me.ToolbarRowInsertSubtotalButton, Me.ToolbarRowInsertMiddleTotalButton, Me.ToolbarRowInsertLargeTotalButton, Me.ToolbarRowInsertMemoButton, Me.ToolbarRowInsertSundriesButton, Me.ToolbarRowInsertOffsetButton, Me.ToolStripSeparator13, Me.ToolbarRowEditMemoButton, Me.ToolStripSeparator14, Me.ToolbarRowPageBreakButton, Me.ToolStripSeparator16, Me.ToolbarRowMoveAfterLastButton, Me.UnitPriceSeparator2, Me.ToolbarApplyUnitPriceButton, Me.PageSeparator2, Me.ToolbarCopyPageButton, Me.ToolbarPastePageButton, Me.ToolbarPclButton, Me.ToolStripSeparator17})
         Me.SecondaryToolStrip.Location = New System.Drawing.Point(0, 43)
         Me.SecondaryToolStrip.Name = "TolAaa2"
         Me.SecondaryToolStrip.Padding = New System.Windows.Forms.Padding(0)
@@ -1553,237 +1553,237 @@ Partial Class MainForm
         Me.ToolbarBilSeparator.Name = "TolSepBil"
         Me.ToolbarBilSeparator.Size = New System.Drawing.Size(6, 43)
         '
-        'RectangleButton
+        'ToolbarRowCutButton
         '
-        Me.RectangleButton.Image = CType(resources.GetObject("TolRct.Image"), System.Drawing.Image)
-        Me.RectangleButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.RectangleButton.Name = "TolRct"
-        Me.RectangleButton.Size = New System.Drawing.Size(36, 40)
-        Me.RectangleButton.Text = "行切"
-        Me.RectangleButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.RectangleButton.ToolTipText = "明細行切り取り"
+        Me.ToolbarRowCutButton.Image = CType(resources.GetObject("TolRct.Image"), System.Drawing.Image)
+        Me.ToolbarRowCutButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowCutButton.Name = "TolRct"
+        Me.ToolbarRowCutButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowCutButton.Text = "行切"
+        Me.ToolbarRowCutButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowCutButton.ToolTipText = "明細行切り取り"
         '
-        'RecapButton
+        'ToolbarRowCopyButton
         '
-        Me.RecapButton.Image = CType(resources.GetObject("TolRcp.Image"), System.Drawing.Image)
-        Me.RecapButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.RecapButton.Name = "TolRcp"
-        Me.RecapButton.Size = New System.Drawing.Size(36, 40)
-        Me.RecapButton.Text = "行複"
-        Me.RecapButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.RecapButton.ToolTipText = "明細行コピー"
+        Me.ToolbarRowCopyButton.Image = CType(resources.GetObject("TolRcp.Image"), System.Drawing.Image)
+        Me.ToolbarRowCopyButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowCopyButton.Name = "TolRcp"
+        Me.ToolbarRowCopyButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowCopyButton.Text = "行複"
+        Me.ToolbarRowCopyButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowCopyButton.ToolTipText = "明細行コピー"
         '
-        'RepeatButton
+        'ToolbarRowPasteButton
         '
-        Me.RepeatButton.Image = CType(resources.GetObject("TolRps.Image"), System.Drawing.Image)
-        Me.RepeatButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.RepeatButton.Name = "TolRps"
-        Me.RepeatButton.Size = New System.Drawing.Size(36, 40)
-        Me.RepeatButton.Text = "行貼"
-        Me.RepeatButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.RepeatButton.ToolTipText = "明細行貼り付け (Ctrl+Ｅ)"
+        Me.ToolbarRowPasteButton.Image = CType(resources.GetObject("TolRps.Image"), System.Drawing.Image)
+        Me.ToolbarRowPasteButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowPasteButton.Name = "TolRps"
+        Me.ToolbarRowPasteButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowPasteButton.Text = "行貼"
+        Me.ToolbarRowPasteButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowPasteButton.ToolTipText = "明細行貼り付け (Ctrl+Ｅ)"
         '
-        'ReadLinesButton
+        'ToolbarRowDeleteButton
         '
-        Me.ReadLinesButton.Image = CType(resources.GetObject("TolRdl.Image"), System.Drawing.Image)
-        Me.ReadLinesButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ReadLinesButton.Name = "TolRdl"
-        Me.ReadLinesButton.Size = New System.Drawing.Size(36, 40)
-        Me.ReadLinesButton.Text = "行削"
-        Me.ReadLinesButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ReadLinesButton.ToolTipText = "明細行削除"
+        Me.ToolbarRowDeleteButton.Image = CType(resources.GetObject("TolRdl.Image"), System.Drawing.Image)
+        Me.ToolbarRowDeleteButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowDeleteButton.Name = "TolRdl"
+        Me.ToolbarRowDeleteButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowDeleteButton.Text = "行削"
+        Me.ToolbarRowDeleteButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowDeleteButton.ToolTipText = "明細行削除"
         '
-        'ToolbarCloseButton
+        'ToolbarRowClearButton
         '
-        Me.ToolbarCloseButton.Image = CType(resources.GetObject("TolRcl.Image"), System.Drawing.Image)
-        Me.ToolbarCloseButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarCloseButton.Name = "TolRcl"
-        Me.ToolbarCloseButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarCloseButton.Text = "行ク"
-        Me.ToolbarCloseButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarCloseButton.ToolTipText = "明細行クリア"
+        Me.ToolbarRowClearButton.Image = CType(resources.GetObject("TolRcl.Image"), System.Drawing.Image)
+        Me.ToolbarRowClearButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowClearButton.Name = "TolRcl"
+        Me.ToolbarRowClearButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowClearButton.Text = "行ク"
+        Me.ToolbarRowClearButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowClearButton.ToolTipText = "明細行クリア"
         '
         'ToolStripSeparator11
         '
         Me.ToolStripSeparator11.Name = "ToolStripSeparator11"
         Me.ToolStripSeparator11.Size = New System.Drawing.Size(6, 43)
         '
-        'ExtraSplitButton
+        'ToolbarRowMultiSplitButton
         '
-        Me.ExtraSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarTextMenuItem, Me.ToolbarCutMenuItem, Me.ToolbarDeleteMenuItem, Me.ToolbarListMenuItem})
-        Me.ExtraSplitButton.Image = CType(resources.GetObject("TolRxx.Image"), System.Drawing.Image)
-        Me.ExtraSplitButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ExtraSplitButton.Name = "TolRxx"
-        Me.ExtraSplitButton.Size = New System.Drawing.Size(48, 40)
-        Me.ExtraSplitButton.Text = "複行"
-        Me.ExtraSplitButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ExtraSplitButton.ToolTipText = "複数明細行処理"
+        Me.ToolbarRowMultiSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarRowMultiCutMenuItem, Me.ToolbarRowMultiCopyMenuItem, Me.ToolbarRowMultiDeleteMenuItem, Me.ToolbarRowMultiClearMenuItem})
+        Me.ToolbarRowMultiSplitButton.Image = CType(resources.GetObject("TolRxx.Image"), System.Drawing.Image)
+        Me.ToolbarRowMultiSplitButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowMultiSplitButton.Name = "TolRxx"
+        Me.ToolbarRowMultiSplitButton.Size = New System.Drawing.Size(48, 40)
+        Me.ToolbarRowMultiSplitButton.Text = "複行"
+        Me.ToolbarRowMultiSplitButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowMultiSplitButton.ToolTipText = "複数明細行処理"
         '
-        'ToolbarTextMenuItem
+        'ToolbarRowMultiCutMenuItem
         '
-        Me.ToolbarTextMenuItem.BackColor = System.Drawing.Color.Lavender
-        Me.ToolbarTextMenuItem.Image = CType(resources.GetObject("TolRxt2.Image"), System.Drawing.Image)
-        Me.ToolbarTextMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ToolbarTextMenuItem.Name = "TolRxt2"
-        Me.ToolbarTextMenuItem.Size = New System.Drawing.Size(184, 22)
-        Me.ToolbarTextMenuItem.Text = "複数明細行切り取り"
+        Me.ToolbarRowMultiCutMenuItem.BackColor = System.Drawing.Color.Lavender
+        Me.ToolbarRowMultiCutMenuItem.Image = CType(resources.GetObject("TolRxt2.Image"), System.Drawing.Image)
+        Me.ToolbarRowMultiCutMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ToolbarRowMultiCutMenuItem.Name = "TolRxt2"
+        Me.ToolbarRowMultiCutMenuItem.Size = New System.Drawing.Size(184, 22)
+        Me.ToolbarRowMultiCutMenuItem.Text = "複数明細行切り取り"
         '
-        'ToolbarCutMenuItem
+        'ToolbarRowMultiCopyMenuItem
         '
-        Me.ToolbarCutMenuItem.BackColor = System.Drawing.Color.Lavender
-        Me.ToolbarCutMenuItem.Image = CType(resources.GetObject("TolRxc2.Image"), System.Drawing.Image)
-        Me.ToolbarCutMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ToolbarCutMenuItem.Name = "TolRxc2"
-        Me.ToolbarCutMenuItem.Size = New System.Drawing.Size(184, 22)
-        Me.ToolbarCutMenuItem.Text = "複数明細行コピー"
+        Me.ToolbarRowMultiCopyMenuItem.BackColor = System.Drawing.Color.Lavender
+        Me.ToolbarRowMultiCopyMenuItem.Image = CType(resources.GetObject("TolRxc2.Image"), System.Drawing.Image)
+        Me.ToolbarRowMultiCopyMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ToolbarRowMultiCopyMenuItem.Name = "TolRxc2"
+        Me.ToolbarRowMultiCopyMenuItem.Size = New System.Drawing.Size(184, 22)
+        Me.ToolbarRowMultiCopyMenuItem.Text = "複数明細行コピー"
         '
-        'ToolbarDeleteMenuItem
+        'ToolbarRowMultiDeleteMenuItem
         '
-        Me.ToolbarDeleteMenuItem.BackColor = System.Drawing.Color.Lavender
-        Me.ToolbarDeleteMenuItem.Image = CType(resources.GetObject("TolRxd2.Image"), System.Drawing.Image)
-        Me.ToolbarDeleteMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ToolbarDeleteMenuItem.Name = "TolRxd2"
-        Me.ToolbarDeleteMenuItem.Size = New System.Drawing.Size(184, 22)
-        Me.ToolbarDeleteMenuItem.Text = "複数明細行削除"
+        Me.ToolbarRowMultiDeleteMenuItem.BackColor = System.Drawing.Color.Lavender
+        Me.ToolbarRowMultiDeleteMenuItem.Image = CType(resources.GetObject("TolRxd2.Image"), System.Drawing.Image)
+        Me.ToolbarRowMultiDeleteMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ToolbarRowMultiDeleteMenuItem.Name = "TolRxd2"
+        Me.ToolbarRowMultiDeleteMenuItem.Size = New System.Drawing.Size(184, 22)
+        Me.ToolbarRowMultiDeleteMenuItem.Text = "複数明細行削除"
         '
-        'ToolbarListMenuItem
+        'ToolbarRowMultiClearMenuItem
         '
-        Me.ToolbarListMenuItem.BackColor = System.Drawing.Color.Lavender
-        Me.ToolbarListMenuItem.Image = CType(resources.GetObject("TolRxl2.Image"), System.Drawing.Image)
-        Me.ToolbarListMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.ToolbarListMenuItem.Name = "TolRxl2"
-        Me.ToolbarListMenuItem.Size = New System.Drawing.Size(184, 22)
-        Me.ToolbarListMenuItem.Text = "複数明細行クリア"
+        Me.ToolbarRowMultiClearMenuItem.BackColor = System.Drawing.Color.Lavender
+        Me.ToolbarRowMultiClearMenuItem.Image = CType(resources.GetObject("TolRxl2.Image"), System.Drawing.Image)
+        Me.ToolbarRowMultiClearMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ToolbarRowMultiClearMenuItem.Name = "TolRxl2"
+        Me.ToolbarRowMultiClearMenuItem.Size = New System.Drawing.Size(184, 22)
+        Me.ToolbarRowMultiClearMenuItem.Text = "複数明細行クリア"
         '
         'ToolStripSeparator12
         '
         Me.ToolStripSeparator12.Name = "ToolStripSeparator12"
         Me.ToolStripSeparator12.Size = New System.Drawing.Size(6, 43)
         '
-        'ToolbarNewButton
+        'ToolbarRowInsertNormalButton
         '
-        Me.ToolbarNewButton.Image = CType(resources.GetObject("TolRno.Image"), System.Drawing.Image)
-        Me.ToolbarNewButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarNewButton.Name = "TolRno"
-        Me.ToolbarNewButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarNewButton.Text = "通常"
-        Me.ToolbarNewButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarNewButton.ToolTipText = "通常行挿入 (Ctrl+I)"
+        Me.ToolbarRowInsertNormalButton.Image = CType(resources.GetObject("TolRno.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertNormalButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertNormalButton.Name = "TolRno"
+        Me.ToolbarRowInsertNormalButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertNormalButton.Text = "通常"
+        Me.ToolbarRowInsertNormalButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertNormalButton.ToolTipText = "通常行挿入 (Ctrl+I)"
         '
-        'ToolbarMinimizeButton
+        'ToolbarRowInsertDiscountButton
         '
-        Me.ToolbarMinimizeButton.Image = CType(resources.GetObject("TolRmi.Image"), System.Drawing.Image)
-        Me.ToolbarMinimizeButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarMinimizeButton.Name = "TolRmi"
-        Me.ToolbarMinimizeButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarMinimizeButton.Text = "値引"
-        Me.ToolbarMinimizeButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarMinimizeButton.ToolTipText = "値引行挿入"
+        Me.ToolbarRowInsertDiscountButton.Image = CType(resources.GetObject("TolRmi.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertDiscountButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertDiscountButton.Name = "TolRmi"
+        Me.ToolbarRowInsertDiscountButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertDiscountButton.Text = "値引"
+        Me.ToolbarRowInsertDiscountButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertDiscountButton.ToolTipText = "値引行挿入"
         '
-        'ToolbarSaveButton
+        'ToolbarRowInsertSubtotalButton
         '
-        Me.ToolbarSaveButton.Image = CType(resources.GetObject("TolRss.Image"), System.Drawing.Image)
-        Me.ToolbarSaveButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarSaveButton.Name = "TolRss"
-        Me.ToolbarSaveButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarSaveButton.Text = "小計"
-        Me.ToolbarSaveButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarSaveButton.ToolTipText = "小計行挿入"
+        Me.ToolbarRowInsertSubtotalButton.Image = CType(resources.GetObject("TolRss.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertSubtotalButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertSubtotalButton.Name = "TolRss"
+        Me.ToolbarRowInsertSubtotalButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertSubtotalButton.Text = "小計"
+        Me.ToolbarRowInsertSubtotalButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertSubtotalButton.ToolTipText = "小計行挿入"
         '
-        'ToolbarReportSaveButton
+        'ToolbarRowInsertMiddleTotalButton
         '
-        Me.ToolbarReportSaveButton.Image = CType(resources.GetObject("TolRsm.Image"), System.Drawing.Image)
-        Me.ToolbarReportSaveButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarReportSaveButton.Name = "TolRsm"
-        Me.ToolbarReportSaveButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarReportSaveButton.Text = "中計"
-        Me.ToolbarReportSaveButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarReportSaveButton.ToolTipText = "中計行挿入"
+        Me.ToolbarRowInsertMiddleTotalButton.Image = CType(resources.GetObject("TolRsm.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertMiddleTotalButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertMiddleTotalButton.Name = "TolRsm"
+        Me.ToolbarRowInsertMiddleTotalButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertMiddleTotalButton.Text = "中計"
+        Me.ToolbarRowInsertMiddleTotalButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertMiddleTotalButton.ToolTipText = "中計行挿入"
         '
-        'ToolbarReportSaveLayoutButton
+        'ToolbarRowInsertLargeTotalButton
         '
-        Me.ToolbarReportSaveLayoutButton.Image = CType(resources.GetObject("TolRsl.Image"), System.Drawing.Image)
-        Me.ToolbarReportSaveLayoutButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarReportSaveLayoutButton.Name = "TolRsl"
-        Me.ToolbarReportSaveLayoutButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarReportSaveLayoutButton.Text = "大計"
-        Me.ToolbarReportSaveLayoutButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarReportSaveLayoutButton.ToolTipText = "大計行挿入"
+        Me.ToolbarRowInsertLargeTotalButton.Image = CType(resources.GetObject("TolRsl.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertLargeTotalButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertLargeTotalButton.Name = "TolRsl"
+        Me.ToolbarRowInsertLargeTotalButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertLargeTotalButton.Text = "大計"
+        Me.ToolbarRowInsertLargeTotalButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertLargeTotalButton.ToolTipText = "大計行挿入"
         '
-        'ToolbarMenuButton
+        'ToolbarRowInsertMemoButton
         '
-        Me.ToolbarMenuButton.Image = CType(resources.GetObject("TolRme.Image"), System.Drawing.Image)
-        Me.ToolbarMenuButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarMenuButton.Name = "TolRme"
-        Me.ToolbarMenuButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarMenuButton.Text = "メモ"
-        Me.ToolbarMenuButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarMenuButton.ToolTipText = "メモ行挿入"
+        Me.ToolbarRowInsertMemoButton.Image = CType(resources.GetObject("TolRme.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertMemoButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertMemoButton.Name = "TolRme"
+        Me.ToolbarRowInsertMemoButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertMemoButton.Text = "メモ"
+        Me.ToolbarRowInsertMemoButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertMemoButton.ToolTipText = "メモ行挿入"
         '
-        'ToolbarZoomButton
+        'ToolbarRowInsertSundriesButton
         '
-        Me.ToolbarZoomButton.Image = CType(resources.GetObject("TolRzp.Image"), System.Drawing.Image)
-        Me.ToolbarZoomButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarZoomButton.Name = "TolRzp"
-        Me.ToolbarZoomButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarZoomButton.Text = "雑費"
-        Me.ToolbarZoomButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarZoomButton.ToolTipText = "雑費行挿入"
+        Me.ToolbarRowInsertSundriesButton.Image = CType(resources.GetObject("TolRzp.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertSundriesButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertSundriesButton.Name = "TolRzp"
+        Me.ToolbarRowInsertSundriesButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertSundriesButton.Text = "雑費"
+        Me.ToolbarRowInsertSundriesButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertSundriesButton.ToolTipText = "雑費行挿入"
         '
-        'ToolbarKeyButton
+        'ToolbarRowInsertOffsetButton
         '
-        Me.ToolbarKeyButton.Image = CType(resources.GetObject("TolRkl.Image"), System.Drawing.Image)
-        Me.ToolbarKeyButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarKeyButton.Name = "TolRkl"
-        Me.ToolbarKeyButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarKeyButton.Text = "相殺"
-        Me.ToolbarKeyButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarKeyButton.ToolTipText = "相殺行挿入"
+        Me.ToolbarRowInsertOffsetButton.Image = CType(resources.GetObject("TolRkl.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertOffsetButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertOffsetButton.Name = "TolRkl"
+        Me.ToolbarRowInsertOffsetButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertOffsetButton.Text = "相殺"
+        Me.ToolbarRowInsertOffsetButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertOffsetButton.ToolTipText = "相殺行挿入"
         '
         'ToolStripSeparator13
         '
         Me.ToolStripSeparator13.Name = "ToolStripSeparator13"
         Me.ToolStripSeparator13.Size = New System.Drawing.Size(6, 43)
         '
-        'ToolbarReportMaxButton
+        'ToolbarRowEditMemoButton
         '
-        Me.ToolbarReportMaxButton.Image = CType(resources.GetObject("TolRmx.Image"), System.Drawing.Image)
-        Me.ToolbarReportMaxButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarReportMaxButton.Name = "TolRmx"
-        Me.ToolbarReportMaxButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarReportMaxButton.Text = "メ編"
-        Me.ToolbarReportMaxButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarReportMaxButton.ToolTipText = "メモ行編集"
+        Me.ToolbarRowEditMemoButton.Image = CType(resources.GetObject("TolRmx.Image"), System.Drawing.Image)
+        Me.ToolbarRowEditMemoButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowEditMemoButton.Name = "TolRmx"
+        Me.ToolbarRowEditMemoButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowEditMemoButton.Text = "メ編"
+        Me.ToolbarRowEditMemoButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowEditMemoButton.ToolTipText = "メモ行編集"
         '
         'ToolStripSeparator14
         '
         Me.ToolStripSeparator14.Name = "ToolStripSeparator14"
         Me.ToolStripSeparator14.Size = New System.Drawing.Size(6, 43)
         '
-        'ToolbarNextPageButton
+        'ToolbarRowPageBreakButton
         '
-        Me.ToolbarNextPageButton.Image = CType(resources.GetObject("TolNxp.Image"), System.Drawing.Image)
-        Me.ToolbarNextPageButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarNextPageButton.Name = "TolNxp"
-        Me.ToolbarNextPageButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarNextPageButton.Text = "改頁"
-        Me.ToolbarNextPageButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarNextPageButton.ToolTipText = "改ページ"
+        Me.ToolbarRowPageBreakButton.Image = CType(resources.GetObject("TolNxp.Image"), System.Drawing.Image)
+        Me.ToolbarRowPageBreakButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowPageBreakButton.Name = "TolNxp"
+        Me.ToolbarRowPageBreakButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowPageBreakButton.Text = "改頁"
+        Me.ToolbarRowPageBreakButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowPageBreakButton.ToolTipText = "改ページ"
         '
         'ToolStripSeparator16
         '
         Me.ToolStripSeparator16.Name = "ToolStripSeparator16"
         Me.ToolStripSeparator16.Size = New System.Drawing.Size(6, 43)
         '
-        'ToolbarNextRecordButton
+        'ToolbarRowMoveAfterLastButton
         '
-        Me.ToolbarNextRecordButton.Image = CType(resources.GetObject("TolNxr.Image"), System.Drawing.Image)
-        Me.ToolbarNextRecordButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarNextRecordButton.Name = "TolNxr"
-        Me.ToolbarNextRecordButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarNextRecordButton.Text = "後移"
-        Me.ToolbarNextRecordButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarNextRecordButton.ToolTipText = "最後の次行に移動"
+        Me.ToolbarRowMoveAfterLastButton.Image = CType(resources.GetObject("TolNxr.Image"), System.Drawing.Image)
+        Me.ToolbarRowMoveAfterLastButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowMoveAfterLastButton.Name = "TolNxr"
+        Me.ToolbarRowMoveAfterLastButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowMoveAfterLastButton.Text = "後移"
+        Me.ToolbarRowMoveAfterLastButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowMoveAfterLastButton.ToolTipText = "最後の次行に移動"
         '
         'UnitPriceSeparator2
         '

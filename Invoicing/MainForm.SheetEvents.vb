@@ -17,95 +17,95 @@ Partial Public Class MainForm
     End Sub
 
     '明細(Aam)－表II クリック
-    Private Sub TolRxd2_Click(sender As Object, e As EventArgs) Handles ToolbarDeleteMenuItem.Click
+    Private Sub TolRxd2_Click(sender As Object, e As EventArgs) Handles ToolbarRowMultiDeleteMenuItem.Click
         ' The result is kept in b0Dmy and is not checked here.
         MessageDialogs.b0Dmy = AppConfig.bZzc_AmxDel()
         RestoreActiveFocus()
     End Sub
     '行攻─切取 クリック
-    Private Sub TolRct_Click(sender As Object, e As EventArgs) Handles RectangleButton.Click
+    Private Sub TolRct_Click(sender As Object, e As EventArgs) Handles ToolbarRowCutButton.Click
         AppConfig.aZzc_AamRowCut1()
         RestoreActiveFocus()
     End Sub
     '行攻─複写 クリック
-    Private Sub TolRcp_Click(sender As Object, e As EventArgs) Handles RecapButton.Click
+    Private Sub TolRcp_Click(sender As Object, e As EventArgs) Handles ToolbarRowCopyButton.Click
         AppConfig.CopyActiveRow()
         RestoreActiveFocus()
     End Sub
     '行攻─貼付 クリック
-    Private Sub TolRps_Click(sender As Object, e As EventArgs) Handles RepeatButton.Click
+    Private Sub TolRps_Click(sender As Object, e As EventArgs) Handles ToolbarRowPasteButton.Click
         AppConfig.aZzc_AamRowPst()
         RestoreActiveFocus()
     End Sub
     '行攻─削除 クリック
-    Private Sub TolRdl_Click(sender As Object, e As EventArgs) Handles ReadLinesButton.Click
+    Private Sub TolRdl_Click(sender As Object, e As EventArgs) Handles ToolbarRowDeleteButton.Click
         AppConfig.aZzc_AamRowDel1()
         RestoreActiveFocus()
     End Sub
     '行攻－クリア クリック
-    Private Sub TolRcl_Click(sender As Object, e As EventArgs) Handles ToolbarCloseButton.Click
+    Private Sub TolRcl_Click(sender As Object, e As EventArgs) Handles ToolbarRowClearButton.Click
         AppConfig.aZzc_AamRowCls1()
         RestoreActiveFocus()
     End Sub
     '行攻─空白上 クリック
-    Private Sub TolRxl2_Click(sender As Object, e As EventArgs) Handles ToolbarListMenuItem.Click
+    Private Sub TolRxl2_Click(sender As Object, e As EventArgs) Handles ToolbarRowMultiClearMenuItem.Click
         MessageDialogs.b0Dmy = AppConfig.ClearSelectedRows()
         RestoreActiveFocus()
     End Sub
     '行攻－複写 クリック
-    Private Sub TolRxc2_Click(sender As Object, e As EventArgs) Handles ToolbarCutMenuItem.Click
+    Private Sub TolRxc2_Click(sender As Object, e As EventArgs) Handles ToolbarRowMultiCopyMenuItem.Click
         MessageDialogs.b0Dmy = AppConfig.CopySelectedRows()
         RestoreActiveFocus()
     End Sub
     '行攻－切取 クリック
-    Private Sub TolRxt2_Click(sender As Object, e As EventArgs) Handles ToolbarTextMenuItem.Click
+    Private Sub TolRxt2_Click(sender As Object, e As EventArgs) Handles ToolbarRowMultiCutMenuItem.Click
         MessageDialogs.b0Dmy = AppConfig.CutSelectedRows()
         RestoreActiveFocus()
     End Sub
     '行攻－空白行挿入 クリック
-    Private Sub TolRno_Click(sender As Object, e As EventArgs) Handles ToolbarNewButton.Click
+    Private Sub TolRno_Click(sender As Object, e As EventArgs) Handles ToolbarRowInsertNormalButton.Click
         ' The argument selects the kind of row that aZzc_AamRowIns1 works on. These buttons send 1
         ' to 6, 8 and 9, matching the label above each handler.
         AppConfig.aZzc_AamRowIns1(1)
         RestoreActiveFocus()
     End Sub
     '行攻－コメント行追加 クリック
-    Private Sub TolRmi_Click(sender As Object, e As EventArgs) Handles ToolbarMinimizeButton.Click
+    Private Sub TolRmi_Click(sender As Object, e As EventArgs) Handles ToolbarRowInsertDiscountButton.Click
         AppConfig.aZzc_AamRowIns1(2)
         RestoreActiveFocus()
     End Sub
     '行攻－小計行追加 クリック
-    Private Sub TolRss_Click(sender As Object, e As EventArgs) Handles ToolbarSaveButton.Click
+    Private Sub TolRss_Click(sender As Object, e As EventArgs) Handles ToolbarRowInsertSubtotalButton.Click
         AppConfig.aZzc_AamRowIns1(3)
         RestoreActiveFocus()
     End Sub
     '行攻－小計空白行挿入 クリック
-    Private Sub TolRsm_Click(sender As Object, e As EventArgs) Handles ToolbarReportSaveButton.Click
+    Private Sub TolRsm_Click(sender As Object, e As EventArgs) Handles ToolbarRowInsertMiddleTotalButton.Click
         AppConfig.aZzc_AamRowIns1(4)
         RestoreActiveFocus()
     End Sub
     '行攻－小計行削除 クリック
-    Private Sub TolRsl_Click(sender As Object, e As EventArgs) Handles ToolbarReportSaveLayoutButton.Click
+    Private Sub TolRsl_Click(sender As Object, e As EventArgs) Handles ToolbarRowInsertLargeTotalButton.Click
         AppConfig.aZzc_AamRowIns1(5)
         RestoreActiveFocus()
     End Sub
     '行攻－明細空白行挿入 クリック
-    Private Sub TolRme_Click(sender As Object, e As EventArgs) Handles ToolbarMenuButton.Click
+    Private Sub TolRme_Click(sender As Object, e As EventArgs) Handles ToolbarRowInsertMemoButton.Click
         AppConfig.aZzc_AamRowIns1(6)
         RestoreActiveFocus()
     End Sub
     '行攻－小計改ページ 挿入 クリック
-    Private Sub TolRzp_Click(sender As Object, e As EventArgs) Handles ToolbarZoomButton.Click
+    Private Sub TolRzp_Click(sender As Object, e As EventArgs) Handles ToolbarRowInsertSundriesButton.Click
         AppConfig.aZzc_AamRowIns1(8)
         RestoreActiveFocus()
     End Sub
     '行攻－行記号 挿入 クリック
-    Private Sub TolRkl_Click(sender As Object, e As EventArgs) Handles ToolbarKeyButton.Click
+    Private Sub TolRkl_Click(sender As Object, e As EventArgs) Handles ToolbarRowInsertOffsetButton.Click
         AppConfig.aZzc_AamRowIns1(9)
         RestoreActiveFocus()
     End Sub
     '行攻－見出Ｈ（固定） 複写 クリック
-    Private Sub TolRmx_Click_1(sender As Object, e As EventArgs) Handles ToolbarReportMaxButton.Click
+    Private Sub TolRmx_Click_1(sender As Object, e As EventArgs) Handles ToolbarRowEditMemoButton.Click
         ' Unlike the row buttons, this goes through ScreenRouter.ShowScreen with the key "rmx1"
         ' instead of a row code.
         ScreenRouter.ShowScreen("rmx1", "")
@@ -459,23 +459,23 @@ Partial Public Class MainForm
         MasterEditToolButton.Enabled = Not (o1Aas)
         ToolbarCombinedInvoicePrintButton.Enabled = (o1Aas)
         ToolbarCombinedInvoiceInputButton.Enabled = (o1Aas)
-        RectangleButton.Enabled = (o1Aam)
-        RecapButton.Enabled = (o1Aam)
-        RepeatButton.Enabled = (o1Aam)
-        ReadLinesButton.Enabled = (o1Aam)
-        ToolbarCloseButton.Enabled = (o1Aam)
-        ExtraSplitButton.Enabled = (o1Aam)
-        ToolbarNewButton.Enabled = (o1Aam)
-        ToolbarMinimizeButton.Enabled = (o1Aam)
-        ToolbarSaveButton.Enabled = (o1Aam)
-        ToolbarReportSaveButton.Enabled = (o1Aam)
-        ToolbarReportSaveLayoutButton.Enabled = (o1Aam)
-        ToolbarMenuButton.Enabled = (o1Aam)
-        ToolbarZoomButton.Enabled = (o1Aam)
-        ToolbarKeyButton.Enabled = (o1Aam)
-        ToolbarReportMaxButton.Enabled = (o1Aam)
-        ToolbarNextPageButton.Enabled = (o1Aam)
-        ToolbarNextRecordButton.Enabled = (o1Aam Or o1Aar)
+        ToolbarRowCutButton.Enabled = (o1Aam)
+        ToolbarRowCopyButton.Enabled = (o1Aam)
+        ToolbarRowPasteButton.Enabled = (o1Aam)
+        ToolbarRowDeleteButton.Enabled = (o1Aam)
+        ToolbarRowClearButton.Enabled = (o1Aam)
+        ToolbarRowMultiSplitButton.Enabled = (o1Aam)
+        ToolbarRowInsertNormalButton.Enabled = (o1Aam)
+        ToolbarRowInsertDiscountButton.Enabled = (o1Aam)
+        ToolbarRowInsertSubtotalButton.Enabled = (o1Aam)
+        ToolbarRowInsertMiddleTotalButton.Enabled = (o1Aam)
+        ToolbarRowInsertLargeTotalButton.Enabled = (o1Aam)
+        ToolbarRowInsertMemoButton.Enabled = (o1Aam)
+        ToolbarRowInsertSundriesButton.Enabled = (o1Aam)
+        ToolbarRowInsertOffsetButton.Enabled = (o1Aam)
+        ToolbarRowEditMemoButton.Enabled = (o1Aam)
+        ToolbarRowPageBreakButton.Enabled = (o1Aam)
+        ToolbarRowMoveAfterLastButton.Enabled = (o1Aam Or o1Aar)
         ToolbarApplyUnitPriceButton.Enabled = (o1Aam)
         ToolbarCopyPageButton.Enabled = (o1Aar)
         ToolbarPastePageButton.Enabled = (o1Aar)

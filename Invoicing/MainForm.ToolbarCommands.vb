@@ -302,10 +302,10 @@ Partial Public Class MainForm
         UnitPriceSeparator2.Visible = Features.bTnk
         ToolbarApplyUnitPriceButton.Visible = Features.bTnk
         'アプリ／マスタ行操作
-        ToolbarReportSaveButton.Visible = Features.bSumS
-        ToolbarReportSaveLayoutButton.Visible = Features.bSumS
-        ToolbarZoomButton.Visible = Features.bRowZap
-        ToolbarKeyButton.Visible = Features.bRowKil
+        ToolbarRowInsertMiddleTotalButton.Visible = Features.bSumS
+        ToolbarRowInsertLargeTotalButton.Visible = Features.bSumS
+        ToolbarRowInsertSundriesButton.Visible = Features.bRowZap
+        ToolbarRowInsertOffsetButton.Visible = Features.bRowKil
         'Aar並替
         PageSeparator2.Visible = Features.bAarPge
         ToolbarCopyPageButton.Visible = Features.bAarPge

@@ -671,11 +671,11 @@ Partial Public Class MainForm
         RunMasterAction(2) : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolNxp_Click(sender As Object, e As EventArgs) Handles ToolbarNextPageButton.Click
+    Private Sub TolNxp_Click(sender As Object, e As EventArgs) Handles ToolbarRowPageBreakButton.Click
         aZzc_AamRowNxp() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolNxr_Click(sender As Object, e As EventArgs) Handles ToolbarNextRecordButton.Click
+    Private Sub TolNxr_Click(sender As Object, e As EventArgs) Handles ToolbarRowMoveAfterLastButton.Click
         aZzc_RowLastMove() : RestoreActiveFocus() : Exit Sub
     End Sub
 

@@ -51,10 +51,10 @@ Public Class EditingTests
         Typ(3, 1, "ねじ") : Typ(5, 1, "10") : Typ(7, 1, "105") : Typ(16, 1, "80")
         Assert.Equal({"1050", "800", "25", "250"}, {Cel(8, 1), Cel(17, 1), Cel(18, 1), Cel(19, 1)})
 
-        RowAt(2) : oMf.ToolbarMinimizeButton.PerformClick()                    '値引
+        RowAt(2) : oMf.ToolbarRowInsertDiscountButton.PerformClick()                    '値引
         Typ(3, 2, "お値引き") : Typ(7, 2, "45")
         Assert.Equal({"-45", "-45"}, {Cel(7, 2), Cel(8, 2)})
-        RowAt(3) : oMf.ToolbarSaveButton.PerformClick()                        '小計
+        RowAt(3) : oMf.ToolbarRowInsertSubtotalButton.PerformClick()                        '小計
         Assert.Equal(AppStartup.AamPropTexts(3), Cel(2, 3))
         Assert.Equal("1005", Cel(8, 3))
 
@@ -113,14 +113,14 @@ Public Class EditingTests
     Public Sub SundryRowOnlyBelowATotalRow()
         Dim oMf = OpenDetail()
         Typ(3, 1, "ねじ") : Typ(5, 1, "10") : Typ(7, 1, "100")
-        RowAt(2) : oMf.ToolbarSaveButton.PerformClick()                        '小計
+        RowAt(2) : oMf.ToolbarRowInsertSubtotalButton.PerformClick()                        '小計
         DialogAnswerer.Reset()
         DialogAnswerer.Answer("ＯＫ")
-        RowAt(2) : oMf.ToolbarZoomButton.PerformClick()                        '雑費 below a normal row
+        RowAt(2) : oMf.ToolbarRowInsertSundriesButton.PerformClick()                        '雑費 below a normal row
         Assert.Contains("雑費行の前に合計行がありません", String.Join("", DialogAnswerer.Seen))
         Assert.Equal(AppStartup.AamPropTexts(3), Cel(2, 2))
         BillingLoader.Ini.dRteZap = 5
-        RowAt(3) : oMf.ToolbarZoomButton.PerformClick()                        '雑費 below the subtotal
+        RowAt(3) : oMf.ToolbarRowInsertSundriesButton.PerformClick()                        '雑費 below the subtotal
         Assert.Equal(AppStartup.AamPropTexts(8), Cel(2, 3))
         Assert.Equal("50", Cel(8, 3))
     End Sub
@@ -135,22 +135,22 @@ Public Class EditingTests
         oMf.DelimitedCheckBox.Checked = True
         DialogAnswerer.Reset()
         DialogAnswerer.Answer("キャンセル")
-        RowAt(1) : oMf.ReadLinesButton.PerformClick()                          '行削
+        RowAt(1) : oMf.ToolbarRowDeleteButton.PerformClick()                          '行削
         Assert.Equal(1, DialogAnswerer.Seen.Count)
         Assert.Equal("Ａ", Cel(3, 1))
         DialogAnswerer.Answer("ＯＫ")
-        RowAt(1) : oMf.ReadLinesButton.PerformClick()
+        RowAt(1) : oMf.ToolbarRowDeleteButton.PerformClick()
         Assert.Equal({"Ｂ", "Ｃ"}, {Cel(3, 1), Cel(3, 2)})
 
         oMf.DelimitedCheckBox.Checked = False
-        RowAt(2) : oMf.RecapButton.PerformClick()                              '行複 Ｃ
-        RowAt(1) : oMf.RepeatButton.PerformClick()                             '行貼
+        RowAt(2) : oMf.ToolbarRowCopyButton.PerformClick()                              '行複 Ｃ
+        RowAt(1) : oMf.ToolbarRowPasteButton.PerformClick()                             '行貼
         Assert.Equal({"Ｃ", "Ｂ", "Ｃ"}, {Cel(3, 1), Cel(3, 2), Cel(3, 3)})
-        RowAt(2) : oMf.RectangleButton.PerformClick()                          '行切 Ｂ
+        RowAt(2) : oMf.ToolbarRowCutButton.PerformClick()                          '行切 Ｂ
         Assert.Equal({"Ｃ", "Ｃ"}, {Cel(3, 1), Cel(3, 2)})
-        RowAt(3) : oMf.RepeatButton.PerformClick()
+        RowAt(3) : oMf.ToolbarRowPasteButton.PerformClick()
         Assert.Equal("Ｂ", Cel(3, 3))
-        RowAt(1) : oMf.ToolbarCloseButton.PerformClick()                       '行ク
+        RowAt(1) : oMf.ToolbarRowClearButton.PerformClick()                       '行ク
         Assert.Equal({"", "Ｃ"}, {Cel(3, 1), Cel(3, 2)})
         Assert.Equal(0, DialogAnswerer.Pending)
     End Sub
@@ -161,7 +161,7 @@ Public Class EditingTests
     <Fact>
     Public Sub MemoEditorSplitsTextIntoMemoRowsByBytes()
         Dim oMf = OpenDetail()
-        RowAt(1) : oMf.ToolbarMenuButton.PerformClick()                        'メモ
+        RowAt(1) : oMf.ToolbarRowInsertMemoButton.PerformClick()                        'メモ
         Assert.Equal(AppStartup.AamPropTexts(6), Cel(2, 1))
         Dim qMmo = Cel(3, 1)
         ' Shown has put the memo row's text in the editor.
@@ -173,7 +173,7 @@ Public Class EditingTests
                 oRmx.BtnEnt1.PerformClick()
             End Sub)
         DialogAnswerer.Reset()
-        RowAt(1) : oMf.ToolbarReportMaxButton.PerformClick()                   'メ編
+        RowAt(1) : oMf.ToolbarRowEditMemoButton.PerformClick()                   'メ編
         Assert.Contains("4行のメモ行を反映します", DialogAnswerer.Seen.Single())
         Assert.Equal({New String("a"c, 100), New String("a"c, 30), "ＢＢ", "ＣＣ"}, {Cel(3, 1), Cel(3, 2), Cel(3, 3), Cel(3, 4)})
         Assert.All({Cel(2, 1), Cel(2, 2), Cel(2, 3), Cel(2, 4)}, Sub(q) Assert.Equal(AppStartup.AamPropTexts(6), q))
@@ -333,7 +333,7 @@ Public Class EditingTests
     Public Sub FreightRowTakesItsRateFromTheFreightSettings()
         Dim oMf = OpenDetail()
         Typ(3, 1, "ねじ") : Typ(5, 1, "10") : Typ(7, 1, "100")
-        RowAt(2) : oMf.ToolbarSaveButton.PerformClick()                        '小計
+        RowAt(2) : oMf.ToolbarRowInsertSubtotalButton.PerformClick()                        '小計
         AppStartup.CustomerName = "株式会社ひかり工業"
         Try
             oMf.ScreenDetailMenuItem.PerformClick()                              'the customer's buttons
@@ -463,9 +463,9 @@ Public Class EditingTests
         Assert.NotEqual("", Cel(20, 1))
         Typ(7, 1, "0")
         Assert.Equal({"", "800", "-800", ""}, {Cel(8, 1), Cel(17, 1), Cel(19, 1), Cel(20, 1)})
-        RowAt(2) : oMf.ToolbarSaveButton.PerformClick()                        '小計
+        RowAt(2) : oMf.ToolbarRowInsertSubtotalButton.PerformClick()                        '小計
         Typ(3, 3, "Ｂ") : Typ(5, 3, "1") : Typ(7, 3, "100")
-        RowAt(4) : oMf.ToolbarSaveButton.PerformClick()                        '小計
+        RowAt(4) : oMf.ToolbarRowInsertSubtotalButton.PerformClick()                        '小計
         Assert.Equal({"100", "100", "100"}, {Cel(8, 4), Cel(19, 4), Cel(20, 4)})
     End Sub
 

@@ -287,7 +287,7 @@ Public Class MasterTests
         Dim oMf = Open("aam")
         Dim oAam = EmptyDetail(oMf, 3002)
         For r = 1 To 2
-            SheetHelper.aXta_Mve(oAam, 3, r) : oMf.ToolbarMinimizeButton.PerformClick()    '値引
+            SheetHelper.aXta_Mve(oAam, 3, r) : oMf.ToolbarRowInsertDiscountButton.PerformClick()    '値引
         Next
         SheetHelper.aXta_SetTxt(oAam, 3, 1, "お値引き", 1)
         DialogAnswerer.Answer("決定", "ＯＫ")                                   'category, done
