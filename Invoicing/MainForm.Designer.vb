@@ -236,32 +236,32 @@ Partial Public Class MainForm
     Friend WithEvents ToolbarCombinedInvoicePrintZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolbarCombinedInvoiceInputZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolbarRctZButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarRcpZButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarRpsZButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarRdlZButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarRclZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowCutZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowCopyZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowPasteZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowDeleteZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowClearZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolbarRxxZSplitButton As System.Windows.Forms.ToolStripSplitButton
-    Friend WithEvents MenuRxt2ZItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MenuRxc2ZItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MenuRxd2ZItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MenuRxl2ZItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolbarRowMultiZSplitButton As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ToolbarRowMultiCutZMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolbarRowMultiCopyZMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolbarRowMultiDeleteZMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolbarRowMultiClearZMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolbarRnoZButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarRmiZButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarRssZButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarRsmZButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarRslZButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarRmeZButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarRzpZButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarRklZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertNormalZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertDiscountZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertSubtotalZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertMiddleTotalZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertLargeTotalZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertMemoZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertSundriesZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertOffsetZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolbarRmxZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowEditMemoZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolbarNxpZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowPageBreakZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolbarNxrZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowMoveAfterLastZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolbarApplyUnitPriceZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
@@ -269,8 +269,8 @@ Partial Public Class MainForm
     Friend WithEvents ToolbarPpsZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolbarPclZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents TolRunZ As System.Windows.Forms.ToolStripButton
-    Friend WithEvents RusToolButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarRowInsertTransportZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarTransportRowSettingsZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator33 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents HelpUpdateMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpExeFolderMenuItem As System.Windows.Forms.ToolStripMenuItem

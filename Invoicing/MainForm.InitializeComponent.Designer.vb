@@ -248,32 +248,32 @@ Partial Class MainForm
         Me.ToolbarCombinedInvoicePrintZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarCombinedInvoiceInputZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolbarRctZButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarRcpZButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarRpsZButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarRdlZButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarRclZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowCutZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowCopyZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowPasteZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowDeleteZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowClearZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolbarRxxZSplitButton = New System.Windows.Forms.ToolStripSplitButton()
-        Me.MenuRxt2ZItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.MenuRxc2ZItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.MenuRxd2ZItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.MenuRxl2ZItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolbarRowMultiZSplitButton = New System.Windows.Forms.ToolStripSplitButton()
+        Me.ToolbarRowMultiCutZMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolbarRowMultiCopyZMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolbarRowMultiDeleteZMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolbarRowMultiClearZMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator18 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolbarRnoZButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarRmiZButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarRssZButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarRsmZButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarRslZButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarRmeZButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarRzpZButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarRklZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertNormalZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertDiscountZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertSubtotalZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertMiddleTotalZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertLargeTotalZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertMemoZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertSundriesZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertOffsetZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator19 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolbarRmxZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowEditMemoZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator20 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolbarNxpZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowPageBreakZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator21 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolbarNxrZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowMoveAfterLastZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator26 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolbarApplyUnitPriceZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator27 = New System.Windows.Forms.ToolStripSeparator()
@@ -281,8 +281,8 @@ Partial Class MainForm
         Me.ToolbarPpsZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarPclZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator31 = New System.Windows.Forms.ToolStripSeparator()
-        Me.TolRunZ = New System.Windows.Forms.ToolStripButton()
-        Me.RusToolButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarRowInsertTransportZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarTransportRowSettingsZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator33 = New System.Windows.Forms.ToolStripSeparator()
         Me.HiddenPanel = New System.Windows.Forms.Panel()
         Me.Z141Sheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
@@ -2199,7 +2199,7 @@ Partial Class MainForm
         Me.MainToolStrip.AutoSize = False
         Me.MainToolStrip.BackColor = System.Drawing.Color.Lavender
         Me.MainToolStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.MainToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarCombinedInvoicePrintZButton, Me.ToolbarCombinedInvoiceInputZButton, Me.ToolStripSeparator2, Me.ToolbarRctZButton, Me.ToolbarRcpZButton, Me.ToolbarRpsZButton, Me.ToolbarRdlZButton, Me.ToolbarRclZButton, Me.ToolStripSeparator8, Me.ToolbarRxxZSplitButton, Me.ToolStripSeparator18, Me.ToolbarRnoZButton, Me.ToolbarRmiZButton, Me.ToolbarRssZButton, Me.ToolbarRsmZButton, Me.ToolbarRslZButton, Me.ToolbarRmeZButton, Me.ToolbarRzpZButton, Me.ToolbarRklZButton, Me.ToolStripSeparator19, Me.ToolbarRmxZButton, Me.ToolStripSeparator20, Me.ToolbarNxpZButton, Me.ToolStripSeparator21, Me.ToolbarNxrZButton, Me.ToolStripSeparator26, Me.ToolbarApplyUnitPriceZButton, Me.ToolStripSeparator27, Me.ToolbarPcpZButton, Me.ToolbarPpsZButton, Me.ToolbarPclZButton, Me.ToolStripSeparator31, Me.TolRunZ, Me.RusToolButton, Me.ToolStripSeparator33})
+        Me.MainToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarCombinedInvoicePrintZButton, Me.ToolbarCombinedInvoiceInputZButton, Me.ToolStripSeparator2, Me.ToolbarRowCutZButton, Me.ToolbarRowCopyZButton, Me.ToolbarRowPasteZButton, Me.ToolbarRowDeleteZButton, Me.ToolbarRowClearZButton, Me.ToolStripSeparator8, Me.ToolbarRowMultiZSplitButton, Me.ToolStripSeparator18, Me.ToolbarRowInsertNormalZButton, Me.ToolbarRowInsertDiscountZButton, Me.ToolbarRowInsertSubtotalZButton, Me.ToolbarRowInsertMiddleTotalZButton, Me.ToolbarRowInsertLargeTotalZButton, Me.ToolbarRowInsertMemoZButton, Me.ToolbarRowInsertSundriesZButton, Me.ToolbarRowInsertOffsetZButton, Me.ToolStripSeparator19, Me.ToolbarRowEditMemoZButton, Me.ToolStripSeparator20, Me.ToolbarRowPageBreakZButton, Me.ToolStripSeparator21, Me.ToolbarRowMoveAfterLastZButton, Me.ToolStripSeparator26, Me.ToolbarApplyUnitPriceZButton, Me.ToolStripSeparator27, Me.ToolbarPcpZButton, Me.ToolbarPpsZButton, Me.ToolbarPclZButton, Me.ToolStripSeparator31, Me.ToolbarRowInsertTransportZButton, Me.ToolbarTransportRowSettingsZButton, Me.ToolStripSeparator33})
         Me.MainToolStrip.Location = New System.Drawing.Point(0, 0)
         Me.MainToolStrip.Name = "TolZ061"
         Me.MainToolStrip.Padding = New System.Windows.Forms.Padding(0)
@@ -2231,236 +2231,236 @@ Partial Class MainForm
         Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
         Me.ToolStripSeparator2.Size = New System.Drawing.Size(6, 43)
         '
-        'ToolbarRctZButton
+        'ToolbarRowCutZButton
         '
-        Me.ToolbarRctZButton.Image = CType(resources.GetObject("TolRctZ.Image"), System.Drawing.Image)
-        Me.ToolbarRctZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarRctZButton.Name = "TolRctZ"
-        Me.ToolbarRctZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarRctZButton.Text = "行切"
-        Me.ToolbarRctZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarRctZButton.ToolTipText = "明細行切り取り"
+        Me.ToolbarRowCutZButton.Image = CType(resources.GetObject("TolRctZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowCutZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowCutZButton.Name = "TolRctZ"
+        Me.ToolbarRowCutZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowCutZButton.Text = "行切"
+        Me.ToolbarRowCutZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowCutZButton.ToolTipText = "明細行切り取り"
         '
-        'ToolbarRcpZButton
+        'ToolbarRowCopyZButton
         '
-        Me.ToolbarRcpZButton.Image = CType(resources.GetObject("TolRcpZ.Image"), System.Drawing.Image)
-        Me.ToolbarRcpZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarRcpZButton.Name = "TolRcpZ"
-        Me.ToolbarRcpZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarRcpZButton.Text = "行複"
-        Me.ToolbarRcpZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarRcpZButton.ToolTipText = "明細行コピー"
+        Me.ToolbarRowCopyZButton.Image = CType(resources.GetObject("TolRcpZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowCopyZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowCopyZButton.Name = "TolRcpZ"
+        Me.ToolbarRowCopyZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowCopyZButton.Text = "行複"
+        Me.ToolbarRowCopyZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowCopyZButton.ToolTipText = "明細行コピー"
         '
-        'ToolbarRpsZButton
+        'ToolbarRowPasteZButton
         '
-        Me.ToolbarRpsZButton.Image = CType(resources.GetObject("TolRpsZ.Image"), System.Drawing.Image)
-        Me.ToolbarRpsZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarRpsZButton.Name = "TolRpsZ"
-        Me.ToolbarRpsZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarRpsZButton.Text = "行貼"
-        Me.ToolbarRpsZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarRpsZButton.ToolTipText = "明細行貼り付け (Ctrl+Ｅ)"
+        Me.ToolbarRowPasteZButton.Image = CType(resources.GetObject("TolRpsZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowPasteZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowPasteZButton.Name = "TolRpsZ"
+        Me.ToolbarRowPasteZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowPasteZButton.Text = "行貼"
+        Me.ToolbarRowPasteZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowPasteZButton.ToolTipText = "明細行貼り付け (Ctrl+Ｅ)"
         '
-        'ToolbarRdlZButton
+        'ToolbarRowDeleteZButton
         '
-        Me.ToolbarRdlZButton.Image = CType(resources.GetObject("TolRdlZ.Image"), System.Drawing.Image)
-        Me.ToolbarRdlZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarRdlZButton.Name = "TolRdlZ"
-        Me.ToolbarRdlZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarRdlZButton.Text = "行削"
-        Me.ToolbarRdlZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarRdlZButton.ToolTipText = "明細行削除"
+        Me.ToolbarRowDeleteZButton.Image = CType(resources.GetObject("TolRdlZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowDeleteZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowDeleteZButton.Name = "TolRdlZ"
+        Me.ToolbarRowDeleteZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowDeleteZButton.Text = "行削"
+        Me.ToolbarRowDeleteZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowDeleteZButton.ToolTipText = "明細行削除"
         '
-        'ToolbarRclZButton
+        'ToolbarRowClearZButton
         '
-        Me.ToolbarRclZButton.Image = CType(resources.GetObject("TolRclZ.Image"), System.Drawing.Image)
-        Me.ToolbarRclZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarRclZButton.Name = "TolRclZ"
-        Me.ToolbarRclZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarRclZButton.Text = "行ク"
-        Me.ToolbarRclZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarRclZButton.ToolTipText = "明細行クリア"
+        Me.ToolbarRowClearZButton.Image = CType(resources.GetObject("TolRclZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowClearZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowClearZButton.Name = "TolRclZ"
+        Me.ToolbarRowClearZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowClearZButton.Text = "行ク"
+        Me.ToolbarRowClearZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowClearZButton.ToolTipText = "明細行クリア"
         '
         'ToolStripSeparator8
         '
         Me.ToolStripSeparator8.Name = "ToolStripSeparator8"
         Me.ToolStripSeparator8.Size = New System.Drawing.Size(6, 43)
         '
-        'ToolbarRxxZSplitButton
+        'ToolbarRowMultiZSplitButton
         '
-        Me.ToolbarRxxZSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuRxt2ZItem, Me.MenuRxc2ZItem, Me.MenuRxd2ZItem, Me.MenuRxl2ZItem})
-        Me.ToolbarRxxZSplitButton.Image = CType(resources.GetObject("TolRxxZ.Image"), System.Drawing.Image)
-        Me.ToolbarRxxZSplitButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarRxxZSplitButton.Name = "TolRxxZ"
-        Me.ToolbarRxxZSplitButton.Size = New System.Drawing.Size(48, 40)
-        Me.ToolbarRxxZSplitButton.Text = "複行"
-        Me.ToolbarRxxZSplitButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarRxxZSplitButton.ToolTipText = "複数明細行処理"
+        Me.ToolbarRowMultiZSplitButton.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarRowMultiCutZMenuItem, Me.ToolbarRowMultiCopyZMenuItem, Me.ToolbarRowMultiDeleteZMenuItem, Me.ToolbarRowMultiClearZMenuItem})
+        Me.ToolbarRowMultiZSplitButton.Image = CType(resources.GetObject("TolRxxZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowMultiZSplitButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowMultiZSplitButton.Name = "TolRxxZ"
+        Me.ToolbarRowMultiZSplitButton.Size = New System.Drawing.Size(48, 40)
+        Me.ToolbarRowMultiZSplitButton.Text = "複行"
+        Me.ToolbarRowMultiZSplitButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowMultiZSplitButton.ToolTipText = "複数明細行処理"
         '
-        'MenuRxt2ZItem
+        'ToolbarRowMultiCutZMenuItem
         '
-        Me.MenuRxt2ZItem.BackColor = System.Drawing.Color.Lavender
-        Me.MenuRxt2ZItem.Image = CType(resources.GetObject("TolRxt2Z.Image"), System.Drawing.Image)
-        Me.MenuRxt2ZItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.MenuRxt2ZItem.Name = "TolRxt2Z"
-        Me.MenuRxt2ZItem.Size = New System.Drawing.Size(184, 22)
-        Me.MenuRxt2ZItem.Text = "複数明細行切り取り"
+        Me.ToolbarRowMultiCutZMenuItem.BackColor = System.Drawing.Color.Lavender
+        Me.ToolbarRowMultiCutZMenuItem.Image = CType(resources.GetObject("TolRxt2Z.Image"), System.Drawing.Image)
+        Me.ToolbarRowMultiCutZMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ToolbarRowMultiCutZMenuItem.Name = "TolRxt2Z"
+        Me.ToolbarRowMultiCutZMenuItem.Size = New System.Drawing.Size(184, 22)
+        Me.ToolbarRowMultiCutZMenuItem.Text = "複数明細行切り取り"
         '
-        'MenuRxc2ZItem
+        'ToolbarRowMultiCopyZMenuItem
         '
-        Me.MenuRxc2ZItem.BackColor = System.Drawing.Color.Lavender
-        Me.MenuRxc2ZItem.Image = CType(resources.GetObject("TolRxc2Z.Image"), System.Drawing.Image)
-        Me.MenuRxc2ZItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.MenuRxc2ZItem.Name = "TolRxc2Z"
-        Me.MenuRxc2ZItem.Size = New System.Drawing.Size(184, 22)
-        Me.MenuRxc2ZItem.Text = "複数明細行コピー"
+        Me.ToolbarRowMultiCopyZMenuItem.BackColor = System.Drawing.Color.Lavender
+        Me.ToolbarRowMultiCopyZMenuItem.Image = CType(resources.GetObject("TolRxc2Z.Image"), System.Drawing.Image)
+        Me.ToolbarRowMultiCopyZMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ToolbarRowMultiCopyZMenuItem.Name = "TolRxc2Z"
+        Me.ToolbarRowMultiCopyZMenuItem.Size = New System.Drawing.Size(184, 22)
+        Me.ToolbarRowMultiCopyZMenuItem.Text = "複数明細行コピー"
         '
-        'MenuRxd2ZItem
+        'ToolbarRowMultiDeleteZMenuItem
         '
-        Me.MenuRxd2ZItem.BackColor = System.Drawing.Color.Lavender
-        Me.MenuRxd2ZItem.Image = CType(resources.GetObject("TolRxd2Z.Image"), System.Drawing.Image)
-        Me.MenuRxd2ZItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.MenuRxd2ZItem.Name = "TolRxd2Z"
-        Me.MenuRxd2ZItem.Size = New System.Drawing.Size(184, 22)
-        Me.MenuRxd2ZItem.Text = "複数明細行削除"
+        Me.ToolbarRowMultiDeleteZMenuItem.BackColor = System.Drawing.Color.Lavender
+        Me.ToolbarRowMultiDeleteZMenuItem.Image = CType(resources.GetObject("TolRxd2Z.Image"), System.Drawing.Image)
+        Me.ToolbarRowMultiDeleteZMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ToolbarRowMultiDeleteZMenuItem.Name = "TolRxd2Z"
+        Me.ToolbarRowMultiDeleteZMenuItem.Size = New System.Drawing.Size(184, 22)
+        Me.ToolbarRowMultiDeleteZMenuItem.Text = "複数明細行削除"
         '
-        'MenuRxl2ZItem
+        'ToolbarRowMultiClearZMenuItem
         '
-        Me.MenuRxl2ZItem.BackColor = System.Drawing.Color.Lavender
-        Me.MenuRxl2ZItem.Image = CType(resources.GetObject("TolRxl2Z.Image"), System.Drawing.Image)
-        Me.MenuRxl2ZItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.MenuRxl2ZItem.Name = "TolRxl2Z"
-        Me.MenuRxl2ZItem.Size = New System.Drawing.Size(184, 22)
-        Me.MenuRxl2ZItem.Text = "複数明細行クリア"
+        Me.ToolbarRowMultiClearZMenuItem.BackColor = System.Drawing.Color.Lavender
+        Me.ToolbarRowMultiClearZMenuItem.Image = CType(resources.GetObject("TolRxl2Z.Image"), System.Drawing.Image)
+        Me.ToolbarRowMultiClearZMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.ToolbarRowMultiClearZMenuItem.Name = "TolRxl2Z"
+        Me.ToolbarRowMultiClearZMenuItem.Size = New System.Drawing.Size(184, 22)
+        Me.ToolbarRowMultiClearZMenuItem.Text = "複数明細行クリア"
         '
         'ToolStripSeparator18
         '
         Me.ToolStripSeparator18.Name = "ToolStripSeparator18"
         Me.ToolStripSeparator18.Size = New System.Drawing.Size(6, 43)
         '
-        'ToolbarRnoZButton
+        'ToolbarRowInsertNormalZButton
         '
-        Me.ToolbarRnoZButton.Image = CType(resources.GetObject("TolRnoZ.Image"), System.Drawing.Image)
-        Me.ToolbarRnoZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarRnoZButton.Name = "TolRnoZ"
-        Me.ToolbarRnoZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarRnoZButton.Text = "通常"
-        Me.ToolbarRnoZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarRnoZButton.ToolTipText = "通常行挿入 (Ctrl+I)"
+        Me.ToolbarRowInsertNormalZButton.Image = CType(resources.GetObject("TolRnoZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertNormalZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertNormalZButton.Name = "TolRnoZ"
+        Me.ToolbarRowInsertNormalZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertNormalZButton.Text = "通常"
+        Me.ToolbarRowInsertNormalZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertNormalZButton.ToolTipText = "通常行挿入 (Ctrl+I)"
         '
-        'ToolbarRmiZButton
+        'ToolbarRowInsertDiscountZButton
         '
-        Me.ToolbarRmiZButton.Image = CType(resources.GetObject("TolRmiZ.Image"), System.Drawing.Image)
-        Me.ToolbarRmiZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarRmiZButton.Name = "TolRmiZ"
-        Me.ToolbarRmiZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarRmiZButton.Text = "値引"
-        Me.ToolbarRmiZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarRmiZButton.ToolTipText = "値引行挿入"
+        Me.ToolbarRowInsertDiscountZButton.Image = CType(resources.GetObject("TolRmiZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertDiscountZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertDiscountZButton.Name = "TolRmiZ"
+        Me.ToolbarRowInsertDiscountZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertDiscountZButton.Text = "値引"
+        Me.ToolbarRowInsertDiscountZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertDiscountZButton.ToolTipText = "値引行挿入"
         '
-        'ToolbarRssZButton
+        'ToolbarRowInsertSubtotalZButton
         '
-        Me.ToolbarRssZButton.Image = CType(resources.GetObject("TolRssZ.Image"), System.Drawing.Image)
-        Me.ToolbarRssZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarRssZButton.Name = "TolRssZ"
-        Me.ToolbarRssZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarRssZButton.Text = "小計"
-        Me.ToolbarRssZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertSubtotalZButton.Image = CType(resources.GetObject("TolRssZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertSubtotalZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertSubtotalZButton.Name = "TolRssZ"
+        Me.ToolbarRowInsertSubtotalZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertSubtotalZButton.Text = "小計"
+        Me.ToolbarRowInsertSubtotalZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         '
-        'ToolbarRsmZButton
+        'ToolbarRowInsertMiddleTotalZButton
         '
-        Me.ToolbarRsmZButton.Image = CType(resources.GetObject("TolRsmZ.Image"), System.Drawing.Image)
-        Me.ToolbarRsmZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarRsmZButton.Name = "TolRsmZ"
-        Me.ToolbarRsmZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarRsmZButton.Text = "中計"
-        Me.ToolbarRsmZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarRsmZButton.ToolTipText = "中計行挿入"
+        Me.ToolbarRowInsertMiddleTotalZButton.Image = CType(resources.GetObject("TolRsmZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertMiddleTotalZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertMiddleTotalZButton.Name = "TolRsmZ"
+        Me.ToolbarRowInsertMiddleTotalZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertMiddleTotalZButton.Text = "中計"
+        Me.ToolbarRowInsertMiddleTotalZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertMiddleTotalZButton.ToolTipText = "中計行挿入"
         '
-        'ToolbarRslZButton
+        'ToolbarRowInsertLargeTotalZButton
         '
-        Me.ToolbarRslZButton.Image = CType(resources.GetObject("TolRslZ.Image"), System.Drawing.Image)
-        Me.ToolbarRslZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarRslZButton.Name = "TolRslZ"
-        Me.ToolbarRslZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarRslZButton.Text = "大計"
-        Me.ToolbarRslZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarRslZButton.ToolTipText = "大計行挿入"
+        Me.ToolbarRowInsertLargeTotalZButton.Image = CType(resources.GetObject("TolRslZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertLargeTotalZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertLargeTotalZButton.Name = "TolRslZ"
+        Me.ToolbarRowInsertLargeTotalZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertLargeTotalZButton.Text = "大計"
+        Me.ToolbarRowInsertLargeTotalZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertLargeTotalZButton.ToolTipText = "大計行挿入"
         '
-        'ToolbarRmeZButton
+        'ToolbarRowInsertMemoZButton
         '
-        Me.ToolbarRmeZButton.Image = CType(resources.GetObject("TolRmeZ.Image"), System.Drawing.Image)
-        Me.ToolbarRmeZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarRmeZButton.Name = "TolRmeZ"
-        Me.ToolbarRmeZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarRmeZButton.Text = "メモ"
-        Me.ToolbarRmeZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarRmeZButton.ToolTipText = "メモ行挿入"
+        Me.ToolbarRowInsertMemoZButton.Image = CType(resources.GetObject("TolRmeZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertMemoZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertMemoZButton.Name = "TolRmeZ"
+        Me.ToolbarRowInsertMemoZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertMemoZButton.Text = "メモ"
+        Me.ToolbarRowInsertMemoZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertMemoZButton.ToolTipText = "メモ行挿入"
         '
-        'ToolbarRzpZButton
+        'ToolbarRowInsertSundriesZButton
         '
-        Me.ToolbarRzpZButton.Image = CType(resources.GetObject("TolRzpZ.Image"), System.Drawing.Image)
-        Me.ToolbarRzpZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarRzpZButton.Name = "TolRzpZ"
-        Me.ToolbarRzpZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarRzpZButton.Text = "雑費"
-        Me.ToolbarRzpZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarRzpZButton.ToolTipText = "雑費行挿入"
+        Me.ToolbarRowInsertSundriesZButton.Image = CType(resources.GetObject("TolRzpZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertSundriesZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertSundriesZButton.Name = "TolRzpZ"
+        Me.ToolbarRowInsertSundriesZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertSundriesZButton.Text = "雑費"
+        Me.ToolbarRowInsertSundriesZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertSundriesZButton.ToolTipText = "雑費行挿入"
         '
-        'ToolbarRklZButton
+        'ToolbarRowInsertOffsetZButton
         '
-        Me.ToolbarRklZButton.Image = CType(resources.GetObject("TolRklZ.Image"), System.Drawing.Image)
-        Me.ToolbarRklZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarRklZButton.Name = "TolRklZ"
-        Me.ToolbarRklZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarRklZButton.Text = "相殺"
-        Me.ToolbarRklZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarRklZButton.ToolTipText = "相殺行挿入"
+        Me.ToolbarRowInsertOffsetZButton.Image = CType(resources.GetObject("TolRklZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertOffsetZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertOffsetZButton.Name = "TolRklZ"
+        Me.ToolbarRowInsertOffsetZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertOffsetZButton.Text = "相殺"
+        Me.ToolbarRowInsertOffsetZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertOffsetZButton.ToolTipText = "相殺行挿入"
         '
         'ToolStripSeparator19
         '
         Me.ToolStripSeparator19.Name = "ToolStripSeparator19"
         Me.ToolStripSeparator19.Size = New System.Drawing.Size(6, 43)
         '
-        'ToolbarRmxZButton
+        'ToolbarRowEditMemoZButton
         '
-        Me.ToolbarRmxZButton.Image = CType(resources.GetObject("TolRmxZ.Image"), System.Drawing.Image)
-        Me.ToolbarRmxZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarRmxZButton.Name = "TolRmxZ"
-        Me.ToolbarRmxZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarRmxZButton.Text = "メ編"
-        Me.ToolbarRmxZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarRmxZButton.ToolTipText = "メモ行編集"
+        Me.ToolbarRowEditMemoZButton.Image = CType(resources.GetObject("TolRmxZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowEditMemoZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowEditMemoZButton.Name = "TolRmxZ"
+        Me.ToolbarRowEditMemoZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowEditMemoZButton.Text = "メ編"
+        Me.ToolbarRowEditMemoZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowEditMemoZButton.ToolTipText = "メモ行編集"
         '
         'ToolStripSeparator20
         '
         Me.ToolStripSeparator20.Name = "ToolStripSeparator20"
         Me.ToolStripSeparator20.Size = New System.Drawing.Size(6, 43)
         '
-        'ToolbarNxpZButton
+        'ToolbarRowPageBreakZButton
         '
-        Me.ToolbarNxpZButton.Image = CType(resources.GetObject("TolNxpZ.Image"), System.Drawing.Image)
-        Me.ToolbarNxpZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarNxpZButton.Name = "TolNxpZ"
-        Me.ToolbarNxpZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarNxpZButton.Text = "改頁"
-        Me.ToolbarNxpZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarNxpZButton.ToolTipText = "改ページ"
+        Me.ToolbarRowPageBreakZButton.Image = CType(resources.GetObject("TolNxpZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowPageBreakZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowPageBreakZButton.Name = "TolNxpZ"
+        Me.ToolbarRowPageBreakZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowPageBreakZButton.Text = "改頁"
+        Me.ToolbarRowPageBreakZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowPageBreakZButton.ToolTipText = "改ページ"
         '
         'ToolStripSeparator21
         '
         Me.ToolStripSeparator21.Name = "ToolStripSeparator21"
         Me.ToolStripSeparator21.Size = New System.Drawing.Size(6, 43)
         '
-        'ToolbarNxrZButton
+        'ToolbarRowMoveAfterLastZButton
         '
-        Me.ToolbarNxrZButton.Image = CType(resources.GetObject("TolNxrZ.Image"), System.Drawing.Image)
-        Me.ToolbarNxrZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarNxrZButton.Name = "TolNxrZ"
-        Me.ToolbarNxrZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarNxrZButton.Text = "後移"
-        Me.ToolbarNxrZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarNxrZButton.ToolTipText = "最後の次行に移動"
+        Me.ToolbarRowMoveAfterLastZButton.Image = CType(resources.GetObject("TolNxrZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowMoveAfterLastZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowMoveAfterLastZButton.Name = "TolNxrZ"
+        Me.ToolbarRowMoveAfterLastZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowMoveAfterLastZButton.Text = "後移"
+        Me.ToolbarRowMoveAfterLastZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowMoveAfterLastZButton.ToolTipText = "最後の次行に移動"
         '
         'ToolStripSeparator26
         '
@@ -2517,25 +2517,25 @@ Partial Class MainForm
         Me.ToolStripSeparator31.Name = "ToolStripSeparator31"
         Me.ToolStripSeparator31.Size = New System.Drawing.Size(6, 43)
         '
-        'TolRunZ
+        'ToolbarRowInsertTransportZButton
         '
-        Me.TolRunZ.Image = CType(resources.GetObject("TolRunZ.Image"), System.Drawing.Image)
-        Me.TolRunZ.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.TolRunZ.Name = "TolRunZ"
-        Me.TolRunZ.Size = New System.Drawing.Size(36, 40)
-        Me.TolRunZ.Text = "運交"
-        Me.TolRunZ.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.TolRunZ.ToolTipText = "運交行挿入"
+        Me.ToolbarRowInsertTransportZButton.Image = CType(resources.GetObject("TolRunZ.Image"), System.Drawing.Image)
+        Me.ToolbarRowInsertTransportZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarRowInsertTransportZButton.Name = "TolRunZ"
+        Me.ToolbarRowInsertTransportZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarRowInsertTransportZButton.Text = "運交"
+        Me.ToolbarRowInsertTransportZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarRowInsertTransportZButton.ToolTipText = "運交行挿入"
         '
-        'RusToolButton
+        'ToolbarTransportRowSettingsZButton
         '
-        Me.RusToolButton.Image = CType(resources.GetObject("TolRusZ.Image"), System.Drawing.Image)
-        Me.RusToolButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.RusToolButton.Name = "TolRusZ"
-        Me.RusToolButton.Size = New System.Drawing.Size(36, 40)
-        Me.RusToolButton.Text = "運設"
-        Me.RusToolButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.RusToolButton.ToolTipText = "運交行設定"
+        Me.ToolbarTransportRowSettingsZButton.Image = CType(resources.GetObject("TolRusZ.Image"), System.Drawing.Image)
+        Me.ToolbarTransportRowSettingsZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarTransportRowSettingsZButton.Name = "TolRusZ"
+        Me.ToolbarTransportRowSettingsZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarTransportRowSettingsZButton.Text = "運設"
+        Me.ToolbarTransportRowSettingsZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarTransportRowSettingsZButton.ToolTipText = "運交行設定"
         '
         'ToolStripSeparator33
         '

@@ -406,83 +406,83 @@ Partial Public Class MainForm
         Call DispatchToolbarCommand("bii")
     End Sub
     '行選択／切り取り
-    Private Sub TolRctZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRctZButton.Click
+    Private Sub TolRctZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowCutZButton.Click
         Call DispatchToolbarCommand("rct")
     End Sub
     '行選択／コピー
-    Private Sub TolRcpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRcpZButton.Click
+    Private Sub TolRcpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowCopyZButton.Click
         Call DispatchToolbarCommand("rcp")
     End Sub
     '行選択／貼り付け
-    Private Sub TolRpsZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRpsZButton.Click
+    Private Sub TolRpsZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowPasteZButton.Click
         Call DispatchToolbarCommand("rps")
     End Sub
     '行選択／削除
-    Private Sub TolRdlZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRdlZButton.Click
+    Private Sub TolRdlZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowDeleteZButton.Click
         Call DispatchToolbarCommand("rdl")
     End Sub
     '行選択／クリア
-    Private Sub TolRclZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRclZButton.Click
+    Private Sub TolRclZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowClearZButton.Click
         Call DispatchToolbarCommand("rcl")
     End Sub
     '連続行選択／切り取り
-    Private Sub TolRxt2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuRxt2ZItem.Click
+    Private Sub TolRxt2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowMultiCutZMenuItem.Click
         Call DispatchToolbarCommand("rxt2")
     End Sub
     '連続／コピー
-    Private Sub TolRxc2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuRxc2ZItem.Click
+    Private Sub TolRxc2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowMultiCopyZMenuItem.Click
         Call DispatchToolbarCommand("rxc2")
     End Sub
     '連続／削除
-    Private Sub TolRxd2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuRxd2ZItem.Click
+    Private Sub TolRxd2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowMultiDeleteZMenuItem.Click
         Call DispatchToolbarCommand("rxd2")
     End Sub
     '連続／クリア
-    Private Sub TolRxl2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuRxl2ZItem.Click
+    Private Sub TolRxl2Z_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowMultiClearZMenuItem.Click
         Call DispatchToolbarCommand("rxl2")
     End Sub
     '行挿入
-    Private Sub TolRnoZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRnoZButton.Click
+    Private Sub TolRnoZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowInsertNormalZButton.Click
         Call DispatchToolbarCommand("rno")
     End Sub
     '行挿入
-    Private Sub TolRmiZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRmiZButton.Click
+    Private Sub TolRmiZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowInsertDiscountZButton.Click
         Call DispatchToolbarCommand("rmi")
     End Sub
     '行挿入
-    Private Sub TolRssZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRssZButton.Click
+    Private Sub TolRssZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowInsertSubtotalZButton.Click
         Call DispatchToolbarCommand("rss")
     End Sub
     '行挿入
-    Private Sub TolRsmZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRsmZButton.Click
+    Private Sub TolRsmZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowInsertMiddleTotalZButton.Click
         Call DispatchToolbarCommand("rsm")
     End Sub
     '行挿入
-    Private Sub TolRslZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRslZButton.Click
+    Private Sub TolRslZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowInsertLargeTotalZButton.Click
         Call DispatchToolbarCommand("rsl")
     End Sub
     '行挿入
-    Private Sub TolRmeZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRmeZButton.Click
+    Private Sub TolRmeZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowInsertMemoZButton.Click
         Call DispatchToolbarCommand("rme")
     End Sub
     '行挿入
-    Private Sub TolRzpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRzpZButton.Click
+    Private Sub TolRzpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowInsertSundriesZButton.Click
         Call DispatchToolbarCommand("rzp")
     End Sub
     '行挿入
-    Private Sub TolRklZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRklZButton.Click
+    Private Sub TolRklZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowInsertOffsetZButton.Click
         Call DispatchToolbarCommand("rkl")
     End Sub
     '行編集画面
-    Private Sub TolRmxZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRmxZButton.Click
+    Private Sub TolRmxZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowEditMemoZButton.Click
         Call DispatchToolbarCommand("rmx")
     End Sub
     '行／次行
-    Private Sub TolNxpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarNxpZButton.Click
+    Private Sub TolNxpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowPageBreakZButton.Click
         Call DispatchToolbarCommand("nxp")
     End Sub
     '行／最終行へ
-    Private Sub TolNxrZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarNxrZButton.Click
+    Private Sub TolNxrZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowMoveAfterLastZButton.Click
         Call DispatchToolbarCommand("nxr")
     End Sub
     'タンク
@@ -502,11 +502,11 @@ Partial Public Class MainForm
         Call DispatchToolbarCommand("pcl")
     End Sub
     '運交行-各行毎（１行のみ）
-    Private Sub TolRunZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TolRunZ.Click
+    Private Sub TolRunZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarRowInsertTransportZButton.Click
         Call DispatchToolbarCommand("run")
     End Sub
     '運交行-連続行
-    Private Sub TolRusZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RusToolButton.Click
+    Private Sub TolRusZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarTransportRowSettingsZButton.Click
         Call DispatchToolbarCommand("rus")
     End Sub
 

@@ -337,16 +337,16 @@ Public Class EditingTests
         AppStartup.CustomerName = "株式会社ひかり工業"
         Try
             oMf.ScreenDetailMenuItem.PerformClick()                              'the customer's buttons
-            Assert.True(oMf.TolRunZ.Enabled AndAlso oMf.RusToolButton.Enabled)
+            Assert.True(oMf.ToolbarRowInsertTransportZButton.Enabled AndAlso oMf.ToolbarTransportRowSettingsZButton.Enabled)
             WhenShown(Of BankTransferSettingsForm)(Function(f) f.XtaRow1.Visible,
                 Sub(f)
                     SheetHelper.aXta_SetTxt(f.XtaRow1, 2, 1, "運送費", 1)
                     SheetHelper.aXta_SetNum(f.XtaRow1, 4, 1, "5")
                     f.BtnClo1.PerformClick()
                 End Sub)
-            oMf.RusToolButton.PerformClick()                                   '運設
+            oMf.ToolbarTransportRowSettingsZButton.PerformClick()                                   '運設
             Assert.Equal(5.0, BillingLoader.ActiveZ06Settings.UnknownRate)
-            RowAt(3) : oMf.TolRunZ.PerformClick()                              '運交
+            RowAt(3) : oMf.ToolbarRowInsertTransportZButton.PerformClick()                              '運交
             Assert.Equal({AppStartup.AamPropTexts(8), "運送費", "50"}, {Cel(2, 3), Cel(3, 3), Cel(8, 3)})
         Finally
             AppStartup.CustomerName = ""
