@@ -216,10 +216,10 @@ Partial Public Class MainForm
     Friend WithEvents PageSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents EditCopyPageMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EditPastePageMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents EditClearMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditClearPageMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolbarCopyPageButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolbarPastePageButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarPclButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarClearPageButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents MenuPwdSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents MenuPwdItem As System.Windows.Forms.ToolStripMenuItem
@@ -265,9 +265,9 @@ Partial Public Class MainForm
     Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolbarApplyUnitPriceZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolbarPcpZButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarPpsZButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolbarPclZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarCopyPageZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarPastePageZButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolbarClearPageZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolbarRowInsertTransportZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolbarTransportRowSettingsZButton As System.Windows.Forms.ToolStripButton

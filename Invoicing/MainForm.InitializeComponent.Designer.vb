@@ -46,7 +46,7 @@ Partial Class MainForm
         Me.PageSeparator = New System.Windows.Forms.ToolStripSeparator()
         Me.EditCopyPageMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.EditPastePageMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.EditClearMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EditClearPageMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ViewMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ViewSortMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator23 = New System.Windows.Forms.ToolStripSeparator()
@@ -202,7 +202,7 @@ Partial Class MainForm
         Me.PageSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolbarCopyPageButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarPastePageButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarPclButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarClearPageButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator17 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolBar = New System.Windows.Forms.ToolStrip()
         Me.SaveToolButton = New System.Windows.Forms.ToolStripButton()
@@ -277,9 +277,9 @@ Partial Class MainForm
         Me.ToolStripSeparator26 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolbarApplyUnitPriceZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator27 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolbarPcpZButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarPpsZButton = New System.Windows.Forms.ToolStripButton()
-        Me.ToolbarPclZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarCopyPageZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarPastePageZButton = New System.Windows.Forms.ToolStripButton()
+        Me.ToolbarClearPageZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator31 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolbarRowInsertTransportZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarTransportRowSettingsZButton = New System.Windows.Forms.ToolStripButton()
@@ -488,7 +488,7 @@ Partial Class MainForm
         '
         'EditMenu
         '
-        Me.EditMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EditUndoMenuItem, Me.ToolStripSeparator6, Me.EditCutMenuItem, Me.EditCopyMenuItem, Me.EditPasteMenuItem, Me.MnuEDel, Me.ToolStripSeparator7, Me.MnuEAll, Me.ToolStripSeparator5, Me.EditFindMenuItem, Me.EditFindNextMenuItem, Me.PageSeparator, Me.EditCopyPageMenu, Me.EditPastePageMenu, Me.EditClearMenu})
+        Me.EditMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EditUndoMenuItem, Me.ToolStripSeparator6, Me.EditCutMenuItem, Me.EditCopyMenuItem, Me.EditPasteMenuItem, Me.MnuEDel, Me.ToolStripSeparator7, Me.MnuEAll, Me.ToolStripSeparator5, Me.EditFindMenuItem, Me.EditFindNextMenuItem, Me.PageSeparator, Me.EditCopyPageMenu, Me.EditPastePageMenu, Me.EditClearPageMenu})
         Me.EditMenu.Name = "MnuE"
         Me.EditMenu.Size = New System.Drawing.Size(61, 22)
         Me.EditMenu.Text = "編集(&E)"
@@ -598,12 +598,12 @@ Partial Class MainForm
         Me.EditPastePageMenu.Size = New System.Drawing.Size(250, 22)
         Me.EditPastePageMenu.Text = "「備考入力」ページ貼り付け(&S)"
         '
-        'EditClearMenu
+        'EditClearPageMenu
         '
-        Me.EditClearMenu.Image = CType(resources.GetObject("MnuEPcl.Image"), System.Drawing.Image)
-        Me.EditClearMenu.Name = "MnuEPcl"
-        Me.EditClearMenu.Size = New System.Drawing.Size(250, 22)
-        Me.EditClearMenu.Text = "「備考入力」ページクリア(&L)"
+        Me.EditClearPageMenu.Image = CType(resources.GetObject("MnuEPcl.Image"), System.Drawing.Image)
+        Me.EditClearPageMenu.Name = "MnuEPcl"
+        Me.EditClearPageMenu.Size = New System.Drawing.Size(250, 22)
+        Me.EditClearPageMenu.Text = "「備考入力」ページクリア(&L)"
         '
         'ViewMenu
         '
@@ -1521,7 +1521,7 @@ Partial Class MainForm
         Me.SecondaryToolStrip.AutoSize = False
         Me.SecondaryToolStrip.BackColor = System.Drawing.Color.Lavender
         Me.SecondaryToolStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.SecondaryToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarCombinedInvoicePrintButton, Me.ToolbarCombinedInvoiceInputButton, Me.ToolbarBilSeparator, Me.ToolbarRowCutButton, Me.ToolbarRowCopyButton, Me.ToolbarRowPasteButton, Me.ToolbarRowDeleteButton, Me.ToolbarRowClearButton, Me.ToolStripSeparator11, Me.ToolbarRowMultiSplitButton, Me.ToolStripSeparator12, Me.ToolbarRowInsertNormalButton, Me.ToolbarRowInsertDiscountButton, Me.ToolbarRowInsertSubtotalButton, Me.ToolbarRowInsertMiddleTotalButton, Me.ToolbarRowInsertLargeTotalButton, Me.ToolbarRowInsertMemoButton, Me.ToolbarRowInsertSundriesButton, Me.ToolbarRowInsertOffsetButton, Me.ToolStripSeparator13, Me.ToolbarRowEditMemoButton, Me.ToolStripSeparator14, Me.ToolbarRowPageBreakButton, Me.ToolStripSeparator16, Me.ToolbarRowMoveAfterLastButton, Me.UnitPriceSeparator2, Me.ToolbarApplyUnitPriceButton, Me.PageSeparator2, Me.ToolbarCopyPageButton, Me.ToolbarPastePageButton, Me.ToolbarPclButton, Me.ToolStripSeparator17})
+        Me.SecondaryToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarCombinedInvoicePrintButton, Me.ToolbarCombinedInvoiceInputButton, Me.ToolbarBilSeparator, Me.ToolbarRowCutButton, Me.ToolbarRowCopyButton, Me.ToolbarRowPasteButton, Me.ToolbarRowDeleteButton, Me.ToolbarRowClearButton, Me.ToolStripSeparator11, Me.ToolbarRowMultiSplitButton, Me.ToolStripSeparator12, Me.ToolbarRowInsertNormalButton, Me.ToolbarRowInsertDiscountButton, Me.ToolbarRowInsertSubtotalButton, Me.ToolbarRowInsertMiddleTotalButton, Me.ToolbarRowInsertLargeTotalButton, Me.ToolbarRowInsertMemoButton, Me.ToolbarRowInsertSundriesButton, Me.ToolbarRowInsertOffsetButton, Me.ToolStripSeparator13, Me.ToolbarRowEditMemoButton, Me.ToolStripSeparator14, Me.ToolbarRowPageBreakButton, Me.ToolStripSeparator16, Me.ToolbarRowMoveAfterLastButton, Me.UnitPriceSeparator2, Me.ToolbarApplyUnitPriceButton, Me.PageSeparator2, Me.ToolbarCopyPageButton, Me.ToolbarPastePageButton, Me.ToolbarClearPageButton, Me.ToolStripSeparator17})
         Me.SecondaryToolStrip.Location = New System.Drawing.Point(0, 43)
         Me.SecondaryToolStrip.Name = "TolAaa2"
         Me.SecondaryToolStrip.Padding = New System.Windows.Forms.Padding(0)
@@ -1825,15 +1825,15 @@ Partial Class MainForm
         Me.ToolbarPastePageButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         Me.ToolbarPastePageButton.ToolTipText = "「備考入力」ページ貼り付け"
         '
-        'ToolbarPclButton
+        'ToolbarClearPageButton
         '
-        Me.ToolbarPclButton.Image = CType(resources.GetObject("TolPcl.Image"), System.Drawing.Image)
-        Me.ToolbarPclButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarPclButton.Name = "TolPcl"
-        Me.ToolbarPclButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarPclButton.Text = "頁ク"
-        Me.ToolbarPclButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarPclButton.ToolTipText = "「備考入力」ページクリア"
+        Me.ToolbarClearPageButton.Image = CType(resources.GetObject("TolPcl.Image"), System.Drawing.Image)
+        Me.ToolbarClearPageButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarClearPageButton.Name = "TolPcl"
+        Me.ToolbarClearPageButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarClearPageButton.Text = "頁ク"
+        Me.ToolbarClearPageButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarClearPageButton.ToolTipText = "「備考入力」ページクリア"
         '
         'ToolStripSeparator17
         '
@@ -2199,7 +2199,7 @@ Partial Class MainForm
         Me.MainToolStrip.AutoSize = False
         Me.MainToolStrip.BackColor = System.Drawing.Color.Lavender
         Me.MainToolStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.MainToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarCombinedInvoicePrintZButton, Me.ToolbarCombinedInvoiceInputZButton, Me.ToolStripSeparator2, Me.ToolbarRowCutZButton, Me.ToolbarRowCopyZButton, Me.ToolbarRowPasteZButton, Me.ToolbarRowDeleteZButton, Me.ToolbarRowClearZButton, Me.ToolStripSeparator8, Me.ToolbarRowMultiZSplitButton, Me.ToolStripSeparator18, Me.ToolbarRowInsertNormalZButton, Me.ToolbarRowInsertDiscountZButton, Me.ToolbarRowInsertSubtotalZButton, Me.ToolbarRowInsertMiddleTotalZButton, Me.ToolbarRowInsertLargeTotalZButton, Me.ToolbarRowInsertMemoZButton, Me.ToolbarRowInsertSundriesZButton, Me.ToolbarRowInsertOffsetZButton, Me.ToolStripSeparator19, Me.ToolbarRowEditMemoZButton, Me.ToolStripSeparator20, Me.ToolbarRowPageBreakZButton, Me.ToolStripSeparator21, Me.ToolbarRowMoveAfterLastZButton, Me.ToolStripSeparator26, Me.ToolbarApplyUnitPriceZButton, Me.ToolStripSeparator27, Me.ToolbarPcpZButton, Me.ToolbarPpsZButton, Me.ToolbarPclZButton, Me.ToolStripSeparator31, Me.ToolbarRowInsertTransportZButton, Me.ToolbarTransportRowSettingsZButton, Me.ToolStripSeparator33})
+        Me.MainToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarCombinedInvoicePrintZButton, Me.ToolbarCombinedInvoiceInputZButton, Me.ToolStripSeparator2, Me.ToolbarRowCutZButton, Me.ToolbarRowCopyZButton, Me.ToolbarRowPasteZButton, Me.ToolbarRowDeleteZButton, Me.ToolbarRowClearZButton, Me.ToolStripSeparator8, Me.ToolbarRowMultiZSplitButton, Me.ToolStripSeparator18, Me.ToolbarRowInsertNormalZButton, Me.ToolbarRowInsertDiscountZButton, Me.ToolbarRowInsertSubtotalZButton, Me.ToolbarRowInsertMiddleTotalZButton, Me.ToolbarRowInsertLargeTotalZButton, Me.ToolbarRowInsertMemoZButton, Me.ToolbarRowInsertSundriesZButton, Me.ToolbarRowInsertOffsetZButton, Me.ToolStripSeparator19, Me.ToolbarRowEditMemoZButton, Me.ToolStripSeparator20, Me.ToolbarRowPageBreakZButton, Me.ToolStripSeparator21, Me.ToolbarRowMoveAfterLastZButton, Me.ToolStripSeparator26, Me.ToolbarApplyUnitPriceZButton, Me.ToolStripSeparator27, Me.ToolbarCopyPageZButton, Me.ToolbarPastePageZButton, Me.ToolbarClearPageZButton, Me.ToolStripSeparator31, Me.ToolbarRowInsertTransportZButton, Me.ToolbarTransportRowSettingsZButton, Me.ToolStripSeparator33})
         Me.MainToolStrip.Location = New System.Drawing.Point(0, 0)
         Me.MainToolStrip.Name = "TolZ061"
         Me.MainToolStrip.Padding = New System.Windows.Forms.Padding(0)
@@ -2482,35 +2482,35 @@ Partial Class MainForm
         Me.ToolStripSeparator27.Name = "ToolStripSeparator27"
         Me.ToolStripSeparator27.Size = New System.Drawing.Size(6, 43)
         '
-        'ToolbarPcpZButton
+        'ToolbarCopyPageZButton
         '
-        Me.ToolbarPcpZButton.Image = CType(resources.GetObject("TolPcpZ.Image"), System.Drawing.Image)
-        Me.ToolbarPcpZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarPcpZButton.Name = "TolPcpZ"
-        Me.ToolbarPcpZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarPcpZButton.Text = "頁複"
-        Me.ToolbarPcpZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarPcpZButton.ToolTipText = "「備考入力」ページコピー"
+        Me.ToolbarCopyPageZButton.Image = CType(resources.GetObject("TolPcpZ.Image"), System.Drawing.Image)
+        Me.ToolbarCopyPageZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarCopyPageZButton.Name = "TolPcpZ"
+        Me.ToolbarCopyPageZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarCopyPageZButton.Text = "頁複"
+        Me.ToolbarCopyPageZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarCopyPageZButton.ToolTipText = "「備考入力」ページコピー"
         '
-        'ToolbarPpsZButton
+        'ToolbarPastePageZButton
         '
-        Me.ToolbarPpsZButton.Image = CType(resources.GetObject("TolPpsZ.Image"), System.Drawing.Image)
-        Me.ToolbarPpsZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarPpsZButton.Name = "TolPpsZ"
-        Me.ToolbarPpsZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarPpsZButton.Text = "頁貼"
-        Me.ToolbarPpsZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarPpsZButton.ToolTipText = "「備考入力」ページ貼り付け"
+        Me.ToolbarPastePageZButton.Image = CType(resources.GetObject("TolPpsZ.Image"), System.Drawing.Image)
+        Me.ToolbarPastePageZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarPastePageZButton.Name = "TolPpsZ"
+        Me.ToolbarPastePageZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarPastePageZButton.Text = "頁貼"
+        Me.ToolbarPastePageZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarPastePageZButton.ToolTipText = "「備考入力」ページ貼り付け"
         '
-        'ToolbarPclZButton
+        'ToolbarClearPageZButton
         '
-        Me.ToolbarPclZButton.Image = CType(resources.GetObject("TolPclZ.Image"), System.Drawing.Image)
-        Me.ToolbarPclZButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolbarPclZButton.Name = "TolPclZ"
-        Me.ToolbarPclZButton.Size = New System.Drawing.Size(36, 40)
-        Me.ToolbarPclZButton.Text = "頁ク"
-        Me.ToolbarPclZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.ToolbarPclZButton.ToolTipText = "「備考入力」ページクリア"
+        Me.ToolbarClearPageZButton.Image = CType(resources.GetObject("TolPclZ.Image"), System.Drawing.Image)
+        Me.ToolbarClearPageZButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ToolbarClearPageZButton.Name = "TolPclZ"
+        Me.ToolbarClearPageZButton.Size = New System.Drawing.Size(36, 40)
+        Me.ToolbarClearPageZButton.Text = "頁ク"
+        Me.ToolbarClearPageZButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.ToolbarClearPageZButton.ToolTipText = "「備考入力」ページクリア"
         '
         'ToolStripSeparator31
         '

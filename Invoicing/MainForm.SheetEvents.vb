@@ -384,7 +384,7 @@ Partial Public Class MainForm
         EditFindNextMenuItem.Enabled = (o1Aas Or o1Aam Or o1Aar)
         EditCopyPageMenu.Enabled = (o1Aar)
         EditPastePageMenu.Enabled = (o1Aar)
-        EditClearMenu.Enabled = (o1Aar)
+        EditClearPageMenu.Enabled = (o1Aar)
 
         ViewSortMenuItem.Enabled = (o1Aas)
         ViewRefreshMenuItem.Enabled = (o1Aas)
@@ -479,7 +479,7 @@ Partial Public Class MainForm
         ToolbarApplyUnitPriceButton.Enabled = (o1Aam)
         ToolbarCopyPageButton.Enabled = (o1Aar)
         ToolbarPastePageButton.Enabled = (o1Aar)
-        ToolbarPclButton.Enabled = (o1Aar)
+        ToolbarClearPageButton.Enabled = (o1Aar)
 
         ' The Z buttons are set only for the customer that uses SheetGrid. For everyone else they
         ' keep whatever state they had.
@@ -505,9 +505,9 @@ Partial Public Class MainForm
                 ToolbarRowPageBreakZButton.Enabled = (o1Aam)
                 ToolbarRowMoveAfterLastZButton.Enabled = (o1Aam Or o1Aar)
                 ToolbarApplyUnitPriceZButton.Enabled = (o1Aam)
-                ToolbarPcpZButton.Enabled = (o1Aar)
-                ToolbarPpsZButton.Enabled = (o1Aar)
-                ToolbarPclZButton.Enabled = (o1Aar)
+                ToolbarCopyPageZButton.Enabled = (o1Aar)
+                ToolbarPastePageZButton.Enabled = (o1Aar)
+                ToolbarClearPageZButton.Enabled = (o1Aar)
                 ToolbarRowInsertTransportZButton.Enabled = (o1Aam)
                 ToolbarTransportRowSettingsZButton.Enabled = (o1Aam)
             Case Else

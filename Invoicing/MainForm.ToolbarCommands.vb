@@ -254,7 +254,7 @@ Partial Public Class MainForm
         PageSeparator.Visible = Features.bAarPge
         EditCopyPageMenu.Visible = Features.bAarPge
         EditPastePageMenu.Visible = Features.bAarPge
-        EditClearMenu.Visible = Features.bAarPge
+        EditClearPageMenu.Visible = Features.bAarPge
         'Aao内訳
         NumberSeparator.Visible = Features.bNbx
         UtilitySimpleNumberingMenuItem.Visible = Features.bNbx
@@ -310,7 +310,7 @@ Partial Public Class MainForm
         PageSeparator2.Visible = Features.bAarPge
         ToolbarCopyPageButton.Visible = Features.bAarPge
         ToolbarPastePageButton.Visible = Features.bAarPge
-        ToolbarPclButton.Visible = Features.bAarPge
+        ToolbarClearPageButton.Visible = Features.bAarPge
         'ツリー
         If Features.bSch = False Then
             nXFrz = 58
@@ -490,15 +490,15 @@ Partial Public Class MainForm
         Call DispatchToolbarCommand("tnk")
     End Sub
     'ページ操作／コピー
-    Private Sub TolPcpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarPcpZButton.Click
+    Private Sub TolPcpZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarCopyPageZButton.Click
         Call DispatchToolbarCommand("pcp")
     End Sub
     'ページ操作／ページ貼り付け
-    Private Sub TolPpsZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarPpsZButton.Click
+    Private Sub TolPpsZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarPastePageZButton.Click
         Call DispatchToolbarCommand("pps")
     End Sub
     'ページ操作／クリア
-    Private Sub TolPclZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarPclZButton.Click
+    Private Sub TolPclZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolbarClearPageZButton.Click
         Call DispatchToolbarCommand("pcl")
     End Sub
     '運交行-各行毎（１行のみ）

@@ -188,7 +188,7 @@ Partial Public Class MainForm
         RemarksPageAction("cpy") : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub MnuEPcl_Click(sender As Object, e As EventArgs) Handles EditClearMenu.Click
+    Private Sub MnuEPcl_Click(sender As Object, e As EventArgs) Handles EditClearPageMenu.Click
         RemarksPageAction("cls") : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -679,7 +679,7 @@ Partial Public Class MainForm
         aZzc_RowLastMove() : RestoreActiveFocus() : Exit Sub
     End Sub
 
-    Private Sub TolPcl_Click(sender As Object, e As EventArgs) Handles ToolbarPclButton.Click
+    Private Sub TolPcl_Click(sender As Object, e As EventArgs) Handles ToolbarClearPageButton.Click
         RemarksPageAction("cls") : RestoreActiveFocus() : Exit Sub
     End Sub
 

@@ -212,7 +212,7 @@ Public Class EditingTests
         SheetHelper.aXta_Mve(oAar, 2, 2) : oMf.EditCopyPageMenu.PerformClick()
         SheetHelper.aXta_Mve(oAar, 2, nRowS + 1) : oMf.EditPastePageMenu.PerformClick()
         Assert.Equal({"備考１", "備考２"}, {SheetHelper.qXta_Get(oAar, 2, nRowS + 1, 1, True), SheetHelper.qXta_Get(oAar, 2, nRowS + 2, 1, True)})
-        SheetHelper.aXta_Mve(oAar, 2, 1) : oMf.EditClearMenu.PerformClick()
+        SheetHelper.aXta_Mve(oAar, 2, 1) : oMf.EditClearPageMenu.PerformClick()
         Assert.Equal({"", "", "備考１"}, {SheetHelper.qXta_Get(oAar, 2, 1, 1, True), SheetHelper.qXta_Get(oAar, 2, 2, 1, True), SheetHelper.qXta_Get(oAar, 2, nRowS + 1, 1, True)})
         Assert.Equal(3, DialogAnswerer.Seen.Count)
     End Sub
