@@ -75,7 +75,7 @@ Partial Public Class MainForm
     Friend WithEvents PrintSettingsToolButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents LeftExpandPanel As GrapeCity.Win.Containers.GcContainer
-    Friend WithEvents MainSheet As GrapeCity.Win.ElTabelleSheet.Sheet
+    Friend WithEvents ScreenBarSheet As GrapeCity.Win.ElTabelleSheet.Sheet
     Friend WithEvents PicExp1 As System.Windows.Forms.PictureBox
     Friend WithEvents SecondaryToolStrip As System.Windows.Forms.ToolStrip
     Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
@@ -229,10 +229,10 @@ Partial Public Class MainForm
     Friend WithEvents UtilityCombinedInvoicePrintMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UtilityCombinedInvoiceInputMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuBilSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents GridContainer As GrapeCity.Win.Containers.GcContainer
-    Friend WithEvents SheetGrid As GrapeCity.Win.ElTabelleSheet.Sheet
+    Friend WithEvents TopScreenBarPanel As GrapeCity.Win.Containers.GcContainer
+    Friend WithEvents TopScreenBarSheet As GrapeCity.Win.ElTabelleSheet.Sheet
     Friend WithEvents BottomPanel As System.Windows.Forms.Panel
-    Friend WithEvents MainToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents BottomToolStrip As System.Windows.Forms.ToolStrip
     Friend WithEvents ToolbarCombinedInvoicePrintZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolbarCombinedInvoiceInputZButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator

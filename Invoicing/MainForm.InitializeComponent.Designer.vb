@@ -158,8 +158,8 @@ Partial Class MainForm
         Me.SettingsPersonalSealMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SettingsCompanySealMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PnlTop1 = New System.Windows.Forms.Panel()
-        Me.GridContainer = New GrapeCity.Win.Containers.GcContainer()
-        Me.SheetGrid = New GrapeCity.Win.ElTabelleSheet.Sheet()
+        Me.TopScreenBarPanel = New GrapeCity.Win.Containers.GcContainer()
+        Me.TopScreenBarSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
         Me.XpnTop1 = New GrapeCity.Win.Containers.GcContainer()
         Me.CheckPanel = New System.Windows.Forms.Panel()
         Me.DelimitedCheckBox = New System.Windows.Forms.CheckBox()
@@ -242,9 +242,9 @@ Partial Class MainForm
         Me.LeftExpandPanel = New GrapeCity.Win.Containers.GcContainer()
         Me.BtnCst1 = New System.Windows.Forms.Button()
         Me.PicExp1 = New System.Windows.Forms.PictureBox()
-        Me.MainSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
+        Me.ScreenBarSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
         Me.BottomPanel = New System.Windows.Forms.Panel()
-        Me.MainToolStrip = New System.Windows.Forms.ToolStrip()
+        Me.BottomToolStrip = New System.Windows.Forms.ToolStrip()
         Me.ToolbarCombinedInvoicePrintZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolbarCombinedInvoiceInputZButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
@@ -288,8 +288,8 @@ Partial Class MainForm
         Me.Z141Sheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
         Me.MenuStrip.SuspendLayout()
         Me.PnlTop1.SuspendLayout()
-        Me.GridContainer.SuspendLayout()
-        CType(Me.SheetGrid, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TopScreenBarPanel.SuspendLayout()
+        CType(Me.TopScreenBarSheet, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.XpnTop1.SuspendLayout()
         Me.CheckPanel.SuspendLayout()
         CType(Me.XtaNav1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -298,9 +298,9 @@ Partial Class MainForm
         Me.ToolBar.SuspendLayout()
         Me.LeftExpandPanel.SuspendLayout()
         CType(Me.PicExp1, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.MainSheet, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ScreenBarSheet, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.BottomPanel.SuspendLayout()
-        Me.MainToolStrip.SuspendLayout()
+        Me.BottomToolStrip.SuspendLayout()
         Me.HiddenPanel.SuspendLayout()
         CType(Me.Z141Sheet, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -1399,7 +1399,7 @@ Partial Class MainForm
         '
         'PnlTop1
         '
-        Me.PnlTop1.Controls.Add(Me.GridContainer)
+        Me.PnlTop1.Controls.Add(Me.TopScreenBarPanel)
         Me.PnlTop1.Controls.Add(Me.XpnTop1)
         Me.PnlTop1.Controls.Add(Me.SecondaryToolStrip)
         Me.PnlTop1.Controls.Add(Me.ToolBar)
@@ -1410,26 +1410,26 @@ Partial Class MainForm
         Me.PnlTop1.Size = New System.Drawing.Size(1081, 206)
         Me.PnlTop1.TabIndex = 9
         '
-        'GridContainer
+        'TopScreenBarPanel
         '
-        Me.GridContainer.Controls.Add(Me.SheetGrid)
-        Me.GridContainer.Dock = System.Windows.Forms.DockStyle.Top
-        Me.GridContainer.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.GridContainer.GradientEffect = New GrapeCity.Win.Common.GradientEffect(GrapeCity.Win.Common.GradientStyle.ToBottomLeft, GrapeCity.Win.Common.GradientDirection.Horizontal, System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
-        Me.GridContainer.Location = New System.Drawing.Point(0, 136)
-        Me.GridContainer.Name = "XpnZ061"
-        Me.GridContainer.Size = New System.Drawing.Size(1081, 56)
-        Me.GridContainer.TabIndex = 6
-        Me.GridContainer.Visible = False
+        Me.TopScreenBarPanel.Controls.Add(Me.TopScreenBarSheet)
+        Me.TopScreenBarPanel.Dock = System.Windows.Forms.DockStyle.Top
+        Me.TopScreenBarPanel.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.TopScreenBarPanel.GradientEffect = New GrapeCity.Win.Common.GradientEffect(GrapeCity.Win.Common.GradientStyle.ToBottomLeft, GrapeCity.Win.Common.GradientDirection.Horizontal, System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
+        Me.TopScreenBarPanel.Location = New System.Drawing.Point(0, 136)
+        Me.TopScreenBarPanel.Name = "XpnZ061"
+        Me.TopScreenBarPanel.Size = New System.Drawing.Size(1081, 56)
+        Me.TopScreenBarPanel.TabIndex = 6
+        Me.TopScreenBarPanel.Visible = False
         '
-        'SheetGrid
+        'TopScreenBarSheet
         '
-        Me.SheetGrid.Data = CType(resources.GetObject("XtaZ061.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
-        Me.SheetGrid.Location = New System.Drawing.Point(8, 0)
-        Me.SheetGrid.Name = "XtaZ061"
-        Me.SheetGrid.Size = New System.Drawing.Size(530, 48)
-        Me.SheetGrid.TabIndex = 1
-        Me.SheetGrid.TabStop = False
+        Me.TopScreenBarSheet.Data = CType(resources.GetObject("XtaZ061.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
+        Me.TopScreenBarSheet.Location = New System.Drawing.Point(8, 0)
+        Me.TopScreenBarSheet.Name = "XtaZ061"
+        Me.TopScreenBarSheet.Size = New System.Drawing.Size(530, 48)
+        Me.TopScreenBarSheet.TabIndex = 1
+        Me.TopScreenBarSheet.TabStop = False
         '
         'XpnTop1
         '
@@ -2141,7 +2141,7 @@ Partial Class MainForm
         '
         Me.LeftExpandPanel.Controls.Add(Me.BtnCst1)
         Me.LeftExpandPanel.Controls.Add(Me.PicExp1)
-        Me.LeftExpandPanel.Controls.Add(Me.MainSheet)
+        Me.LeftExpandPanel.Controls.Add(Me.ScreenBarSheet)
         Me.LeftExpandPanel.Dock = System.Windows.Forms.DockStyle.Left
         Me.LeftExpandPanel.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.LeftExpandPanel.GradientEffect = New GrapeCity.Win.Common.GradientEffect(GrapeCity.Win.Common.GradientStyle.ToBottomLeft, GrapeCity.Win.Common.GradientDirection.Horizontal, System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
@@ -2175,18 +2175,18 @@ Partial Class MainForm
         Me.PicExp1.TabStop = False
         Me.PicExp1.Visible = False
         '
-        'MainSheet
+        'ScreenBarSheet
         '
-        Me.MainSheet.Data = CType(resources.GetObject("XtaAaa1.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
-        Me.MainSheet.Location = New System.Drawing.Point(15, 2)
-        Me.MainSheet.Name = "XtaAaa1"
-        Me.MainSheet.Size = New System.Drawing.Size(64, 345)
-        Me.MainSheet.TabIndex = 0
-        Me.MainSheet.TabStop = False
+        Me.ScreenBarSheet.Data = CType(resources.GetObject("XtaAaa1.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
+        Me.ScreenBarSheet.Location = New System.Drawing.Point(15, 2)
+        Me.ScreenBarSheet.Name = "XtaAaa1"
+        Me.ScreenBarSheet.Size = New System.Drawing.Size(64, 345)
+        Me.ScreenBarSheet.TabIndex = 0
+        Me.ScreenBarSheet.TabStop = False
         '
         'BottomPanel
         '
-        Me.BottomPanel.Controls.Add(Me.MainToolStrip)
+        Me.BottomPanel.Controls.Add(Me.BottomToolStrip)
         Me.BottomPanel.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.BottomPanel.Location = New System.Drawing.Point(93, 640)
         Me.BottomPanel.Name = "PnlBtm1"
@@ -2194,17 +2194,17 @@ Partial Class MainForm
         Me.BottomPanel.TabIndex = 15
         Me.BottomPanel.Visible = False
         '
-        'MainToolStrip
+        'BottomToolStrip
         '
-        Me.MainToolStrip.AutoSize = False
-        Me.MainToolStrip.BackColor = System.Drawing.Color.Lavender
-        Me.MainToolStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.MainToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarCombinedInvoicePrintZButton, Me.ToolbarCombinedInvoiceInputZButton, Me.ToolStripSeparator2, Me.ToolbarRowCutZButton, Me.ToolbarRowCopyZButton, Me.ToolbarRowPasteZButton, Me.ToolbarRowDeleteZButton, Me.ToolbarRowClearZButton, Me.ToolStripSeparator8, Me.ToolbarRowMultiZSplitButton, Me.ToolStripSeparator18, Me.ToolbarRowInsertNormalZButton, Me.ToolbarRowInsertDiscountZButton, Me.ToolbarRowInsertSubtotalZButton, Me.ToolbarRowInsertMiddleTotalZButton, Me.ToolbarRowInsertLargeTotalZButton, Me.ToolbarRowInsertMemoZButton, Me.ToolbarRowInsertSundriesZButton, Me.ToolbarRowInsertOffsetZButton, Me.ToolStripSeparator19, Me.ToolbarRowEditMemoZButton, Me.ToolStripSeparator20, Me.ToolbarRowPageBreakZButton, Me.ToolStripSeparator21, Me.ToolbarRowMoveAfterLastZButton, Me.ToolStripSeparator26, Me.ToolbarApplyUnitPriceZButton, Me.ToolStripSeparator27, Me.ToolbarCopyPageZButton, Me.ToolbarPastePageZButton, Me.ToolbarClearPageZButton, Me.ToolStripSeparator31, Me.ToolbarRowInsertTransportZButton, Me.ToolbarTransportRowSettingsZButton, Me.ToolStripSeparator33})
-        Me.MainToolStrip.Location = New System.Drawing.Point(0, 0)
-        Me.MainToolStrip.Name = "TolZ061"
-        Me.MainToolStrip.Padding = New System.Windows.Forms.Padding(0)
-        Me.MainToolStrip.Size = New System.Drawing.Size(988, 43)
-        Me.MainToolStrip.TabIndex = 5
+        Me.BottomToolStrip.AutoSize = False
+        Me.BottomToolStrip.BackColor = System.Drawing.Color.Lavender
+        Me.BottomToolStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
+        Me.BottomToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolbarCombinedInvoicePrintZButton, Me.ToolbarCombinedInvoiceInputZButton, Me.ToolStripSeparator2, Me.ToolbarRowCutZButton, Me.ToolbarRowCopyZButton, Me.ToolbarRowPasteZButton, Me.ToolbarRowDeleteZButton, Me.ToolbarRowClearZButton, Me.ToolStripSeparator8, Me.ToolbarRowMultiZSplitButton, Me.ToolStripSeparator18, Me.ToolbarRowInsertNormalZButton, Me.ToolbarRowInsertDiscountZButton, Me.ToolbarRowInsertSubtotalZButton, Me.ToolbarRowInsertMiddleTotalZButton, Me.ToolbarRowInsertLargeTotalZButton, Me.ToolbarRowInsertMemoZButton, Me.ToolbarRowInsertSundriesZButton, Me.ToolbarRowInsertOffsetZButton, Me.ToolStripSeparator19, Me.ToolbarRowEditMemoZButton, Me.ToolStripSeparator20, Me.ToolbarRowPageBreakZButton, Me.ToolStripSeparator21, Me.ToolbarRowMoveAfterLastZButton, Me.ToolStripSeparator26, Me.ToolbarApplyUnitPriceZButton, Me.ToolStripSeparator27, Me.ToolbarCopyPageZButton, Me.ToolbarPastePageZButton, Me.ToolbarClearPageZButton, Me.ToolStripSeparator31, Me.ToolbarRowInsertTransportZButton, Me.ToolbarTransportRowSettingsZButton, Me.ToolStripSeparator33})
+        Me.BottomToolStrip.Location = New System.Drawing.Point(0, 0)
+        Me.BottomToolStrip.Name = "TolZ061"
+        Me.BottomToolStrip.Padding = New System.Windows.Forms.Padding(0)
+        Me.BottomToolStrip.Size = New System.Drawing.Size(988, 43)
+        Me.BottomToolStrip.TabIndex = 5
         '
         'ToolbarCombinedInvoicePrintZButton
         '
@@ -2580,8 +2580,8 @@ Partial Class MainForm
         Me.MenuStrip.ResumeLayout(False)
         Me.MenuStrip.PerformLayout()
         Me.PnlTop1.ResumeLayout(False)
-        Me.GridContainer.ResumeLayout(False)
-        CType(Me.SheetGrid, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TopScreenBarPanel.ResumeLayout(False)
+        CType(Me.TopScreenBarSheet, System.ComponentModel.ISupportInitialize).EndInit()
         Me.XpnTop1.ResumeLayout(False)
         Me.CheckPanel.ResumeLayout(False)
         Me.CheckPanel.PerformLayout()
@@ -2594,10 +2594,10 @@ Partial Class MainForm
         Me.LeftExpandPanel.ResumeLayout(False)
         Me.LeftExpandPanel.PerformLayout()
         CType(Me.PicExp1, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.MainSheet, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ScreenBarSheet, System.ComponentModel.ISupportInitialize).EndInit()
         Me.BottomPanel.ResumeLayout(False)
-        Me.MainToolStrip.ResumeLayout(False)
-        Me.MainToolStrip.PerformLayout()
+        Me.BottomToolStrip.ResumeLayout(False)
+        Me.BottomToolStrip.PerformLayout()
         Me.HiddenPanel.ResumeLayout(False)
         CType(Me.Z141Sheet, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)

@@ -133,11 +133,11 @@ Partial Public Class MainForm
         RestoreActiveFocus()
     End Sub
 
-    Private Sub XtaAaa1_CellNotify(sender As Object, e As CellNotifyEventArgs) Handles MainSheet.CellNotify
+    Private Sub XtaAaa1_CellNotify(sender As Object, e As CellNotifyEventArgs) Handles ScreenBarSheet.CellNotify
         Dim o1Znl As Boolean = False
         Dim o1DlgClk As Boolean = False
         Dim o1PrnTrm As Boolean = False
-        SheetHelper.aXta_CelNtf(MainSheet, e, 1, o1DlgClk, o1Znl, o1PrnTrm)
+        SheetHelper.aXta_CelNtf(ScreenBarSheet, e, 1, o1DlgClk, o1Znl, o1PrnTrm)
         If o1Znl = True Then
             Dim xCel As Position
             xCel = e.Position
@@ -163,31 +163,31 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub XtaAaa1_ColumnWidthChanged(sender As Object, e As ResizedEventArgs) Handles MainSheet.ColumnWidthChanged
-        SheetHelper.aXta_ColWid(MainSheet)
+    Private Sub XtaAaa1_ColumnWidthChanged(sender As Object, e As ResizedEventArgs) Handles ScreenBarSheet.ColumnWidthChanged
+        SheetHelper.aXta_ColWid(ScreenBarSheet)
     End Sub
 
-    Private Sub XtaAaa1_GotFocus(sender As Object, e As EventArgs) Handles MainSheet.GotFocus
-        SheetHelper.aXta_GotFoc(MainSheet)
+    Private Sub XtaAaa1_GotFocus(sender As Object, e As EventArgs) Handles ScreenBarSheet.GotFocus
+        SheetHelper.aXta_GotFoc(ScreenBarSheet)
     End Sub
 
-    Private Sub XtaAaa1_KeyDown(sender As Object, e As KeyEventArgs) Handles MainSheet.KeyDown
+    Private Sub XtaAaa1_KeyDown(sender As Object, e As KeyEventArgs) Handles ScreenBarSheet.KeyDown
         Dim o1Znl As Boolean = False
         Dim o1PrnTrm As Boolean = False
-        SheetHelper.aXta_KeyDwn(MainSheet, e, 11, o1Znl, o1PrnTrm)
+        SheetHelper.aXta_KeyDwn(ScreenBarSheet, e, 11, o1Znl, o1PrnTrm)
     End Sub
 
-    Private Sub XtaAaa1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MainSheet.KeyPress
+    Private Sub XtaAaa1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ScreenBarSheet.KeyPress
         Dim o1DlgClk As Boolean = False
         SheetHelper.aXta_KeyPrs(e, o1DlgClk)
     End Sub
 
-    Private Sub MainSheetKeyUp(sender As Object, e As KeyEventArgs) Handles MainSheet.KeyUp
-        SheetHelper.aXta_KeyUpp(MainSheet, e)
+    Private Sub MainSheetKeyUp(sender As Object, e As KeyEventArgs) Handles ScreenBarSheet.KeyUp
+        SheetHelper.aXta_KeyUpp(ScreenBarSheet, e)
     End Sub
 
-    Private Sub XtaAaa1_LeaveCell(sender As Object, e As LeaveCellEventArgs) Handles MainSheet.LeaveCell
-        SheetHelper.aXta_LeaveCel(MainSheet)
+    Private Sub XtaAaa1_LeaveCell(sender As Object, e As LeaveCellEventArgs) Handles ScreenBarSheet.LeaveCell
+        SheetHelper.aXta_LeaveCel(ScreenBarSheet)
     End Sub
 
     Private Sub XtaNav1_ColumnWidthChanged(sender As Object, e As ResizedEventArgs) Handles XtaNav1.ColumnWidthChanged
@@ -216,16 +216,16 @@ Partial Public Class MainForm
         SheetHelper.aXta_LeaveCel(XtaNav1)
     End Sub
 
-    Private Sub XtaZ061_CellNotify(sender As Object, e As CellNotifyEventArgs) Handles SheetGrid.CellNotify
+    Private Sub XtaZ061_CellNotify(sender As Object, e As CellNotifyEventArgs) Handles TopScreenBarSheet.CellNotify
         Dim o1Znl As Boolean = False
         Dim o1DlgClk As Boolean = False
         Dim o1PrnTrm As Boolean = False
-        SheetHelper.aXta_CelNtf(SheetGrid, e, 1, o1DlgClk, o1Znl, o1PrnTrm)
+        SheetHelper.aXta_CelNtf(TopScreenBarSheet, e, 1, o1DlgClk, o1Znl, o1PrnTrm)
         If o1Znl = True Then
             Dim xCel As Position
             xCel = e.Position
             ' This is the same mapping as XtaAaa1_CellNotify, but read from the column, because
-            ' the bar on SheetGrid runs across.
+            ' the bar on TopScreenBarSheet runs across.
             Dim y As Integer = xCel.Column + 1
             Select Case y
                 Case 2 '基幹データ(整理番号、顧客追加)
@@ -243,31 +243,31 @@ Partial Public Class MainForm
             End Select
         End If
     End Sub
-    Private Sub XtaZ061_GotFocus(sender As Object, e As EventArgs) Handles SheetGrid.GotFocus
-        SheetHelper.aXta_GotFoc(SheetGrid)
+    Private Sub XtaZ061_GotFocus(sender As Object, e As EventArgs) Handles TopScreenBarSheet.GotFocus
+        SheetHelper.aXta_GotFoc(TopScreenBarSheet)
     End Sub
 
-    Private Sub XtaZ061_KeyDown(sender As Object, e As KeyEventArgs) Handles SheetGrid.KeyDown
+    Private Sub XtaZ061_KeyDown(sender As Object, e As KeyEventArgs) Handles TopScreenBarSheet.KeyDown
         Dim o1Znl As Boolean = False
         Dim o1PrnTrm As Boolean = False
-        SheetHelper.aXta_KeyDwn(SheetGrid, e, 11, o1Znl, o1PrnTrm)
+        SheetHelper.aXta_KeyDwn(TopScreenBarSheet, e, 11, o1Znl, o1PrnTrm)
     End Sub
 
-    Private Sub XtaZ061_KeyPress(sender As Object, e As KeyPressEventArgs) Handles SheetGrid.KeyPress
+    Private Sub XtaZ061_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TopScreenBarSheet.KeyPress
         Dim o1DlgClk As Boolean = False
         SheetHelper.aXta_KeyPrs(e, o1DlgClk)
     End Sub
 
-    Private Sub XtaZ061_KeyUp(sender As Object, e As KeyEventArgs) Handles SheetGrid.KeyUp
-        SheetHelper.aXta_KeyUpp(SheetGrid, e)
+    Private Sub XtaZ061_KeyUp(sender As Object, e As KeyEventArgs) Handles TopScreenBarSheet.KeyUp
+        SheetHelper.aXta_KeyUpp(TopScreenBarSheet, e)
     End Sub
 
-    Private Sub XtaZ061_LeaveCell(sender As Object, e As LeaveCellEventArgs) Handles SheetGrid.LeaveCell
-        SheetHelper.aXta_LeaveCel(SheetGrid)
+    Private Sub XtaZ061_LeaveCell(sender As Object, e As LeaveCellEventArgs) Handles TopScreenBarSheet.LeaveCell
+        SheetHelper.aXta_LeaveCel(TopScreenBarSheet)
     End Sub
 
-    Private Sub XtaZ061_ColumnWidthChanged(sender As Object, e As ResizedEventArgs) Handles SheetGrid.ColumnWidthChanged
-        SheetHelper.aXta_ColWid(SheetGrid)
+    Private Sub XtaZ061_ColumnWidthChanged(sender As Object, e As ResizedEventArgs) Handles TopScreenBarSheet.ColumnWidthChanged
+        SheetHelper.aXta_ColWid(TopScreenBarSheet)
     End Sub
 
     ''' <summary>
@@ -331,8 +331,8 @@ Partial Public Class MainForm
             Case Else
         End Select
 
-        ' One customer uses SheetGrid as its bar, and MainSheet is not repainted for that
-        ' customer. All others use MainSheet.
+        ' One customer uses TopScreenBarSheet as its bar, and ScreenBarSheet is not repainted for that
+        ' customer. All others use ScreenBarSheet.
         Select Case AppStartup.CustomerName
             Case "株式会社ひかり工業"
                 UpdateSecondBarSheet(qKnd)
@@ -481,7 +481,7 @@ Partial Public Class MainForm
         ToolbarPastePageButton.Enabled = (o1Aar)
         ToolbarClearPageButton.Enabled = (o1Aar)
 
-        ' The Z buttons are set only for the customer that uses SheetGrid. For everyone else they
+        ' The Z buttons are set only for the customer that uses TopScreenBarSheet. For everyone else they
         ' keep whatever state they had.
         Select Case AppStartup.CustomerName
             Case "株式会社ひかり工業"
@@ -679,7 +679,7 @@ Partial Public Class MainForm
         RestoreActiveFocus()
     End Sub
     ''' <summary>
-    ''' On MainSheet the second Position argument varies. This matches the Row read in
+    ''' On ScreenBarSheet the second Position argument varies. This matches the Row read in
     ''' XtaAaa1_CellNotify.
     ''' </summary>
     Private Sub aAaa_DspBar(ByVal qKnd As String)
@@ -689,7 +689,7 @@ Partial Public Class MainForm
         Dim s1Knd As String = ""
         y1 = Color.SeaGreen
         y2 = Color.Lime
-        With MainSheet
+        With ScreenBarSheet
             ' x runs 1, 3, 5, 7, 9, giving one pair of cells per kind. The colour cell is at index
             ' x - 1 (0, 2, 4, 6, 8) and the button cell at index x (1, 3, 5, 7, 9).
             ' XtaAaa1_CellNotify adds 1, so the buttons arrive there as 2, 4, 6, 8, 10. Both
@@ -731,7 +731,7 @@ Partial Public Class MainForm
         Dim s1Knd As String = ""
         y1 = Color.SeaGreen
         y2 = Color.Lime
-        With SheetGrid
+        With TopScreenBarSheet
             For x = 1 To 9 Step 2
                 Select Case x
                     Case 1

@@ -34,7 +34,7 @@ Partial Public Class MainForm
         SheetHelper.o0XtaT.nScrBar = 0
         SheetHelper.o0XtaT.nBdrSty = 2
         SheetHelper.o0XtaT.nRowHei = -1
-        Call aXta_Ini(MainSheet)
+        Call aXta_Ini(ScreenBarSheet)
         'アプリログアウトアイコン
         PicExp1.Visible = (o1App.nKndApp = 0)
         '-----------------------------------------------------------------------------------------
@@ -57,16 +57,16 @@ Partial Public Class MainForm
                 SheetHelper.o0XtaT.nScrBar = 0
                 SheetHelper.o0XtaT.nBdrSty = 2
                 SheetHelper.o0XtaT.nRowHei = -1
-                ' SheetGrid is initialised with the same settings as MainSheet.
-                Call aXta_Ini(SheetGrid)
+                ' TopScreenBarSheet is initialised with the same settings as ScreenBarSheet.
+                Call aXta_Ini(TopScreenBarSheet)
                 SecondaryToolStrip.Visible = False
                 LeftExpandPanel.Visible = False
-                GridContainer.Visible = True
+                TopScreenBarPanel.Visible = True
                 ' This replaces the panel height set at the top of this method so it includes the
                 ' grid container.
-                PnlTop1.Height = ToolBar.Height + XpnTop1.Height + GridContainer.Height
+                PnlTop1.Height = ToolBar.Height + XpnTop1.Height + TopScreenBarPanel.Height
                 With BottomPanel
-                    .Height = MainToolStrip.Height
+                    .Height = BottomToolStrip.Height
                     .Visible = True
                 End With
             Case "長内重機サービス"

@@ -57,7 +57,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub MainForm_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         'UCから表示されないよう初期制御
-        MainSheet.Visible = False : XtaNav1.Visible = False
+        ScreenBarSheet.Visible = False : XtaNav1.Visible = False
 
         'フォームを隠す
         a_FrmHid(Me)
@@ -75,7 +75,7 @@ Partial Public Class MainForm
 
         ' Sheet and navigator become visible only after aAaa_SetCon has run. The starter screen
         ' and the MediaForm toggle above happen while they are still hidden.
-        XtaNav1.Visible = True : MainSheet.Visible = True
+        XtaNav1.Visible = True : ScreenBarSheet.Visible = True
 
         'マスターの先頭表示
         ShowScreen("xxx1", "")

@@ -504,7 +504,7 @@ Public Class DocumentTests
     Public Sub CoverScreenCanBeReachedAgainFromTheList()
         Dim oMf = OnList()
         For Each nRow In {6, 2, 6}
-            ProgramFixture.Press(oMf.MainSheet, 1, nRow)
+            ProgramFixture.Press(oMf.ScreenBarSheet, 1, nRow)
         Next
         Assert.True(ScreenRouter.OptionsForm.Visible)
         Assert.Equal("aao", AppStartup.AaaKind)
