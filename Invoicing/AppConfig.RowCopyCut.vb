@@ -285,7 +285,7 @@ Partial Module AppConfig
             ' ActivePosition is 0-based; nRow is 1-based.
             nRow = .ActivePosition.Row + 1
             '処理確認（あり時）
-            If ScreenRouter.StartForm.DelimitedCheckBox.Checked Then
+            If ScreenRouter.StartForm.ConfirmRowDeleteCheckBox.Checked Then
                 q0Msg = "現在の明細行（" & nRow.ToString & "行目）のデータをクリアします。" & vbCrLf
                 q0Msg = q0Msg & vbCrLf & "明細行のデータをクリア（初期化）してよろしいですか？"
                 q0Ttl = "■ 明細入力行クリア ■"
@@ -318,7 +318,7 @@ Partial Module AppConfig
         Dim nPrp As Integer
 
         '処理確認（あり時）
-        If ScreenRouter.StartForm.DelimitedCheckBox.Checked Then
+        If ScreenRouter.StartForm.ConfirmRowDeleteCheckBox.Checked Then
             q0Msg = "指定の明細行（" & Format(nAryS, "###,###,##0") & "行分）をクリアします。" & vbCrLf
             q0Msg = q0Msg & vbCrLf & "明細行をクリア（初期化）してよろしいですか？"
             q0Ttl = "■ 明細入力行クリア ■"
@@ -385,7 +385,7 @@ Partial Module AppConfig
             Call aXta_DoEvents(ScreenRouter.MediaForm.DataSheet)
             nRow = .ActivePosition.Row + 1
             '処理確認（あり時）
-            If ScreenRouter.StartForm.DelimitedCheckBox.Checked Then
+            If ScreenRouter.StartForm.ConfirmRowDeleteCheckBox.Checked Then
                 q0Msg = "現在の明細行（" & nRow.ToString & "行目）を切り取り、行クリップボードにコピーします。" & vbCrLf
                 q0Msg = q0Msg & vbCrLf & "明細行を切り取ってよろしいですか？"
                 q0Ttl = "■ 明細入力行切り取り ■"
@@ -415,7 +415,7 @@ Partial Module AppConfig
         Dim nRow As Integer
         Dim nPt0 As Integer
         '処理確認（あり時）
-        If ScreenRouter.StartForm.DelimitedCheckBox.Checked Then
+        If ScreenRouter.StartForm.ConfirmRowDeleteCheckBox.Checked Then
             q0Msg = "指定の明細行（" & Format(nAryS, "###,###,##0") & "行分）を切り取り、行クリップボードにコピーします。" & vbCrLf
             q0Msg = q0Msg & vbCrLf & "明細行を切り取ってよろしいですか？"
             q0Ttl = "■ 明細入力行切り取り ■"

@@ -26,7 +26,7 @@ Partial Module AppConfig
         ' RemoveRow is given nRow - 1.
         nRow = o1Sht.ActivePosition.Row + 1
         ' Message check
-        If StartForm.DelimitedCheckBox.Checked Then
+        If StartForm.ConfirmRowDeleteCheckBox.Checked Then
             q0Msg = _
                 "現在の明細行（" & nRow.ToString & "行目）を削除します。" & vbCrLf & vbCrLf & _
                 "明細行を削除してよろしいですか？"
@@ -73,7 +73,7 @@ Partial Module AppConfig
         ' *************************************************
         ' ***  Message check (not confirm information) ***
         ' *************************************************
-        If bCnf And StartForm.DelimitedCheckBox.Checked Then
+        If bCnf And StartForm.ConfirmRowDeleteCheckBox.Checked Then
             q0Msg = _
                 "指定の明細行（" & Format(nAryS, "###,###,##0") & "行分）を削除します。" & vbCrLf & vbCrLf & _
                 "明細行を削除してよろしいですか？"

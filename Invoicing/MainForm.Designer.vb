@@ -90,8 +90,8 @@ Partial Public Class MainForm
     Friend WithEvents GroupPicture As System.Windows.Forms.PictureBox
     Friend WithEvents XtaNav1 As GrapeCity.Win.ElTabelleSheet.Sheet
     Friend WithEvents CheckPanel As System.Windows.Forms.Panel
-    Friend WithEvents DelimitedCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents DelimiterSetCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ConfirmRowDeleteCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ConfirmDocumentDeleteCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents FileExportPdfMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GroupMenuSeparator As System.Windows.Forms.ToolStripSeparator

@@ -162,8 +162,8 @@ Partial Class MainForm
         Me.TopScreenBarSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
         Me.XpnTop1 = New GrapeCity.Win.Containers.GcContainer()
         Me.CheckPanel = New System.Windows.Forms.Panel()
-        Me.DelimitedCheckBox = New System.Windows.Forms.CheckBox()
-        Me.DelimiterSetCheckBox = New System.Windows.Forms.CheckBox()
+        Me.ConfirmRowDeleteCheckBox = New System.Windows.Forms.CheckBox()
+        Me.ConfirmDocumentDeleteCheckBox = New System.Windows.Forms.CheckBox()
         Me.XtaNav1 = New GrapeCity.Win.ElTabelleSheet.Sheet()
         Me.GroupPicture = New System.Windows.Forms.PictureBox()
         Me.GroupLabel = New System.Windows.Forms.Label()
@@ -1449,38 +1449,38 @@ Partial Class MainForm
         '
         Me.CheckPanel.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.CheckPanel.BackColor = System.Drawing.Color.Transparent
-        Me.CheckPanel.Controls.Add(Me.DelimitedCheckBox)
-        Me.CheckPanel.Controls.Add(Me.DelimiterSetCheckBox)
+        Me.CheckPanel.Controls.Add(Me.ConfirmRowDeleteCheckBox)
+        Me.CheckPanel.Controls.Add(Me.ConfirmDocumentDeleteCheckBox)
         Me.CheckPanel.Location = New System.Drawing.Point(921, 4)
         Me.CheckPanel.Name = "PnlChk1"
         Me.CheckPanel.Size = New System.Drawing.Size(160, 40)
         Me.CheckPanel.TabIndex = 5
         '
-        'DelimitedCheckBox
+        'ConfirmRowDeleteCheckBox
         '
-        Me.DelimitedCheckBox.AutoSize = True
-        Me.DelimitedCheckBox.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.DelimitedCheckBox.ForeColor = System.Drawing.Color.White
-        Me.DelimitedCheckBox.Location = New System.Drawing.Point(2, 20)
-        Me.DelimitedCheckBox.Name = "ChkDlm1"
-        Me.DelimitedCheckBox.Size = New System.Drawing.Size(132, 16)
-        Me.DelimitedCheckBox.TabIndex = 1
-        Me.DelimitedCheckBox.TabStop = False
-        Me.DelimitedCheckBox.Text = "明細行入力削除確認"
-        Me.DelimitedCheckBox.UseVisualStyleBackColor = True
+        Me.ConfirmRowDeleteCheckBox.AutoSize = True
+        Me.ConfirmRowDeleteCheckBox.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.ConfirmRowDeleteCheckBox.ForeColor = System.Drawing.Color.White
+        Me.ConfirmRowDeleteCheckBox.Location = New System.Drawing.Point(2, 20)
+        Me.ConfirmRowDeleteCheckBox.Name = "ChkDlm1"
+        Me.ConfirmRowDeleteCheckBox.Size = New System.Drawing.Size(132, 16)
+        Me.ConfirmRowDeleteCheckBox.TabIndex = 1
+        Me.ConfirmRowDeleteCheckBox.TabStop = False
+        Me.ConfirmRowDeleteCheckBox.Text = "明細行入力削除確認"
+        Me.ConfirmRowDeleteCheckBox.UseVisualStyleBackColor = True
         '
-        'DelimiterSetCheckBox
+        'ConfirmDocumentDeleteCheckBox
         '
-        Me.DelimiterSetCheckBox.AutoSize = True
-        Me.DelimiterSetCheckBox.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.DelimiterSetCheckBox.ForeColor = System.Drawing.Color.White
-        Me.DelimiterSetCheckBox.Location = New System.Drawing.Point(2, 2)
-        Me.DelimiterSetCheckBox.Name = "ChkDls1"
-        Me.DelimiterSetCheckBox.Size = New System.Drawing.Size(144, 16)
-        Me.DelimiterSetCheckBox.TabIndex = 0
-        Me.DelimiterSetCheckBox.TabStop = False
-        Me.DelimiterSetCheckBox.Text = "一覧選択書類削除確認"
-        Me.DelimiterSetCheckBox.UseVisualStyleBackColor = True
+        Me.ConfirmDocumentDeleteCheckBox.AutoSize = True
+        Me.ConfirmDocumentDeleteCheckBox.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.ConfirmDocumentDeleteCheckBox.ForeColor = System.Drawing.Color.White
+        Me.ConfirmDocumentDeleteCheckBox.Location = New System.Drawing.Point(2, 2)
+        Me.ConfirmDocumentDeleteCheckBox.Name = "ChkDls1"
+        Me.ConfirmDocumentDeleteCheckBox.Size = New System.Drawing.Size(144, 16)
+        Me.ConfirmDocumentDeleteCheckBox.TabIndex = 0
+        Me.ConfirmDocumentDeleteCheckBox.TabStop = False
+        Me.ConfirmDocumentDeleteCheckBox.Text = "一覧選択書類削除確認"
+        Me.ConfirmDocumentDeleteCheckBox.UseVisualStyleBackColor = True
         '
         'XtaNav1
         '

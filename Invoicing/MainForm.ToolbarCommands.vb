@@ -106,8 +106,8 @@ Partial Public Class MainForm
     ''' 画面コントロール値設定
     ''' </summary>
     Private Sub aAaa_SetCon()
-        DelimiterSetCheckBox.Checked = Local.DlsEnabled
-        DelimitedCheckBox.Checked = Local.DlmEnabled
+        ConfirmDocumentDeleteCheckBox.Checked = Local.DlsEnabled
+        ConfirmRowDeleteCheckBox.Checked = Local.DlmEnabled
     End Sub
 
     ''' <summary>
@@ -115,8 +115,8 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub aAaa_SetDat()
         'チェックボックス状態を Local 退避
-        Local.DlsEnabled = DelimiterSetCheckBox.Checked
-        Local.DlmEnabled = DelimitedCheckBox.Checked
+        Local.DlsEnabled = ConfirmDocumentDeleteCheckBox.Checked
+        Local.DlmEnabled = ConfirmRowDeleteCheckBox.Checked
         '-----------------------------------------------------------------------------------------
         '画面の状態を記憶
         Select Case WindowState

@@ -230,9 +230,9 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub MnuFFdl_Click(sender As Object, e As EventArgs) Handles FileDeleteMenuItem.Click
-        ' The delete uses the current state of DelimiterSetCheckBox at click time. The toolbar
+        ' The delete uses the current state of ConfirmDocumentDeleteCheckBox at click time. The toolbar
         ' delete passes the same flag.
-        b0Dmy = bZzc_FilDel(DelimiterSetCheckBox.Checked) : RestoreActiveFocus() : Exit Sub
+        b0Dmy = bZzc_FilDel(ConfirmDocumentDeleteCheckBox.Checked) : RestoreActiveFocus() : Exit Sub
     End Sub
 
     Private Sub MnuFFdx2_Click(sender As Object, e As EventArgs) Handles FileMultiDeleteMenuItem.Click
@@ -616,9 +616,9 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub TolFdl_Click(sender As Object, e As EventArgs) Handles FileDeleteToolButton.Click
-        ' This delete must pass the same DelimiterSetCheckBox flag as the menu delete so that both
+        ' This delete must pass the same ConfirmDocumentDeleteCheckBox flag as the menu delete so that both
         ' behave the same.
-        b0Dmy = bZzc_FilDel(DelimiterSetCheckBox.Checked) : RestoreActiveFocus() : Exit Sub
+        b0Dmy = bZzc_FilDel(ConfirmDocumentDeleteCheckBox.Checked) : RestoreActiveFocus() : Exit Sub
     End Sub
 
     Private Sub TolFdx2_Click(sender As Object, e As EventArgs) Handles FileMultiDeleteToolMenuItem.Click

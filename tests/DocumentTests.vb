@@ -250,7 +250,7 @@ Public Class DocumentTests
         Assert.Equal(n1 - 1, List.MaxRows)
 
         ' 書類ファイル削除 asks when 一覧選択書類削除確認 is ticked, and not when it isn't.
-        oMf.DelimiterSetCheckBox.Checked = True
+        oMf.ConfirmDocumentDeleteCheckBox.Checked = True
         qIdz = CurrentId()
         DialogAnswerer.Answer("キャンセル")
         oMf.FileDeleteMenuItem.PerformClick()
@@ -260,12 +260,12 @@ Public Class DocumentTests
         Assert.Equal(n1 - 2, Count(1))
         Assert.Equal(0, Db(1, "SELECT COUNT(*) FROM TblAax WHERE qIdz=?", qIdz))
         DialogAnswerer.Reset()
-        oMf.DelimiterSetCheckBox.Checked = False
+        oMf.ConfirmDocumentDeleteCheckBox.Checked = False
         oMf.FileDeleteToolButton.PerformClick()
         Assert.Equal(n1 - 3, Count(1))
         Assert.Empty(DialogAnswerer.Seen)
         Assert.Equal(n1 - 3, List.MaxRows)
-        oMf.DelimiterSetCheckBox.Checked = True
+        oMf.ConfirmDocumentDeleteCheckBox.Checked = True
     End Sub
 
     ' 7. 複数書類ファイル処理: copy, move and delete the rows picked in MultiFileSelectForm.

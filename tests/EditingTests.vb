@@ -14,7 +14,7 @@ Public Class EditingTests
         oMf.ScreenDetailMenuItem.PerformClick()                                  '明細入力
         Application.DoEvents()
         Assert.Equal("aam", AppStartup.AaaKind)
-        oMf.DelimitedCheckBox.Checked = False
+        oMf.ConfirmRowDeleteCheckBox.Checked = False
         For i = 1 To AppConfig.nZzc_AamRowS(False)
             RowAt(1) : AppConfig.aZzc_AamRowDel1()
         Next
@@ -132,7 +132,7 @@ Public Class EditingTests
     Public Sub RowDeleteCopyPasteCutClear()
         Dim oMf = OpenDetail()
         Typ(3, 1, "Ａ") : Typ(3, 2, "Ｂ") : Typ(3, 3, "Ｃ")
-        oMf.DelimitedCheckBox.Checked = True
+        oMf.ConfirmRowDeleteCheckBox.Checked = True
         DialogAnswerer.Reset()
         DialogAnswerer.Answer("キャンセル")
         RowAt(1) : oMf.ToolbarRowDeleteButton.PerformClick()                          '行削
@@ -142,7 +142,7 @@ Public Class EditingTests
         RowAt(1) : oMf.ToolbarRowDeleteButton.PerformClick()
         Assert.Equal({"Ｂ", "Ｃ"}, {Cel(3, 1), Cel(3, 2)})
 
-        oMf.DelimitedCheckBox.Checked = False
+        oMf.ConfirmRowDeleteCheckBox.Checked = False
         RowAt(2) : oMf.ToolbarRowCopyButton.PerformClick()                              '行複 Ｃ
         RowAt(1) : oMf.ToolbarRowPasteButton.PerformClick()                             '行貼
         Assert.Equal({"Ｃ", "Ｂ", "Ｃ"}, {Cel(3, 1), Cel(3, 2), Cel(3, 3)})
@@ -312,7 +312,7 @@ Public Class EditingTests
                                oAmx.BtnEnt1.PerformClick()
                            End Sub)
                    End Sub
-        oMf.DelimitedCheckBox.Checked = True
+        oMf.ConfirmRowDeleteCheckBox.Checked = True
         DialogAnswerer.Reset()
         DialogAnswerer.Answer("ＯＫ")
         Pick({1, 3})

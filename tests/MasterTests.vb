@@ -270,7 +270,7 @@ Public Class MasterTests
     ' The detail screen of oMf without rows, category 2 chosen and its master of kind nKnd gone.
     Private Shared Function EmptyDetail(oMf As MainForm, nKnd As Integer) As Sheet
         Dim oAam = ScreenRouter.MediaForm.DataSheet
-        oMf.DelimitedCheckBox.Checked = False
+        oMf.ConfirmRowDeleteCheckBox.Checked = False
         For i = 1 To AppConfig.nZzc_AamRowS(False)
             SheetHelper.aXta_Mve(oAam, 3, 1) : AppConfig.aZzc_AamRowDel1()
         Next

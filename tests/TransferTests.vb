@@ -182,7 +182,7 @@ Public Class TransferTests
         Dim qFil = NewFile("detail-zen.txt")
         RunItem(oMf.FileExportDetailMenuItem, qFil, 5, 3, False, False, "ＯＫ")
         Assert.Contains("'　'ねじ'　''　'10'　'本'　'105'　'1050'　", File.ReadAllText(qFil, oSjis))
-        oMf.DelimitedCheckBox.Checked = False
+        oMf.ConfirmRowDeleteCheckBox.Checked = False
         For i = 1 To 2
             SheetHelper.aXta_Mve(Aam, 3, 1) : AppConfig.aZzc_AamRowDel1()
         Next
