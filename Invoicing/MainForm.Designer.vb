@@ -208,10 +208,10 @@ Partial Public Class MainForm
     Friend WithEvents HelpSiteMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator43 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents HelpVersionMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents HelpAboutMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpProductNumberMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator44 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents HelpFolderMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents HelpNotifyMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpNetworkFolderMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolbarApplyUnitPriceButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents PageSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents EditCopyPageMenu As System.Windows.Forms.ToolStripMenuItem
@@ -274,7 +274,7 @@ Partial Public Class MainForm
     Friend WithEvents ToolStripSeparator33 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents HelpUpdateMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpExeFolderMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents HelpUserRegistrationMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpInquiryMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator41 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents SettingsPersonalSealMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SettingsCompanySealMenuItem As System.Windows.Forms.ToolStripMenuItem

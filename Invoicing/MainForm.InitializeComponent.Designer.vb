@@ -60,14 +60,14 @@ Partial Class MainForm
         Me.ToolStripSeparator42 = New System.Windows.Forms.ToolStripSeparator()
         Me.HelpSiteMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpUpdateMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.HelpUserRegistrationMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpInquiryMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator43 = New System.Windows.Forms.ToolStripSeparator()
         Me.HelpVersionMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.HelpAboutMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpProductNumberMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator44 = New System.Windows.Forms.ToolStripSeparator()
         Me.HelpFolderMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpExeFolderMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.HelpNotifyMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpNetworkFolderMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator45 = New System.Windows.Forms.ToolStripSeparator()
         Me.HelpDataCapacityMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip = New System.Windows.Forms.MenuStrip()
@@ -662,7 +662,7 @@ Partial Class MainForm
         '
         'HelpMenu
         '
-        Me.HelpMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.HelpContentsMenu, Me.ToolStripSeparator42, Me.HelpSiteMenu, Me.HelpUpdateMenuItem, Me.HelpUserRegistrationMenuItem, Me.ToolStripSeparator43, Me.HelpVersionMenu, Me.HelpAboutMenu, Me.ToolStripSeparator44, Me.HelpFolderMenu, Me.HelpExeFolderMenuItem, Me.HelpNotifyMenu, Me.ToolStripSeparator45, Me.HelpDataCapacityMenuItem})
+        Me.HelpMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.HelpContentsMenu, Me.ToolStripSeparator42, Me.HelpSiteMenu, Me.HelpUpdateMenuItem, Me.HelpInquiryMenuItem, Me.ToolStripSeparator43, Me.HelpVersionMenu, Me.HelpProductNumberMenu, Me.ToolStripSeparator44, Me.HelpFolderMenu, Me.HelpExeFolderMenuItem, Me.HelpNetworkFolderMenu, Me.ToolStripSeparator45, Me.HelpDataCapacityMenuItem})
         Me.HelpMenu.Name = "MnuH"
         Me.HelpMenu.Size = New System.Drawing.Size(75, 22)
         Me.HelpMenu.Text = "ヘルプ(&H)"
@@ -697,13 +697,13 @@ Partial Class MainForm
         Me.HelpUpdateMenuItem.Size = New System.Drawing.Size(286, 22)
         Me.HelpUpdateMenuItem.Text = "修正版／最新版情報ページ表示(&U)"
         '
-        'HelpUserRegistrationMenuItem
+        'HelpInquiryMenuItem
         '
-        Me.HelpUserRegistrationMenuItem.Image = CType(resources.GetObject("MnuHQsu.Image"), System.Drawing.Image)
-        Me.HelpUserRegistrationMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
-        Me.HelpUserRegistrationMenuItem.Name = "MnuHQsu"
-        Me.HelpUserRegistrationMenuItem.Size = New System.Drawing.Size(286, 22)
-        Me.HelpUserRegistrationMenuItem.Text = "ユーザお問い合わせページ表示(&Q)"
+        Me.HelpInquiryMenuItem.Image = CType(resources.GetObject("MnuHQsu.Image"), System.Drawing.Image)
+        Me.HelpInquiryMenuItem.ImageTransparentColor = System.Drawing.Color.Fuchsia
+        Me.HelpInquiryMenuItem.Name = "MnuHQsu"
+        Me.HelpInquiryMenuItem.Size = New System.Drawing.Size(286, 22)
+        Me.HelpInquiryMenuItem.Text = "ユーザお問い合わせページ表示(&Q)"
         '
         'ToolStripSeparator43
         '
@@ -718,13 +718,13 @@ Partial Class MainForm
         Me.HelpVersionMenu.Size = New System.Drawing.Size(286, 22)
         Me.HelpVersionMenu.Text = "バージョン情報(&V)"
         '
-        'HelpAboutMenu
+        'HelpProductNumberMenu
         '
-        Me.HelpAboutMenu.Image = CType(resources.GetObject("MnuHApn.Image"), System.Drawing.Image)
-        Me.HelpAboutMenu.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.HelpAboutMenu.Name = "MnuHApn"
-        Me.HelpAboutMenu.Size = New System.Drawing.Size(286, 22)
-        Me.HelpAboutMenu.Text = "製品番号(&A)"
+        Me.HelpProductNumberMenu.Image = CType(resources.GetObject("MnuHApn.Image"), System.Drawing.Image)
+        Me.HelpProductNumberMenu.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.HelpProductNumberMenu.Name = "MnuHApn"
+        Me.HelpProductNumberMenu.Size = New System.Drawing.Size(286, 22)
+        Me.HelpProductNumberMenu.Text = "製品番号(&A)"
         '
         'ToolStripSeparator44
         '
@@ -747,13 +747,13 @@ Partial Class MainForm
         Me.HelpExeFolderMenuItem.Size = New System.Drawing.Size(286, 22)
         Me.HelpExeFolderMenuItem.Text = "『見積番』選択でフォルダを開く(&M)"
         '
-        'HelpNotifyMenu
+        'HelpNetworkFolderMenu
         '
-        Me.HelpNotifyMenu.Image = CType(resources.GetObject("MnuHNtf.Image"), System.Drawing.Image)
-        Me.HelpNotifyMenu.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.HelpNotifyMenu.Name = "MnuHNtf"
-        Me.HelpNotifyMenu.Size = New System.Drawing.Size(286, 22)
-        Me.HelpNotifyMenu.Text = "ネットワークフォルダを開く(&N)"
+        Me.HelpNetworkFolderMenu.Image = CType(resources.GetObject("MnuHNtf.Image"), System.Drawing.Image)
+        Me.HelpNetworkFolderMenu.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.HelpNetworkFolderMenu.Name = "MnuHNtf"
+        Me.HelpNetworkFolderMenu.Size = New System.Drawing.Size(286, 22)
+        Me.HelpNetworkFolderMenu.Text = "ネットワークフォルダを開く(&N)"
         '
         'ToolStripSeparator45
         '

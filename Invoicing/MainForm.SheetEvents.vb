@@ -431,15 +431,15 @@ Partial Public Class MainForm
         SettingsHeaderMenu.Enabled = (o1Aas)
         MenuPwdItem.Enabled = (o1Aas)
         SettingsClearLockWarningsMenu.Enabled = (o1Aas)
-        ' The About menu depends on the application kind, not the screen. It is on only when
+        ' The product number menu depends on the application kind, not the screen. It is on only when
         ' nKndApp is 1 or 2.
         Select Case AppConfig.o1App.nKndApp
             Case 1
-                HelpAboutMenu.Enabled = True
+                HelpProductNumberMenu.Enabled = True
             Case 2
-                HelpAboutMenu.Enabled = True
+                HelpProductNumberMenu.Enabled = True
             Case Else
-                HelpAboutMenu.Enabled = False
+                HelpProductNumberMenu.Enabled = False
         End Select
 
 

@@ -290,7 +290,7 @@ Partial Public Class MainForm
         SettingsClearLockWarningsSeparator.Visible = Features.bUnique
         SettingsClearLockWarningsMenu.Visible = Features.bUnique
         'ログインユーザ
-        HelpNotifyMenu.Visible = o1App.UserCount > 1
+        HelpNetworkFolderMenu.Visible = o1App.UserCount > 1
         'TOOLBAR
         'PDF
         TolPdf.Visible = Features.bPdf

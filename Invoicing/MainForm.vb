@@ -530,7 +530,7 @@ Partial Public Class MainForm
     End Sub
 
     '支援と計算メニュー
-    Private Sub MnuHApn_Click(sender As Object, e As EventArgs) Handles HelpAboutMenu.Click
+    Private Sub MnuHApn_Click(sender As Object, e As EventArgs) Handles HelpProductNumberMenu.Click
         ShowScreen("apn1", "") : RestoreActiveFocus() : Exit Sub
     End Sub
 
@@ -568,7 +568,7 @@ Partial Public Class MainForm
         ShowHelpTopic(Me, sJpg)
     End Sub
 
-    Private Sub MnuHNtf_Click(sender As Object, e As EventArgs) Handles HelpNotifyMenu.Click
+    Private Sub MnuHNtf_Click(sender As Object, e As EventArgs) Handles HelpNetworkFolderMenu.Click
         OpenNetworkFolder() : Exit Sub
     End Sub
 
@@ -581,7 +581,7 @@ Partial Public Class MainForm
         OpenSiteInBrowser(True, "https://www.vendor.example/mib6/Mib6Upd.html") : Exit Sub
     End Sub
 
-    Private Sub MnuHQsu_Click(sender As Object, e As EventArgs) Handles HelpUserRegistrationMenuItem.Click
+    Private Sub MnuHQsu_Click(sender As Object, e As EventArgs) Handles HelpInquiryMenuItem.Click
         OpenSiteInBrowser(True, "https://www.vendor.example/qfrm/SslUsr.html") : Exit Sub
     End Sub
 

@@ -283,7 +283,7 @@ Public Class MailTests
             oMf.UtilityMailMenuItem.PerformClick()
             Assert.Contains("宛先空欄で", DialogAnswerer.Seen.Single())
             ' The help menu's site pages ask first too.
-            For Each oItm In {oMf.HelpSiteMenu, oMf.HelpUpdateMenuItem, oMf.HelpUserRegistrationMenuItem}
+            For Each oItm In {oMf.HelpSiteMenu, oMf.HelpUpdateMenuItem, oMf.HelpInquiryMenuItem}
                 DialogAnswerer.Reset()
                 DialogAnswerer.Answer("キャンセル")
                 oItm.PerformClick()

@@ -363,7 +363,7 @@ Public Class SettingsTests
             DialogAnswerer.Answer("キャンセル")
             oMf.HelpFolderMenu.PerformClick()
             Assert.True(oMf.Visible)
-            For Each fItm In New Func(Of MainForm, ToolStripItem)() {Function(f) f.HelpFolderMenu, Function(f) f.HelpExeFolderMenuItem, Function(f) f.HelpNotifyMenu}
+            For Each fItm In New Func(Of MainForm, ToolStripItem)() {Function(f) f.HelpFolderMenu, Function(f) f.HelpExeFolderMenuItem, Function(f) f.HelpNetworkFolderMenu}
                 oMf = ProgramFixture.ShowMainWindow()
                 DialogAnswerer.Answer("ＯＫ")
                 fItm(oMf).PerformClick()
