@@ -28,9 +28,9 @@ Partial Class AboutForm
         Me.OsLabel = New GrapeCity.Win.Buttons.GcLabel
         Me.VersionPanel = New GrapeCity.Win.Containers.GcContainer
         Me.IconPicture = New System.Windows.Forms.PictureBox
-        Me.CopyrightNoticeLabel = New GrapeCity.Win.Buttons.GcLabel
+        Me.MicrosoftCopyrightLabel = New GrapeCity.Win.Buttons.GcLabel
         Me.CopyrightLabel = New GrapeCity.Win.Buttons.GcLabel
-        Me.EditionPicture = New System.Windows.Forms.PictureBox
+        Me.TrialPicture = New System.Windows.Forms.PictureBox
         Me.TitleLabel = New GrapeCity.Win.Buttons.GcLabel
         Me.NameLabel = New GrapeCity.Win.Buttons.GcLabel
         Me.VersionSheet = New GrapeCity.Win.ElTabelleSheet.Sheet
@@ -41,7 +41,7 @@ Partial Class AboutForm
         Me.BackContainer.SuspendLayout()
         Me.VersionPanel.SuspendLayout()
         CType(Me.IconPicture, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.EditionPicture, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TrialPicture, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.VersionSheet, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TopPanel.SuspendLayout()
         CType(Me.LogoPicture, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -92,9 +92,9 @@ Partial Class AboutForm
         'VersionPanel
         '
         Me.VersionPanel.Controls.Add(Me.IconPicture)
-        Me.VersionPanel.Controls.Add(Me.CopyrightNoticeLabel)
+        Me.VersionPanel.Controls.Add(Me.MicrosoftCopyrightLabel)
         Me.VersionPanel.Controls.Add(Me.CopyrightLabel)
-        Me.VersionPanel.Controls.Add(Me.EditionPicture)
+        Me.VersionPanel.Controls.Add(Me.TrialPicture)
         Me.VersionPanel.Controls.Add(Me.TitleLabel)
         Me.VersionPanel.Controls.Add(Me.NameLabel)
         Me.VersionPanel.GradientEffect = New GrapeCity.Win.Common.GradientEffect(CType(7, GrapeCity.Win.Common.GradientStyle), CType(0, GrapeCity.Win.Common.GradientDirection), System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
@@ -113,18 +113,18 @@ Partial Class AboutForm
         Me.IconPicture.TabIndex = 55
         Me.IconPicture.TabStop = False
         '
-        'CopyrightNoticeLabel
+        'MicrosoftCopyrightLabel
         '
-        Me.CopyrightNoticeLabel.BackColor = System.Drawing.Color.Transparent
-        Me.CopyrightNoticeLabel.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.CopyrightNoticeLabel.ForeColor = System.Drawing.Color.GhostWhite
-        Me.CopyrightNoticeLabel.Location = New System.Drawing.Point(184, 128)
-        Me.CopyrightNoticeLabel.Name = "CopyrightNoticeLabel"
-        Me.CopyrightNoticeLabel.Size = New System.Drawing.Size(384, 16)
-        Me.CopyrightNoticeLabel.TabIndex = 54
-        Me.CopyrightNoticeLabel.Text = "Portion Copy-right＆Copy; 1987-2011 Microsoft Corporation.★"
-        Me.CopyrightNoticeLabel.TextHAlign = CType(2, GrapeCity.Win.Common.TextHAlign)
-        Me.CopyrightNoticeLabel.TextVAlign = CType(2, GrapeCity.Win.Common.TextVAlign)
+        Me.MicrosoftCopyrightLabel.BackColor = System.Drawing.Color.Transparent
+        Me.MicrosoftCopyrightLabel.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.MicrosoftCopyrightLabel.ForeColor = System.Drawing.Color.GhostWhite
+        Me.MicrosoftCopyrightLabel.Location = New System.Drawing.Point(184, 128)
+        Me.MicrosoftCopyrightLabel.Name = "CopyrightNoticeLabel"
+        Me.MicrosoftCopyrightLabel.Size = New System.Drawing.Size(384, 16)
+        Me.MicrosoftCopyrightLabel.TabIndex = 54
+        Me.MicrosoftCopyrightLabel.Text = "Portion Copy-right＆Copy; 1987-2011 Microsoft Corporation.★"
+        Me.MicrosoftCopyrightLabel.TextHAlign = CType(2, GrapeCity.Win.Common.TextHAlign)
+        Me.MicrosoftCopyrightLabel.TextVAlign = CType(2, GrapeCity.Win.Common.TextVAlign)
         '
         'CopyrightLabel
         '
@@ -139,16 +139,16 @@ Partial Class AboutForm
         Me.CopyrightLabel.TextHAlign = CType(2, GrapeCity.Win.Common.TextHAlign)
         Me.CopyrightLabel.TextVAlign = CType(2, GrapeCity.Win.Common.TextVAlign)
         '
-        'EditionPicture
+        'TrialPicture
         '
-        Me.EditionPicture.Image = CType(resources.GetObject("PicExp1.Image"), System.Drawing.Image)
-        Me.EditionPicture.Location = New System.Drawing.Point(496, 16)
-        Me.EditionPicture.Name = "EditionPicture"
-        Me.EditionPicture.Size = New System.Drawing.Size(76, 32)
-        Me.EditionPicture.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
-        Me.EditionPicture.TabIndex = 52
-        Me.EditionPicture.TabStop = False
-        Me.EditionPicture.Visible = False
+        Me.TrialPicture.Image = CType(resources.GetObject("PicExp1.Image"), System.Drawing.Image)
+        Me.TrialPicture.Location = New System.Drawing.Point(496, 16)
+        Me.TrialPicture.Name = "EditionPicture"
+        Me.TrialPicture.Size = New System.Drawing.Size(76, 32)
+        Me.TrialPicture.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
+        Me.TrialPicture.TabIndex = 52
+        Me.TrialPicture.TabStop = False
+        Me.TrialPicture.Visible = False
         '
         'TitleLabel
         '
@@ -256,7 +256,7 @@ Partial Class AboutForm
         Me.VersionPanel.ResumeLayout(False)
         Me.VersionPanel.PerformLayout()
         CType(Me.IconPicture, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.EditionPicture, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TrialPicture, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.VersionSheet, System.ComponentModel.ISupportInitialize).EndInit()
         Me.TopPanel.ResumeLayout(False)
         Me.TopPanel.PerformLayout()
@@ -271,10 +271,10 @@ Partial Class AboutForm
     Friend WithEvents NameLabel As GrapeCity.Win.Buttons.GcLabel
     Friend WithEvents VersionSheet As GrapeCity.Win.ElTabelleSheet.Sheet
     Friend WithEvents VersionPanel As GrapeCity.Win.Containers.GcContainer
-    Friend WithEvents EditionPicture As System.Windows.Forms.PictureBox
+    Friend WithEvents TrialPicture As System.Windows.Forms.PictureBox
     Friend WithEvents TitleLabel As GrapeCity.Win.Buttons.GcLabel
     Friend WithEvents CopyrightLabel As GrapeCity.Win.Buttons.GcLabel
-    Friend WithEvents CopyrightNoticeLabel As GrapeCity.Win.Buttons.GcLabel
+    Friend WithEvents MicrosoftCopyrightLabel As GrapeCity.Win.Buttons.GcLabel
     Friend WithEvents OsLabel As GrapeCity.Win.Buttons.GcLabel
     Friend WithEvents IconPicture As System.Windows.Forms.PictureBox
     Friend WithEvents LogoPicture As System.Windows.Forms.PictureBox

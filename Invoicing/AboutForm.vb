@@ -186,7 +186,7 @@ Public Class AboutForm
         '   Button
         '--------------------------------------
         '   Visible決定
-        EditionPicture.Visible = AppConfig.o1App.nKndApp = 0
+        TrialPicture.Visible = AppConfig.o1App.nKndApp = 0
 
     End Sub
 
@@ -202,7 +202,7 @@ Public Class AboutForm
         ' replace it each time the form is shown, so edit the text here.
         TitleLabel.Text = "快適！見積書／請求書作成ソフト"
         CopyrightLabel.Text = "Copyright(C) 1993-2022 Sample Works Co."
-        CopyrightNoticeLabel.Text = "Portion Copy-right＆Copy; 1987-2018 Microsoft Corporation."
+        MicrosoftCopyrightLabel.Text = "Portion Copy-right＆Copy; 1987-2018 Microsoft Corporation."
         ' The OS list comes from AppStartup.q1WinOsx, padded with two spaces on each side.
         OsLabel.Text = "  稼働対象ＯＳ： " & AppStartup.q1WinOsx & "  "
         ' This literal must stay the same as the one passed to a_HidVer in IconPicture_Click.
