@@ -224,7 +224,7 @@ Partial Module AppConfig
 		'	カーソル行にある郵便番号や住所のデータを取得する
 		'--------------------------------------------------------------------------------
 		With ScreenRouter.OptionsForm												' (DBLクリック該当入力行)
-			sKey = SheetHelper.qXta_Get(.DetailSheet, 1, nSrcCol, 1, False)
+			sKey = SheetHelper.qXta_Get(.CustomerSheet, 1, nSrcCol, 1, False)
 
 			sKey = sKey.Trim
 			If sKey = "" Then
@@ -234,7 +234,7 @@ Partial Module AppConfig
 				MessageDialogs.n0Dmy = MessageDialogs.n_MsgBox(3, MessageDialogs.q0Msg, MessageDialogs.q0Ttl, 10, True)
 				' An empty source cell sends the cursor back to that cell, so the user can fill it
 				' in.
-				SheetHelper.aXta_Mve(.DetailSheet, 1, nSrcCol)
+				SheetHelper.aXta_Mve(.CustomerSheet, 1, nSrcCol)
 				Exit Sub
 			End If
 		End With
@@ -281,9 +281,9 @@ Partial Module AppConfig
 						Case 2
 							' In address-to-postcode conversion, only the leftmost 8 characters of
 							' the matched entry are written.
-							SheetHelper.aXta_SetTxt(.DetailSheet, 1, nDstCol, MessageDialogs.q_StrLft(MessageDialogs.q0LnkA(1), 8, 0), 1)
+							SheetHelper.aXta_SetTxt(.CustomerSheet, 1, nDstCol, MessageDialogs.q_StrLft(MessageDialogs.q0LnkA(1), 8, 0), 1)
 						Case Else
-							SheetHelper.aXta_SetTxt(.DetailSheet, 1, nDstCol, MessageDialogs.q0LnkA(1), 1)
+							SheetHelper.aXta_SetTxt(.CustomerSheet, 1, nDstCol, MessageDialogs.q0LnkA(1), 1)
 					End Select
 				End With
 
@@ -306,9 +306,9 @@ Partial Module AppConfig
 				With ScreenRouter.OptionsForm
 					Select Case nKnd
 						Case 2
-							SheetHelper.aXta_SetTxt(.DetailSheet, 1, nDstCol, MessageDialogs.q_StrLft(Selection.SelectionText, 8, 0), 1)
+							SheetHelper.aXta_SetTxt(.CustomerSheet, 1, nDstCol, MessageDialogs.q_StrLft(Selection.SelectionText, 8, 0), 1)
 						Case Else
-							SheetHelper.aXta_SetTxt(.DetailSheet, 1, nDstCol, Selection.SelectionText, 1)
+							SheetHelper.aXta_SetTxt(.CustomerSheet, 1, nDstCol, Selection.SelectionText, 1)
 					End Select
 				End With
 		End Select

@@ -141,9 +141,9 @@ aZzc_MasAam_Exit:
         If BillingLoader.Master.Price = 2 Then
 
             With ScreenRouter.OptionsForm
-                nRowMax = .DetailSheet.MaxRows
+                nRowMax = .CustomerSheet.MaxRows
                 For nRow2 = 1 To nRowMax
-                    qClpPst = qClpPst & .DetailSheet.qXta_Get(1, nRow2, 1, False) & vbTab
+                    qClpPst = qClpPst & .CustomerSheet.qXta_Get(1, nRow2, 1, False) & vbTab
                 Next
                 qClpPst = qClpPst + ""
                 ' Removes the trailing tab left by the loop, along with any trailing blanks of the
@@ -163,15 +163,15 @@ aZzc_MasAam_Exit:
             MessageDialogs.a_ClpAryCol(BillingLoader.Master.qSel, nCol, qClpTxt)
 
             With ScreenRouter.OptionsForm
-                .DetailSheet.Redraw = False '再描画OFF
-                nRowMax = .DetailSheet.MaxRows
+                .CustomerSheet.Redraw = False '再描画OFF
+                nRowMax = .CustomerSheet.MaxRows
                 ' No more values are written than the sheet has rows. qClpTxt is read from index
                 ' 1.
                 If nCol > nRowMax Then nCol = nRowMax
                 For nRow2 = 1 To nCol
-                    .DetailSheet.aXta_SetTxt(1, nRow2, qClpTxt(nRow2), 1)
+                    .CustomerSheet.aXta_SetTxt(1, nRow2, qClpTxt(nRow2), 1)
                 Next
-                .DetailSheet.Redraw = True '再描画ON
+                .CustomerSheet.Redraw = True '再描画ON
             End With
         End If
 
@@ -413,7 +413,7 @@ aZzc_NavMov_End:
         With ScreenRouter.OptionsForm
 
             ' The number currently in the No. cell is the starting value passed to the search.
-            qNbr = .DetailSheet.qXta_Get(1, 1, 1, False)
+            qNbr = .CustomerSheet.qXta_Get(1, 1, 1, False)
 
         End With
 
@@ -427,8 +427,8 @@ aZzc_NavMov_End:
         If qNbr = "" Then qNbr = BillingLoader.Local.NbxIniPath
 
         With ScreenRouter.OptionsForm
-            .DetailSheet.aXta_SetTxt(1, 1, qNbr, 1)
-            .DetailSheet.aXta_Mve(1, 1)
+            .CustomerSheet.aXta_SetTxt(1, 1, qNbr, 1)
+            .CustomerSheet.aXta_Mve(1, 1)
         End With
 
         AppStartup.Changed = True

@@ -91,13 +91,13 @@ Partial Module AppConfig
                 If MessageDialogs.n_MsgBox(2, MessageDialogs.q0Msg, MessageDialogs.q0Ttl, 30, True) <> 1 Then Exit Sub
                 '
                 With ScreenRouter.OptionsForm
-                    Call SheetHelper.aXta_Cls(.ItemSheet, 1, 1, .DocumentTabs.TabCount, 1, False)
+                    Call SheetHelper.aXta_Cls(.DocumentTextSheet, 1, 1, .DocumentTabs.TabCount, 1, False)
                 End With
             Case Else  '最初の行の日付で全部上書き
                 With ScreenRouter.OptionsForm
                     ' SelectedIndex is 0-based, so 1 is added to reach the currently shown
                     ' document in the item sheet.
-                    qVal = SheetHelper.qXta_Get(.ItemSheet, .DocumentTabs.SelectedIndex + 1, 1, 1, False) '現在表示されている印刷シート
+                    qVal = SheetHelper.qXta_Get(.DocumentTextSheet, .DocumentTabs.SelectedIndex + 1, 1, 1, False) '現在表示されている印刷シート
                 End With
                 ' When n_Dte returns 0 for the value, nothing is written, and the user is asked to
                 ' enter a date first.
@@ -117,7 +117,7 @@ Partial Module AppConfig
                     ' The same value is written for every tab from 1 to TabCount, including the
                     ' one it was read from.
                     For nCtl = 1 To .DocumentTabs.TabCount
-                        Call SheetHelper.aXta_SetTxt(.ItemSheet, nCtl, 1, qVal, 1)
+                        Call SheetHelper.aXta_SetTxt(.DocumentTextSheet, nCtl, 1, qVal, 1)
                     Next
                 End With
         End Select
@@ -144,8 +144,8 @@ Partial Module AppConfig
         Select Case qNme
             Case "XtaAaf1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.FilterForm.GeneralSheet, qKnd)
             Case "XtaAaf2" : Call SheetHelper.aXta_EdtCB(ScreenRouter.FilterForm.DetailSheet, qKnd)
-            Case "XtaAao1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.OptionsForm.DetailSheet, qKnd)
-            Case "XtaAao2" : Call SheetHelper.aXta_EdtCB(ScreenRouter.OptionsForm.ItemSheet, qKnd)
+            Case "XtaAao1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.OptionsForm.CustomerSheet, qKnd)
+            Case "XtaAao2" : Call SheetHelper.aXta_EdtCB(ScreenRouter.OptionsForm.DocumentTextSheet, qKnd)
             Case "XtaAam1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.MediaForm.DataSheet, qKnd)
             Case "XtaAar1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.RouteForm.ReportSheet, qKnd)
         End Select
@@ -390,7 +390,7 @@ Partial Module AppConfig
         Dim qAdr As String = ""
         '
         With ScreenRouter.OptionsForm
-            qAdr = SheetHelper.qXta_Get(.DetailSheet, 1, 10, 1, False)
+            qAdr = SheetHelper.qXta_Get(.CustomerSheet, 1, 10, 1, False)
         End With
         '
         Select Case qAdr

@@ -330,9 +330,9 @@ Partial Module AppConfig
         ' the end.
         MessageDialogs.b0Evt = False
         With ScreenRouter.OptionsForm
-            Call SheetHelper.aXta_FmtTxt(.DetailSheet, 1, 1, BillingLoader.Header.bAaoNbrIme, 60, False) '納品書番号
-            Call SheetHelper.aXta_FmtTxt(.DetailSheet, 1, 2, BillingLoader.Header.bAaoZipIme, 60, False) '郵便番号
-            Call SheetHelper.aXta_FmtTxt(.DetailSheet, 1, 9, BillingLoader.Header.bAaoTelIme, 60, False) '電話
+            Call SheetHelper.aXta_FmtTxt(.CustomerSheet, 1, 1, BillingLoader.Header.bAaoNbrIme, 60, False) '納品書番号
+            Call SheetHelper.aXta_FmtTxt(.CustomerSheet, 1, 2, BillingLoader.Header.bAaoZipIme, 60, False) '郵便番号
+            Call SheetHelper.aXta_FmtTxt(.CustomerSheet, 1, 9, BillingLoader.Header.bAaoTelIme, 60, False) '電話
         End With
         MessageDialogs.b0Evt = True
     End Sub

@@ -182,7 +182,7 @@ Partial Module AppConfig
                     qGrpSub = SheetHelper.qXta_Get(.GeneralSheet, 1, 1, 1, False)    '見出し
                 End With
                 With ScreenRouter.OptionsForm
-                    qGrpNme = SheetHelper.qXta_Get(.DetailSheet, 1, 6, 1, False)     '仕入先1     2017/12/04
+                    qGrpNme = SheetHelper.qXta_Get(.CustomerSheet, 1, 6, 1, False)     '仕入先1     2017/12/04
                 End With
                 qGrpA = qGrpA & " ｜ " & qGrpNme & " ｜ " & qGrpSub '2017/12/04
                 '++++++++++++++++++++++++++++++++++++++++          End

@@ -89,20 +89,20 @@ Partial Friend Module BillingLoader
 
         '------------------------------ ケース02 ------------ 納品明細クリップ
         With ScreenRouter.OptionsForm
-            ReDim sAam_Aao1(.DetailSheet.MaxRows + 1)
+            ReDim sAam_Aao1(.CustomerSheet.MaxRows + 1)
 
-            For nCboItemIdx = 1 To .DetailSheet.MaxRows
-                sAam_Aao1(nCboItemIdx) = MessageDialogs.q_RplApo(SheetHelper.qXta_Get(.DetailSheet, 1, nCboItemIdx, 1, True))
+            For nCboItemIdx = 1 To .CustomerSheet.MaxRows
+                sAam_Aao1(nCboItemIdx) = MessageDialogs.q_RplApo(SheetHelper.qXta_Get(.CustomerSheet, 1, nCboItemIdx, 1, True))
             Next
 
             nAnkPrfIdx = 1
             Do
-                nCboAppoDte(nAnkPrfIdx) = MessageDialogs.n_Dte(SheetHelper.qXta_Get(.ItemSheet, nAnkPrfIdx, 1, 2, True))
+                nCboAppoDte(nAnkPrfIdx) = MessageDialogs.n_Dte(SheetHelper.qXta_Get(.DocumentTextSheet, nAnkPrfIdx, 1, 2, True))
                 nAnkPrfIdx = nAnkPrfIdx + 1
             Loop While nAnkPrfIdx <= 9
 
             '残り
-            sClpAao2 = MessageDialogs.q_RplApo(SheetHelper.qXta_Clp(.ItemSheet, 1, 1, 9, .ItemSheet.MaxRows, 1))
+            sClpAao2 = MessageDialogs.q_RplApo(SheetHelper.qXta_Clp(.DocumentTextSheet, 1, 1, 9, .DocumentTextSheet.MaxRows, 1))
         End With
 
         With ScreenRouter.MediaForm

@@ -37,7 +37,7 @@ Partial Module BillingLoader
         End With
         ' Slots 1 to MaxRows match the sheet row numbers and slot 0 is unused. Line-item slots 2
         ' to 23 match the DataSheet columns filled below.
-        ReDim qSwkAaf1(FilterForm.GeneralSheet.MaxRows + 1), qSwkAao1(OptionsForm.DetailSheet.MaxRows + 1), qSwkAam1(24)
+        ReDim qSwkAaf1(FilterForm.GeneralSheet.MaxRows + 1), qSwkAao1(OptionsForm.CustomerSheet.MaxRows + 1), qSwkAam1(24)
         qSQL = "SELECT * FROM TblAax WHERE [qIdz]=?;"
         Try
             oCon = New OleDb.OleDbConnection
@@ -186,12 +186,12 @@ Partial Module BillingLoader
             '
             'テーブル：Aao1：芯　レイアウト：Xta=Xta　印字
             With OptionsForm
-                .DetailSheet.Redraw = False
-                For nSwk1 = 1 To .DetailSheet.MaxRows
-                    SheetHelper.aXta_SetTxt(.DetailSheet, 1, nSwk1, qSwkAao1(nSwk1).TrimEnd, 1)
+                .CustomerSheet.Redraw = False
+                For nSwk1 = 1 To .CustomerSheet.MaxRows
+                    SheetHelper.aXta_SetTxt(.CustomerSheet, 1, nSwk1, qSwkAao1(nSwk1).TrimEnd, 1)
                 Next nSwk1
-                .DetailSheet.Redraw = True
-                SheetHelper.aXta_SetClpFlx(.ItemSheet, 1, 1, 9, .ItemSheet.MaxRows, qClpAao2, 1, False)
+                .CustomerSheet.Redraw = True
+                SheetHelper.aXta_SetClpFlx(.DocumentTextSheet, 1, 1, 9, .DocumentTextSheet.MaxRows, qClpAao2, 1, False)
                 .PdfAttachmentBox.Text = ""
             End With 'End OptionsForm
             '------------------------------------------------------------

@@ -25,9 +25,9 @@ Partial Class DocumentForm
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(DocumentForm))
         Me.PnlTop1 = New System.Windows.Forms.Panel()
-        Me.DetailSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
+        Me.CustomerSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
         Me.BottomPanel = New System.Windows.Forms.Panel()
-        Me.ItemSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
+        Me.DocumentTextSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
         Me.DocumentTabs = New GrapeCity.Win.Containers.GcTabControl()
         Me.TabIcons = New System.Windows.Forms.ImageList(Me.components)
         Me.GcTabPage1 = New GrapeCity.Win.Containers.GcTabPage()
@@ -42,45 +42,45 @@ Partial Class DocumentForm
         Me.HiddenPanel = New System.Windows.Forms.Panel()
         Me.PdfAttachmentBox = New System.Windows.Forms.TextBox()
         Me.PnlTop1.SuspendLayout()
-        CType(Me.DetailSheet, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CustomerSheet, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.BottomPanel.SuspendLayout()
-        CType(Me.ItemSheet, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.DocumentTextSheet, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.DocumentTabs.SuspendLayout()
         Me.HiddenPanel.SuspendLayout()
         Me.SuspendLayout()
         '
         'PnlTop1
         '
-        Me.PnlTop1.Controls.Add(Me.DetailSheet)
+        Me.PnlTop1.Controls.Add(Me.CustomerSheet)
         Me.PnlTop1.Location = New System.Drawing.Point(8, 16)
         Me.PnlTop1.Name = "PnlTop1"
         Me.PnlTop1.Size = New System.Drawing.Size(832, 288)
         Me.PnlTop1.TabIndex = 1
         '
-        'DetailSheet
+        'CustomerSheet
         '
-        Me.DetailSheet.Data = CType(resources.GetObject("DetailSheet.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
-        Me.DetailSheet.Location = New System.Drawing.Point(8, 8)
-        Me.DetailSheet.Name = "XtaAao1"
-        Me.DetailSheet.Size = New System.Drawing.Size(800, 272)
-        Me.DetailSheet.TabIndex = 1
+        Me.CustomerSheet.Data = CType(resources.GetObject("DetailSheet.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
+        Me.CustomerSheet.Location = New System.Drawing.Point(8, 8)
+        Me.CustomerSheet.Name = "XtaAao1"
+        Me.CustomerSheet.Size = New System.Drawing.Size(800, 272)
+        Me.CustomerSheet.TabIndex = 1
         '
         'BottomPanel
         '
-        Me.BottomPanel.Controls.Add(Me.ItemSheet)
+        Me.BottomPanel.Controls.Add(Me.DocumentTextSheet)
         Me.BottomPanel.Controls.Add(Me.DocumentTabs)
         Me.BottomPanel.Location = New System.Drawing.Point(8, 328)
         Me.BottomPanel.Name = "BottomPanel"
         Me.BottomPanel.Size = New System.Drawing.Size(816, 268)
         Me.BottomPanel.TabIndex = 2
         '
-        'ItemSheet
+        'DocumentTextSheet
         '
-        Me.ItemSheet.Data = CType(resources.GetObject("ItemSheet.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
-        Me.ItemSheet.Location = New System.Drawing.Point(0, 24)
-        Me.ItemSheet.Name = "XtaAao2"
-        Me.ItemSheet.Size = New System.Drawing.Size(778, 240)
-        Me.ItemSheet.TabIndex = 7
+        Me.DocumentTextSheet.Data = CType(resources.GetObject("ItemSheet.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
+        Me.DocumentTextSheet.Location = New System.Drawing.Point(0, 24)
+        Me.DocumentTextSheet.Name = "XtaAao2"
+        Me.DocumentTextSheet.Size = New System.Drawing.Size(778, 240)
+        Me.DocumentTextSheet.TabIndex = 7
         '
         'DocumentTabs
         '
@@ -245,9 +245,9 @@ Partial Class DocumentForm
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Name = "DocumentForm"
         Me.PnlTop1.ResumeLayout(False)
-        CType(Me.DetailSheet, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CustomerSheet, System.ComponentModel.ISupportInitialize).EndInit()
         Me.BottomPanel.ResumeLayout(False)
-        CType(Me.ItemSheet, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.DocumentTextSheet, System.ComponentModel.ISupportInitialize).EndInit()
         Me.DocumentTabs.ResumeLayout(False)
         Me.HiddenPanel.ResumeLayout(False)
         Me.HiddenPanel.PerformLayout()
@@ -255,7 +255,7 @@ Partial Class DocumentForm
 
     End Sub
     Friend WithEvents PnlTop1 As Panel
-    Friend WithEvents DetailSheet As GrapeCity.Win.ElTabelleSheet.Sheet
+    Friend WithEvents CustomerSheet As GrapeCity.Win.ElTabelleSheet.Sheet
     Friend WithEvents BottomPanel As Panel
     Friend WithEvents DocumentTabs As GrapeCity.Win.Containers.GcTabControl
     Friend WithEvents GcTabPage1 As GrapeCity.Win.Containers.GcTabPage
@@ -268,7 +268,7 @@ Partial Class DocumentForm
     Friend WithEvents GcTabPage7 As GrapeCity.Win.Containers.GcTabPage
     Friend WithEvents GcTabPage8 As GrapeCity.Win.Containers.GcTabPage
     Friend WithEvents GcTabPage9 As GrapeCity.Win.Containers.GcTabPage
-    Friend WithEvents ItemSheet As GrapeCity.Win.ElTabelleSheet.Sheet
+    Friend WithEvents DocumentTextSheet As GrapeCity.Win.ElTabelleSheet.Sheet
     Friend WithEvents HiddenPanel As System.Windows.Forms.Panel
     Friend WithEvents PdfAttachmentBox As System.Windows.Forms.TextBox
 End Class

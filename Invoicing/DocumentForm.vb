@@ -1,15 +1,15 @@
 ''' <summary>
-''' Each of ItemSheet's nine columns holds one document type and is paired with the tab at the same
+''' Each of DocumentTextSheet's nine columns holds one document type and is paired with the tab at the same
 ''' position, so tab 1 goes with column 1.
 ''' </summary>
 Public Class DocumentForm
     '
     Private Sub DocumentForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         '
-        DetailSheet.Visible = False
+        CustomerSheet.Visible = False
         ' Both sheets stay hidden while they are formatted and are shown again only after the
         ' first tab's column is chosen.
-        ItemSheet.Visible = False
+        DocumentTextSheet.Visible = False
         '
         Call aAao_Prp()                         'プロパティセット
         Call FormatText()                       'フォームラベルの入力制御
@@ -17,90 +17,90 @@ Public Class DocumentForm
         ' This must run after aAao_Prp has built the columns, because it hides every column except
         ' column 1.
         Call aAao_Tab(1)
-        ItemSheet.Visible = True
-        DetailSheet.Visible = True
+        DocumentTextSheet.Visible = True
+        CustomerSheet.Visible = True
     End Sub
 
     ''    【　シート共通処理　】
-    Private Sub DetailSheet_CellNotify(sender As Object, e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles DetailSheet.CellNotify
+    Private Sub DetailSheet_CellNotify(sender As Object, e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles CustomerSheet.CellNotify
         Dim bBtn As Boolean = False             'ボタン
         Dim bPnt As Boolean = False             'パンタグラフ
         '
-        Call aXta_CelNtf(DetailSheet, e, 1, Changed, bBtn, bPnt)
+        Call aXta_CelNtf(CustomerSheet, e, 1, Changed, bBtn, bPnt)
         '
         If bBtn = True Then
             Call aAao_Btn("aao1", e)
         End If
     End Sub
-    Private Sub ItemSheet_CellNotify(sender As Object, e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles ItemSheet.CellNotify
+    Private Sub ItemSheet_CellNotify(sender As Object, e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles DocumentTextSheet.CellNotify
         Dim bBtn As Boolean = False             'ボタン
         Dim bPnt As Boolean = False             'パンタグラフ
         '
-        Call aXta_CelNtf(ItemSheet, e, 1, Changed, bBtn, bPnt)
+        Call aXta_CelNtf(DocumentTextSheet, e, 1, Changed, bBtn, bPnt)
         '
         If bBtn = True Then
             Call aAao_Btn("aao2", e)
         End If
     End Sub
 
-    Private Sub DetailSheet_ColumnWidthChanged(sender As Object, e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles DetailSheet.ColumnWidthChanged
-        Call aXta_ColWid(DetailSheet)
+    Private Sub DetailSheet_ColumnWidthChanged(sender As Object, e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles CustomerSheet.ColumnWidthChanged
+        Call aXta_ColWid(CustomerSheet)
     End Sub
-    Private Sub DetailSheet_LeaveCell(sender As Object, e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles DetailSheet.LeaveCell
-        Call aXta_LeaveCel(DetailSheet)
+    Private Sub DetailSheet_LeaveCell(sender As Object, e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles CustomerSheet.LeaveCell
+        Call aXta_LeaveCel(CustomerSheet)
     End Sub
-    Private Sub DetailSheet_LostFocus(sender As Object, e As EventArgs) Handles DetailSheet.LostFocus
+    Private Sub DetailSheet_LostFocus(sender As Object, e As EventArgs) Handles CustomerSheet.LostFocus
         Select Case CustomerName
             Case "miteno"
                 Call UpdateGroupLabel("aao")
         End Select
     End Sub
-    Private Sub ItemSheet_ColumnWidthChanged(sender As Object, e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles ItemSheet.ColumnWidthChanged
-        Call aXta_ColWid(ItemSheet)
+    Private Sub ItemSheet_ColumnWidthChanged(sender As Object, e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles DocumentTextSheet.ColumnWidthChanged
+        Call aXta_ColWid(DocumentTextSheet)
     End Sub
-    Private Sub ItemSheet_LeaveCell(sender As Object, e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles ItemSheet.LeaveCell
-        Call aXta_LeaveCel(ItemSheet)
+    Private Sub ItemSheet_LeaveCell(sender As Object, e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles DocumentTextSheet.LeaveCell
+        Call aXta_LeaveCel(DocumentTextSheet)
     End Sub
 
     ''   【　ENTER       】
-    Private Sub DetailSheet_KeyUp(sender As Object, e As KeyEventArgs) Handles DetailSheet.KeyUp
-        Call aXta_KeyUpp(DetailSheet, e)        'ENTER
+    Private Sub DetailSheet_KeyUp(sender As Object, e As KeyEventArgs) Handles CustomerSheet.KeyUp
+        Call aXta_KeyUpp(CustomerSheet, e)        'ENTER
     End Sub
-    Private Sub DetailSheet_GotFocus(sender As Object, e As EventArgs) Handles DetailSheet.GotFocus
-        Call aXta_GotFoc(DetailSheet)           'ｶｰｿﾙ表示制御
+    Private Sub DetailSheet_GotFocus(sender As Object, e As EventArgs) Handles CustomerSheet.GotFocus
+        Call aXta_GotFoc(CustomerSheet)           'ｶｰｿﾙ表示制御
     End Sub
-    Private Sub DetailSheet_KeyDown(sender As Object, e As KeyEventArgs) Handles DetailSheet.KeyDown
+    Private Sub DetailSheet_KeyDown(sender As Object, e As KeyEventArgs) Handles CustomerSheet.KeyDown
         Dim bChg As Boolean = False
         Dim bRet As Boolean = False
         '
-        Call aXta_KeyDwn(DetailSheet, e, 11, bChg, bRet)    '閉じる
+        Call aXta_KeyDwn(CustomerSheet, e, 11, bChg, bRet)    '閉じる
     End Sub
-    Private Sub DetailSheet_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DetailSheet.KeyPress
+    Private Sub DetailSheet_KeyPress(sender As Object, e As KeyPressEventArgs) Handles CustomerSheet.KeyPress
         Call aXta_KeyPrs(e, Changed)             '変更ﾌﾗｸﾞ
     End Sub
-    Private Sub ItemSheet_KeyUp(sender As Object, e As KeyEventArgs) Handles ItemSheet.KeyUp
-        Call aXta_KeyUpp(ItemSheet, e)           'ENTER
+    Private Sub ItemSheet_KeyUp(sender As Object, e As KeyEventArgs) Handles DocumentTextSheet.KeyUp
+        Call aXta_KeyUpp(DocumentTextSheet, e)           'ENTER
     End Sub
-    Private Sub ItemSheet_GotFocus(sender As Object, e As EventArgs) Handles ItemSheet.GotFocus
-        Call aXta_GotFoc(ItemSheet)
+    Private Sub ItemSheet_GotFocus(sender As Object, e As EventArgs) Handles DocumentTextSheet.GotFocus
+        Call aXta_GotFoc(DocumentTextSheet)
     End Sub
-    Private Sub ItemSheet_KeyDown(sender As Object, e As KeyEventArgs) Handles ItemSheet.KeyDown
+    Private Sub ItemSheet_KeyDown(sender As Object, e As KeyEventArgs) Handles DocumentTextSheet.KeyDown
         Dim bChg As Boolean = False
         Dim bRet As Boolean = False
         '
-        Call aXta_KeyDwn(ItemSheet, e, 11, bChg, bRet)    '閉じる
+        Call aXta_KeyDwn(DocumentTextSheet, e, 11, bChg, bRet)    '閉じる
     End Sub
-    Private Sub ItemSheet_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ItemSheet.KeyPress
+    Private Sub ItemSheet_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DocumentTextSheet.KeyPress
         Call aXta_KeyPrs(e, Changed)             '変更ﾌﾗｸﾞ
     End Sub
 
     Private Sub DocumentTabs_KeyDown(sender As Object, e As KeyEventArgs) Handles DocumentTabs.KeyDown
         Select Case e.KeyCode
-            ' Up moves to DetailSheet above the tabs, and Down moves to ItemSheet below them.
+            ' Up moves to CustomerSheet above the tabs, and Down moves to DocumentTextSheet below them.
             Case Keys.Up
-                DetailSheet.Focus()
+                CustomerSheet.Focus()
             Case Keys.Down
-                ItemSheet.Focus()
+                DocumentTextSheet.Focus()
         End Select
     End Sub
 
@@ -144,9 +144,9 @@ Public Class DocumentForm
                 ' become cases 1, 2 and 3.
                 Select Case nCol - 9            '*:基本
                     Case 1
-                        Call aXta_SetTxt(ItemSheet, nSht, nRow, q_Dte(-1, False, 11), 1)
+                        Call aXta_SetTxt(DocumentTextSheet, nSht, nRow, q_Dte(-1, False, 11), 1)
                     Case 2
-                        Call aXta_SetTxt(ItemSheet, nSht, nRow, "", 1)
+                        Call aXta_SetTxt(DocumentTextSheet, nSht, nRow, "", 1)
                     Case 3
                         Call aZzc_DteAll(1)
                 End Select
@@ -156,7 +156,7 @@ Public Class DocumentForm
                 Master.Price = nCol - 9
                 '
                 If Master.Price = 2 Then
-                    qSel = qXta_Get(ItemSheet, nSht, nRow, 1, False)     '選択：名称
+                    qSel = qXta_Get(DocumentTextSheet, nSht, nRow, 1, False)     '選択：名称
                 End If
                 '
                 Call ConfigureMaster("aao2", nCol, nRow, nSht, "", qSel)
@@ -168,7 +168,7 @@ Public Class DocumentForm
                 End If
                 '
                 If Master.Price = 1 Then
-                    Call aXta_SetTxt(ItemSheet, nSht, nRow, Master.qSel, 1)
+                    Call aXta_SetTxt(DocumentTextSheet, nSht, nRow, Master.qSel, 1)
                 End If
         End Select
         '
@@ -185,7 +185,7 @@ Public Class DocumentForm
                 Master.Price = nCol - 1
                 '
                 If Master.Price = 2 Then
-                    qSel = qXta_Get(DetailSheet, 1, nRow, 1, False)       '選択：名称
+                    qSel = qXta_Get(CustomerSheet, 1, nRow, 1, False)       '選択：名称
                 End If
                 '
                 Call ConfigureMaster("aao1", nCol, nRow, 0, "", qSel)
@@ -195,7 +195,7 @@ Public Class DocumentForm
                 End If
                 '
                 If Master.Price = 1 Then
-                    Call aXta_SetTxt(DetailSheet, 1, nRow, Master.qSel, 1)
+                    Call aXta_SetTxt(CustomerSheet, 1, nRow, Master.qSel, 1)
                 End If
                 '
                 Changed = True
@@ -230,18 +230,18 @@ Public Class DocumentForm
         If Features.bNbx = False Then           '.自車両
             ' These cell positions (column, row) are the buttons that aAao_BtnAao1 handles, so
             ' each feature flag switches off its own F2 action.
-            Call aXta_MakLbl(DetailSheet, 5, 1, "")
-            Call aXta_MakLbl(DetailSheet, 6, 1, "")
+            Call aXta_MakLbl(CustomerSheet, 5, 1, "")
+            Call aXta_MakLbl(CustomerSheet, 6, 1, "")
         End If
         If Features.bZipAdr = False Then        '.添付資料１,２,
-            Call aXta_MakLbl(DetailSheet, 5, 2, "")
-            Call aXta_MakLbl(DetailSheet, 5, 3, "")
+            Call aXta_MakLbl(CustomerSheet, 5, 2, "")
+            Call aXta_MakLbl(CustomerSheet, 5, 3, "")
         End If
         If Features.bMal = False Then           '.宛先
-            Call aXta_MakLbl(DetailSheet, 5, 10, "")
+            Call aXta_MakLbl(CustomerSheet, 5, 10, "")
         End If
         If Features.bMlx = False Then           '.アドレス帳
-            Call aXta_MakLbl(DetailSheet, 6, 10, "")
+            Call aXta_MakLbl(CustomerSheet, 6, 10, "")
         End If
     End Sub
 
@@ -256,7 +256,7 @@ Public Class DocumentForm
             .Dock = DockStyle.Top
         End With
         '
-        With DetailSheet
+        With CustomerSheet
             Call aXta_IniStr(XtaColorTable(1), XtaColorTable(2), XtaColorTable(3))
             ' These o0XtaT settings are assigned again before each call to aXta_Ini, one set for
             ' each sheet.
@@ -265,40 +265,40 @@ Public Class DocumentForm
             o0XtaT.bResizeCol = False
             o0XtaT.nScrBar = 0
             o0XtaT.nBdrSty = 0
-            Call aXta_Ini(DetailSheet)
+            Call aXta_Ini(CustomerSheet)
             '
             For nF2 = 3 To 8
-                Call aXta_FmtTxt(DetailSheet, 1, nF2, True, 60, False)   'セル書式：文字
+                Call aXta_FmtTxt(CustomerSheet, 1, nF2, True, 60, False)   'セル書式：文字
             Next
-            Call aXta_FmtTxt(DetailSheet, 1, 10, False, 60, False) 'セル書式
-            Call aXta_FmtTxt(DetailSheet, 1, 11, False, 60, False) 'セル書式
-            Call aXta_FmtTxt(DetailSheet, 1, 12, True, 60, False)  'セル書式
+            Call aXta_FmtTxt(CustomerSheet, 1, 10, False, 60, False) 'セル書式
+            Call aXta_FmtTxt(CustomerSheet, 1, 11, False, 60, False) 'セル書式
+            Call aXta_FmtTxt(CustomerSheet, 1, 12, True, 60, False)  'セル書式
             .Dock = DockStyle.Fill
         End With
         '
-        With ItemSheet
+        With DocumentTextSheet
             Call aXta_IniStr(XtaColorTable(1), XtaColorTable(2), XtaColorTable(3))
             o0XtaT.nOprMod = 11
             o0XtaT.bCelEdt = True               '入力あり：セル表示
             o0XtaT.bResizeCol = False
             o0XtaT.nScrBar = 0
             o0XtaT.nBdrSty = 0
-            Call aXta_Ini(ItemSheet)
+            Call aXta_Ini(DocumentTextSheet)
             '
             For nF1 = 1 To 9
                 ' In every document column, row 1 is a date and the rows from 2 down are text. The
                 ' row-1 date buttons in aAao_BtnAao2 depend on this layout.
-                Call aXta_FmtDte(ItemSheet, nF1, 1, True, True)    'セル書式
+                Call aXta_FmtDte(DocumentTextSheet, nF1, 1, True, True)    'セル書式
                 For nF2 = 2 To .MaxRows
-                    Call aXta_FmtTxt(ItemSheet, nF1, nF2, True, 60, False)     'セル書式：文字
+                    Call aXta_FmtTxt(DocumentTextSheet, nF1, nF2, True, 60, False)     'セル書式：文字
                 Next
                 ' All nine columns share the same width, because aAao_Tab shows only one of them
                 ' at a time.
                 .Columns(nF1 - 1).Width = 528
             Next
-            Call aXta_RowClr(ItemSheet, EditColorSmoke, EditColorIvory)
+            Call aXta_RowClr(DocumentTextSheet, EditColorSmoke, EditColorIvory)
             '
-            Call aXta_Clr(ItemSheet, -1, 2, Color.Black, Color.Lavender)
+            Call aXta_Clr(DocumentTextSheet, -1, 2, Color.Black, Color.Lavender)
         End With
         '
         With Me
@@ -310,7 +310,7 @@ Public Class DocumentForm
     Private Sub aAao_Tab(nTab As Integer)   '  タブ制御
         Dim nNm As Integer = 0
         '
-        With ItemSheet
+        With DocumentTextSheet
             ' Redraw is switched off so that nine hide and show changes are painted only once.
             .Redraw = False
             '
@@ -323,7 +323,7 @@ Public Class DocumentForm
                 End Select
             Next
             '
-            Call aXta_Mve(ItemSheet, nTab, .ActivePosition.Row + 1)
+            Call aXta_Mve(DocumentTextSheet, nTab, .ActivePosition.Row + 1)
             '
             .Redraw = True
         End With

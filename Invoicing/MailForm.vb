@@ -257,7 +257,7 @@ Public Partial Class MailForm
         End With
         With ScreenRouter.OptionsForm
 
-            Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 1, SheetHelper.qXta_Get(.DetailSheet, 1, 10, 1, False), 1)
+            Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 1, SheetHelper.qXta_Get(.CustomerSheet, 1, 10, 1, False), 1)
 
             '送信元
             If BillingLoader.Local.MailBccEnabled Then
@@ -280,7 +280,7 @@ Public Partial Class MailForm
 
                 With ScreenRouter.OptionsForm
                     For n2Row = 6 To 8
-                        q2Prn = SheetHelper.qXta_Get(.DetailSheet, 1, n2Row, 1, False)
+                        q2Prn = SheetHelper.qXta_Get(.CustomerSheet, 1, n2Row, 1, False)
                         ' Rows whose text is only trailing spaces are skipped, but kept text is
                         ' appended untrimmed.
                         If Not q2Prn.TrimEnd = "" Then

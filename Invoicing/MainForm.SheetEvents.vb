@@ -290,7 +290,7 @@ Partial Public Class MainForm
         o1Aaf = False : o1Aam = False : o1Aao = False : o1Aar = False : o1Aas = False
         x1UpmAay = 0
         ' Static, so the value lasts for the life of the form. Only the first switch to "aao"
-        ' focuses DetailSheet. Later switches give focus back to the control that was active in
+        ' focuses CustomerSheet. Later switches give focus back to the control that was active in
         ' OptionsForm.
         Static o0OpnOnce1 As Boolean = True
         Select Case qKnd
@@ -538,12 +538,12 @@ Partial Public Class MainForm
                 If ScreenRouter.MediaForm.Visible = True Then ScreenRouter.MediaForm.Visible = False
                 If ScreenRouter.RouteForm.Visible = True Then ScreenRouter.RouteForm.Visible = False
                 With ScreenRouter.OptionsForm
-                    .DetailSheet.Visible = False
+                    .CustomerSheet.Visible = False
                     .Visible = True
-                    .DetailSheet.Visible = True
+                    .CustomerSheet.Visible = True
                     If o0OpnOnce1 = True Then
                         o0OpnOnce1 = False
-                        .DetailSheet.Focus()
+                        .CustomerSheet.Focus()
                     Else
                         .ActiveControl.Focus()
                     End If

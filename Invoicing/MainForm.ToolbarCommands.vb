@@ -176,23 +176,23 @@ Partial Public Class MainForm
                 With OptionsForm
                     Select Case .ActiveControl.Name
                         Case "XtaAao1"
-                            Call aXta_DoEvents(.DetailSheet)
+                            Call aXta_DoEvents(.CustomerSheet)
                             nGrpS = 1 'カード数
-                            nGrpR = .DetailSheet.ActivePosition.Row + 1
-                            Call ConfigureMaster("aao1", nGrpS, nGrpR, 0, "", qXta_Get(.DetailSheet, nGrpS, nGrpR, 1, False))
+                            nGrpR = .CustomerSheet.ActivePosition.Row + 1
+                            Call ConfigureMaster("aao1", nGrpS, nGrpR, 0, "", qXta_Get(.CustomerSheet, nGrpS, nGrpR, 1, False))
                             If Master.bEnt And Master.Price = 1 Then
-                                Call aXta_SetTxt(.DetailSheet, nGrpS, nGrpR, Master.qSel, 1)
+                                Call aXta_SetTxt(.CustomerSheet, nGrpS, nGrpR, Master.qSel, 1)
                             End If
                             bMas = True '処理完了フラグ
                         Case "XtaAao2"
-                            Call aXta_DoEvents(.ItemSheet)
+                            Call aXta_DoEvents(.DocumentTextSheet)
                             ' The card number is the selected tab index plus 1. It is passed both
                             ' as the card and as the fourth argument.
                             nGrpS = .DocumentTabs.SelectedIndex + 1 '選択カード
-                            nGrpR = .ItemSheet.ActivePosition.Row + 1
-                            Call ConfigureMaster("aao2", nGrpS, nGrpR, nGrpS, "", qXta_Get(.ItemSheet, nGrpS, nGrpR, 1, False))
+                            nGrpR = .DocumentTextSheet.ActivePosition.Row + 1
+                            Call ConfigureMaster("aao2", nGrpS, nGrpR, nGrpS, "", qXta_Get(.DocumentTextSheet, nGrpS, nGrpR, 1, False))
                             If Master.bEnt And Master.Price = 1 Then
-                                Call aXta_SetTxt(.ItemSheet, nGrpS, nGrpR, Master.qSel, 1)
+                                Call aXta_SetTxt(.DocumentTextSheet, nGrpS, nGrpR, Master.qSel, 1)
                             End If
                             bMas = True '処理完了フラグ
                     End Select

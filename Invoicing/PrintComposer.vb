@@ -2072,11 +2072,11 @@ TXT_RTN:
                             ' repeated on detail pages.
                             If Settings.nKndDoc = 1 Then
                                 If bXta_PrfGet("No.") Then
-                                    Call aZzp_OutTxt(oXpd, bFmt2, True, , , qXta_Get(OptionsForm.DetailSheet, 1, 1, 1, False))
+                                    Call aZzp_OutTxt(oXpd, bFmt2, True, , , qXta_Get(OptionsForm.CustomerSheet, 1, 1, 1, False))
                                 End If
 
                                 If bXta_PrfGet("印刷書類文６") Then
-                                    Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , qXta_Get(OptionsForm.ItemSheet, 1, 8, 1, False))
+                                    Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , qXta_Get(OptionsForm.DocumentTextSheet, 1, 8, 1, False))
                                 End If
 
                             End If
@@ -2732,12 +2732,12 @@ TXT_RTN:
 
         With OptionsForm
             For nInt = 1 To UBound(qFlw13) - 1
-                qFlw13(nInt) = qXta_Get(.DetailSheet, 1, nInt, 1, False)
+                qFlw13(nInt) = qXta_Get(.CustomerSheet, 1, nInt, 1, False)
             Next
 
             nKndDoc = Settings.nKndDoc
             For nInt = 1 To UBound(qFlw99) - 1
-                qFlw99(nInt) = qXta_Get(.ItemSheet, nKndDoc, nInt, 1, False)
+                qFlw99(nInt) = qXta_Get(.DocumentTextSheet, nKndDoc, nInt, 1, False)
             Next
         End With
 

@@ -364,7 +364,7 @@ Public Class DocumentTests
     Public Sub EditMenuWorksOnEachScreensSheet()
         Dim oMf = OnList()
         For Each s In {(oMf.ScreenFormatMenuItem, CType(ScreenRouter.FilterForm, Form), ScreenRouter.FilterForm.GeneralSheet, 1),
-                       (oMf.ScreenCoverMenuItem, CType(ScreenRouter.OptionsForm, Form), ScreenRouter.OptionsForm.DetailSheet, 1),
+                       (oMf.ScreenCoverMenuItem, CType(ScreenRouter.OptionsForm, Form), ScreenRouter.OptionsForm.CustomerSheet, 1),
                        (oMf.ScreenDetailMenuItem, CType(ScreenRouter.MediaForm, Form), ScreenRouter.MediaForm.DataSheet, 3),
                        (oMf.ScreenRemarksMenuItem, CType(ScreenRouter.RouteForm, Form), ScreenRouter.RouteForm.ReportSheet, 2)}
             Dim oXta = s.Item3, c = s.Item4

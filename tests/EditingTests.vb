@@ -226,14 +226,14 @@ Public Class EditingTests
         Application.DoEvents()
         Dim oAao = ScreenRouter.OptionsForm
         Dim nTab = oAao.DocumentTabs.SelectedIndex + 1
-        Dim Dts = Function() Enumerable.Range(1, oAao.DocumentTabs.TabCount).Select(Function(c) SheetHelper.qXta_Get(oAao.ItemSheet, c, 1, 1, True)).ToArray()
+        Dim Dts = Function() Enumerable.Range(1, oAao.DocumentTabs.TabCount).Select(Function(c) SheetHelper.qXta_Get(oAao.DocumentTextSheet, c, 1, 1, True)).ToArray()
         DialogAnswerer.Reset()
         DialogAnswerer.Answer("ＯＫ", "ＯＫ", "ＯＫ", "ＯＫ")
         oMf.UtilityClearAllDatesMenuItem.PerformClick()                             '日付全消去
         oMf.UtilitySetAllDatesMenuItem.PerformClick()                              '日付全設定 without a date
         Assert.Contains("設定する日付がありません", DialogAnswerer.Seen.Last())
-        SheetHelper.aXta_SetTxt(oAao.ItemSheet, nTab, 1, "2026/12/15", 1)
-        Dim qDte = SheetHelper.qXta_Get(oAao.ItemSheet, nTab, 1, 1, True)
+        SheetHelper.aXta_SetTxt(oAao.DocumentTextSheet, nTab, 1, "2026/12/15", 1)
+        Dim qDte = SheetHelper.qXta_Get(oAao.DocumentTextSheet, nTab, 1, 1, True)
         Assert.NotEqual("", qDte)
         oMf.UtilitySetAllDatesMenuItem.PerformClick()
         Assert.Equal(9, oAao.DocumentTabs.TabCount)
@@ -250,7 +250,7 @@ Public Class EditingTests
         Dim oMf = OpenDetail()
         oMf.ScreenCoverMenuItem.PerformClick()                                  '表書入力
         Application.DoEvents()
-        Dim oAao = ScreenRouter.OptionsForm.DetailSheet
+        Dim oAao = ScreenRouter.OptionsForm.CustomerSheet
         SheetHelper.aXta_SetTxt(oAao, 1, 1, "ｚｚ-0099", 1)
         Assert.True(BillingLoader.SaveFile("aax", ""))
         SheetHelper.aXta_SetTxt(oAao, 1, 1, "", 1)
@@ -445,12 +445,12 @@ Public Class EditingTests
         Dim oMf = OpenDetail()
         oMf.ScreenCoverMenuItem.PerformClick()                                  '表書入力
         Application.DoEvents()
-        Dim qAdr = SheetHelper.qXta_Get(ScreenRouter.OptionsForm.DetailSheet, 1, 3, 1, False)
+        Dim qAdr = SheetHelper.qXta_Get(ScreenRouter.OptionsForm.CustomerSheet, 1, 3, 1, False)
         DialogAnswerer.Reset()
         DialogAnswerer.Answer("ＯＫ")
         oMf.UtilityZipToAddressMenuItem.PerformClick()
         Assert.Contains("郵便番号辞書ファイルがないか", String.Join("", DialogAnswerer.Seen))
-        Assert.Equal(qAdr, SheetHelper.qXta_Get(ScreenRouter.OptionsForm.DetailSheet, 1, 3, 1, False))
+        Assert.Equal(qAdr, SheetHelper.qXta_Get(ScreenRouter.OptionsForm.CustomerSheet, 1, 3, 1, False))
     End Sub
 
     ' With the margin rate from the gross profit: a row whose amount is zero but whose cost

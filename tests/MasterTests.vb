@@ -314,7 +314,7 @@ Public Class MasterTests
         Dim oMf = Open("aam")
         oMf.ScreenCoverMenuItem.PerformClick()                                   '表書入力
         Application.DoEvents()
-        Dim oAao = ScreenRouter.OptionsForm.DetailSheet
+        Dim oAao = ScreenRouter.OptionsForm.CustomerSheet
         File.Delete(Msx(2000))
         Dim qVal = Enumerable.Range(1, 12).Select(Function(n) "顧客" & n).ToArray
         For n = 1 To 12
@@ -358,12 +358,12 @@ Public Class MasterTests
         Dim oMf = Open("aam")
         oMf.ScreenCoverMenuItem.PerformClick() : Application.DoEvents()          '表書入力
         Dim oAao = ScreenRouter.OptionsForm
-        Picks(2004, oAao.DetailSheet, 1, 3, Sub() Press(oAao.DetailSheet, 2, 3))
-        Picks(2000, oAao.DetailSheet, 1, 1, Sub() Press(oAao.DetailSheet, 6, 6))
-        Picks(2111, oAao.ItemSheet, 1, 3, Sub() Press(oAao.ItemSheet, 10, 3))
-        oAao.ActiveControl = oAao.ItemSheet
-        SheetHelper.aXta_Mve(oAao.ItemSheet, 1, 4)
-        Picks(2112, oAao.ItemSheet, 1, 4, Sub() oMf.MasterCallToolButton.PerformClick())  'マ呼
+        Picks(2004, oAao.CustomerSheet, 1, 3, Sub() Press(oAao.CustomerSheet, 2, 3))
+        Picks(2000, oAao.CustomerSheet, 1, 1, Sub() Press(oAao.CustomerSheet, 6, 6))
+        Picks(2111, oAao.DocumentTextSheet, 1, 3, Sub() Press(oAao.DocumentTextSheet, 10, 3))
+        oAao.ActiveControl = oAao.DocumentTextSheet
+        SheetHelper.aXta_Mve(oAao.DocumentTextSheet, 1, 4)
+        Picks(2112, oAao.DocumentTextSheet, 1, 4, Sub() oMf.MasterCallToolButton.PerformClick())  'マ呼
         oMf.ScreenRemarksMenuItem.PerformClick() : Application.DoEvents()          '備考入力
         Dim oAar = ScreenRouter.RouteForm.ReportSheet
         Picks(4002, oAar, 2, 2, Sub() Press(oAar, 3, 2))

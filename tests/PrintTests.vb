@@ -19,7 +19,7 @@ Public Class PrintTests
         SheetHelper.aXta_SetTxt(oAam, 3, 2, "平座金", 1)
         SheetHelper.aXta_SetNum(oAam, 5, 2, "10")
         SheetHelper.aXta_SetNum(oAam, 7, 2, "15")
-        SheetHelper.aXta_SetTxt(ScreenRouter.OptionsForm.DetailSheet, 1, 6, "見本商事株式会社", 1)
+        SheetHelper.aXta_SetTxt(ScreenRouter.OptionsForm.CustomerSheet, 1, 6, "見本商事株式会社", 1)
         Return oMf
     End Function
 
