@@ -32,8 +32,8 @@ Partial Class CombinedInvoiceForm
         Me.FilterSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
         Me.BtnClo1 = New System.Windows.Forms.Button()
         Me.GcTabPage2 = New GrapeCity.Win.Containers.GcTabPage()
-        Me.HeaderSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
-        Me.DetailSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
+        Me.DocumentTextSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
+        Me.CustomerSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
         Me.PnlTop2 = New System.Windows.Forms.Panel()
         Me.HeaderHelpButton = New System.Windows.Forms.Button()
         Me.HeaderNextButton = New System.Windows.Forms.Button()
@@ -73,8 +73,8 @@ Partial Class CombinedInvoiceForm
         Me.PnlTop1.SuspendLayout()
         CType(Me.FilterSheet, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GcTabPage2.SuspendLayout()
-        CType(Me.HeaderSheet, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.DetailSheet, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.DocumentTextSheet, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CustomerSheet, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.PnlTop2.SuspendLayout()
         Me.GcTabPage3.SuspendLayout()
         Me.AmountPrintAllGroup.SuspendLayout()
@@ -224,8 +224,8 @@ Partial Class CombinedInvoiceForm
         '
         'GcTabPage2
         '
-        Me.GcTabPage2.Controls.Add(Me.HeaderSheet)
-        Me.GcTabPage2.Controls.Add(Me.DetailSheet)
+        Me.GcTabPage2.Controls.Add(Me.DocumentTextSheet)
+        Me.GcTabPage2.Controls.Add(Me.CustomerSheet)
         Me.GcTabPage2.Controls.Add(Me.PnlTop2)
         Me.GcTabPage2.ForeColor = System.Drawing.Color.Black
         Me.GcTabPage2.GradientEffect = New GrapeCity.Win.Common.GradientEffect(CType(7, GrapeCity.Win.Common.GradientStyle), CType(0, GrapeCity.Win.Common.GradientDirection), System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
@@ -237,21 +237,21 @@ Partial Class CombinedInvoiceForm
         Me.GcTabPage2.Text = "表書"
         Me.GcTabPage2.UseVisualStyleBackColor = True
         '
-        'HeaderSheet
+        'DocumentTextSheet
         '
-        Me.HeaderSheet.Data = CType(resources.GetObject("XtaAao2.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
-        Me.HeaderSheet.Location = New System.Drawing.Point(8, 264)
-        Me.HeaderSheet.Name = "XtaAao2"
-        Me.HeaderSheet.Size = New System.Drawing.Size(734, 238)
-        Me.HeaderSheet.TabIndex = 50
+        Me.DocumentTextSheet.Data = CType(resources.GetObject("XtaAao2.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
+        Me.DocumentTextSheet.Location = New System.Drawing.Point(8, 264)
+        Me.DocumentTextSheet.Name = "XtaAao2"
+        Me.DocumentTextSheet.Size = New System.Drawing.Size(734, 238)
+        Me.DocumentTextSheet.TabIndex = 50
         '
-        'DetailSheet
+        'CustomerSheet
         '
-        Me.DetailSheet.Data = CType(resources.GetObject("XtaAao1.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
-        Me.DetailSheet.Location = New System.Drawing.Point(8, 64)
-        Me.DetailSheet.Name = "XtaAao1"
-        Me.DetailSheet.Size = New System.Drawing.Size(734, 196)
-        Me.DetailSheet.TabIndex = 49
+        Me.CustomerSheet.Data = CType(resources.GetObject("XtaAao1.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
+        Me.CustomerSheet.Location = New System.Drawing.Point(8, 64)
+        Me.CustomerSheet.Name = "XtaAao1"
+        Me.CustomerSheet.Size = New System.Drawing.Size(734, 196)
+        Me.CustomerSheet.TabIndex = 49
         '
         'PnlTop2
         '
@@ -686,8 +686,8 @@ Partial Class CombinedInvoiceForm
         Me.PnlTop1.ResumeLayout(False)
         CType(Me.FilterSheet, System.ComponentModel.ISupportInitialize).EndInit()
         Me.GcTabPage2.ResumeLayout(False)
-        CType(Me.HeaderSheet, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.DetailSheet, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.DocumentTextSheet, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CustomerSheet, System.ComponentModel.ISupportInitialize).EndInit()
         Me.PnlTop2.ResumeLayout(False)
         Me.GcTabPage3.ResumeLayout(False)
         Me.AmountPrintAllGroup.ResumeLayout(False)
@@ -724,8 +724,8 @@ Partial Class CombinedInvoiceForm
     Friend WithEvents HeaderNextButton As System.Windows.Forms.Button
     Friend WithEvents BtnClo2 As System.Windows.Forms.Button
     Friend WithEvents BtnBak2 As System.Windows.Forms.Button
-    Friend WithEvents HeaderSheet As GrapeCity.Win.ElTabelleSheet.Sheet
-    Friend WithEvents DetailSheet As GrapeCity.Win.ElTabelleSheet.Sheet
+    Friend WithEvents DocumentTextSheet As GrapeCity.Win.ElTabelleSheet.Sheet
+    Friend WithEvents CustomerSheet As GrapeCity.Win.ElTabelleSheet.Sheet
     Friend WithEvents GcTabPage4 As GrapeCity.Win.Containers.GcTabPage
     Friend WithEvents PnlTop4 As System.Windows.Forms.Panel
     Friend WithEvents AmountPrintGroup As System.Windows.Forms.GroupBox

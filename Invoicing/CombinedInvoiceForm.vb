@@ -48,8 +48,8 @@ Public Class CombinedInvoiceForm
         ' The sheets stay hidden from Load until Shown has filled them, so they are never
         ' displayed half set up.
         SelectionSheet.Visible = False                      '-- 表示をFALSEにする
-        DetailSheet.Visible = False
-        HeaderSheet.Visible = False
+        CustomerSheet.Visible = False
+        DocumentTextSheet.Visible = False
         AmountSheet.Visible = False
         ReceiptSheet.Visible = False
         a_FrmHid(Me)                                        '-- ウインドウ非表示
@@ -64,8 +64,8 @@ Public Class CombinedInvoiceForm
         aBil_SetCon()                                       '-- 今回のデータをコントロールに設定
         ReceiptSheet.Visible = True                         '-- 表示をTRUEにする
         AmountSheet.Visible = True
-        HeaderSheet.Visible = True
-        DetailSheet.Visible = True
+        DocumentTextSheet.Visible = True
+        CustomerSheet.Visible = True
         SelectionSheet.Visible = True
 
         '-- 起動タブ設定
@@ -236,79 +236,79 @@ Public Class CombinedInvoiceForm
 
 #Region "[表書]タブのシート(prefix:XtaAao1..., XtaAao2...)"
 
-    Private Sub XtaAao1_CellNotify(sender As Object, e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles DetailSheet.CellNotify
+    Private Sub XtaAao1_CellNotify(sender As Object, e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles CustomerSheet.CellNotify
         Dim bBtn As Boolean = False
         '-- セル操作に伴うイベントの処理
-        aXta_CelNtf(DetailSheet, e, 1, b2Chg, bBtn, False)
+        aXta_CelNtf(CustomerSheet, e, 1, b2Chg, bBtn, False)
         ' Button cells are handled only when aXta_CelNtf reports bBtn.
         If bBtn Then aBil_Btn("aao1", e)
     End Sub
 
     '-- 列幅変更時
-    Private Sub XtaAao1_ColumnWidthChanged(sender As Object, e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles DetailSheet.ColumnWidthChanged
-        aXta_ColWid(DetailSheet)
+    Private Sub XtaAao1_ColumnWidthChanged(sender As Object, e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles CustomerSheet.ColumnWidthChanged
+        aXta_ColWid(CustomerSheet)
     End Sub
 
     '-- シートフォーカス取得時
-    Private Sub XtaAao1_GotFocus(sender As Object, e As System.EventArgs) Handles DetailSheet.GotFocus
-        aXta_GotFoc(DetailSheet)
+    Private Sub XtaAao1_GotFocus(sender As Object, e As System.EventArgs) Handles CustomerSheet.GotFocus
+        aXta_GotFoc(CustomerSheet)
     End Sub
 
     '-- キー押し時
-    Private Sub XtaAao1_KeyDown(sender As Object, e As KeyEventArgs) Handles DetailSheet.KeyDown
-        aXta_KeyDwn(DetailSheet, e, 11, False, False)
+    Private Sub XtaAao1_KeyDown(sender As Object, e As KeyEventArgs) Handles CustomerSheet.KeyDown
+        aXta_KeyDwn(CustomerSheet, e, 11, False, False)
     End Sub
 
     '-- キーイベント：ASCII文字押下されたとき  '-- データ変更フラグを立てる
-    Private Sub XtaAao1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DetailSheet.KeyPress
+    Private Sub XtaAao1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles CustomerSheet.KeyPress
         aXta_KeyPrs(e, b2Chg)
     End Sub
 
     '-- キー開放時
-    Private Sub XtaAao1_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles DetailSheet.KeyUp
-        aXta_KeyUpp(DetailSheet, e)
+    Private Sub XtaAao1_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles CustomerSheet.KeyUp
+        aXta_KeyUpp(CustomerSheet, e)
     End Sub
 
     '-- セル移動時
-    Private Sub XtaAao1_LeaveCell(sender As Object, e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles DetailSheet.LeaveCell
-        aXta_LeaveCel(DetailSheet)
+    Private Sub XtaAao1_LeaveCell(sender As Object, e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles CustomerSheet.LeaveCell
+        aXta_LeaveCel(CustomerSheet)
     End Sub
 
-    Private Sub XtaAao2_CellNotify(sender As Object, e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles HeaderSheet.CellNotify
+    Private Sub XtaAao2_CellNotify(sender As Object, e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles DocumentTextSheet.CellNotify
         Dim bBtn As Boolean = False
         '-- セル操作に伴うイベントの処理
-        aXta_CelNtf(HeaderSheet, e, 1, b2Chg, bBtn, False)
+        aXta_CelNtf(DocumentTextSheet, e, 1, b2Chg, bBtn, False)
         If bBtn Then aBil_Btn("aao2", e)
     End Sub
 
     '-- 列幅変更時
-    Private Sub XtaAao2_ColumnWidthChanged(sender As Object, e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles HeaderSheet.ColumnWidthChanged
-        aXta_ColWid(HeaderSheet)
+    Private Sub XtaAao2_ColumnWidthChanged(sender As Object, e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles DocumentTextSheet.ColumnWidthChanged
+        aXta_ColWid(DocumentTextSheet)
     End Sub
 
     '-- シートフォーカス取得時
-    Private Sub XtaAao2_GotFocus(sender As Object, e As System.EventArgs) Handles HeaderSheet.GotFocus
-        aXta_GotFoc(HeaderSheet)
+    Private Sub XtaAao2_GotFocus(sender As Object, e As System.EventArgs) Handles DocumentTextSheet.GotFocus
+        aXta_GotFoc(DocumentTextSheet)
     End Sub
 
     '-- キー押し時
-    Private Sub XtaAao2_KeyDown(sender As Object, e As KeyEventArgs) Handles HeaderSheet.KeyDown
-        aXta_KeyDwn(HeaderSheet, e, 11, False, False)
+    Private Sub XtaAao2_KeyDown(sender As Object, e As KeyEventArgs) Handles DocumentTextSheet.KeyDown
+        aXta_KeyDwn(DocumentTextSheet, e, 11, False, False)
     End Sub
 
     '-- キーイベント：ASCII文字押下されたとき  '-- データ変更フラグを立てる
-    Private Sub XtaAao2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles HeaderSheet.KeyPress
+    Private Sub XtaAao2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DocumentTextSheet.KeyPress
         aXta_KeyPrs(e, b2Chg)
     End Sub
 
     '-- キー開放時
-    Private Sub XtaAao2_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles HeaderSheet.KeyUp
-        aXta_KeyUpp(HeaderSheet, e)
+    Private Sub XtaAao2_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles DocumentTextSheet.KeyUp
+        aXta_KeyUpp(DocumentTextSheet, e)
     End Sub
 
     '-- セル移動時
-    Private Sub XtaAao2_LeaveCell(sender As Object, e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles HeaderSheet.LeaveCell
-        aXta_LeaveCel(HeaderSheet)
+    Private Sub XtaAao2_LeaveCell(sender As Object, e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles DocumentTextSheet.LeaveCell
+        aXta_LeaveCel(DocumentTextSheet)
     End Sub
 
 #End Region
@@ -577,8 +577,8 @@ Public Class CombinedInvoiceForm
                                 ' For nPrc 2, column 1 of every detail row is joined with tabs.
                                 ' TrimEnd then drops the trailing tab, along with any trailing
                                 ' spaces of the last value. For example, "A", "B" give "A<tab>B".
-                                For nRow2 = 1 To DetailSheet.MaxRows
-                                    qSel &= qXta_Get(DetailSheet, 1, nRow2, 1, False) & vbTab
+                                For nRow2 = 1 To CustomerSheet.MaxRows
+                                    qSel &= qXta_Get(CustomerSheet, 1, nRow2, 1, False) & vbTab
                                 Next nRow2
                                 qSel &= ""
                                 qSel = qSel.TrimEnd()
@@ -593,7 +593,7 @@ Public Class CombinedInvoiceForm
                             '--　クリップボードから列分配列を取得
                             a_ClpAryCol(BillingLoader.Master.qSel, nRow1, qColA)
 
-                            With DetailSheet
+                            With CustomerSheet
                                 .Redraw = False
 
                                 ' The pasted count is clamped to MaxRows - 1, so the sheet's last
@@ -601,7 +601,7 @@ Public Class CombinedInvoiceForm
                                 ' a 12-row sheet fill rows 1 to 11.
                                 If nRow1 > (.MaxRows - 1) Then nRow1 = .MaxRows - 1     '-- 選択した行数がシートの行数を超える場合はシートの行数にする
                                 For nRow2 = 1 To nRow1
-                                    aXta_SetTxt(DetailSheet, 1, nRow2, qColA(nRow2), 1)
+                                    aXta_SetTxt(CustomerSheet, 1, nRow2, qColA(nRow2), 1)
                                 Next nRow2
 
                                 .Redraw = True
@@ -615,7 +615,7 @@ Public Class CombinedInvoiceForm
                         AppConfig.ResetSelection()
                         With AppConfig.Selection
                             .Kind = "cop"
-                            .Selection = nXta_Tag(DetailSheet, 1, nRow)
+                            .Selection = nXta_Tag(CustomerSheet, 1, nRow)
                         End With
                         ScreenRouter.ShowScreen("sel1", "")
                         If Not AppConfig.Selection.IsEntered Then            '-- 選択無し
@@ -623,7 +623,7 @@ Public Class CombinedInvoiceForm
                         End If
 
                         '-- 選択結果
-                        aXta_SetTag(DetailSheet, 1, nRow, AppConfig.Selection.Selection, AppConfig.Selection.SelectionText)
+                        aXta_SetTag(CustomerSheet, 1, nRow, AppConfig.Selection.Selection, AppConfig.Selection.SelectionText)
                 End Select
         End Select
     End Sub
@@ -639,10 +639,10 @@ Public Class CombinedInvoiceForm
                 Select Case nCol
                     Case 10
                         '-- 発行日         - 今日
-                        aXta_SetTxt(HeaderSheet, 4, nRow, q_Dte(-1, False, 11), 1)
+                        aXta_SetTxt(DocumentTextSheet, 4, nRow, q_Dte(-1, False, 11), 1)
                     Case 11
                         '-- 発行日         - 空白
-                        aXta_SetTxt(HeaderSheet, 4, nRow, "", 1)
+                        aXta_SetTxt(DocumentTextSheet, 4, nRow, "", 1)
                 End Select
 
             Case Else
@@ -651,7 +651,7 @@ Public Class CombinedInvoiceForm
                 If BillingLoader.Master.Price = 2 Then
                     ' For nPrc 2, the current text of column 4 in the clicked row is passed to the
                     ' master screen.
-                    qSel = qXta_Get(HeaderSheet, 4, nRow, 1, False)
+                    qSel = qXta_Get(DocumentTextSheet, 4, nRow, 1, False)
                 End If
                 '-- マスター共通処理
                 AppConfig.ConfigureMaster("bil1", nCol, nRow, 4, "", qSel)
@@ -660,7 +660,7 @@ Public Class CombinedInvoiceForm
 
                     '-- 選択結果のセル（値）に反映
                     Case 1
-                        aXta_SetTxt(HeaderSheet, 4, nRow, BillingLoader.Master.qSel, 1)
+                        aXta_SetTxt(DocumentTextSheet, 4, nRow, BillingLoader.Master.qSel, 1)
                 End Select
         End Select
     End Sub
@@ -938,20 +938,20 @@ Public Class CombinedInvoiceForm
             .MaxRows = nRowS
         End With
         '-- 表書シート
-        With DetailSheet
-            aXta_SetClpFlx(DetailSheet, 1, 1, 1, .MaxRows, BillingLoader.CurrentBill.qClpAao1, 1, False)
+        With CustomerSheet
+            aXta_SetClpFlx(CustomerSheet, 1, 1, 1, .MaxRows, BillingLoader.CurrentBill.qClpAao1, 1, False)
             Try
                 ' Any exception here, such as an SelectedCopyIndex outside CompanyStyles, is swallowed and
                 ' leaves row 9 as pasted.
-                aXta_SetTag(DetailSheet, 1, 9, BillingLoader.CurrentBill.nSelCop, AppConfig.CompanyStyles(BillingLoader.CurrentBill.nSelCop).qStl)
+                aXta_SetTag(CustomerSheet, 1, 9, BillingLoader.CurrentBill.nSelCop, AppConfig.CompanyStyles(BillingLoader.CurrentBill.nSelCop).qStl)
             Catch ex As Exception
             End Try
         End With
         '-- 表書シート
-        With HeaderSheet
-            aXta_SetClpFlx(HeaderSheet, 4, 1, 4, .MaxRows, BillingLoader.CurrentBill.qClpAao2, 1, False)
+        With DocumentTextSheet
+            aXta_SetClpFlx(DocumentTextSheet, 4, 1, 4, .MaxRows, BillingLoader.CurrentBill.qClpAao2, 1, False)
             ' The issue date from nDteBil overwrites whatever row 1 received from the paste.
-            aXta_SetTxt(HeaderSheet, 4, 1, q_Dte(BillingLoader.CurrentBill.nDteBil, False, 11), 1)       '-- 日付
+            aXta_SetTxt(DocumentTextSheet, 4, 1, q_Dte(BillingLoader.CurrentBill.nDteBil, False, 11), 1)       '-- 日付
         End With
         '-- 金額シート
         With AmountSheet
@@ -1056,13 +1056,13 @@ Public Class CombinedInvoiceForm
         ' amount tab is shown, so it cannot change without passing here again.
         With BillingLoader.CurrentBill
             '-- 表書（上）
-            .qClpAao1 = qXta_Clp(DetailSheet, 1, 1, 1, DetailSheet.MaxRows, 1)
+            .qClpAao1 = qXta_Clp(CustomerSheet, 1, 1, 1, CustomerSheet.MaxRows, 1)
             '-- 表書スタイル選択
-            .nSelCop = nXta_Tag(DetailSheet, 1, 9)
+            .nSelCop = nXta_Tag(CustomerSheet, 1, 9)
 
             '-- 請求日
-            .nDteBil = n_Dte(qXta_Get(HeaderSheet, 4, 1, 2, False))
-            .qClpAao2 = qXta_Clp(HeaderSheet, 4, 1, 4, HeaderSheet.MaxRows, 1)
+            .nDteBil = n_Dte(qXta_Get(DocumentTextSheet, 4, 1, 2, False))
+            .qClpAao2 = qXta_Clp(DocumentTextSheet, 4, 1, 4, DocumentTextSheet.MaxRows, 1)
         End With
 
         '-- 他の請求書表示
@@ -1097,7 +1097,7 @@ Public Class CombinedInvoiceForm
         End If
 
         aBil_TabChg(2)                                              '-- [表書]タブに変更
-        DetailSheet.Focus()                                         '-- フォーカス移動
+        CustomerSheet.Focus()                                         '-- フォーカス移動
         ' Entering the header tab marks the bill as changed, so closing from here on asks to save
         ' even if nothing was typed.
         b2Chg = True                                                '-- データ変更フラグ設定
@@ -1346,7 +1346,7 @@ Public Class CombinedInvoiceForm
         End With
 
         '-- [表書]シート（上）
-        With DetailSheet
+        With CustomerSheet
             '-- 書式設定
             Call aXta_IniStr(XtaColorTable(1), XtaColorTable(2), XtaColorTable(3))
             With o0XtaT
@@ -1356,19 +1356,19 @@ Public Class CombinedInvoiceForm
                 .nScrBar = 0
                 .nBdrSty = 0
             End With
-            Call aXta_Ini(DetailSheet)
+            Call aXta_Ini(CustomerSheet)
 
             For nRow = 3 To 8
-                Call aXta_FmtTxt(DetailSheet, 1, nRow, True, 60, False)
+                Call aXta_FmtTxt(CustomerSheet, 1, nRow, True, 60, False)
             Next
-            Call aXta_FmtTxt(DetailSheet, 1, 9, BillingLoader.Header.bAaoTelIme, 60, False)
-            Call aXta_FmtTxt(DetailSheet, 1, 10, False, 60, False)
-            Call aXta_FmtTxt(DetailSheet, 1, 11, False, 60, False)
-            Call aXta_FmtTxt(DetailSheet, 1, 12, True, 60, False)
+            Call aXta_FmtTxt(CustomerSheet, 1, 9, BillingLoader.Header.bAaoTelIme, 60, False)
+            Call aXta_FmtTxt(CustomerSheet, 1, 10, False, 60, False)
+            Call aXta_FmtTxt(CustomerSheet, 1, 11, False, 60, False)
+            Call aXta_FmtTxt(CustomerSheet, 1, 12, True, 60, False)
         End With
 
         '-- [表書]シート（下）
-        With HeaderSheet
+        With DocumentTextSheet
             '-- 書式設定
             Call aXta_IniStr(XtaColorTable(1), XtaColorTable(2), XtaColorTable(3))
             With o0XtaT
@@ -1378,16 +1378,16 @@ Public Class CombinedInvoiceForm
                 .nScrBar = 0
                 .nBdrSty = 0
             End With
-            Call aXta_Ini(HeaderSheet)
+            Call aXta_Ini(DocumentTextSheet)
 
-            Call aXta_FmtDte(HeaderSheet, 4, 1, True, True)
+            Call aXta_FmtDte(DocumentTextSheet, 4, 1, True, True)
 
             For nRow = 2 To .MaxRows
-                Call aXta_FmtTxt(HeaderSheet, 4, nRow, True, 60, False)
+                Call aXta_FmtTxt(DocumentTextSheet, 4, nRow, True, 60, False)
             Next
             '-- 背景色設定
-            Call aXta_RowClr(HeaderSheet, EditColorSmoke, EditColorIvory)     '-- 偶数行の背景色を設定
-            Call aXta_Clr(HeaderSheet, 4, 2, Color.Black, Color.Lavender)
+            Call aXta_RowClr(DocumentTextSheet, EditColorSmoke, EditColorIvory)     '-- 偶数行の背景色を設定
+            Call aXta_Clr(DocumentTextSheet, 4, 2, Color.Black, Color.Lavender)
         End With
 
         '-- [金額]シート

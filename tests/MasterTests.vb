@@ -379,8 +379,8 @@ Public Class MasterTests
         BillingLoader.CurrentBill.nKnd = 1                                      'a new one, as StartBilling(1) opens it
         InDialog(Of CombinedInvoiceForm)(Function(f) f.SelectionSheet.Visible,
             Sub(f)
-                Picks(2242, f.HeaderSheet, 4, 4, Sub() Press(f.HeaderSheet, 10, 4))
-                Picks(2000, f.DetailSheet, 1, 1, Sub() Press(f.DetailSheet, 6, 6))
+                Picks(2242, f.DocumentTextSheet, 4, 4, Sub() Press(f.DocumentTextSheet, 10, 4))
+                Picks(2000, f.CustomerSheet, 1, 1, Sub() Press(f.CustomerSheet, 6, 6))
             End Sub, Sub() ScreenRouter.ShowScreen("bil1"))
     End Sub
 

@@ -272,8 +272,8 @@ Public Class PrintTests
                     SheetHelper.aXta_SetBol(f.SelectionSheet, 1, r, True)
                 Next
                 f.SelectionNextButton.PerformClick()
-                SheetHelper.aXta_SetTxt(f.DetailSheet, 1, 6, "合計商事株式会社", 1)
-                SheetHelper.aXta_SetTxt(f.HeaderSheet, 4, 2, "御請求書", 1)
+                SheetHelper.aXta_SetTxt(f.CustomerSheet, 1, 6, "合計商事株式会社", 1)
+                SheetHelper.aXta_SetTxt(f.DocumentTextSheet, 4, 2, "御請求書", 1)
                 f.HeaderNextButton.PerformClick()
                 fAct(f)
             End Sub)
