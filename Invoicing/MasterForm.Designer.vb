@@ -25,11 +25,11 @@ Partial Class MasterForm
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(MasterForm))
         Me.MainContainer = New GrapeCity.Win.Containers.GcContainer()
-        Me.AamSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
-        Me.AaoSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
+        Me.DetailMasterSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
+        Me.CustomerMasterSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
         Me.XtaGen1 = New GrapeCity.Win.ElTabelleSheet.Sheet()
         Me.PnlMid1 = New System.Windows.Forms.Panel()
-        Me.MasterSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
+        Me.MasterControlSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
         Me.PnlTop1 = New System.Windows.Forms.Panel()
         Me.HelpButton = New System.Windows.Forms.Button()
         Me.BtnClo1 = New System.Windows.Forms.Button()
@@ -39,18 +39,18 @@ Partial Class MasterForm
         Me.BottomLabel = New GrapeCity.Win.Buttons.GcLabel()
         Me.StartupTimer = New System.Windows.Forms.Timer(Me.components)
         Me.MainContainer.SuspendLayout()
-        CType(Me.AamSheet, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.AaoSheet, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.DetailMasterSheet, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CustomerMasterSheet, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.XtaGen1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.PnlMid1.SuspendLayout()
-        CType(Me.MasterSheet, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.MasterControlSheet, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.PnlTop1.SuspendLayout()
         Me.SuspendLayout()
         '
         'MainContainer
         '
-        Me.MainContainer.Controls.Add(Me.AamSheet)
-        Me.MainContainer.Controls.Add(Me.AaoSheet)
+        Me.MainContainer.Controls.Add(Me.DetailMasterSheet)
+        Me.MainContainer.Controls.Add(Me.CustomerMasterSheet)
         Me.MainContainer.Controls.Add(Me.XtaGen1)
         Me.MainContainer.Controls.Add(Me.PnlMid1)
         Me.MainContainer.Controls.Add(Me.PnlTop1)
@@ -61,21 +61,21 @@ Partial Class MasterForm
         Me.MainContainer.Size = New System.Drawing.Size(744, 528)
         Me.MainContainer.TabIndex = 44
         '
-        'AamSheet
+        'DetailMasterSheet
         '
-        Me.AamSheet.Data = CType(resources.GetObject("XtaAam1.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
-        Me.AamSheet.Location = New System.Drawing.Point(16, 392)
-        Me.AamSheet.Name = "XtaAam1"
-        Me.AamSheet.Size = New System.Drawing.Size(720, 96)
-        Me.AamSheet.TabIndex = 50
+        Me.DetailMasterSheet.Data = CType(resources.GetObject("XtaAam1.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
+        Me.DetailMasterSheet.Location = New System.Drawing.Point(16, 392)
+        Me.DetailMasterSheet.Name = "XtaAam1"
+        Me.DetailMasterSheet.Size = New System.Drawing.Size(720, 96)
+        Me.DetailMasterSheet.TabIndex = 50
         '
-        'AaoSheet
+        'CustomerMasterSheet
         '
-        Me.AaoSheet.Data = CType(resources.GetObject("XtaAao1.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
-        Me.AaoSheet.Location = New System.Drawing.Point(16, 288)
-        Me.AaoSheet.Name = "XtaAao1"
-        Me.AaoSheet.Size = New System.Drawing.Size(720, 96)
-        Me.AaoSheet.TabIndex = 49
+        Me.CustomerMasterSheet.Data = CType(resources.GetObject("XtaAao1.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
+        Me.CustomerMasterSheet.Location = New System.Drawing.Point(16, 288)
+        Me.CustomerMasterSheet.Name = "XtaAao1"
+        Me.CustomerMasterSheet.Size = New System.Drawing.Size(720, 96)
+        Me.CustomerMasterSheet.TabIndex = 49
         '
         'XtaGen1
         '
@@ -88,20 +88,20 @@ Partial Class MasterForm
         'PnlMid1
         '
         Me.PnlMid1.BackColor = System.Drawing.Color.Transparent
-        Me.PnlMid1.Controls.Add(Me.MasterSheet)
+        Me.PnlMid1.Controls.Add(Me.MasterControlSheet)
         Me.PnlMid1.Dock = System.Windows.Forms.DockStyle.Top
         Me.PnlMid1.Location = New System.Drawing.Point(0, 56)
         Me.PnlMid1.Name = "PnlMid1"
         Me.PnlMid1.Size = New System.Drawing.Size(744, 96)
         Me.PnlMid1.TabIndex = 44
         '
-        'MasterSheet
+        'MasterControlSheet
         '
-        Me.MasterSheet.Data = CType(resources.GetObject("XtaMas0.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
-        Me.MasterSheet.Location = New System.Drawing.Point(8, 8)
-        Me.MasterSheet.Name = "XtaMas0"
-        Me.MasterSheet.Size = New System.Drawing.Size(728, 88)
-        Me.MasterSheet.TabIndex = 0
+        Me.MasterControlSheet.Data = CType(resources.GetObject("XtaMas0.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
+        Me.MasterControlSheet.Location = New System.Drawing.Point(8, 8)
+        Me.MasterControlSheet.Name = "XtaMas0"
+        Me.MasterControlSheet.Size = New System.Drawing.Size(728, 88)
+        Me.MasterControlSheet.TabIndex = 0
         '
         'PnlTop1
         '
@@ -212,11 +212,11 @@ Partial Class MasterForm
         Me.Name = "mas1"
         Me.ShowInTaskbar = False
         Me.MainContainer.ResumeLayout(False)
-        CType(Me.AamSheet, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.AaoSheet, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.DetailMasterSheet, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CustomerMasterSheet, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.XtaGen1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.PnlMid1.ResumeLayout(False)
-        CType(Me.MasterSheet, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.MasterControlSheet, System.ComponentModel.ISupportInitialize).EndInit()
         Me.PnlTop1.ResumeLayout(False)
         Me.ResumeLayout(False)
 
@@ -225,14 +225,14 @@ Partial Class MasterForm
     Friend WithEvents PnlTop1 As System.Windows.Forms.Panel
     Friend WithEvents BottomLabel As GrapeCity.Win.Buttons.GcLabel
     Friend WithEvents PnlMid1 As System.Windows.Forms.Panel
-    Friend WithEvents MasterSheet As GrapeCity.Win.ElTabelleSheet.Sheet
+    Friend WithEvents MasterControlSheet As GrapeCity.Win.ElTabelleSheet.Sheet
     Friend WithEvents BtnEsc1 As System.Windows.Forms.Button
     Friend WithEvents BtnEnt1 As System.Windows.Forms.Button
     Friend WithEvents BtnClo1 As System.Windows.Forms.Button
     Friend WithEvents BtnSve1 As System.Windows.Forms.Button
-    Friend WithEvents AaoSheet As GrapeCity.Win.ElTabelleSheet.Sheet
+    Friend WithEvents CustomerMasterSheet As GrapeCity.Win.ElTabelleSheet.Sheet
     Friend WithEvents XtaGen1 As GrapeCity.Win.ElTabelleSheet.Sheet
-    Friend WithEvents AamSheet As GrapeCity.Win.ElTabelleSheet.Sheet
+    Friend WithEvents DetailMasterSheet As GrapeCity.Win.ElTabelleSheet.Sheet
     Friend WithEvents HelpButton As System.Windows.Forms.Button
     Friend WithEvents StartupTimer As System.Windows.Forms.Timer
 

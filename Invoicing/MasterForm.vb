@@ -9,7 +9,7 @@ Imports System.Text
 
 ''' <summary>
 ''' One form serves three kinds of master, chosen by BillingLoader.Master.nKnd. Kind 2000 uses
-''' AaoSheet. Kinds 3001 to 3999 use AamSheet, with property number nKnd - 3000. Any other value
+''' CustomerMasterSheet. Kinds 3001 to 3999 use DetailMasterSheet, with property number nKnd - 3000. Any other value
 ''' uses XtaGen1. Price 1 is reference (pick an entry and return it) and Price 3 is update (edit and
 ''' save). Only the sheet for the current kind is ever shown. Every branch below repeats this
 ''' three-way split, so a new kind must be added to each of them.
@@ -61,10 +61,10 @@ Public Class MasterForm
         ' aMas_PrpGen and not stored.
         Select Case BillingLoader.Master.nKnd       'マスタ
             Case 2000                               '顧客マスタ
-                Call SheetHelper.aXta_ColFil(AaoSheet, 2, BillingLoader.Local.MasAaoClipWide)
+                Call SheetHelper.aXta_ColFil(CustomerMasterSheet, 2, BillingLoader.Local.MasAaoClipWide)
 
             Case 3001 To 3999                       '伝票明細行
-                Call SheetHelper.aXta_ColFil(AamSheet, 2, BillingLoader.Local.MasAamClipWide)
+                Call SheetHelper.aXta_ColFil(DetailMasterSheet, 2, BillingLoader.Local.MasAamClipWide)
 
         End Select
 
@@ -76,15 +76,15 @@ Public Class MasterForm
     Private Sub MasterForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         ' All sheets start hidden. Shown fills the data through aMas_SetCon first, and only then
-        ' shows MasterSheet and the single detail sheet for this kind.
-        MasterSheet.Visible = False                 'シート（明細部）非表示初期設定
+        ' shows MasterControlSheet and the single detail sheet for this kind.
+        MasterControlSheet.Visible = False                 'シート（明細部）非表示初期設定
         XtaGen1.Visible = False
-        AaoSheet.Visible = False
-        AamSheet.Visible = False
+        CustomerMasterSheet.Visible = False
+        DetailMasterSheet.Visible = False
 
         Call MessageDialogs.a_FrmHid(Me)            'フォーム表示後非表示になっていることへの対応
 
-        ' aMas_Edi must follow aMas_Prp. It hides edition-dependent columns on AamSheet after
+        ' aMas_Edi must follow aMas_Prp. It hides edition-dependent columns on DetailMasterSheet after
         ' aMas_PrpAam has set that sheet up, and aMas_SetCon later only hides further columns,
         ' never shows them again.
         Call aMas_Prp()                             '（マスタ共通）フォーム初期設定
@@ -98,18 +98,18 @@ Public Class MasterForm
 
         Call aMas_SetCon()                          '（マスタ共通）シートへのデータ設定
 
-        MasterSheet.Visible = True                  'データ制御シート表示
+        MasterControlSheet.Visible = True                  'データ制御シート表示
 
         'シートの表示とフォーカス設定
         Select Case BillingLoader.Master.nKnd
 
             Case 2000                               '[顧客マスタ]
-                AaoSheet.Visible = True
-                AaoSheet.Focus()
+                CustomerMasterSheet.Visible = True
+                CustomerMasterSheet.Focus()
 
             Case 3001 To 3999                       '[伝票明細行]
-                AamSheet.Visible = True
-                AamSheet.Focus()
+                DetailMasterSheet.Visible = True
+                DetailMasterSheet.Focus()
 
             Case Else                               '[一般マスタ]
                 XtaGen1.Visible = True
@@ -159,45 +159,45 @@ Public Class MasterForm
     ''' Double click chooses the row only in reference mode; in update mode it is left to the sheet
     ''' for editing.
     ''' </summary>
-    Private Sub AamSheet_CellDoubleClick(ByVal sender As Object, ByVal e As ClickEventArgs) Handles AamSheet.CellDoubleClick
+    Private Sub AamSheet_CellDoubleClick(ByVal sender As Object, ByVal e As ClickEventArgs) Handles DetailMasterSheet.CellDoubleClick
         Select Case BillingLoader.Master.Price
             Case 1                                  '参照の場合
                 Call aMas_Ent()                     '決定処理
         End Select
     End Sub
 
-    Private Sub AamSheet_CellNotify(ByVal sender As Object, ByVal e As CellNotifyEventArgs) Handles AamSheet.CellNotify
+    Private Sub AamSheet_CellNotify(ByVal sender As Object, ByVal e As CellNotifyEventArgs) Handles DetailMasterSheet.CellNotify
 
         Dim bRet As Boolean = False                 '（戻り）制御キー時True
         Dim bKeyChg As Boolean = False              '（戻り）データ変更時True
         Dim bKeyEnt As Boolean = False              '（戻り）決定キー時True
 
-        ' Detail sheets pass the form's b2Chg here, whereas MasterSheet passes a local flag, so
+        ' Detail sheets pass the form's b2Chg here, whereas MasterControlSheet passes a local flag, so
         ' the control rows never reach b2Chg through this call.
-        Call SheetHelper.aXta_CelNtf(AamSheet, e, 1, b2Chg, bRet, bKeyEnt)
+        Call SheetHelper.aXta_CelNtf(DetailMasterSheet, e, 1, b2Chg, bRet, bKeyEnt)
 
     End Sub
 
-    Private Sub AamSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As ResizedEventArgs) Handles AamSheet.ColumnWidthChanged
+    Private Sub AamSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As ResizedEventArgs) Handles DetailMasterSheet.ColumnWidthChanged
 
-        Call SheetHelper.aXta_ColWid(AamSheet)
-
-    End Sub
-
-    Private Sub AamSheet_GotFocus(sender As System.Object, e As System.EventArgs) Handles AamSheet.GotFocus
-
-        Call SheetHelper.aXta_GotFoc(AamSheet)
+        Call SheetHelper.aXta_ColWid(DetailMasterSheet)
 
     End Sub
 
-    Private Sub AamSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles AamSheet.KeyDown
+    Private Sub AamSheet_GotFocus(sender As System.Object, e As System.EventArgs) Handles DetailMasterSheet.GotFocus
+
+        Call SheetHelper.aXta_GotFoc(DetailMasterSheet)
+
+    End Sub
+
+    Private Sub AamSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DetailMasterSheet.KeyDown
 
         Dim bRet As Boolean = False
         Dim bReEnd As Boolean = False
 
         ' The returned Enter and Escape flags act only in reference mode. In update mode they are
         ' ignored, so Enter cannot end an edit session.
-        Call SheetHelper.aXta_KeyDwn(AamSheet, e, 11, bRet, bReEnd)
+        Call SheetHelper.aXta_KeyDwn(DetailMasterSheet, e, 11, bRet, bReEnd)
 
         Select Case BillingLoader.Master.Price      '処理区分
             Case 1                                  '参照の場合
@@ -211,7 +211,7 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub AamSheet_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles AamSheet.KeyPress
+    Private Sub AamSheet_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles DetailMasterSheet.KeyPress
 
         Dim bRet As Boolean = False
 
@@ -219,22 +219,22 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub AamSheet_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles AamSheet.KeyUp
+    Private Sub AamSheet_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles DetailMasterSheet.KeyUp
 
-        Call SheetHelper.aXta_KeyUpp(AamSheet, e)
+        Call SheetHelper.aXta_KeyUpp(DetailMasterSheet, e)
     End Sub
 
-    Private Sub AamSheet_LeaveCell(ByVal sender As Object, ByVal e As LeaveCellEventArgs) Handles AamSheet.LeaveCell
+    Private Sub AamSheet_LeaveCell(ByVal sender As Object, ByVal e As LeaveCellEventArgs) Handles DetailMasterSheet.LeaveCell
 
-        Call SheetHelper.aXta_LeaveCel(AamSheet)
+        Call SheetHelper.aXta_LeaveCel(DetailMasterSheet)
 
     End Sub
 
     ''' <summary>
-    ''' Runs only for AamSheet. It is skipped while MessageDialogs.b0Evt is False, which
+    ''' Runs only for DetailMasterSheet. It is skipped while MessageDialogs.b0Evt is False, which
     ''' bMas_UtlImpAam sets for the length of an import, so imported values are not sign-adjusted.
     ''' </summary>
-    Private Sub AamSheet_ValueChanged(ByVal sender As Object, ByVal e As ValueChangedEventArgs) Handles AamSheet.ValueChanged
+    Private Sub AamSheet_ValueChanged(ByVal sender As Object, ByVal e As ValueChangedEventArgs) Handles DetailMasterSheet.ValueChanged
         '----------------------------------------------------------------------------------------------------------
         '　機能：数値列の符号調整（ゼロは未入力扱い）
         '----------------------------------------------------------------------------------------------------------
@@ -264,7 +264,7 @@ Public Class MasterForm
                 ' their commas on export in bMas_UtlExpAam. Keep the three lists in step.
                 Case 5, 7, 10, 14, 15, 16
 
-                    nRet = SheetHelper.jXta_Get(AamSheet, nColS, nRowS)
+                    nRet = SheetHelper.jXta_Get(DetailMasterSheet, nColS, nRowS)
 
                     '変換処理
                     Select Case BillingLoader.Master.nKnd - 3000
@@ -282,9 +282,9 @@ Public Class MasterForm
                     ' Zero is stored as an empty cell, so afterwards a value of 0 and no value
                     ' read the same.
                     If nVal = 0 Then                'ゼロの場合、未入力扱い
-                        Call SheetHelper.aXta_SetTxt(AamSheet, nColS, nRowS, "", 1)
+                        Call SheetHelper.aXta_SetTxt(DetailMasterSheet, nColS, nRowS, "", 1)
                     Else
-                        Call SheetHelper.aXta_SetNum(AamSheet, nColS, nRowS, nVal.ToString)
+                        Call SheetHelper.aXta_SetNum(DetailMasterSheet, nColS, nRowS, nVal.ToString)
                     End If
 
             End Select
@@ -295,7 +295,7 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub AaoSheet_CellDoubleClick(ByVal sender As Object, ByVal e As ClickEventArgs) Handles AaoSheet.CellDoubleClick
+    Private Sub AaoSheet_CellDoubleClick(ByVal sender As Object, ByVal e As ClickEventArgs) Handles CustomerMasterSheet.CellDoubleClick
 
         Select Case BillingLoader.Master.Price
             Case 1                                  '参照の場合
@@ -304,34 +304,34 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub AaoSheet_CellNotify(ByVal sender As Object, ByVal e As CellNotifyEventArgs) Handles AaoSheet.CellNotify
+    Private Sub AaoSheet_CellNotify(ByVal sender As Object, ByVal e As CellNotifyEventArgs) Handles CustomerMasterSheet.CellNotify
 
         Dim bRet As Boolean = False                 '（戻り）制御キー時True
         Dim bKeyChg As Boolean = False              '（戻り）データ変更時True
         Dim bKeyEnt As Boolean = False              '（戻り）決定キー時True
 
-        Call SheetHelper.aXta_CelNtf(AaoSheet, e, 1, b2Chg, bRet, bKeyEnt)
+        Call SheetHelper.aXta_CelNtf(CustomerMasterSheet, e, 1, b2Chg, bRet, bKeyEnt)
 
     End Sub
 
-    Private Sub AaoSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As ResizedEventArgs) Handles AaoSheet.ColumnWidthChanged
+    Private Sub AaoSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As ResizedEventArgs) Handles CustomerMasterSheet.ColumnWidthChanged
 
-        Call SheetHelper.aXta_ColWid(AaoSheet)
-
-    End Sub
-
-    Private Sub AaoSheet_GotFocus(sender As System.Object, e As System.EventArgs) Handles AaoSheet.GotFocus
-
-        Call SheetHelper.aXta_GotFoc(AaoSheet)
+        Call SheetHelper.aXta_ColWid(CustomerMasterSheet)
 
     End Sub
 
-    Private Sub AaoSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles AaoSheet.KeyDown
+    Private Sub AaoSheet_GotFocus(sender As System.Object, e As System.EventArgs) Handles CustomerMasterSheet.GotFocus
+
+        Call SheetHelper.aXta_GotFoc(CustomerMasterSheet)
+
+    End Sub
+
+    Private Sub AaoSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CustomerMasterSheet.KeyDown
 
         Dim bRet As Boolean = False
         Dim bReEnd As Boolean = False
 
-        Call SheetHelper.aXta_KeyDwn(AaoSheet, e, 11, bRet, bReEnd)
+        Call SheetHelper.aXta_KeyDwn(CustomerMasterSheet, e, 11, bRet, bReEnd)
 
         Select Case BillingLoader.Master.Price      '処理区分
             Case 1                                  '参照の場合
@@ -341,7 +341,7 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub AaoSheet_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles AaoSheet.KeyPress
+    Private Sub AaoSheet_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles CustomerMasterSheet.KeyPress
 
         Dim bRet As Boolean = False
 
@@ -349,14 +349,14 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub AaoSheet_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles AaoSheet.KeyUp
+    Private Sub AaoSheet_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles CustomerMasterSheet.KeyUp
 
-        Call SheetHelper.aXta_KeyUpp(AaoSheet, e)
+        Call SheetHelper.aXta_KeyUpp(CustomerMasterSheet, e)
     End Sub
 
-    Private Sub AaoSheet_LeaveCell(ByVal sender As Object, ByVal e As LeaveCellEventArgs) Handles AaoSheet.LeaveCell
+    Private Sub AaoSheet_LeaveCell(ByVal sender As Object, ByVal e As LeaveCellEventArgs) Handles CustomerMasterSheet.LeaveCell
 
-        Call SheetHelper.aXta_LeaveCel(AaoSheet)
+        Call SheetHelper.aXta_LeaveCel(CustomerMasterSheet)
 
     End Sub
 
@@ -426,15 +426,15 @@ Public Class MasterForm
     End Sub
 
     ''' <summary>
-    ''' Only a control-key notification on a MasterSheet cell reaches aMas_Btn.
+    ''' Only a control-key notification on a MasterControlSheet cell reaches aMas_Btn.
     ''' </summary>
-    Private Sub MasterSheet_CellNotify(ByVal sender As Object, ByVal e As CellNotifyEventArgs) Handles MasterSheet.CellNotify
+    Private Sub MasterSheet_CellNotify(ByVal sender As Object, ByVal e As CellNotifyEventArgs) Handles MasterControlSheet.CellNotify
 
         Dim bRet As Boolean = False                 '（戻り）制御キー時True
         Dim bKeyChg As Boolean = False              '（戻り）データ変更時True
         Dim bKeyEnt As Boolean = False              '（戻り）決定キー時True
 
-        Call SheetHelper.aXta_CelNtf(MasterSheet, e, 1, bKeyChg, bRet, bKeyEnt)
+        Call SheetHelper.aXta_CelNtf(MasterControlSheet, e, 1, bKeyChg, bRet, bKeyEnt)
 
         If bRet Then
             Call aMas_Btn(e)                        'ファンクションボタン処理
@@ -442,28 +442,28 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub MasterSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As ResizedEventArgs) Handles MasterSheet.ColumnWidthChanged
+    Private Sub MasterSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As ResizedEventArgs) Handles MasterControlSheet.ColumnWidthChanged
 
-        Call SheetHelper.aXta_ColWid(MasterSheet)
-
-    End Sub
-
-    Private Sub MasterSheet_GotFocus(sender As System.Object, e As System.EventArgs) Handles MasterSheet.GotFocus
-
-        Call SheetHelper.aXta_GotFoc(MasterSheet)
+        Call SheetHelper.aXta_ColWid(MasterControlSheet)
 
     End Sub
 
-    Private Sub MasterSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MasterSheet.KeyDown
+    Private Sub MasterSheet_GotFocus(sender As System.Object, e As System.EventArgs) Handles MasterControlSheet.GotFocus
+
+        Call SheetHelper.aXta_GotFoc(MasterControlSheet)
+
+    End Sub
+
+    Private Sub MasterSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MasterControlSheet.KeyDown
 
         Dim bRet As Boolean = False
         Dim bReEnd As Boolean = False
 
-        Call SheetHelper.aXta_KeyDwn(MasterSheet, e, 11, bRet, bReEnd)
+        Call SheetHelper.aXta_KeyDwn(MasterControlSheet, e, 11, bRet, bReEnd)
 
     End Sub
 
-    Private Sub MasterSheet_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles MasterSheet.KeyPress
+    Private Sub MasterSheet_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles MasterControlSheet.KeyPress
 
         Dim bRet As Boolean = False
 
@@ -473,14 +473,14 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub MasterSheet_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles MasterSheet.KeyUp
+    Private Sub MasterSheet_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles MasterControlSheet.KeyUp
 
-        Call SheetHelper.aXta_KeyUpp(MasterSheet, e)
+        Call SheetHelper.aXta_KeyUpp(MasterControlSheet, e)
     End Sub
 
-    Private Sub MasterSheet_LeaveCell(ByVal sender As Object, ByVal e As LeaveCellEventArgs) Handles MasterSheet.LeaveCell
+    Private Sub MasterSheet_LeaveCell(ByVal sender As Object, ByVal e As LeaveCellEventArgs) Handles MasterControlSheet.LeaveCell
 
-        Call SheetHelper.aXta_LeaveCel(MasterSheet)
+        Call SheetHelper.aXta_LeaveCel(MasterControlSheet)
 
     End Sub
 
@@ -501,7 +501,7 @@ Public Class MasterForm
 
         ' Columns are walked one-based, while Range takes zero-based column and row pairs. Column
         ' c of rows nRow1 to nRow2 is therefore Range(c - 1, nRow1 - 1, c - 1, nRow2 - 1).
-        With AamSheet
+        With DetailMasterSheet
 
             For n0Col = 1 To n2ColS
 
@@ -561,9 +561,9 @@ Public Class MasterForm
         ' For example, nKnd 3002 gives property 2.
         nPrp = BillingLoader.Master.nKnd - 3000     'プロパティ番号をセット
 
-        Call SheetHelper.aXta_SetTxt(AamSheet, 1, nRowFmt, BillingLoader.Master.nCtg.ToString, 1)   '所属コードセット
-        Call SheetHelper.aXta_SetTxt(AamSheet, 2, nRowFmt, AppStartup.AamPropTexts(nPrp), 1)        '摘要プロパティ名をセット
-        Call SheetHelper.aXta_SetTxt(AamSheet, 13, nRowFmt, "－", 1)
+        Call SheetHelper.aXta_SetTxt(DetailMasterSheet, 1, nRowFmt, BillingLoader.Master.nCtg.ToString, 1)   '所属コードセット
+        Call SheetHelper.aXta_SetTxt(DetailMasterSheet, 2, nRowFmt, AppStartup.AamPropTexts(nPrp), 1)        '摘要プロパティ名をセット
+        Call SheetHelper.aXta_SetTxt(DetailMasterSheet, 13, nRowFmt, "－", 1)
 
         '塗分け設定
         Call aMas_AamBakClr(BillingLoader.Master.Price, nPrp, nRowFmt, nRowFmt)
@@ -571,13 +571,13 @@ Public Class MasterForm
         'カーソル移動
         If bMve Then
             ' Column 3 is the first column after the two frozen ones set in aMas_PrpAam.
-            Call SheetHelper.aXta_Mve(AamSheet, 3, nRowFmt)
+            Call SheetHelper.aXta_Mve(DetailMasterSheet, 3, nRowFmt)
         End If
 
     End Sub
 
     ''' <summary>
-    ''' Dispatches on the caption text of the clicked MasterSheet cell. The captions in the sheet
+    ''' Dispatches on the caption text of the clicked MasterControlSheet cell. The captions in the sheet
     ''' layout must match these strings, and those in aMas_Row and aMas_Utl, exactly.
     ''' </summary>
     Private Sub aMas_Btn(ByVal e As CellNotifyEventArgs)
@@ -594,7 +594,7 @@ Public Class MasterForm
             nRow_Btn = .Row + 1
         End With
 
-        qBtn = SheetHelper.qXta_Btn(MasterSheet, nCol_Btn, nRow_Btn)    'ボタン名取得
+        qBtn = SheetHelper.qXta_Btn(MasterControlSheet, nCol_Btn, nRow_Btn)    'ボタン名取得
 
         Select Case qBtn
 
@@ -629,7 +629,7 @@ Public Class MasterForm
 
             Case 3001 To 3999                       '[伝票明細行]
 
-                With AamSheet
+                With DetailMasterSheet
                     .Columns(9).Hidden = Not AppConfig.Features.bSuuS
                     .Columns(10).Hidden = Not AppConfig.Features.bSuuS
                     .Columns(12).Hidden = Not AppConfig.Features.bTax
@@ -656,7 +656,7 @@ Public Class MasterForm
     End Sub
 
     ''' <summary>
-    ''' Reads MasterSheet row 2: the field name from column 1, the search text from column 3, and
+    ''' Reads MasterControlSheet row 2: the field name from column 1, the search text from column 3, and
     ''' the fuzzy flag from column 7. A blank search text (trailing spaces ignored) just puts the
     ''' cursor in the text cell. A field name that matches no caption does nothing.
     ''' </summary>
@@ -676,13 +676,13 @@ Public Class MasterForm
             Case 1                                  '実行の場合
 
                 '変数にセット
-                qFld = SheetHelper.qXta_Get(MasterSheet, 1, 2, 1, False)
-                qFlt = SheetHelper.qXta_Get(MasterSheet, 3, 2, 1, False)
-                bFzy = SheetHelper.bXta_Get(MasterSheet, 7, 2)
+                qFld = SheetHelper.qXta_Get(MasterControlSheet, 1, 2, 1, False)
+                qFlt = SheetHelper.qXta_Get(MasterControlSheet, 3, 2, 1, False)
+                bFzy = SheetHelper.bXta_Get(MasterControlSheet, 7, 2)
 
                 '検索文字列が無い場合の処理
                 If (qFlt.TrimEnd = "") Then
-                    Call SheetHelper.aXta_Mve(MasterSheet, 3, 2)        'カーソル位置を移動する
+                    Call SheetHelper.aXta_Mve(MasterControlSheet, 3, 2)        'カーソル位置を移動する
                     Exit Sub                                            '終了
                 End If
 
@@ -690,15 +690,15 @@ Public Class MasterForm
 
                     Case 2000                               '[顧客マスタ]
 
-                        nFld = nMas_Fld(AaoSheet, qFld)
+                        nFld = nMas_Fld(CustomerMasterSheet, qFld)
                         If nFld = 0 Then Exit Sub
-                        Call aMas_FltExe(AaoSheet, nFld, qFlt, bFzy)
+                        Call aMas_FltExe(CustomerMasterSheet, nFld, qFlt, bFzy)
 
                     Case 3001 To 3999                       '[伝票明細行]
 
-                        nFld = nMas_Fld(AamSheet, qFld)
+                        nFld = nMas_Fld(DetailMasterSheet, qFld)
                         If nFld = 0 Then Exit Sub
-                        Call aMas_FltExe(AamSheet, nFld, qFlt, bFzy)
+                        Call aMas_FltExe(DetailMasterSheet, nFld, qFlt, bFzy)
 
                     Case Else                               '[一般マスタ]
                         nFld = nMas_Fld(XtaGen1, qFld)
@@ -709,15 +709,15 @@ Public Class MasterForm
 
             Case Else                               'それ以外（クリア）
 
-                Call SheetHelper.aXta_SetTxt(MasterSheet, 3, 2, "", 1)        '【シート(フィルター)】文字列削除
+                Call SheetHelper.aXta_SetTxt(MasterControlSheet, 3, 2, "", 1)        '【シート(フィルター)】文字列削除
 
                 Select Case BillingLoader.Master.nKnd
 
                     Case 2000                               '[顧客マスタ]
-                        Call aMas_FltCls(AaoSheet)
+                        Call aMas_FltCls(CustomerMasterSheet)
 
                     Case 3001 To 3999                       '[伝票明細行]
-                        Call aMas_FltCls(AamSheet)
+                        Call aMas_FltCls(DetailMasterSheet)
 
                     Case Else                               '[一般マスタ]
                         Call aMas_FltCls(XtaGen1)
@@ -777,9 +777,9 @@ Public Class MasterForm
         ' again, so learning never happens for an uncategorised list.
         If nCtg <> -1 Then
 
-            With MasterSheet
+            With MasterControlSheet
 
-                ' Position(0, 2) is one-based column 1, row 3 of MasterSheet, the learning check
+                ' Position(0, 2) is one-based column 1, row 3 of MasterControlSheet, the learning check
                 ' box. aMas_SetDat moves the chosen row to the top and saves only while this cell
                 ' is enabled.
                 .CellPosition = New Position(0, 2)
@@ -861,7 +861,7 @@ Public Class MasterForm
         ' While a filter is applied, the sheet holds only the matching rows, and aMas_Sve saves
         ' whatever the sheet holds. Disabling the learning cell here keeps aMas_SetDat from saving
         ' that subset.
-        With MasterSheet
+        With MasterControlSheet
             .CellPosition = New Position(0, 2)
             .CellEnabled = False
         End With
@@ -870,7 +870,7 @@ Public Class MasterForm
 
     ''' <summary>
     ''' SheetHelper.o0XtaT is a shared settings block. Each group of assignments below must come
-    ''' before the aXta_Ini call for the sheet it is meant for: MasterSheet first, then the detail
+    ''' before the aXta_Ini call for the sheet it is meant for: MasterControlSheet first, then the detail
     ''' sheet, with aXta_IniStr called again in between.
     ''' </summary>
     Private Sub aMas_Prp()
@@ -919,10 +919,10 @@ Public Class MasterForm
         SheetHelper.o0XtaT.nBdrSty = 2              '罫線調整
 
         SheetHelper.o0XtaT.nRowHei = 25             '行高さ
-        Call SheetHelper.aXta_Ini(MasterSheet)      '【シート(マスタ)】構成の初期設定
-        Call SheetHelper.aXta_FmtTxt(MasterSheet, 2, 2, True, 0, False)    'フォーマット設定
+        Call SheetHelper.aXta_Ini(MasterControlSheet)      '【シート(マスタ)】構成の初期設定
+        Call SheetHelper.aXta_FmtTxt(MasterControlSheet, 2, 2, True, 0, False)    'フォーマット設定
 
-        With MasterSheet
+        With MasterControlSheet
             .Dock = DockStyle.Fill                  'ドッキング設定
 
             '処理区分に応じて表示
@@ -938,8 +938,8 @@ Public Class MasterForm
                         ' Without a category, the learning cell (one-based column 1, row 3) is
                         ' disabled.
                         Case -1
-                            MasterSheet.CellPosition = New Position(0, 2)
-                            MasterSheet.CellEnabled = False     '使用不可に
+                            MasterControlSheet.CellPosition = New Position(0, 2)
+                            MasterControlSheet.CellEnabled = False     '使用不可に
                     End Select
                     ' One-based rows 4 and 5. Row 5 holds the delete-confirmation flag read by
                     ' aMas_RowDelOne.
@@ -980,7 +980,7 @@ Public Class MasterForm
 
             Case 2000                               '[顧客マスタ]
 
-                Call SheetHelper.aXta_Ini(AaoSheet) 'シート(明細)のデフォルトをロード
+                Call SheetHelper.aXta_Ini(CustomerMasterSheet) 'シート(明細)のデフォルトをロード
                 Call aMas_PrpAao()                  '[顧客マスタ]共通設定
 
             Case 3001 To 3999                       '[伝票明細行]
@@ -990,11 +990,11 @@ Public Class MasterForm
                 ' uses operation mode 23. aMas_SetDat checks the same name to return every
                 ' selected row, so the two name checks must be changed together.
                 If qCst = "株式会社サンプル商店" Then
-                    MasterSheet.Rows(2).Hidden = True
+                    MasterControlSheet.Rows(2).Hidden = True
                     SheetHelper.o0XtaT.nOprMod = 23
                 End If
 
-                Call SheetHelper.aXta_Ini(AamSheet) 'シート(明細)のデフォルトをロード
+                Call SheetHelper.aXta_Ini(DetailMasterSheet) 'シート(明細)のデフォルトをロード
                 Call aMas_PrpAam()                  '[伝票明細行]共通設定
 
             Case Else                               '[一般マスタ]
@@ -1057,18 +1057,18 @@ Public Class MasterForm
 
         '見出し名称を明細フォームから取得
         For nWork = 2 To n2ColS - 1
-            AamSheet.ColumnHeaders(nWork - 1).Caption = XtaTmp.ColumnHeaders(nWork - 1).Caption
+            DetailMasterSheet.ColumnHeaders(nWork - 1).Caption = XtaTmp.ColumnHeaders(nWork - 1).Caption
         Next
         XtaTmp = Nothing
 
         '列幅復元
-        With AamSheet                                       '【シート(明細)】
+        With DetailMasterSheet                                       '【シート(明細)】
             ' Columns 1 and 2 hold the category code and property name filled by aMas_AamFmt;
             ' freezing them keeps them in view.
             .FreezeColumns = 2                              '先頭２列を固定
-            Call SheetHelper.aXta_ColFil(AamSheet, 1, BillingLoader.Local.MasAamClipWide)
+            Call SheetHelper.aXta_ColFil(DetailMasterSheet, 1, BillingLoader.Local.MasAamClipWide)
             If BillingLoader.Master.Price = 1 Then
-                Call SheetHelper.aXta_RowClr(AamSheet, AppStartup.SelectColorGhost, AppStartup.SelectColorAlice)   '行背景色の設定（参照時）
+                Call SheetHelper.aXta_RowClr(DetailMasterSheet, AppStartup.SelectColorGhost, AppStartup.SelectColorAlice)   '行背景色の設定（参照時）
             End If
             ' These property numbers are the same nKnd - 3000 values that AamSheet_ValueChanged
             ' uses; 2 and 8 get their own sign handling there.
@@ -1097,16 +1097,16 @@ Public Class MasterForm
 
         n2ColS = 13                                 '顧客マスタの場合、列数13で設定
 
-        With AaoSheet
+        With CustomerMasterSheet
 
             '列幅復元
-            Call SheetHelper.aXta_ColFil(AaoSheet, 1, BillingLoader.Local.MasAaoClipWide)
+            Call SheetHelper.aXta_ColFil(CustomerMasterSheet, 1, BillingLoader.Local.MasAaoClipWide)
 
             '【シート（明細）】行背景色の設定
             If BillingLoader.Master.Price = 3 Then
-                Call SheetHelper.aXta_RowClr(AaoSheet, AppStartup.EditColorSmoke, AppStartup.EditColorIvory)     '編集行色をセット
+                Call SheetHelper.aXta_RowClr(CustomerMasterSheet, AppStartup.EditColorSmoke, AppStartup.EditColorIvory)     '編集行色をセット
             Else
-                Call SheetHelper.aXta_RowClr(AaoSheet, AppStartup.SelectColorGhost, AppStartup.SelectColorAlice) '選択行色をセット
+                Call SheetHelper.aXta_RowClr(CustomerMasterSheet, AppStartup.SelectColorGhost, AppStartup.SelectColorAlice) '選択行色をセット
             End If
 
             .Dock = DockStyle.Fill
@@ -1181,7 +1181,7 @@ Public Class MasterForm
 
             Case 2000                                           '[顧客マスタ]
 
-                With AaoSheet
+                With CustomerMasterSheet
                     .Redraw = False                             '再表示：しない
 
                     Dim nMaxRows As Integer = .MaxRows          '（現在の）シート（明細）行数を保持
@@ -1199,7 +1199,7 @@ Public Class MasterForm
 
             Case 3001 To 3999                                   '[伝票明細行マスタ]
 
-                With AamSheet
+                With DetailMasterSheet
                     .Redraw = False                             '再表示：しない
 
                     Dim nMaxRows As Integer = .MaxRows          '（現在の）シート（明細）行数を保持
@@ -1265,7 +1265,7 @@ Public Class MasterForm
 
             Case 2000                               '[顧客マスタ]
 
-                With AaoSheet                       '【シート（明細）】
+                With CustomerMasterSheet                       '【シート（明細）】
                     .Redraw = False                 '再表示：しない
                     ' Clearing to 0 and back to 1 leaves a single empty row, so the sheet never
                     ' ends up with no rows here.
@@ -1276,7 +1276,7 @@ Public Class MasterForm
 
             Case 3001 To 3999                       '[伝票明細行マスタ]
 
-                With AamSheet
+                With DetailMasterSheet
 
                     .Redraw = False                 '再表示：しない
                     .MaxRows = 0 : .MaxRows = 1     '行クリア、１行に設定
@@ -1309,9 +1309,9 @@ Public Class MasterForm
         Dim bSub As Boolean = False                 '削除確認を行うか
         Dim nRow As Integer = 0                     '現在行番号を保持
 
-        ' MasterSheet column 3, row 5 is the delete-confirmation flag. When it is off, the current
+        ' MasterControlSheet column 3, row 5 is the delete-confirmation flag. When it is off, the current
         ' row is deleted without asking.
-        bSub = SheetHelper.bXta_Get(MasterSheet, 3, 5)  '変数にセット
+        bSub = SheetHelper.bXta_Get(MasterControlSheet, 3, 5)  '変数にセット
 
         If bSub Then
             'メッセージ定義
@@ -1325,7 +1325,7 @@ Public Class MasterForm
 
             Case 2000                               '[顧客マスタ]
 
-                With AaoSheet
+                With CustomerMasterSheet
                     .Redraw = False                 '再表示：しない
                     nRow = .ActivePosition.Row + 1  '現在行番号を保持
                     .RemoveRow(nRow - 1)            'シート（明細）データ行削除
@@ -1338,7 +1338,7 @@ Public Class MasterForm
 
             Case 3001 To 3999                       '[伝票明細行マスタ]
 
-                With AamSheet
+                With DetailMasterSheet
                     .Redraw = False                 '再表示：しない
                     nRow = .ActivePosition.Row + 1  '現在行番号を保持
                     .RemoveRow(nRow - 1)            'シート（明細）データ行削除
@@ -1381,7 +1381,7 @@ Public Class MasterForm
 
             Case 2000                               '[顧客マスタ]
 
-                With AaoSheet
+                With CustomerMasterSheet
 
                     .Redraw = False                             '再表示：しない
 
@@ -1403,7 +1403,7 @@ Public Class MasterForm
 
             Case 3001 To 3999                                   '[伝票明細行マスタ]
 
-                With AamSheet
+                With DetailMasterSheet
 
                     .Redraw = False                             '再表示：しない
 
@@ -1479,7 +1479,7 @@ Public Class MasterForm
 
             Case 2000                               '[顧客マスタ]
 
-                With AaoSheet
+                With CustomerMasterSheet
                     .Redraw = False                 '再表示：しない
                     nRowNow = .ActivePosition.Row + 1
                     nRowDst = nRowNow + nKnd
@@ -1487,13 +1487,13 @@ Public Class MasterForm
                     If (nRowDst < 1) Or (nRowDst > .MaxRows) Then
                         bErr = True
                     Else
-                        qNow = SheetHelper.qXta_Clp(AaoSheet, 1, nRowNow, n2ColS, nRowNow, 1)   '○現在行を保持
-                        qDst = SheetHelper.qXta_Clp(AaoSheet, 1, nRowDst, n2ColS, nRowDst, 1)   '○移動先行を保持
+                        qNow = SheetHelper.qXta_Clp(CustomerMasterSheet, 1, nRowNow, n2ColS, nRowNow, 1)   '○現在行を保持
+                        qDst = SheetHelper.qXta_Clp(CustomerMasterSheet, 1, nRowDst, n2ColS, nRowDst, 1)   '○移動先行を保持
 
                         '入れ替え処理
-                        Call SheetHelper.aXta_SetClpFlx(AaoSheet, 1, nRowNow, n2ColS, nRowNow, qDst, 1, False) '○現在行を上書き
-                        Call SheetHelper.aXta_SetClpFlx(AaoSheet, 1, nRowDst, n2ColS, nRowDst, qNow, 1, False) '○移動先行を上書き
-                        Call SheetHelper.aXta_Mve(AaoSheet, .ActivePosition.Column + 1, nRowDst)     'カレント位置
+                        Call SheetHelper.aXta_SetClpFlx(CustomerMasterSheet, 1, nRowNow, n2ColS, nRowNow, qDst, 1, False) '○現在行を上書き
+                        Call SheetHelper.aXta_SetClpFlx(CustomerMasterSheet, 1, nRowDst, n2ColS, nRowDst, qNow, 1, False) '○移動先行を上書き
+                        Call SheetHelper.aXta_Mve(CustomerMasterSheet, .ActivePosition.Column + 1, nRowDst)     'カレント位置
 
                     End If
                     .Focus()                        'カーソル移動
@@ -1502,7 +1502,7 @@ Public Class MasterForm
 
             Case 3001 To 3999                       '[伝票明細行マスタ]
 
-                With AamSheet
+                With DetailMasterSheet
                     .Redraw = False                 '再表示：しない
 
                     nRowNow = .ActivePosition.Row + 1
@@ -1510,13 +1510,13 @@ Public Class MasterForm
                     If (nRowDst < 1) Or (nRowDst > .MaxRows) Then
                         bErr = True
                     Else
-                        qNow = SheetHelper.qXta_Clp(AamSheet, 1, nRowNow, n2ColS, nRowNow, 1)  '○現在行を保持
-                        qDst = SheetHelper.qXta_Clp(AamSheet, 1, nRowDst, n2ColS, nRowDst, 1)  '○移動先行を保持
+                        qNow = SheetHelper.qXta_Clp(DetailMasterSheet, 1, nRowNow, n2ColS, nRowNow, 1)  '○現在行を保持
+                        qDst = SheetHelper.qXta_Clp(DetailMasterSheet, 1, nRowDst, n2ColS, nRowDst, 1)  '○移動先行を保持
                         '入れ替え処理
-                        Call SheetHelper.aXta_SetClpFlx(AamSheet, 1, nRowNow, n2ColS, nRowNow, qDst, 1, False)    '○現在行を上書き
-                        Call SheetHelper.aXta_SetClpFlx(AamSheet, 1, nRowDst, n2ColS, nRowDst, qNow, 1, False)    '○移動先行を上書き
+                        Call SheetHelper.aXta_SetClpFlx(DetailMasterSheet, 1, nRowNow, n2ColS, nRowNow, qDst, 1, False)    '○現在行を上書き
+                        Call SheetHelper.aXta_SetClpFlx(DetailMasterSheet, 1, nRowDst, n2ColS, nRowDst, qNow, 1, False)    '○移動先行を上書き
 
-                        Call SheetHelper.aXta_Mve(AamSheet, .ActivePosition.Column + 1, nRowDst)   'カレント位置
+                        Call SheetHelper.aXta_Mve(DetailMasterSheet, .ActivePosition.Column + 1, nRowDst)   'カレント位置
                     End If
                     .Focus()                        'カーソル移動
                     .Redraw = True                  '再表示
@@ -1561,7 +1561,7 @@ Public Class MasterForm
 
     ''' <summary>
     ''' Fills the detail sheet through the per-kind routines and builds the list of field names for
-    ''' the sort and filter combos in MasterSheet.
+    ''' the sort and filter combos in MasterControlSheet.
     ''' </summary>
     Private Sub aMas_SetCon()
         '---------------------------------------------------------------------------------------------------------
@@ -1577,11 +1577,11 @@ Public Class MasterForm
         '　▼　シート(マスタ)　（処理区分の設定）
         '-----------------------------------------------------------------------------------------------
 
-        Call SheetHelper.aXta_SetBol(MasterSheet, 7, 2, BillingLoader.Local.MasFuzzy)  'あいまい検索
+        Call SheetHelper.aXta_SetBol(MasterControlSheet, 7, 2, BillingLoader.Local.MasFuzzy)  'あいまい検索
         ' The three check boxes start from the stored local settings. They are written back only
         ' in aMas_SetDat, so closing without choosing an entry discards changes to them.
-        Call SheetHelper.aXta_SetBol(MasterSheet, 1, 3, BillingLoader.Local.MasLearn)  'マスタ学習を行う
-        Call SheetHelper.aXta_SetBol(MasterSheet, 3, 5, BillingLoader.Local.bMasDel)   'マスタの削除を行う
+        Call SheetHelper.aXta_SetBol(MasterControlSheet, 1, 3, BillingLoader.Local.MasLearn)  'マスタ学習を行う
+        Call SheetHelper.aXta_SetBol(MasterControlSheet, 3, 5, BillingLoader.Local.bMasDel)   'マスタの削除を行う
 
         '-------------------------------------------------------------------------------------------------
         '　見出し処理
@@ -1591,7 +1591,7 @@ Public Class MasterForm
             Case 2000                               '[顧客マスタ]
                 Call aMas_SetConAao()
 
-                With AaoSheet                       '【シート(明細)】
+                With CustomerMasterSheet                       '【シート(明細)】
                     For nColS = 1 To n2ColS
                         nRowS = nRowS + 1
                         qTtl(nRowS) = .ColumnHeaders(nColS - 1).Caption
@@ -1601,7 +1601,7 @@ Public Class MasterForm
             Case 3001 To 3999                       '[伝票明細行]
                 Call aMas_SetConAam()
 
-                With AamSheet                       '【シート(明細)】
+                With DetailMasterSheet                       '【シート(明細)】
 
                     '見出し複写
                     For nColS = 1 To n2ColS         '列数分ループ
@@ -1635,20 +1635,20 @@ Public Class MasterForm
         End Select
 
         'タイトル設定
-        Call SheetHelper.aXta_FmtTxt(MasterSheet, 3, 2, True, 0, False)   'フォーマット設定
+        Call SheetHelper.aXta_FmtTxt(MasterControlSheet, 3, 2, True, 0, False)   'フォーマット設定
 
         '見出し名一覧をセット
         ReDim Preserve qTtl(nRowS + 1)
         ' Trims the array to the count actually filled; for example, 17 columns with 6 hidden give
         ' 11 names.
-        Call SheetHelper.aXta_SetCboA(MasterSheet, 1, 1, 1, 2, qTtl, nRowS, False)  '指定列設定
+        Call SheetHelper.aXta_SetCboA(MasterControlSheet, 1, 1, 1, 2, qTtl, nRowS, False)  '指定列設定
 
         ' Slip lines start both the sort combo (row 1) and the filter combo (row 2) at the third
         ' entry.
         If BillingLoader.Master.nKnd >= 3001 AndAlso BillingLoader.Master.nKnd <= 3999 Then
             '[伝票明細行]で初期表示を第３列にする
-            Call SheetHelper.aXta_SetCbo(MasterSheet, 1, 1, 3)          '指定行設定
-            Call SheetHelper.aXta_SetCbo(MasterSheet, 1, 2, 3)          '指定行設定
+            Call SheetHelper.aXta_SetCbo(MasterControlSheet, 1, 1, 3)          '指定行設定
+            Call SheetHelper.aXta_SetCbo(MasterControlSheet, 1, 2, 3)          '指定行設定
         End If
 
     End Sub
@@ -1670,7 +1670,7 @@ Public Class MasterForm
 
         '【シート（明細）】区分に応じて列の非表示調整
 
-        With AamSheet                               '【シート(明細)】
+        With DetailMasterSheet                               '【シート(明細)】
             .Redraw = False
             nRowS = BillingLoader.Master.nRowS      '行数確定
 
@@ -1703,7 +1703,7 @@ Public Class MasterForm
 
                         ' The column is cleared only when rows exist; it is hidden either way.
                         If nRowS > 0 Then
-                            Call SheetHelper.aXta_Cls(AamSheet, nColS, 1, nColS, nRowS, False)
+                            Call SheetHelper.aXta_Cls(DetailMasterSheet, nColS, 1, nColS, nRowS, False)
                         End If
 
                         .Columns(nColS - 1).Hidden = True
@@ -1740,33 +1740,33 @@ Public Class MasterForm
             End If
 
             '数値列のフォーマット設定
-            Call SheetHelper.aXta_FmtNum(AamSheet, 5, -1, True, BillingLoader.Header.bAamSuu1Cma, AppStartup.KetaQuantity, BillingLoader.Header.nAamSuu1Kta - 1, AppStartup.KetaQuantityLimit * -1, AppStartup.KetaQuantityLimit, False, True, False, 1)
-            Call SheetHelper.aXta_FmtNum(AamSheet, 7, -1, True, BillingLoader.Header.bAamTnkCma, AppStartup.KetaQuantity, BillingLoader.Header.nAamTnkKta - 1, AppStartup.KetaQuantityLimit * -1, AppStartup.KetaQuantityLimit, False, True, False, 1)
+            Call SheetHelper.aXta_FmtNum(DetailMasterSheet, 5, -1, True, BillingLoader.Header.bAamSuu1Cma, AppStartup.KetaQuantity, BillingLoader.Header.nAamSuu1Kta - 1, AppStartup.KetaQuantityLimit * -1, AppStartup.KetaQuantityLimit, False, True, False, 1)
+            Call SheetHelper.aXta_FmtNum(DetailMasterSheet, 7, -1, True, BillingLoader.Header.bAamTnkCma, AppStartup.KetaQuantity, BillingLoader.Header.nAamTnkKta - 1, AppStartup.KetaQuantityLimit * -1, AppStartup.KetaQuantityLimit, False, True, False, 1)
             ' Column 8 alone uses the amount digit settings; the other numeric columns use the
             ' quantity ones. Each digit count passed is the header setting minus one.
-            Call SheetHelper.aXta_FmtNum(AamSheet, 8, -1, True, BillingLoader.Header.bAamKinCma, AppStartup.KetaAmount, BillingLoader.Header.nAamKinKta - 1, AppStartup.KetaAmountLimit * -1, AppStartup.KetaAmountLimit, False, True, False, 1)
-            Call SheetHelper.aXta_FmtNum(AamSheet, 10, -1, True, BillingLoader.Header.bAamSuu2Cma, AppStartup.KetaQuantity, BillingLoader.Header.nAamSuu2Kta - 1, AppStartup.KetaQuantityLimit * -1, AppStartup.KetaQuantityLimit, False, True, False, 1)
-            Call SheetHelper.aXta_FmtNum(AamSheet, 14, -1, True, BillingLoader.Header.bAamTax2Cma, AppStartup.KetaQuantity, BillingLoader.Header.nAamTax2Kta - 1, AppStartup.KetaQuantityLimit * -1, AppStartup.KetaQuantityLimit, False, True, False, 1)
-            Call SheetHelper.aXta_FmtNum(AamSheet, 15, -1, True, BillingLoader.Header.bAamHyoCma, AppStartup.KetaQuantity, BillingLoader.Header.nAamHyoKta - 1, AppStartup.KetaQuantityLimit * -1, AppStartup.KetaQuantityLimit, False, True, False, 1)
-            Call SheetHelper.aXta_FmtNum(AamSheet, 16, -1, True, BillingLoader.Header.bAamGenTCma, AppStartup.KetaQuantity, BillingLoader.Header.nAamGenTKta - 1, AppStartup.KetaQuantityLimit * -1, AppStartup.KetaQuantityLimit, False, True, False, 1)
+            Call SheetHelper.aXta_FmtNum(DetailMasterSheet, 8, -1, True, BillingLoader.Header.bAamKinCma, AppStartup.KetaAmount, BillingLoader.Header.nAamKinKta - 1, AppStartup.KetaAmountLimit * -1, AppStartup.KetaAmountLimit, False, True, False, 1)
+            Call SheetHelper.aXta_FmtNum(DetailMasterSheet, 10, -1, True, BillingLoader.Header.bAamSuu2Cma, AppStartup.KetaQuantity, BillingLoader.Header.nAamSuu2Kta - 1, AppStartup.KetaQuantityLimit * -1, AppStartup.KetaQuantityLimit, False, True, False, 1)
+            Call SheetHelper.aXta_FmtNum(DetailMasterSheet, 14, -1, True, BillingLoader.Header.bAamTax2Cma, AppStartup.KetaQuantity, BillingLoader.Header.nAamTax2Kta - 1, AppStartup.KetaQuantityLimit * -1, AppStartup.KetaQuantityLimit, False, True, False, 1)
+            Call SheetHelper.aXta_FmtNum(DetailMasterSheet, 15, -1, True, BillingLoader.Header.bAamHyoCma, AppStartup.KetaQuantity, BillingLoader.Header.nAamHyoKta - 1, AppStartup.KetaQuantityLimit * -1, AppStartup.KetaQuantityLimit, False, True, False, 1)
+            Call SheetHelper.aXta_FmtNum(DetailMasterSheet, 16, -1, True, BillingLoader.Header.bAamGenTCma, AppStartup.KetaQuantity, BillingLoader.Header.nAamGenTKta - 1, AppStartup.KetaQuantityLimit * -1, AppStartup.KetaQuantityLimit, False, True, False, 1)
 
             Select Case BillingLoader.Master.Price
                 Case 3                          '更新の場合
-                    Call SheetHelper.aXta_FmtTxt(AamSheet, 3, -1, BillingLoader.Header.bAamHin1Ime, 60, False)
-                    Call SheetHelper.aXta_FmtTxt(AamSheet, 4, -1, BillingLoader.Header.bAamHin2Ime, 60, False)
-                    Call SheetHelper.aXta_FmtTxt(AamSheet, 6, -1, BillingLoader.Header.bAamTni1Ime, 60, False)
-                    Call SheetHelper.aXta_FmtTxt(AamSheet, 9, -1, BillingLoader.Header.bAamTekIme, 60, False)
-                    Call SheetHelper.aXta_FmtTxt(AamSheet, 11, -1, BillingLoader.Header.bAamTni2Ime, 60, False)
-                    Call SheetHelper.aXta_FmtTxt(AamSheet, 12, -1, BillingLoader.Header.bAamOboeIme, 60, False)
-                    Call SheetHelper.aXta_FmtTxt(AamSheet, n2ColS, -1, True, 60, False)              '最終列
+                    Call SheetHelper.aXta_FmtTxt(DetailMasterSheet, 3, -1, BillingLoader.Header.bAamHin1Ime, 60, False)
+                    Call SheetHelper.aXta_FmtTxt(DetailMasterSheet, 4, -1, BillingLoader.Header.bAamHin2Ime, 60, False)
+                    Call SheetHelper.aXta_FmtTxt(DetailMasterSheet, 6, -1, BillingLoader.Header.bAamTni1Ime, 60, False)
+                    Call SheetHelper.aXta_FmtTxt(DetailMasterSheet, 9, -1, BillingLoader.Header.bAamTekIme, 60, False)
+                    Call SheetHelper.aXta_FmtTxt(DetailMasterSheet, 11, -1, BillingLoader.Header.bAamTni2Ime, 60, False)
+                    Call SheetHelper.aXta_FmtTxt(DetailMasterSheet, 12, -1, BillingLoader.Header.bAamOboeIme, 60, False)
+                    Call SheetHelper.aXta_FmtTxt(DetailMasterSheet, n2ColS, -1, True, 60, False)              '最終列
 
                     ' Property 6 widens column 3 from 60 to 100, overriding the call above.
                     If BillingLoader.Master.nKnd = 3006 Then
-                        Call SheetHelper.aXta_FmtTxt(AamSheet, 3, -1, BillingLoader.Header.bAamHin1Ime, 100, False)
+                        Call SheetHelper.aXta_FmtTxt(DetailMasterSheet, 3, -1, BillingLoader.Header.bAamHin1Ime, 100, False)
                     End If
             End Select
 
-            Call SheetHelper.aXta_SetClpSpd(AamSheet, BillingLoader.Master.qClpAll, False)
+            Call SheetHelper.aXta_SetClpSpd(DetailMasterSheet, BillingLoader.Master.qClpAll, False)
 
             ' In update mode, a row is added past the data so a new entry can be typed at once.
             ' aMas_Sve trims trailing empty rows through nMas_AamRowS, so this row is not saved
@@ -1790,7 +1790,7 @@ Public Class MasterForm
         Dim bIme As Boolean = False                 '（引数）ＩＭＥ制御
         Dim nNum As Integer = 0                     '列カウンタ
 
-        With AaoSheet                               '【シート(明細)】
+        With CustomerMasterSheet                               '【シート(明細)】
 
             .Redraw = False
 
@@ -1811,14 +1811,14 @@ Public Class MasterForm
                     End Select
 
                     'シート（明細）列毎の文字列フォーマットを設定
-                    Call SheetHelper.aXta_FmtTxt(AaoSheet, nNum, -1, bIme, 60, False)
+                    Call SheetHelper.aXta_FmtTxt(CustomerMasterSheet, nNum, -1, bIme, 60, False)
 
                 Next
 
             End If
 
 
-            Call SheetHelper.aXta_SetClpSpd(AaoSheet, BillingLoader.Master.qClpAll, False)
+            Call SheetHelper.aXta_SetClpSpd(CustomerMasterSheet, BillingLoader.Master.qClpAll, False)
 
             If BillingLoader.Master.Price = 3 Then
                 ' An empty row is appended only when the loaded count is below nMasS. The cursor
@@ -1826,7 +1826,7 @@ Public Class MasterForm
                 If BillingLoader.Master.nRowS < AppConfig.o1Max.nMasS Then
                     .MaxRows += 1
                 End If
-                Call SheetHelper.aXta_Mve(AaoSheet, 1, .MaxRows)
+                Call SheetHelper.aXta_Mve(CustomerMasterSheet, 1, .MaxRows)
             End If
             .Redraw = True
         End With
@@ -1891,29 +1891,29 @@ Public Class MasterForm
 
         'マスタ学習する場合、選択行を先頭に移動して保存してから戻る
 
-        bFzy = SheetHelper.bXta_Get(MasterSheet, 1, 3)     '学習OK？
+        bFzy = SheetHelper.bXta_Get(MasterControlSheet, 1, 3)     '学習OK？
 
         Select Case BillingLoader.Master.nKnd
 
             Case 2000                               '[顧客マスタ]
 
-                With AaoSheet                       '【シート(明細)】
+                With CustomerMasterSheet                       '【シート(明細)】
 
                     .Redraw = False
                     nHitRow = .ActivePosition.Row + 1
-                    BillingLoader.Master.qSel = SheetHelper.qXta_Clp(AaoSheet, 1, nHitRow, n2ColS - 1, nHitRow, 1)    'クリップボード設定
+                    BillingLoader.Master.qSel = SheetHelper.qXta_Clp(CustomerMasterSheet, 1, nHitRow, n2ColS - 1, nHitRow, 1)    'クリップボード設定
 
                     '選択行を先頭に移動
                     If bFzy Then
-                        MasterSheet.CellPosition = New Position(0, 2)
-                        If MasterSheet.CellEnabled Then
-                            qSel = SheetHelper.qXta_Clp(AaoSheet, 1, nHitRow, n2ColS, nHitRow, 1)   'クリップボード設定
+                        MasterControlSheet.CellPosition = New Position(0, 2)
+                        If MasterControlSheet.CellEnabled Then
+                            qSel = SheetHelper.qXta_Clp(CustomerMasterSheet, 1, nHitRow, n2ColS, nHitRow, 1)   'クリップボード設定
                             ' Removing and reinserting one row leaves the count as it was. For
                             ' example, choosing row 5 of 10 makes it row 1 and shifts rows 1 to 4
                             ' down one.
                             .RemoveRow(nHitRow - 1)
                             .InsertRow(0)
-                            Call SheetHelper.aXta_SetClpFlx(AaoSheet, 1, 1, n2ColS, 1, qSel, 1, False)     '画面更新
+                            Call SheetHelper.aXta_SetClpFlx(CustomerMasterSheet, 1, 1, n2ColS, 1, qSel, 1, False)     '画面更新
                             ' Price is not 3 here, so aMas_Sve saves all MaxRows rows without
                             ' trimming.
                             Call aMas_Sve(False)                    '非表示にて保存処理実行
@@ -1924,7 +1924,7 @@ Public Class MasterForm
 
             Case 3001 To 3999                       '伝票明細行マスタ
 
-                With AamSheet
+                With DetailMasterSheet
 
                     .Redraw = False
 
@@ -1935,26 +1935,26 @@ Public Class MasterForm
                         ' is done on this path.
                         BillingLoader.Master.ZSelStart = 0
                         BillingLoader.Master.qSel = ""
-                        For nHitRow = 1 To AamSheet.MaxRows
-                            If AamSheet.Rows(nHitRow - 1).Selected Then
+                        For nHitRow = 1 To DetailMasterSheet.MaxRows
+                            If DetailMasterSheet.Rows(nHitRow - 1).Selected Then
                                 BillingLoader.Master.ZSelStart = BillingLoader.Master.ZSelStart + 1
-                                BillingLoader.Master.qSel = BillingLoader.Master.qSel & SheetHelper.qXta_Clp(AamSheet, 2, nHitRow, n2ColS - 1, nHitRow, 1)
+                                BillingLoader.Master.qSel = BillingLoader.Master.qSel & SheetHelper.qXta_Clp(DetailMasterSheet, 2, nHitRow, n2ColS - 1, nHitRow, 1)
                             End If
                         Next
                     Else
                         nHitRow = .ActivePosition.Row + 1
                         ' Slip-line selections start at column 2, the property name; the category
                         ' code is not returned.
-                        BillingLoader.Master.qSel = SheetHelper.qXta_Clp(AamSheet, 2, nHitRow, n2ColS - 1, nHitRow, 1)    'クリップボード設定
+                        BillingLoader.Master.qSel = SheetHelper.qXta_Clp(DetailMasterSheet, 2, nHitRow, n2ColS - 1, nHitRow, 1)    'クリップボード設定
 
                         '選択行を先頭に移動
                         If bFzy Then
-                            MasterSheet.CellPosition = New Position(0, 2)
-                            If MasterSheet.CellEnabled Then
-                                qSel = SheetHelper.qXta_Clp(AamSheet, 1, nHitRow, n2ColS, nHitRow, 1)   'クリップボード設定
+                            MasterControlSheet.CellPosition = New Position(0, 2)
+                            If MasterControlSheet.CellEnabled Then
+                                qSel = SheetHelper.qXta_Clp(DetailMasterSheet, 1, nHitRow, n2ColS, nHitRow, 1)   'クリップボード設定
                                 .RemoveRow(nHitRow - 1)
                                 .InsertRow(0)
-                                Call SheetHelper.aXta_SetClpFlx(AamSheet, 1, 1, n2ColS, 1, qSel, 1, False)     '画面更新
+                                Call SheetHelper.aXta_SetClpFlx(DetailMasterSheet, 1, 1, n2ColS, 1, qSel, 1, False)     '画面更新
                                 Call aMas_Sve(False)                    '非表示にて保存処理実行
                             End If
                         End If
@@ -1977,8 +1977,8 @@ Public Class MasterForm
 
                     '選択行を先頭に移動
                     If bFzy Then
-                        MasterSheet.CellPosition = New Position(0, 2)
-                        If MasterSheet.CellEnabled Then
+                        MasterControlSheet.CellPosition = New Position(0, 2)
+                        If MasterControlSheet.CellEnabled Then
                             qSel = SheetHelper.qXta_Clp(XtaGen1, 1, nHitRow, n2ColS, nHitRow, 1)   'クリップボード設定
                             .RemoveRow(nHitRow - 1)
                             .InsertRow(0)
@@ -1996,9 +1996,9 @@ Public Class MasterForm
         '----------------------------------------------------------------------------------------
 
         BillingLoader.Master.bEnt = True                                     '決定フラグON
-        BillingLoader.Local.MasFuzzy = SheetHelper.bXta_Get(MasterSheet, 7, 2)       'マスタあいまい検索
-        BillingLoader.Local.MasLearn = SheetHelper.bXta_Get(MasterSheet, 1, 3)       'マスタ学習を行う
-        BillingLoader.Local.bMasDel = SheetHelper.bXta_Get(MasterSheet, 3, 5)        'マスタの削除を行う
+        BillingLoader.Local.MasFuzzy = SheetHelper.bXta_Get(MasterControlSheet, 7, 2)       'マスタあいまい検索
+        BillingLoader.Local.MasLearn = SheetHelper.bXta_Get(MasterControlSheet, 1, 3)       'マスタ学習を行う
+        BillingLoader.Local.bMasDel = SheetHelper.bXta_Get(MasterControlSheet, 3, 5)        'マスタの削除を行う
 
     End Sub
 
@@ -2011,25 +2011,25 @@ Public Class MasterForm
         Dim nFld As Integer = 0                     'フィールド番号
         Dim qFld As String = ""                     'フィールド名
 
-        ' The sort field is the name in MasterSheet row 1, column 1. A name that matches no
+        ' The sort field is the name in MasterControlSheet row 1, column 1. A name that matches no
         ' caption does nothing.
-        qFld = SheetHelper.qXta_Get(MasterSheet, 1, 1, 1, False)   'フィールド見出し
+        qFld = SheetHelper.qXta_Get(MasterControlSheet, 1, 1, 1, False)   'フィールド見出し
 
         Select Case BillingLoader.Master.nKnd
 
             Case 2000                               '[顧客マスタ]
 
-                nFld = nMas_Fld(AaoSheet, qFld)     'フィールド番号を求める
+                nFld = nMas_Fld(CustomerMasterSheet, qFld)     'フィールド番号を求める
                 If nFld = 0 Then Exit Sub
-                Call SheetHelper.aXta_Srt(AaoSheet, nFld, nOdr)
-                AaoSheet.Focus()                    'フォーカスセット
+                Call SheetHelper.aXta_Srt(CustomerMasterSheet, nFld, nOdr)
+                CustomerMasterSheet.Focus()                    'フォーカスセット
 
             Case 3001 To 3999                       '[伝票明細行]
 
-                nFld = nMas_Fld(AamSheet, qFld)     'フィールド番号を求める
+                nFld = nMas_Fld(DetailMasterSheet, qFld)     'フィールド番号を求める
                 If nFld = 0 Then Exit Sub
-                Call SheetHelper.aXta_Srt(AamSheet, nFld, nOdr)
-                AamSheet.Focus()                    'フォーカスセット
+                Call SheetHelper.aXta_Srt(DetailMasterSheet, nFld, nOdr)
+                DetailMasterSheet.Focus()                    'フォーカスセット
 
             Case Else                               '[一般マスタ]
 
@@ -2083,24 +2083,24 @@ Public Class MasterForm
             Case 2000                               '[顧客マスタ]
 
                 '行の調整を行う
-                BillingLoader.Master.nRowS = AaoSheet.MaxRows
+                BillingLoader.Master.nRowS = CustomerMasterSheet.MaxRows
 
                 If BillingLoader.Master.Price = 3 Then
                     BillingLoader.Master.nRowS = nMas_AaoRowS()
                 End If
 
-                BillingLoader.Master.qClpAll = SheetHelper.qXta_Clp(AaoSheet, 1, 1, n2ColS, BillingLoader.Master.nRowS, 1)
+                BillingLoader.Master.qClpAll = SheetHelper.qXta_Clp(CustomerMasterSheet, 1, 1, n2ColS, BillingLoader.Master.nRowS, 1)
 
             Case 3001 To 3999                       '伝票明細行マスタ
 
                 '行の調整を行う
-                BillingLoader.Master.nRowS = AamSheet.MaxRows
+                BillingLoader.Master.nRowS = DetailMasterSheet.MaxRows
 
                 If BillingLoader.Master.Price = 3 Then
                     BillingLoader.Master.nRowS = nMas_AamRowS()
                 End If
 
-                BillingLoader.Master.qClpAll = SheetHelper.qXta_Clp(AamSheet, 1, 1, n2ColS, BillingLoader.Master.nRowS, 1)
+                BillingLoader.Master.qClpAll = SheetHelper.qXta_Clp(DetailMasterSheet, 1, 1, n2ColS, BillingLoader.Master.nRowS, 1)
 
             Case Else                               '[一般マスタ]
 
@@ -2199,7 +2199,7 @@ Public Class MasterForm
 
             Case 2000                               '[顧客マスタ]
 
-                With AaoSheet
+                With CustomerMasterSheet
                     .Redraw = False                             'データ取得用（再表示：しない）
                     nMaxRow = .MaxRows                          '行数を保持
                     ReDim bSlct(nMaxRow + 1)                    '削除判定（行数分を確保)
@@ -2207,11 +2207,11 @@ Public Class MasterForm
                     ' The blank-row template is read from one extra row past the data, and then
                     ' the extra row is removed again. Every row is compared with its text.
                     .MaxRows += 1                               '行数を一行増やし、空白行のデータを取得する
-                    qCl1 = SheetHelper.qXta_Clp(AaoSheet, 1, nMaxRow + 1, n2ColS, nMaxRow + 1, 1)
+                    qCl1 = SheetHelper.qXta_Clp(CustomerMasterSheet, 1, nMaxRow + 1, n2ColS, nMaxRow + 1, 1)
                     .MaxRows -= 1                               '行数を戻す
 
                     For nRowS = 1 To nMaxRow
-                        qCl00 = SheetHelper.qXta_Clp(AaoSheet, 1, nRowS, n2ColS, nRowS, 1)      '現在行データを保持する
+                        qCl00 = SheetHelper.qXta_Clp(CustomerMasterSheet, 1, nRowS, n2ColS, nRowS, 1)      '現在行データを保持する
                         Select Case qCl00
 
                             ' The blank test comes before the duplicate test, so a blank row is
@@ -2249,7 +2249,7 @@ Public Class MasterForm
 
             Case 3001 To 3999                       '[伝票明細行マスタ]
 
-                With AamSheet
+                With DetailMasterSheet
                     .Redraw = False                             'データ取得用（再表示：しない）
                     nMaxRow = .MaxRows                          '行数を保持
                     ReDim bSlct(nMaxRow + 1)                    '削除判定（行数分を確保)
@@ -2257,11 +2257,11 @@ Public Class MasterForm
                     ' The scratch row is formatted like a new row, so a row holding only code,
                     ' property and the dash counts as blank.
                     Call aMas_AamFmt(nMaxRow + 1, False)        '追加行の初期設定
-                    qCl1 = SheetHelper.qXta_Clp(AamSheet, 1, nMaxRow + 1, n2ColS, nMaxRow + 1, 1)
+                    qCl1 = SheetHelper.qXta_Clp(DetailMasterSheet, 1, nMaxRow + 1, n2ColS, nMaxRow + 1, 1)
                     .MaxRows -= 1                               '行数を戻す
 
                     For nRowS = 1 To nMaxRow
-                        qCl00 = SheetHelper.qXta_Clp(AamSheet, 1, nRowS, n2ColS, nRowS, 1)      '現在行データを保持する
+                        qCl00 = SheetHelper.qXta_Clp(DetailMasterSheet, 1, nRowS, n2ColS, nRowS, 1)      '現在行データを保持する
                         Select Case qCl00
                             Case qCl1                                               '空白行と一致している場合
                                 nCanZ = nCanZ + 1                                   '空白データ件数をカウントアップ
@@ -2372,12 +2372,12 @@ Public Class MasterForm
                 AppConfig.DialogData.Kind = 64
                 ' The end row defaults to the full sheet. The start row is whatever the dialog
                 ' leaves in DialogData.nRowStt.
-                AppConfig.DialogData.nRowEnd = AaoSheet.MaxRows
+                AppConfig.DialogData.nRowEnd = CustomerMasterSheet.MaxRows
 
             Case 3001 To 3999                       '伝票明細行
 
                 AppConfig.DialogData.Kind = 66
-                AppConfig.DialogData.nRowEnd = AamSheet.MaxRows
+                AppConfig.DialogData.nRowEnd = DetailMasterSheet.MaxRows
 
             Case Else                               '一般マスタ
 
@@ -2583,7 +2583,7 @@ aImp_Exit:
         '-----------------------------------------------------------------------------------------------------
         '　▼　出力項目チェック（シート）
         '-----------------------------------------------------------------------------------------------------
-        With AamSheet                               '【シート(明細)】
+        With DetailMasterSheet                               '【シート(明細)】
 
             .Focus()
 
@@ -2701,7 +2701,7 @@ aErr:
         '　▼　出力文字列作成
         '-----------------------------------------------------------------------------------------------------
 
-        With AaoSheet                               '【シート(明細)】
+        With CustomerMasterSheet                               '【シート(明細)】
 
             .Focus()
 
@@ -2918,7 +2918,7 @@ aErr:
 
         ' When no lines are counted, the sheet is left untouched and the function still returns
         ' True.
-        With AamSheet
+        With DetailMasterSheet
             If nTxtRowS > 0 Then
                 .Redraw = False
                 ReDim bQhd(n2ColS + 1)                  '取込対象列を確保
@@ -2963,16 +2963,16 @@ aErr:
 
                     ' The whole current sheet text and the new lines are both handed to
                     ' aXta_SetClpPls.
-                    qClpCol = SheetHelper.qXta_Clp(AamSheet, 1, 1, .MaxColumns, .MaxRows, 1)
+                    qClpCol = SheetHelper.qXta_Clp(DetailMasterSheet, 1, 1, .MaxColumns, .MaxRows, 1)
 
                     qDatTxt = sbTctClp.ToString
-                    Call SheetHelper.aXta_SetClpPls(AamSheet, qClpCol, qDatTxt, False)
+                    Call SheetHelper.aXta_SetClpPls(DetailMasterSheet, qClpCol, qDatTxt, False)
 
                     ' The paste can leave more than nMasS rows, so the count is cut back before
                     ' the colours are reapplied to every row.
                     If .MaxRows > AppConfig.o1Max.nMasS Then .MaxRows = AppConfig.o1Max.nMasS
                     Call aMas_AamBakClr(BillingLoader.Master.Price, BillingLoader.Master.nKnd - 3000, 1, .MaxRows)
-                    Call SheetHelper.aXta_Mve(AamSheet, 3, .MaxRows)
+                    Call SheetHelper.aXta_Mve(DetailMasterSheet, 3, .MaxRows)
 
                 Catch ex As Exception
                     GoTo aErr
@@ -3022,13 +3022,13 @@ aErr:
             Exit While
         End While
 
-        With AaoSheet
+        With CustomerMasterSheet
             If qDatTxt <> "" Then
                 .Redraw = False
-                qClpCol = SheetHelper.qXta_Clp(AaoSheet, 1, 1, .MaxColumns, .MaxRows, 1)
-                Call SheetHelper.aXta_SetClpPls(AaoSheet, qClpCol, qDatTxt, False)
+                qClpCol = SheetHelper.qXta_Clp(CustomerMasterSheet, 1, 1, .MaxColumns, .MaxRows, 1)
+                Call SheetHelper.aXta_SetClpPls(CustomerMasterSheet, qClpCol, qDatTxt, False)
                 If .MaxRows > AppConfig.o1Max.nMasS Then .MaxRows = AppConfig.o1Max.nMasS
-                Call SheetHelper.aXta_Mve(AaoSheet, 1, .MaxRows)
+                Call SheetHelper.aXta_Mve(CustomerMasterSheet, 1, .MaxRows)
                 .Redraw = True
             End If
             .Focus()                                            'フォーカスセット
@@ -3105,9 +3105,9 @@ aErr:
         Dim nRet As Integer = 0                                 '戻り値保持
         Dim nAll As Integer = 0                                 '行サーチ用
 
-        Call SheetHelper.aXta_DoEvents(AamSheet)
+        Call SheetHelper.aXta_DoEvents(DetailMasterSheet)
 
-        Dim XtaTmp As Sheet = AamSheet
+        Dim XtaTmp As Sheet = DetailMasterSheet
         With XtaTmp                                             '【シート(明細)】
             For nAll = .MaxRows To 1 Step -1                    '下の行から確認
                 For nCol = 3 To n2ColS
@@ -3154,9 +3154,9 @@ aErr:
         Dim nRet As Integer = 0                                         '戻り値保持
         Dim nAll As Integer = 0                                         '行サーチ用
 
-        Call SheetHelper.aXta_DoEvents(AaoSheet)
+        Call SheetHelper.aXta_DoEvents(CustomerMasterSheet)
 
-        Dim XtaTmp As Sheet = AaoSheet
+        Dim XtaTmp As Sheet = CustomerMasterSheet
         With XtaTmp                                             '【シート(明細)】
             For nAll = .MaxRows To 1 Step -1                    '下の行から確認
                 For nCol = 1 To n2ColS

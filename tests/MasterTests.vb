@@ -40,7 +40,7 @@ Public Class MasterTests
     End Sub
 
     Private Shared Sub OnMaster(oAct As Action(Of MasterForm))
-        WhenShown(Of MasterForm)(Function(f) f.MasterSheet.Visible, oAct)
+        WhenShown(Of MasterForm)(Function(f) f.MasterControlSheet.Visible, oAct)
     End Sub
 
     ' The file name typed into the data in/out dialog and 決定 pressed.
@@ -139,9 +139,9 @@ Public Class MasterTests
 
         SheetHelper.aXta_Mve(oGen, 1, 1)
         OnMaster(Sub(f)
-                     SheetHelper.aXta_SetCbo(f.MasterSheet, 1, 2, 1)
-                     SheetHelper.aXta_SetTxt(f.MasterSheet, 3, 2, "乙", 1)
-                     Press(f.MasterSheet, 4, 2)                                 '抽出実行
+                     SheetHelper.aXta_SetCbo(f.MasterControlSheet, 1, 2, 1)
+                     SheetHelper.aXta_SetTxt(f.MasterControlSheet, 3, 2, "乙", 1)
+                     Press(f.MasterControlSheet, 4, 2)                                 '抽出実行
                      Assert.Equal(1, f.XtaGen1.MaxRows)
                      f.BtnEnt1.PerformClick()                                   '決定
                  End Sub)
@@ -149,11 +149,11 @@ Public Class MasterTests
         Assert.Equal("乙", SheetHelper.qXta_Get(oGen, 1, 1, 1, False))
 
         OnMaster(Sub(f)
-                     SheetHelper.aXta_SetCbo(f.MasterSheet, 1, 2, 1)
-                     SheetHelper.aXta_SetTxt(f.MasterSheet, 3, 2, "丁", 1)
-                     Press(f.MasterSheet, 4, 2)                                 '抽出実行: none
+                     SheetHelper.aXta_SetCbo(f.MasterControlSheet, 1, 2, 1)
+                     SheetHelper.aXta_SetTxt(f.MasterControlSheet, 3, 2, "丁", 1)
+                     Press(f.MasterControlSheet, 4, 2)                                 '抽出実行: none
                      Assert.False(f.BtnEnt1.Enabled)
-                     Press(f.MasterSheet, 5, 2)                                 '抽出クリア
+                     Press(f.MasterControlSheet, 5, 2)                                 '抽出クリア
                      Assert.Equal(3, f.XtaGen1.MaxRows)
                      SheetHelper.aXta_Mve(f.XtaGen1, 1, 3)
                      GetType(DataGridView).GetMethod("OnCellMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance) _
@@ -185,25 +185,25 @@ Public Class MasterTests
         SheetHelper.aXta_Mve(oGen, 1, 2)
         OnMaster(Sub(f)
                      Dim oXta = f.XtaGen1
-                     SheetHelper.aXta_SetCbo(f.MasterSheet, 1, 1, 1)
-                     Press(f.MasterSheet, 4, 1)                                 '昇順
+                     SheetHelper.aXta_SetCbo(f.MasterControlSheet, 1, 1, 1)
+                     Press(f.MasterControlSheet, 4, 1)                                 '昇順
                      DialogAnswerer.Answer("ＯＫ", "ＯＫ")
-                     Press(f.MasterSheet, 1, 5)                                 '整理
+                     Press(f.MasterControlSheet, 1, 5)                                 '整理
                      Assert.Equal("a" & vbCrLf & "b" & vbCrLf & "c" & vbCrLf, Rows(oXta))
-                     Press(f.MasterSheet, 3, 4)                                 '行追加
+                     Press(f.MasterControlSheet, 3, 4)                                 '行追加
                      SheetHelper.aXta_SetTxt(oXta, 1, 4, "d", 1)
                      SheetHelper.aXta_Mve(oXta, 1, 4)
-                     Press(f.MasterSheet, 4, 4)                                 '上移動
+                     Press(f.MasterControlSheet, 4, 4)                                 '上移動
                      SheetHelper.aXta_Mve(oXta, 1, 1)
-                     SheetHelper.aXta_SetBol(f.MasterSheet, 3, 5, False)
-                     Press(f.MasterSheet, 2, 4)                                 '行削除
-                     Press(f.MasterSheet, 1, 4)                                 '行挿入
+                     SheetHelper.aXta_SetBol(f.MasterControlSheet, 3, 5, False)
+                     Press(f.MasterControlSheet, 2, 4)                                 '行削除
+                     Press(f.MasterControlSheet, 1, 4)                                 '行挿入
                      Assert.Equal(vbCrLf & "b" & vbCrLf & "d" & vbCrLf & "c" & vbCrLf, Rows(oXta))
-                     Press(f.MasterSheet, 5, 1)                                 '降順
+                     Press(f.MasterControlSheet, 5, 1)                                 '降順
                      DialogAnswerer.Answer("ＯＫ")
                      f.BtnSve1.PerformClick()                                   '保存
                      DialogAnswerer.Answer("ＯＫ", "いいえ")
-                     Press(f.MasterSheet, 6, 4)                                 '全行削除
+                     Press(f.MasterControlSheet, 6, 4)                                 '全行削除
                      Assert.Equal(vbCrLf, Rows(oXta))
                      f.BtnClo1.PerformClick()                                   '閉じる
                  End Sub)
@@ -227,12 +227,12 @@ Public Class MasterTests
         OnMaster(Sub(f)
                      OnDataIo(qTxt)
                      DialogAnswerer.Answer("ＯＫ")
-                     Press(f.MasterSheet, 5, 5)                                 'エクスポート
+                     Press(f.MasterControlSheet, 5, 5)                                 'エクスポート
                      DialogAnswerer.Answer("ＯＫ")
-                     Press(f.MasterSheet, 6, 4)                                 '全行削除
+                     Press(f.MasterControlSheet, 6, 4)                                 '全行削除
                      OnDataIo(qTxt)
                      DialogAnswerer.Answer("ＯＫ")
-                     Press(f.MasterSheet, 4, 5)                                 'インポート
+                     Press(f.MasterControlSheet, 4, 5)                                 'インポート
                      DialogAnswerer.Answer("ＯＫ")
                      f.BtnSve1.PerformClick()
                      f.BtnClo1.PerformClick()
@@ -299,7 +299,7 @@ Public Class MasterTests
         Assert.Equal("お値引き", SheetHelper.qXta_Get(oAam, 3, 2, 1, False))
         DialogAnswerer.Answer("決定")
         OnMaster(Sub(f)
-                     Dim qRow1 = SheetHelper.qXta_Clp(f.AamSheet, 1, 1, f.AamSheet.MaxColumns, 1, 1)
+                     Dim qRow1 = SheetHelper.qXta_Clp(f.DetailMasterSheet, 1, 1, f.DetailMasterSheet.MaxColumns, 1, 1)
                      f.BtnClo1.PerformClick()
                      Assert.Contains(AppStartup.AamPropTexts(2) & vbTab & "お値引き", qRow1)
                  End Sub)
@@ -390,7 +390,7 @@ Public Class MasterTests
         Dim qVal = "第二" & nKnd
         SaveGeneral(nKnd, "第一" & nKnd, qVal)
         OnMaster(Sub(f)
-                     SheetHelper.aXta_Mve({f.XtaGen1, f.AaoSheet}.First(Function(x) x.Visible), 1, 2)
+                     SheetHelper.aXta_Mve({f.XtaGen1, f.CustomerMasterSheet}.First(Function(x) x.Visible), 1, 2)
                      f.BtnEnt1.PerformClick()
                  End Sub)
         oAct()
