@@ -5,12 +5,12 @@ Public Class RateConversionForm
         a_FrmHid(Me)
 
         ' The sheets serve only as scratch space for clipboard-format copies and are never shown.
-        RateTableV5Top.Visible = False
-        RateTableV6Top.Visible = False
+        CustomerMasterV5Sheet.Visible = False
+        CustomerMasterV6Sheet.Visible = False
 
-        MonthlyRatesV4.Visible = False
-        MonthlyRatesV5.Visible = False
-        MonthlyRatesV6.Visible = False
+        DetailMasterV4Sheet.Visible = False
+        DetailMasterV5Sheet.Visible = False
+        DetailMasterV6Sheet.Visible = False
 
         ' Only "ver4" and "ver5" convert anything. For version 4 only the AAM masters are
         ' converted; version 5 also converts the AAO table first. Any other value leaves the
@@ -67,23 +67,23 @@ Public Class RateConversionForm
                 ' Setting MaxRows to 0 first drops the cells the previous category left on this
                 ' shared sheet, so a shorter table does not carry old rows into the copies below.
                 ' Every per-category loop repeats this reset.
-                MonthlyRatesV4.MaxRows = 0
-                MonthlyRatesV4.MaxRows = kk
-                MonthlyRatesV6.MaxRows = 0
-                MonthlyRatesV6.MaxRows = kk
+                DetailMasterV4Sheet.MaxRows = 0
+                DetailMasterV4Sheet.MaxRows = kk
+                DetailMasterV6Sheet.MaxRows = 0
+                DetailMasterV6Sheet.MaxRows = kk
 
-                aXta_SetClpSpd(MonthlyRatesV4, o1CnvMmoAT(i).MasterClipboard, False)
+                aXta_SetClpSpd(DetailMasterV4Sheet, o1CnvMmoAT(i).MasterClipboard, False)
 
                 ' qXta_Clp and aXta_SetClpFlx take one-based start column, start row, end column
                 ' and end row. V6 column 2 is skipped by the copies and filled below.
-                s_Spd = qXta_Clp(MonthlyRatesV4, 1, 1, 1, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 1, 1, 1, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 1, 1, 1, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 1, 1, 1, kk, s_Spd, 1, False)
                 ' Previous-month master: V4 column 1 stays column 1 and column 2 moves to column
                 ' 3.
-                s_Spd = qXta_Clp(MonthlyRatesV4, 2, 1, 2, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 3, 1, 3, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 2, 1, 2, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 3, 1, 3, kk, s_Spd, 1, False)
 
-                With MonthlyRatesV6
+                With DetailMasterV6Sheet
                     ' Range is zero-based, so column 1 is the V6 column 2 that the copies left
                     ' empty; every row gets this master type's text. Index 6 is used for the
                     ' previous-month master, and 1 to 5 for the others in the order aXxv_Aam4to6
@@ -92,7 +92,7 @@ Public Class RateConversionForm
                     .CellText = AamPropTexts(6)
                     ' The stored entry is overwritten in place and holds the V6 layout from here
                     ' on, so running the conversion on it again would read V6 data as V4.
-                    o1CnvMmoAT(i).MasterClipboard = qXta_Clp(MonthlyRatesV6, 1, 1, .MaxColumns, kk, 1)
+                    o1CnvMmoAT(i).MasterClipboard = qXta_Clp(DetailMasterV6Sheet, 1, 1, .MaxColumns, kk, 1)
                 End With
 
             End If
@@ -112,28 +112,28 @@ Public Class RateConversionForm
 
                 kk = o1CnvNebAT(i).nMasRowS
 
-                MonthlyRatesV4.MaxRows = 0
-                MonthlyRatesV4.MaxRows = kk
-                MonthlyRatesV6.MaxRows = 0
-                MonthlyRatesV6.MaxRows = kk
+                DetailMasterV4Sheet.MaxRows = 0
+                DetailMasterV4Sheet.MaxRows = kk
+                DetailMasterV6Sheet.MaxRows = 0
+                DetailMasterV6Sheet.MaxRows = kk
 
-                aXta_SetClpSpd(MonthlyRatesV4, o1CnvNebAT(i).MasterClipboard, False)
+                aXta_SetClpSpd(DetailMasterV4Sheet, o1CnvNebAT(i).MasterClipboard, False)
 
-                s_Spd = qXta_Clp(MonthlyRatesV4, 1, 1, 1, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 1, 1, 1, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 1, 1, 1, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 1, 1, 1, kk, s_Spd, 1, False)
                 ' V4 columns 2-3 move to 3-4, column 5 to 7 and column 6 to 9; V4 column 4 is not
                 ' carried over.
-                s_Spd = qXta_Clp(MonthlyRatesV4, 2, 1, 3, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 3, 1, 4, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV4, 5, 1, 5, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 7, 1, 7, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV4, 6, 1, 6, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 9, 1, 9, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 2, 1, 3, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 3, 1, 4, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 5, 1, 5, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 7, 1, 7, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 6, 1, 6, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 9, 1, 9, kk, s_Spd, 1, False)
 
-                With MonthlyRatesV6
+                With DetailMasterV6Sheet
                     .CellRange = New GrapeCity.Win.ElTabelleSheet.Range(1, 0, 1, kk - 1)
                     .CellText = AamPropTexts(2)
-                    o1CnvNebAT(i).MasterClipboard = qXta_Clp(MonthlyRatesV6, 1, 1, .MaxColumns, kk, 1)
+                    o1CnvNebAT(i).MasterClipboard = qXta_Clp(DetailMasterV6Sheet, 1, 1, .MaxColumns, kk, 1)
                 End With
 
             End If
@@ -153,30 +153,30 @@ Public Class RateConversionForm
 
                 kk = o1CnvNorAT(i).nMasRowS
 
-                MonthlyRatesV4.MaxRows = 0
-                MonthlyRatesV4.MaxRows = kk
-                MonthlyRatesV6.MaxRows = 0
-                MonthlyRatesV6.MaxRows = kk
+                DetailMasterV4Sheet.MaxRows = 0
+                DetailMasterV4Sheet.MaxRows = kk
+                DetailMasterV6Sheet.MaxRows = 0
+                DetailMasterV6Sheet.MaxRows = kk
 
-                aXta_SetClpSpd(MonthlyRatesV4, o1CnvNorAT(i).MasterClipboard, False)
+                aXta_SetClpSpd(DetailMasterV4Sheet, o1CnvNorAT(i).MasterClipboard, False)
 
-                s_Spd = qXta_Clp(MonthlyRatesV4, 1, 1, 1, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 1, 1, 1, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 1, 1, 1, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 1, 1, 1, kk, s_Spd, 1, False)
                 ' V4 columns 2-3 move to 3-4, 4-5 to 6-7, 6 to 9 and 7-8 to 15-16. V6 columns 5, 8
                 ' and 10 to 14 get no data.
-                s_Spd = qXta_Clp(MonthlyRatesV4, 2, 1, 3, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 3, 1, 4, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV4, 4, 1, 5, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 6, 1, 7, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV4, 6, 1, 6, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 9, 1, 9, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV4, 7, 1, 8, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 15, 1, 16, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 2, 1, 3, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 3, 1, 4, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 4, 1, 5, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 6, 1, 7, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 6, 1, 6, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 9, 1, 9, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 7, 1, 8, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 15, 1, 16, kk, s_Spd, 1, False)
 
-                With MonthlyRatesV6
+                With DetailMasterV6Sheet
                     .CellRange = New GrapeCity.Win.ElTabelleSheet.Range(1, 0, 1, kk - 1)
                     .CellText = AamPropTexts(1)
-                    o1CnvNorAT(i).MasterClipboard = qXta_Clp(MonthlyRatesV6, 1, 1, .MaxColumns, kk, 1)
+                    o1CnvNorAT(i).MasterClipboard = qXta_Clp(DetailMasterV6Sheet, 1, 1, .MaxColumns, kk, 1)
                 End With
 
             End If
@@ -196,26 +196,26 @@ Public Class RateConversionForm
 
                 kk = o1CnvSmlAT(i).nMasRowS
 
-                MonthlyRatesV4.MaxRows = 0
-                MonthlyRatesV4.MaxRows = kk
-                MonthlyRatesV6.MaxRows = 0
-                MonthlyRatesV6.MaxRows = kk
+                DetailMasterV4Sheet.MaxRows = 0
+                DetailMasterV4Sheet.MaxRows = kk
+                DetailMasterV6Sheet.MaxRows = 0
+                DetailMasterV6Sheet.MaxRows = kk
 
-                aXta_SetClpSpd(MonthlyRatesV4, o1CnvSmlAT(i).MasterClipboard, False)
+                aXta_SetClpSpd(DetailMasterV4Sheet, o1CnvSmlAT(i).MasterClipboard, False)
 
-                s_Spd = qXta_Clp(MonthlyRatesV4, 1, 1, 1, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 1, 1, 1, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 1, 1, 1, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 1, 1, 1, kk, s_Spd, 1, False)
                 ' The small-item masters share one mapping: column 1 stays, 2-3 move to 3-4 and 6
                 ' moves to 9.
-                s_Spd = qXta_Clp(MonthlyRatesV4, 2, 1, 3, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 3, 1, 4, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV4, 6, 1, 6, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 9, 1, 9, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 2, 1, 3, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 3, 1, 4, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 6, 1, 6, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 9, 1, 9, kk, s_Spd, 1, False)
 
-                With MonthlyRatesV6
+                With DetailMasterV6Sheet
                     .CellRange = New GrapeCity.Win.ElTabelleSheet.Range(1, 0, 1, kk - 1)
                     .CellText = AamPropTexts(5)
-                    o1CnvSmlAT(i).MasterClipboard = qXta_Clp(MonthlyRatesV6, 1, 1, .MaxColumns, kk, 1)
+                    o1CnvSmlAT(i).MasterClipboard = qXta_Clp(DetailMasterV6Sheet, 1, 1, .MaxColumns, kk, 1)
                 End With
 
             End If
@@ -235,24 +235,24 @@ Public Class RateConversionForm
 
                 kk = o1CnvSmmAT(i).nMasRowS
 
-                MonthlyRatesV4.MaxRows = 0
-                MonthlyRatesV4.MaxRows = kk
-                MonthlyRatesV6.MaxRows = 0
-                MonthlyRatesV6.MaxRows = kk
+                DetailMasterV4Sheet.MaxRows = 0
+                DetailMasterV4Sheet.MaxRows = kk
+                DetailMasterV6Sheet.MaxRows = 0
+                DetailMasterV6Sheet.MaxRows = kk
 
-                aXta_SetClpSpd(MonthlyRatesV4, o1CnvSmmAT(i).MasterClipboard, False)
+                aXta_SetClpSpd(DetailMasterV4Sheet, o1CnvSmmAT(i).MasterClipboard, False)
 
-                s_Spd = qXta_Clp(MonthlyRatesV4, 1, 1, 1, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 1, 1, 1, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV4, 2, 1, 3, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 3, 1, 4, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV4, 6, 1, 6, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 9, 1, 9, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 1, 1, 1, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 1, 1, 1, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 2, 1, 3, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 3, 1, 4, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 6, 1, 6, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 9, 1, 9, kk, s_Spd, 1, False)
 
-                With MonthlyRatesV6
+                With DetailMasterV6Sheet
                     .CellRange = New GrapeCity.Win.ElTabelleSheet.Range(1, 0, 1, kk - 1)
                     .CellText = AamPropTexts(4)
-                    o1CnvSmmAT(i).MasterClipboard = qXta_Clp(MonthlyRatesV6, 1, 1, .MaxColumns, kk, 1)
+                    o1CnvSmmAT(i).MasterClipboard = qXta_Clp(DetailMasterV6Sheet, 1, 1, .MaxColumns, kk, 1)
                 End With
 
             End If
@@ -272,24 +272,24 @@ Public Class RateConversionForm
 
                 kk = o1CnvSmsAT(i).nMasRowS
 
-                MonthlyRatesV4.MaxRows = 0
-                MonthlyRatesV4.MaxRows = kk
-                MonthlyRatesV6.MaxRows = 0
-                MonthlyRatesV6.MaxRows = kk
+                DetailMasterV4Sheet.MaxRows = 0
+                DetailMasterV4Sheet.MaxRows = kk
+                DetailMasterV6Sheet.MaxRows = 0
+                DetailMasterV6Sheet.MaxRows = kk
 
-                aXta_SetClpSpd(MonthlyRatesV4, o1CnvSmsAT(i).MasterClipboard, False)
+                aXta_SetClpSpd(DetailMasterV4Sheet, o1CnvSmsAT(i).MasterClipboard, False)
 
-                s_Spd = qXta_Clp(MonthlyRatesV4, 1, 1, 1, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 1, 1, 1, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV4, 2, 1, 3, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 3, 1, 4, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV4, 6, 1, 6, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 9, 1, 9, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 1, 1, 1, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 1, 1, 1, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 2, 1, 3, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 3, 1, 4, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV4Sheet, 6, 1, 6, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 9, 1, 9, kk, s_Spd, 1, False)
 
-                With MonthlyRatesV6
+                With DetailMasterV6Sheet
                     .CellRange = New GrapeCity.Win.ElTabelleSheet.Range(1, 0, 1, kk - 1)
                     .CellText = AamPropTexts(3)
-                    o1CnvSmsAT(i).MasterClipboard = qXta_Clp(MonthlyRatesV6, 1, 1, .MaxColumns, kk, 1)
+                    o1CnvSmsAT(i).MasterClipboard = qXta_Clp(DetailMasterV6Sheet, 1, 1, .MaxColumns, kk, 1)
                 End With
 
             End If
@@ -322,22 +322,22 @@ Public Class RateConversionForm
 
                 kk = o1CnvMmoAT(i).nMasRowS
 
-                MonthlyRatesV5.MaxRows = 0
-                MonthlyRatesV5.MaxRows = kk
-                MonthlyRatesV6.MaxRows = 0
-                MonthlyRatesV6.MaxRows = kk
+                DetailMasterV5Sheet.MaxRows = 0
+                DetailMasterV5Sheet.MaxRows = kk
+                DetailMasterV6Sheet.MaxRows = 0
+                DetailMasterV6Sheet.MaxRows = kk
 
-                aXta_SetClpSpd(MonthlyRatesV5, o1CnvMmoAT(i).MasterClipboard, False)
+                aXta_SetClpSpd(DetailMasterV5Sheet, o1CnvMmoAT(i).MasterClipboard, False)
 
-                s_Spd = qXta_Clp(MonthlyRatesV5, 1, 1, 1, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 1, 1, 1, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV5, 2, 1, 2, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 3, 1, 3, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 1, 1, 1, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 1, 1, 1, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 2, 1, 2, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 3, 1, 3, kk, s_Spd, 1, False)
 
-                With MonthlyRatesV6
+                With DetailMasterV6Sheet
                     .CellRange = New GrapeCity.Win.ElTabelleSheet.Range(1, 0, 1, kk - 1)
                     .CellText = AamPropTexts(6)
-                    o1CnvMmoAT(i).MasterClipboard = qXta_Clp(MonthlyRatesV6, 1, 1, .MaxColumns, kk, 1)
+                    o1CnvMmoAT(i).MasterClipboard = qXta_Clp(DetailMasterV6Sheet, 1, 1, .MaxColumns, kk, 1)
                 End With
 
             End If
@@ -357,26 +357,26 @@ Public Class RateConversionForm
 
                 kk = o1CnvNebAT(i).nMasRowS
 
-                MonthlyRatesV5.MaxRows = 0
-                MonthlyRatesV5.MaxRows = kk
-                MonthlyRatesV6.MaxRows = 0
-                MonthlyRatesV6.MaxRows = kk
+                DetailMasterV5Sheet.MaxRows = 0
+                DetailMasterV5Sheet.MaxRows = kk
+                DetailMasterV6Sheet.MaxRows = 0
+                DetailMasterV6Sheet.MaxRows = kk
 
-                aXta_SetClpSpd(MonthlyRatesV5, o1CnvNebAT(i).MasterClipboard, False)
+                aXta_SetClpSpd(DetailMasterV5Sheet, o1CnvNebAT(i).MasterClipboard, False)
 
-                s_Spd = qXta_Clp(MonthlyRatesV5, 1, 1, 1, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 1, 1, 1, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV5, 2, 1, 3, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 3, 1, 4, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV5, 5, 1, 5, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 7, 1, 7, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV5, 6, 1, 6, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 9, 1, 9, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 1, 1, 1, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 1, 1, 1, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 2, 1, 3, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 3, 1, 4, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 5, 1, 5, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 7, 1, 7, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 6, 1, 6, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 9, 1, 9, kk, s_Spd, 1, False)
 
-                With MonthlyRatesV6
+                With DetailMasterV6Sheet
                     .CellRange = New GrapeCity.Win.ElTabelleSheet.Range(1, 0, 1, kk - 1)
                     .CellText = AamPropTexts(2)
-                    o1CnvNebAT(i).MasterClipboard = qXta_Clp(MonthlyRatesV6, 1, 1, .MaxColumns, kk, 1)
+                    o1CnvNebAT(i).MasterClipboard = qXta_Clp(DetailMasterV6Sheet, 1, 1, .MaxColumns, kk, 1)
                 End With
 
             End If
@@ -398,26 +398,26 @@ Public Class RateConversionForm
 
                 kk = o1CnvNorAT(i).nMasRowS
 
-                MonthlyRatesV5.MaxRows = 0
-                MonthlyRatesV5.MaxRows = kk
-                MonthlyRatesV6.MaxRows = 0
-                MonthlyRatesV6.MaxRows = kk
+                DetailMasterV5Sheet.MaxRows = 0
+                DetailMasterV5Sheet.MaxRows = kk
+                DetailMasterV6Sheet.MaxRows = 0
+                DetailMasterV6Sheet.MaxRows = kk
 
-                aXta_SetClpSpd(MonthlyRatesV5, o1CnvNorAT(i).MasterClipboard, False)
+                aXta_SetClpSpd(DetailMasterV5Sheet, o1CnvNorAT(i).MasterClipboard, False)
 
-                s_Spd = qXta_Clp(MonthlyRatesV5, 1, 1, 1, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 1, 1, 1, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV5, 2, 1, 3, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 3, 1, 4, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV5, 4, 1, 5, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 6, 1, 7, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV5, 6, 1, 6, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 9, 1, 9, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 1, 1, 1, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 1, 1, 1, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 2, 1, 3, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 3, 1, 4, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 4, 1, 5, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 6, 1, 7, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 6, 1, 6, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 9, 1, 9, kk, s_Spd, 1, False)
                 '------------------------------------------------------12to13------
                 ReDim s_Zri(kk + 1)
                 ReDim s_Zre(kk + 1)
 
-                With MonthlyRatesV5
+                With DetailMasterV5Sheet
                     For j = 1 To kk
                         .CellPosition = New GrapeCity.Win.ElTabelleSheet.Position(6, j - 1)
                         ' Column index 6 here is zero-based, so this reads the seventh V5 column,
@@ -439,7 +439,7 @@ Public Class RateConversionForm
                         End If
                     Next
                 End With
-                With MonthlyRatesV6
+                With DetailMasterV6Sheet
                     For j = 1 To kk
                         .CellPosition = New GrapeCity.Win.ElTabelleSheet.Position(12, j - 1)
                         .CellText = s_Zri(j)
@@ -448,13 +448,13 @@ Public Class RateConversionForm
                     Next
                 End With
                 '------------------------------------------------------12to13------
-                s_Spd = qXta_Clp(MonthlyRatesV5, 8, 1, 9, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 15, 1, 16, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 8, 1, 9, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 15, 1, 16, kk, s_Spd, 1, False)
 
-                With MonthlyRatesV6
+                With DetailMasterV6Sheet
                     .CellRange = New GrapeCity.Win.ElTabelleSheet.Range(1, 0, 1, kk - 1)
                     .CellText = AamPropTexts(1)
-                    o1CnvNorAT(i).MasterClipboard = qXta_Clp(MonthlyRatesV6, 1, 1, .MaxColumns, kk, 1)
+                    o1CnvNorAT(i).MasterClipboard = qXta_Clp(DetailMasterV6Sheet, 1, 1, .MaxColumns, kk, 1)
                 End With
 
             End If
@@ -474,24 +474,24 @@ Public Class RateConversionForm
 
                 kk = o1CnvSmlAT(i).nMasRowS
 
-                MonthlyRatesV5.MaxRows = 0
-                MonthlyRatesV5.MaxRows = kk
-                MonthlyRatesV6.MaxRows = 0
-                MonthlyRatesV6.MaxRows = kk
+                DetailMasterV5Sheet.MaxRows = 0
+                DetailMasterV5Sheet.MaxRows = kk
+                DetailMasterV6Sheet.MaxRows = 0
+                DetailMasterV6Sheet.MaxRows = kk
 
-                aXta_SetClpSpd(MonthlyRatesV5, o1CnvSmlAT(i).MasterClipboard, False)
+                aXta_SetClpSpd(DetailMasterV5Sheet, o1CnvSmlAT(i).MasterClipboard, False)
 
-                s_Spd = qXta_Clp(MonthlyRatesV5, 1, 1, 1, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 1, 1, 1, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV5, 2, 1, 3, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 3, 1, 4, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV5, 6, 1, 6, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 9, 1, 9, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 1, 1, 1, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 1, 1, 1, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 2, 1, 3, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 3, 1, 4, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 6, 1, 6, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 9, 1, 9, kk, s_Spd, 1, False)
 
-                With MonthlyRatesV6
+                With DetailMasterV6Sheet
                     .CellRange = New GrapeCity.Win.ElTabelleSheet.Range(1, 0, 1, kk - 1)
                     .CellText = AamPropTexts(5)
-                    o1CnvSmlAT(i).MasterClipboard = qXta_Clp(MonthlyRatesV6, 1, 1, .MaxColumns, kk, 1)
+                    o1CnvSmlAT(i).MasterClipboard = qXta_Clp(DetailMasterV6Sheet, 1, 1, .MaxColumns, kk, 1)
                 End With
 
             End If
@@ -511,24 +511,24 @@ Public Class RateConversionForm
 
                 kk = o1CnvSmmAT(i).nMasRowS
 
-                MonthlyRatesV5.MaxRows = 0
-                MonthlyRatesV5.MaxRows = kk
-                MonthlyRatesV6.MaxRows = 0
-                MonthlyRatesV6.MaxRows = kk
+                DetailMasterV5Sheet.MaxRows = 0
+                DetailMasterV5Sheet.MaxRows = kk
+                DetailMasterV6Sheet.MaxRows = 0
+                DetailMasterV6Sheet.MaxRows = kk
 
-                aXta_SetClpSpd(MonthlyRatesV5, o1CnvSmmAT(i).MasterClipboard, False)
+                aXta_SetClpSpd(DetailMasterV5Sheet, o1CnvSmmAT(i).MasterClipboard, False)
 
-                s_Spd = qXta_Clp(MonthlyRatesV5, 1, 1, 1, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 1, 1, 1, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV5, 2, 1, 3, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 3, 1, 4, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV5, 6, 1, 6, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 9, 1, 9, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 1, 1, 1, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 1, 1, 1, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 2, 1, 3, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 3, 1, 4, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 6, 1, 6, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 9, 1, 9, kk, s_Spd, 1, False)
 
-                With MonthlyRatesV6
+                With DetailMasterV6Sheet
                     .CellRange = New GrapeCity.Win.ElTabelleSheet.Range(1, 0, 1, kk - 1)
                     .CellText = AamPropTexts(4)
-                    o1CnvSmmAT(i).MasterClipboard = qXta_Clp(MonthlyRatesV6, 1, 1, .MaxColumns, kk, 1)
+                    o1CnvSmmAT(i).MasterClipboard = qXta_Clp(DetailMasterV6Sheet, 1, 1, .MaxColumns, kk, 1)
                 End With
 
             End If
@@ -548,24 +548,24 @@ Public Class RateConversionForm
 
                 kk = o1CnvSmsAT(i).nMasRowS
 
-                MonthlyRatesV5.MaxRows = 0
-                MonthlyRatesV5.MaxRows = kk
-                MonthlyRatesV6.MaxRows = 0
-                MonthlyRatesV6.MaxRows = kk
+                DetailMasterV5Sheet.MaxRows = 0
+                DetailMasterV5Sheet.MaxRows = kk
+                DetailMasterV6Sheet.MaxRows = 0
+                DetailMasterV6Sheet.MaxRows = kk
 
-                aXta_SetClpSpd(MonthlyRatesV5, o1CnvSmsAT(i).MasterClipboard, False)
+                aXta_SetClpSpd(DetailMasterV5Sheet, o1CnvSmsAT(i).MasterClipboard, False)
 
-                s_Spd = qXta_Clp(MonthlyRatesV5, 1, 1, 1, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 1, 1, 1, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV5, 2, 1, 3, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 3, 1, 4, kk, s_Spd, 1, False)
-                s_Spd = qXta_Clp(MonthlyRatesV5, 6, 1, 6, kk, 1)
-                aXta_SetClpFlx(MonthlyRatesV6, 9, 1, 9, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 1, 1, 1, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 1, 1, 1, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 2, 1, 3, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 3, 1, 4, kk, s_Spd, 1, False)
+                s_Spd = qXta_Clp(DetailMasterV5Sheet, 6, 1, 6, kk, 1)
+                aXta_SetClpFlx(DetailMasterV6Sheet, 9, 1, 9, kk, s_Spd, 1, False)
 
-                With MonthlyRatesV6
+                With DetailMasterV6Sheet
                     .CellRange = New GrapeCity.Win.ElTabelleSheet.Range(1, 0, 1, kk - 1)
                     .CellText = AamPropTexts(3)
-                    o1CnvSmsAT(i).MasterClipboard = qXta_Clp(MonthlyRatesV6, 1, 1, .MaxColumns, kk, 1)
+                    o1CnvSmsAT(i).MasterClipboard = qXta_Clp(DetailMasterV6Sheet, 1, 1, .MaxColumns, kk, 1)
                 End With
 
             End If
@@ -581,23 +581,23 @@ Public Class RateConversionForm
         Dim kk As Integer
 
         kk = o1CnvMasAT(j).nMasRowS
-        RateTableV5Top.MaxRows = kk
-        RateTableV6Top.MaxRows = kk
-        aXta_SetClpSpd(RateTableV5Top, o1CnvMasAT(j).MasterClipboard, False)
+        CustomerMasterV5Sheet.MaxRows = kk
+        CustomerMasterV6Sheet.MaxRows = kk
+        aXta_SetClpSpd(CustomerMasterV5Sheet, o1CnvMasAT(j).MasterClipboard, False)
 
         ' V5 columns 1-3 go to V6 columns 2-4, 4-6 go to 6-8 and 7 goes to 10; V6 columns 1, 5 and
         ' 9 get no data here. The sheets are sized once with no reset to 0, since only one entry
         ' passes through them.
-        s_Spd = qXta_Clp(RateTableV5Top, 1, 1, 3, kk, 1)
-        aXta_SetClpFlx(RateTableV6Top, 2, 1, 4, kk, s_Spd, 1, False)
-        s_Spd = qXta_Clp(RateTableV5Top, 4, 1, 6, kk, 1)
-        aXta_SetClpFlx(RateTableV6Top, 6, 1, 8, kk, s_Spd, 1, False)
-        s_Spd = qXta_Clp(RateTableV5Top, 7, 1, 7, kk, 1)
-        aXta_SetClpFlx(RateTableV6Top, 10, 1, 10, kk, s_Spd, 1, False)
+        s_Spd = qXta_Clp(CustomerMasterV5Sheet, 1, 1, 3, kk, 1)
+        aXta_SetClpFlx(CustomerMasterV6Sheet, 2, 1, 4, kk, s_Spd, 1, False)
+        s_Spd = qXta_Clp(CustomerMasterV5Sheet, 4, 1, 6, kk, 1)
+        aXta_SetClpFlx(CustomerMasterV6Sheet, 6, 1, 8, kk, s_Spd, 1, False)
+        s_Spd = qXta_Clp(CustomerMasterV5Sheet, 7, 1, 7, kk, 1)
+        aXta_SetClpFlx(CustomerMasterV6Sheet, 10, 1, 10, kk, s_Spd, 1, False)
 
         ' As with the AAM masters, the stored entry now holds every V6 column and must not be
         ' converted again.
-        o1CnvMasAT(j).MasterClipboard = qXta_Clp(RateTableV6Top, 1, 1, RateTableV6Top.MaxColumns, kk, 1)
+        o1CnvMasAT(j).MasterClipboard = qXta_Clp(CustomerMasterV6Sheet, 1, 1, CustomerMasterV6Sheet.MaxColumns, kk, 1)
 
     End Sub
 
