@@ -22,7 +22,7 @@ Partial Module AppConfig
 
         With ScreenRouter.RouteForm
 
-            SheetHelper.aXta_Now(.ReportSheet, 0, nRowN)
+            SheetHelper.aXta_Now(.RemarksSheet, 0, nRowN)
 
             ' Pages are blocks of nRowS rows counted from row 1, and the division rounds up. With
             ' nRowS = 10 and current row 15, (15 + 9) \ 10 = 2, so the page covers rows 11 to 20.
@@ -37,7 +37,7 @@ Partial Module AppConfig
 
                     ' Copy, paste and clear all use the same column and row range, so each acts on
                     ' exactly one page.
-                    _cachedValue = SheetHelper.qXta_Clp(.ReportSheet, 2, nRowF, 2, nRowT, 1)
+                    _cachedValue = SheetHelper.qXta_Clp(.RemarksSheet, 2, nRowF, 2, nRowT, 1)
 
                     q0Msg = _
                         StrConv(nPge.ToString, vbWide) & "ページの備考データ（" & StrConv(nRowS.ToString, vbWide) & "行分）をコピーしました。" & vbCrLf & vbCrLf & _
@@ -67,7 +67,7 @@ Partial Module AppConfig
                         Exit Sub
                     End If
 
-                    SheetHelper.aXta_SetClpFlx(.ReportSheet, 2, nRowF, 2, nRowT, _cachedValue, 1, False)
+                    SheetHelper.aXta_SetClpFlx(.RemarksSheet, 2, nRowF, 2, nRowT, _cachedValue, 1, False)
                     ' Set only after the sheet is written, so a cancelled paste leaves the flag
                     ' untouched.
                     AppStartup.Changed = True
@@ -82,8 +82,8 @@ Partial Module AppConfig
                         Exit Sub
                     End If
 
-                    SheetHelper.aXta_Cls(.ReportSheet, 2, nRowF, 2, nRowT, False)
-                    .ReportSheet.KeyAction(CType(16, KeyAction))
+                    SheetHelper.aXta_Cls(.RemarksSheet, 2, nRowF, 2, nRowT, False)
+                    .RemarksSheet.KeyAction(CType(16, KeyAction))
                     AppStartup.Changed = True
 
             End Select

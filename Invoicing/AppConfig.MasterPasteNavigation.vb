@@ -682,12 +682,12 @@ aZzc_Rfl_Exit:
                 nRowNow = nZzc_AarRowS()
 
                 With ScreenRouter.RouteForm
-                    nRow = .ReportSheet.MaxRows
+                    nRow = .RemarksSheet.MaxRows
                     Select Case nRowNow
                         Case Is < nRow
                             nRow = nRowNow + 1
                     End Select
-                    .ReportSheet.aXta_Mve(2, nRow)
+                    .RemarksSheet.aXta_Mve(2, nRow)
                 End With
 
         End Select

@@ -7,7 +7,7 @@ Imports Invoicing.MessageDialogs
 Partial Module AppConfig
 
     ''' <summary>
-    ''' Returns the 1-based row of the lowest row in RouteForm.ReportSheet whose second column has
+    ''' Returns the 1-based row of the lowest row in RouteForm.RemarksSheet whose second column has
     ''' text, or 0 when that column is empty in every row.
     ''' </summary>
     Public Function nZzc_AarRowS() As Integer
@@ -17,8 +17,8 @@ Partial Module AppConfig
         Dim o As Integer = 0
 
         With RouteForm
-            aXta_DoEvents(.ReportSheet)
-            With .ReportSheet
+            aXta_DoEvents(.RemarksSheet)
+            With .RemarksSheet
 
                 o = .LastDataPosition.Row + 1
 

@@ -147,7 +147,7 @@ Partial Module AppConfig
             Case "XtaAao1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.OptionsForm.CustomerSheet, qKnd)
             Case "XtaAao2" : Call SheetHelper.aXta_EdtCB(ScreenRouter.OptionsForm.DocumentTextSheet, qKnd)
             Case "XtaAam1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.MediaForm.DataSheet, qKnd)
-            Case "XtaAar1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.RouteForm.ReportSheet, qKnd)
+            Case "XtaAar1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.RouteForm.RemarksSheet, qKnd)
         End Select
     End Sub
 #End Region

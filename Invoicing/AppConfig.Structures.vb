@@ -321,7 +321,7 @@ Partial Module AppConfig
         Dim qRetFnd1 As String
         Dim nRowF As Integer
         nRowMax = nZzc_AarRowS()                                'mAar     2016/08/09
-        With ScreenRouter.RouteForm.ReportSheet
+        With ScreenRouter.RouteForm.RemarksSheet
             With .ActivePosition
                 nRowF = .Row + 1
                 Select Case nRowF
@@ -343,7 +343,7 @@ Partial Module AppConfig
                 If MessageDialogs.n_Instr(qRetFnd1, Find.FindText1, BillingLoader.Local.bFndFzy, 1) > 0 Then
                     With ScreenRouter.RouteForm
                         ' The cursor goes to column 2, the column that was searched.
-                        Call SheetHelper.aXta_Mve(.ReportSheet, 2, nRow1)
+                        Call SheetHelper.aXta_Mve(.RemarksSheet, 2, nRow1)
                         FindInAarSheet = True
                         Exit Do
                     End With

@@ -177,7 +177,7 @@ Partial Friend Module BillingLoader
 
         With ScreenRouter.RouteForm
             nAarRowS = AppConfig.nZzc_AarRowS()
-            sClpAar = MessageDialogs.q_RplApo(SheetHelper.qXta_Clp(.ReportSheet, 2, 1, 2, nAarRowS, 1))
+            sClpAar = MessageDialogs.q_RplApo(SheetHelper.qXta_Clp(.RemarksSheet, 2, 1, 2, nAarRowS, 1))
         End With
 
         nAamPgeS = AppConfig.CalcPageCount(MessageDialogs.n_Cchg(sAry(14)), MessageDialogs.n_Cchg(sAry(15)))

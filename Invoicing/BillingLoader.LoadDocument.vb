@@ -232,26 +232,26 @@ Partial Module BillingLoader
 
             'テーブル：Aar1：飛伝　レイアウト：Xta=Xta　印字
             With RouteForm
-                .ReportSheet.Redraw = False
+                .RemarksSheet.Redraw = False
                 If IsLoaded = True Then
                     ' Integer division truncates. For example, with nAamRowS 100, nAamMin 20 and
                     ' nAarOneRowS 3, this gives (100 \ 20) * 3 = 15 rows.
-                    .ReportSheet.MaxRows = (o1Max.nAamRowS \ o1Max.nAamMin) * o1Max.nAarOneRowS
+                    .RemarksSheet.MaxRows = (o1Max.nAamRowS \ o1Max.nAamMin) * o1Max.nAarOneRowS
                 End If
 
                 ' Column 2 is cleared first so slips from a previously loaded document do not
                 ' remain below the pasted rows.
-                SheetHelper.aXta_Cls(.ReportSheet, 2, 1, 2, .ReportSheet.MaxRows, False)
+                SheetHelper.aXta_Cls(.RemarksSheet, 2, 1, 2, .RemarksSheet.MaxRows, False)
 
                 If nRowMaxAar > 0 Then
-                    SheetHelper.aXta_SetClpFlx(.ReportSheet, 2, 1, 2, nRowMaxAar, qClpAar, 1, False)
+                    SheetHelper.aXta_SetClpFlx(.RemarksSheet, 2, 1, 2, nRowMaxAar, qClpAar, 1, False)
                 End If
                 Select Case nRowMaxAar
                     ' The same capping applies here, against the sheet's row count.
-                    Case Is >= .ReportSheet.MaxRows : n1ActRowAar = .ReportSheet.MaxRows
+                    Case Is >= .RemarksSheet.MaxRows : n1ActRowAar = .RemarksSheet.MaxRows
                     Case Else : n1ActRowAar = nRowMaxAar + 1
                 End Select
-                .ReportSheet.Redraw = True
+                .RemarksSheet.Redraw = True
             End With 'End RouteForm
             '------------------------------------------------------------
         Catch oEx As Exception

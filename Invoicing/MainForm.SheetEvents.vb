@@ -568,10 +568,10 @@ Partial Public Class MainForm
                 If ScreenRouter.OptionsForm.Visible = True Then ScreenRouter.OptionsForm.Visible = False
                 If ScreenRouter.MediaForm.Visible = True Then ScreenRouter.MediaForm.Visible = False
                 With ScreenRouter.RouteForm
-                    .ReportSheet.Visible = False
+                    .RemarksSheet.Visible = False
                     .Visible = True
-                    .ReportSheet.Visible = True
-                    .ReportSheet.Focus()
+                    .RemarksSheet.Visible = True
+                    .RemarksSheet.Focus()
                 End With
         End Select
         ' AaaKind is written only here, after everything else. It must still hold the screen being

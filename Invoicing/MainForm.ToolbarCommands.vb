@@ -214,13 +214,13 @@ Partial Public Class MainForm
                 With RouteForm
                     Select Case .ActiveControl.Name
                         Case "XtaAar1"
-                            Call aXta_DoEvents(.ReportSheet)
+                            Call aXta_DoEvents(.RemarksSheet)
                             ' This lookup always reads card 2.
                             nGrpS = 2 'カード2
-                            nGrpR = .ReportSheet.ActivePosition.Row + 1
-                            Call ConfigureMaster("aar1", nGrpS, nGrpR, 0, "", qXta_Get(.ReportSheet, nGrpS, nGrpR, 1, False))
+                            nGrpR = .RemarksSheet.ActivePosition.Row + 1
+                            Call ConfigureMaster("aar1", nGrpS, nGrpR, 0, "", qXta_Get(.RemarksSheet, nGrpS, nGrpR, 1, False))
                             If Master.bEnt And Master.Price = 1 Then
-                                Call aXta_SetTxt(.ReportSheet, nGrpS, nGrpR, Master.qSel, 1)
+                                Call aXta_SetTxt(.RemarksSheet, nGrpS, nGrpR, Master.qSel, 1)
                             End If
                             bMas = True '処理完了フラグ
                     End Select

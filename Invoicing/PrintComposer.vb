@@ -2842,7 +2842,7 @@ TXT_RTN:
         nRowS = (nPge - 1) * o1Max.nAarOneRowS + 1                              '開始行
         nRowE = nRowS + o1Max.nAarOneRowS - 1                                   '終了行
 
-        With RouteForm.ReportSheet
+        With RouteForm.RemarksSheet
             For nRow = nRowS To nRowE
                 ' Remarks are read from grid column 2 (0-based 1).
                 .CellPosition = New GrapeCity.Win.ElTabelleSheet.Position(1, nRow - 1)

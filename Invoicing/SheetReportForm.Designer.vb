@@ -23,17 +23,17 @@ Partial Class SheetReportForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(SheetReportForm))
-        Me.ReportSheet = New GrapeCity.Win.ElTabelleSheet.Sheet
-        CType(Me.ReportSheet, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.RemarksSheet = New GrapeCity.Win.ElTabelleSheet.Sheet
+        CType(Me.RemarksSheet, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
-        'ReportSheet
+        'RemarksSheet
         '
-        Me.ReportSheet.Data = CType(resources.GetObject("XtaAar1.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
-        Me.ReportSheet.Location = New System.Drawing.Point(8, 8)
-        Me.ReportSheet.Name = "XtaAar1"
-        Me.ReportSheet.Size = New System.Drawing.Size(800, 248)
-        Me.ReportSheet.TabIndex = 1
+        Me.RemarksSheet.Data = CType(resources.GetObject("XtaAar1.Data"), GrapeCity.Win.ElTabelleSheet.SheetData)
+        Me.RemarksSheet.Location = New System.Drawing.Point(8, 8)
+        Me.RemarksSheet.Name = "XtaAar1"
+        Me.RemarksSheet.Size = New System.Drawing.Size(800, 248)
+        Me.RemarksSheet.TabIndex = 1
         '
         'SheetReportForm
         '
@@ -41,14 +41,14 @@ Partial Class SheetReportForm
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(935, 316)
         Me.ControlBox = False
-        Me.Controls.Add(Me.ReportSheet)
+        Me.Controls.Add(Me.RemarksSheet)
         Me.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Name = "aar1"
-        CType(Me.ReportSheet, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.RemarksSheet, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents ReportSheet As GrapeCity.Win.ElTabelleSheet.Sheet
+    Friend WithEvents RemarksSheet As GrapeCity.Win.ElTabelleSheet.Sheet
 
 End Class

@@ -3,61 +3,61 @@ Option Explicit On
 
 Public Class SheetReportForm
     Private Sub SheetReportForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        With ReportSheet
+        With RemarksSheet
             .Visible = False
             aAar_Prp() : aAar_PgeDsp()
             .Visible = True
         End With
     End Sub
 
-    Private Sub ReportSheet_CellNotify(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles ReportSheet.CellNotify
+    Private Sub ReportSheet_CellNotify(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles RemarksSheet.CellNotify
         Dim wCD2, wBtnSw, wPrtRsv As Boolean
 
-        SheetHelper.aXta_CelNtf(ReportSheet, e, 1, Changed, wCD2, wPrtRsv)
+        SheetHelper.aXta_CelNtf(RemarksSheet, e, 1, Changed, wCD2, wPrtRsv)
         If wCD2 Then
             aAar_Btn(e)
         End If
 
     End Sub
-    Private Sub ReportSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles ReportSheet.ColumnWidthChanged
-        SheetHelper.aXta_ColWid(ReportSheet)
+    Private Sub ReportSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles RemarksSheet.ColumnWidthChanged
+        SheetHelper.aXta_ColWid(RemarksSheet)
     End Sub
 
-    Private Sub ReportSheet_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles ReportSheet.GotFocus
-        SheetHelper.aXta_GotFoc(ReportSheet)
+    Private Sub ReportSheet_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles RemarksSheet.GotFocus
+        SheetHelper.aXta_GotFoc(RemarksSheet)
 
         If n1ActRowAar > 0 Then
             ' Scrolls so the remembered row sits about ten rows below the top. For row 25 the top
             ' row becomes 15, and it is clamped to 1 near the start.
             Dim wR As Integer = n1ActRowAar - 10
             If wR < 1 Then wR = 1
-            ReportSheet.TopLeft = New GrapeCity.Win.ElTabelleSheet.Position(1, wR - 1)
-            SheetHelper.aXta_Mve(ReportSheet, 2, n1ActRowAar)
+            RemarksSheet.TopLeft = New GrapeCity.Win.ElTabelleSheet.Position(1, wR - 1)
+            SheetHelper.aXta_Mve(RemarksSheet, 2, n1ActRowAar)
             ' Cleared so the jump happens only once per stored row.
             n1ActRowAar = 0
         End If
 
     End Sub
 
-    Private Sub ReportSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ReportSheet.KeyDown
+    Private Sub ReportSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles RemarksSheet.KeyDown
         Dim wInvalid As Boolean = False
         Dim wBtnSw As Boolean
 
-        SheetHelper.aXta_KeyDwn(ReportSheet, e, 11, wInvalid, wBtnSw)
+        SheetHelper.aXta_KeyDwn(RemarksSheet, e, 11, wInvalid, wBtnSw)
     End Sub
-    Private Sub ReportSheet_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ReportSheet.KeyPress
+    Private Sub ReportSheet_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles RemarksSheet.KeyPress
 
         Dim wPrtRsv As Boolean = False
 
         SheetHelper.aXta_KeyPrs(e, Changed)
     End Sub
 
-    Private Sub ReportSheet_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ReportSheet.KeyUp
-        SheetHelper.aXta_KeyUpp(ReportSheet, e)
+    Private Sub ReportSheet_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles RemarksSheet.KeyUp
+        SheetHelper.aXta_KeyUpp(RemarksSheet, e)
     End Sub
 
-    Private Sub ReportSheet_LeaveCell(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles ReportSheet.LeaveCell
-        SheetHelper.aXta_LeaveCel(ReportSheet)
+    Private Sub ReportSheet_LeaveCell(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles RemarksSheet.LeaveCell
+        SheetHelper.aXta_LeaveCel(RemarksSheet)
     End Sub
 
 
@@ -74,14 +74,14 @@ Public Class SheetReportForm
         ' passes the current column-2 text to the lookup.
         Master.Price = wX - 2
         If Master.Price = 2 Then
-            wANm = SheetHelper.qXta_Get(ReportSheet, 2, wY, 1, False)
+            wANm = SheetHelper.qXta_Get(RemarksSheet, 2, wY, 1, False)
         End If
         AppConfig.ConfigureMaster("aar1", wX, wY, 0, "", wANm)
         ' A cancelled lookup leaves the row and Changed untouched.
         If Not Master.bEnt Then Exit Sub
 
         If Master.Price = 1 Then
-            SheetHelper.aXta_SetTxt(ReportSheet, 2, wY, Master.qSel, 1)
+            SheetHelper.aXta_SetTxt(RemarksSheet, 2, wY, Master.qSel, 1)
         End If
         Changed = True
 
@@ -94,7 +94,7 @@ Public Class SheetReportForm
         wRow1 = "" : wRow2 = "" : wRow3 = ""
         wCr(1) = EditColorSmoke : wCr(2) = EditColorIvory
 
-        With ReportSheet
+        With RemarksSheet
             wRow = .MaxRows
             wP = 1 : wRow1 = "Ｐ" & wP.ToString & "－" : wPtn = 1
             For wR = 1 To wRow
@@ -112,8 +112,8 @@ Public Class SheetReportForm
                 .CellPosition = New GrapeCity.Win.ElTabelleSheet.Position(1, wR - 1)
                 .CellBackColor = wCr(wPtn)
             Next wR
-            SheetHelper.aXta_SetClpFlx(ReportSheet, 1, 1, 1, wRow, wRow1, 1, False)
-            SheetHelper.aXta_Clr(ReportSheet, 1, -1, Color.Black, Color.Lavender)
+            SheetHelper.aXta_SetClpFlx(RemarksSheet, 1, 1, 1, wRow, wRow1, 1, False)
+            SheetHelper.aXta_Clr(RemarksSheet, 1, -1, Color.Black, Color.Lavender)
         End With
 
     End Sub
@@ -127,11 +127,11 @@ Public Class SheetReportForm
         SheetHelper.o0XtaT.bResizeCol = False
         SheetHelper.o0XtaT.nScrBar = 5
         SheetHelper.o0XtaT.nBdrSty = 2
-        SheetHelper.aXta_Ini(ReportSheet)
-        SheetHelper.aXta_FmtTxt(ReportSheet, 2, -1, True, 100, False)
-        SheetHelper.aXta_RowClr(ReportSheet, EditColorSmoke, EditColorIvory)
+        SheetHelper.aXta_Ini(RemarksSheet)
+        SheetHelper.aXta_FmtTxt(RemarksSheet, 2, -1, True, 100, False)
+        SheetHelper.aXta_RowClr(RemarksSheet, EditColorSmoke, EditColorIvory)
 
-        With ReportSheet
+        With RemarksSheet
             .Dock = DockStyle.Fill
         End With
     End Sub

@@ -366,7 +366,7 @@ Public Class DocumentTests
         For Each s In {(oMf.ScreenFormatMenuItem, CType(ScreenRouter.FilterForm, Form), ScreenRouter.FilterForm.GeneralSheet, 1),
                        (oMf.ScreenCoverMenuItem, CType(ScreenRouter.OptionsForm, Form), ScreenRouter.OptionsForm.CustomerSheet, 1),
                        (oMf.ScreenDetailMenuItem, CType(ScreenRouter.MediaForm, Form), ScreenRouter.MediaForm.DataSheet, 3),
-                       (oMf.ScreenRemarksMenuItem, CType(ScreenRouter.RouteForm, Form), ScreenRouter.RouteForm.ReportSheet, 2)}
+                       (oMf.ScreenRemarksMenuItem, CType(ScreenRouter.RouteForm, Form), ScreenRouter.RouteForm.RemarksSheet, 2)}
             Dim oXta = s.Item3, c = s.Item4
             Dim Cell = Function(r As Integer) SheetHelper.qXta_Get(oXta, c, r, 1, False)
             s.Item1.PerformClick()

@@ -203,7 +203,7 @@ Public Class EditingTests
         Dim oMf = OpenDetail()
         oMf.ScreenRemarksMenuItem.PerformClick()                                  '備考入力
         Application.DoEvents()
-        Dim oAar = ScreenRouter.RouteForm.ReportSheet
+        Dim oAar = ScreenRouter.RouteForm.RemarksSheet
         Dim nRowS = AppConfig.o1Max.nAarOneRowS
         SheetHelper.aXta_SetTxt(oAar, 2, 1, "備考１", 1) : SheetHelper.aXta_SetTxt(oAar, 2, 2, "備考２", 1)
         SheetHelper.aXta_SetTxt(oAar, 2, nRowS + 1, "", 1) : SheetHelper.aXta_SetTxt(oAar, 2, nRowS + 2, "古い", 1)

@@ -365,7 +365,7 @@ Public Class MasterTests
         SheetHelper.aXta_Mve(oAao.DocumentTextSheet, 1, 4)
         Picks(2112, oAao.DocumentTextSheet, 1, 4, Sub() oMf.MasterCallToolButton.PerformClick())  'マ呼
         oMf.ScreenRemarksMenuItem.PerformClick() : Application.DoEvents()          '備考入力
-        Dim oAar = ScreenRouter.RouteForm.ReportSheet
+        Dim oAar = ScreenRouter.RouteForm.RemarksSheet
         Picks(4002, oAar, 2, 2, Sub() Press(oAar, 3, 2))
         ScreenRouter.RouteForm.ActiveControl = oAar
         SheetHelper.aXta_Mve(oAar, 2, 3)
