@@ -26,11 +26,11 @@ Partial Class PrintOptionsForm
         Me.OptionsPanel = New GrapeCity.Win.Containers.GcContainer()
         Me.HelpButton = New System.Windows.Forms.Button()
         Me.PdfButton = New System.Windows.Forms.Button()
-        Me.HighlightLabel3 = New System.Windows.Forms.Label()
+        Me.PdfHighlightLabel = New System.Windows.Forms.Label()
         Me.PreviewButton = New System.Windows.Forms.Button()
-        Me.HighlightLabel2 = New System.Windows.Forms.Label()
+        Me.PreviewHighlightLabel = New System.Windows.Forms.Label()
         Me.BtnPrt1 = New System.Windows.Forms.Button()
-        Me.HighlightLabel1 = New System.Windows.Forms.Label()
+        Me.PrintHighlightLabel = New System.Windows.Forms.Label()
         Me.BtnEsc1 = New System.Windows.Forms.Button()
         Me.XtaNum1 = New GrapeCity.Win.ElTabelleSheet.Sheet()
         Me.KindSheet = New GrapeCity.Win.ElTabelleSheet.Sheet()
@@ -46,11 +46,11 @@ Partial Class PrintOptionsForm
         Me.OptionsPanel.Controls.Add(Me.PageRangeCheckBox)
         Me.OptionsPanel.Controls.Add(Me.HelpButton)
         Me.OptionsPanel.Controls.Add(Me.PdfButton)
-        Me.OptionsPanel.Controls.Add(Me.HighlightLabel3)
+        Me.OptionsPanel.Controls.Add(Me.PdfHighlightLabel)
         Me.OptionsPanel.Controls.Add(Me.PreviewButton)
-        Me.OptionsPanel.Controls.Add(Me.HighlightLabel2)
+        Me.OptionsPanel.Controls.Add(Me.PreviewHighlightLabel)
         Me.OptionsPanel.Controls.Add(Me.BtnPrt1)
-        Me.OptionsPanel.Controls.Add(Me.HighlightLabel1)
+        Me.OptionsPanel.Controls.Add(Me.PrintHighlightLabel)
         Me.OptionsPanel.Controls.Add(Me.BtnEsc1)
         Me.OptionsPanel.Controls.Add(Me.XtaNum1)
         Me.OptionsPanel.Controls.Add(Me.KindSheet)
@@ -86,14 +86,14 @@ Partial Class PrintOptionsForm
         Me.PdfButton.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.PdfButton.UseVisualStyleBackColor = True
         '
-        'HighlightLabel3
+        'PdfHighlightLabel
         '
-        Me.HighlightLabel3.BackColor = System.Drawing.Color.Maroon
-        Me.HighlightLabel3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.HighlightLabel3.Location = New System.Drawing.Point(220, 316)
-        Me.HighlightLabel3.Name = "HighlightLabel3"
-        Me.HighlightLabel3.Size = New System.Drawing.Size(136, 48)
-        Me.HighlightLabel3.TabIndex = 13
+        Me.PdfHighlightLabel.BackColor = System.Drawing.Color.Maroon
+        Me.PdfHighlightLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.PdfHighlightLabel.Location = New System.Drawing.Point(220, 316)
+        Me.PdfHighlightLabel.Name = "HighlightLabel3"
+        Me.PdfHighlightLabel.Size = New System.Drawing.Size(136, 48)
+        Me.PdfHighlightLabel.TabIndex = 13
         '
         'PreviewButton
         '
@@ -108,14 +108,14 @@ Partial Class PrintOptionsForm
         Me.PreviewButton.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.PreviewButton.UseVisualStyleBackColor = True
         '
-        'HighlightLabel2
+        'PreviewHighlightLabel
         '
-        Me.HighlightLabel2.BackColor = System.Drawing.Color.Maroon
-        Me.HighlightLabel2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.HighlightLabel2.Location = New System.Drawing.Point(356, 244)
-        Me.HighlightLabel2.Name = "HighlightLabel2"
-        Me.HighlightLabel2.Size = New System.Drawing.Size(120, 56)
-        Me.HighlightLabel2.TabIndex = 11
+        Me.PreviewHighlightLabel.BackColor = System.Drawing.Color.Maroon
+        Me.PreviewHighlightLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.PreviewHighlightLabel.Location = New System.Drawing.Point(356, 244)
+        Me.PreviewHighlightLabel.Name = "HighlightLabel2"
+        Me.PreviewHighlightLabel.Size = New System.Drawing.Size(120, 56)
+        Me.PreviewHighlightLabel.TabIndex = 11
         '
         'BtnPrt1
         '
@@ -130,14 +130,14 @@ Partial Class PrintOptionsForm
         Me.BtnPrt1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.BtnPrt1.UseVisualStyleBackColor = True
         '
-        'HighlightLabel1
+        'PrintHighlightLabel
         '
-        Me.HighlightLabel1.BackColor = System.Drawing.Color.Maroon
-        Me.HighlightLabel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.HighlightLabel1.Location = New System.Drawing.Point(356, 188)
-        Me.HighlightLabel1.Name = "HighlightLabel1"
-        Me.HighlightLabel1.Size = New System.Drawing.Size(120, 56)
-        Me.HighlightLabel1.TabIndex = 10
+        Me.PrintHighlightLabel.BackColor = System.Drawing.Color.Maroon
+        Me.PrintHighlightLabel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.PrintHighlightLabel.Location = New System.Drawing.Point(356, 188)
+        Me.PrintHighlightLabel.Name = "HighlightLabel1"
+        Me.PrintHighlightLabel.Size = New System.Drawing.Size(120, 56)
+        Me.PrintHighlightLabel.TabIndex = 10
         '
         'BtnEsc1
         '
@@ -222,9 +222,9 @@ Partial Class PrintOptionsForm
     Friend WithEvents BtnPrt1 As System.Windows.Forms.Button
     Friend WithEvents PreviewButton As System.Windows.Forms.Button
     Friend WithEvents BtnEsc1 As System.Windows.Forms.Button
-    Friend WithEvents HighlightLabel1 As System.Windows.Forms.Label
-    Friend WithEvents HighlightLabel2 As System.Windows.Forms.Label
-    Friend WithEvents HighlightLabel3 As System.Windows.Forms.Label
+    Friend WithEvents PrintHighlightLabel As System.Windows.Forms.Label
+    Friend WithEvents PreviewHighlightLabel As System.Windows.Forms.Label
+    Friend WithEvents PdfHighlightLabel As System.Windows.Forms.Label
     Friend WithEvents PdfButton As System.Windows.Forms.Button
     Friend WithEvents HelpButton As System.Windows.Forms.Button
     Friend WithEvents PageRangeCheckBox As System.Windows.Forms.CheckBox

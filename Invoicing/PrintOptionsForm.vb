@@ -137,7 +137,7 @@ Public Class PrintOptionsForm
         '②
         If AppConfig.Features.bPdf = False Then
             ' The highlight label is hidden with the PDF button, so no empty frame is left.
-            PdfButton.Visible = False : HighlightLabel3.Visible = False
+            PdfButton.Visible = False : PdfHighlightLabel.Visible = False
         End If
 
     End Sub
@@ -328,12 +328,12 @@ Public Class PrintOptionsForm
         Select Case PrintComposer.Settings.nKndFlw
             Case 11
                 '印刷用
-                HighlightLabel2.Visible = False : HighlightLabel3.Visible = False
+                PreviewHighlightLabel.Visible = False : PdfHighlightLabel.Visible = False
             Case 12
                 'プレビュー用
-                HighlightLabel1.Visible = False : HighlightLabel3.Visible = False
+                PrintHighlightLabel.Visible = False : PdfHighlightLabel.Visible = False
             Case 13
-                HighlightLabel1.Visible = False : HighlightLabel2.Visible = False
+                PrintHighlightLabel.Visible = False : PreviewHighlightLabel.Visible = False
         End Select
 
     End Sub
