@@ -50,7 +50,7 @@ Partial Class StartupForm
         Me.TitlePicture = New System.Windows.Forms.PictureBox()
         Me.TitleLabel = New GrapeCity.Win.Buttons.GcLabel()
         Me.StatusLabel = New GrapeCity.Win.Buttons.GcLabel()
-        Me.UpdateFrame = New GrapeCity.Win.Buttons.GcLabel()
+        Me.ToolsFrame = New GrapeCity.Win.Buttons.GcLabel()
         Me.BtnUpd1 = New System.Windows.Forms.Button()
         Me.MainContainer.SuspendLayout()
         CType(Me.PicExp1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -87,7 +87,7 @@ Partial Class StartupForm
         Me.MainContainer.Controls.Add(Me.TitlePicture)
         Me.MainContainer.Controls.Add(Me.TitleLabel)
         Me.MainContainer.Controls.Add(Me.StatusLabel)
-        Me.MainContainer.Controls.Add(Me.UpdateFrame)
+        Me.MainContainer.Controls.Add(Me.ToolsFrame)
         Me.MainContainer.GradientEffect = New GrapeCity.Win.Common.GradientEffect(CType(7, GrapeCity.Win.Common.GradientStyle), GrapeCity.Win.Common.GradientDirection.Downwards, System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
         Me.MainContainer.Location = New System.Drawing.Point(8, 8)
         Me.MainContainer.Name = "MainContainer"
@@ -415,13 +415,13 @@ Partial Class StartupForm
         Me.StatusLabel.TextHAlign = GrapeCity.Win.Common.TextHAlign.Right
         Me.StatusLabel.TextVAlign = GrapeCity.Win.Common.TextVAlign.Middle
         '
-        'UpdateFrame
+        'ToolsFrame
         '
-        Me.UpdateFrame.GradientEffect = New GrapeCity.Win.Common.GradientEffect(GrapeCity.Win.Common.GradientStyle.[Default], CType(1, GrapeCity.Win.Common.GradientDirection), System.Drawing.Color.Lavender, System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
-        Me.UpdateFrame.Location = New System.Drawing.Point(16, 400)
-        Me.UpdateFrame.Name = "UpdateFrame"
-        Me.UpdateFrame.Size = New System.Drawing.Size(680, 56)
-        Me.UpdateFrame.TabIndex = 36
+        Me.ToolsFrame.GradientEffect = New GrapeCity.Win.Common.GradientEffect(GrapeCity.Win.Common.GradientStyle.[Default], CType(1, GrapeCity.Win.Common.GradientDirection), System.Drawing.Color.Lavender, System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer)))
+        Me.ToolsFrame.Location = New System.Drawing.Point(16, 400)
+        Me.ToolsFrame.Name = "UpdateFrame"
+        Me.ToolsFrame.Size = New System.Drawing.Size(680, 56)
+        Me.ToolsFrame.TabIndex = 36
         '
         'BtnUpd1
         '
@@ -471,7 +471,7 @@ Partial Class StartupForm
     Friend WithEvents BtnVer1 As System.Windows.Forms.Button
     Friend WithEvents MaintenanceFrame As GrapeCity.Win.Buttons.GcLabel
     Friend WithEvents BtnSit1 As System.Windows.Forms.Button
-    Friend WithEvents UpdateFrame As GrapeCity.Win.Buttons.GcLabel
+    Friend WithEvents ToolsFrame As GrapeCity.Win.Buttons.GcLabel
     Friend WithEvents BtnRes1 As System.Windows.Forms.Button
     Friend WithEvents BtnBak1 As System.Windows.Forms.Button
     Friend WithEvents BtnPak1 As System.Windows.Forms.Button
