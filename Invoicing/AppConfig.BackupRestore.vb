@@ -20,7 +20,7 @@ Partial Module AppConfig
 
         nRowS = o1Max.nAarOneRowS
 
-        With ScreenRouter.RouteForm
+        With ScreenRouter.RemarksForm
 
             SheetHelper.aXta_Now(.RemarksSheet, 0, nRowN)
 
@@ -619,7 +619,7 @@ RtyD:
         Dim s1 As String = ""
         Dim q1 As String = ""
 
-        q1 = SheetHelper.qXta_Get(ScreenRouter.OptionsForm.CustomerSheet, 1, 11, 1, False)
+        q1 = SheetHelper.qXta_Get(ScreenRouter.CoverForm.CustomerSheet, 1, 11, 1, False)
 
         Select Case q1
             Case ""

@@ -37,7 +37,7 @@ Partial Module AppConfig
 		'	処理の初期設定をする
 		'--------------------------------------------------------------------------------
 		'---------------------------------------------------------------------
-		With ScreenRouter.FilterForm
+		With ScreenRouter.FormatForm
 			'** 消費税計算、値引き消費税計算の有無をセットする
 			bTax = SheetHelper.bXta_Get(.GeneralSheet, 1, 16)
 			bDiscountTax = SheetHelper.bXta_Get(.GeneralSheet, 1, 17)
@@ -47,7 +47,7 @@ Partial Module AppConfig
 		nRowCount = nZzc_AamRowS(False)									' 明細行数の取得
 
 		'--------------------------------------------------------------------------------
-		With ScreenRouter.MediaForm
+		With ScreenRouter.DetailForm
 			.DataSheet.KeyAction(KeyAction.Up)
 
 			For nRow = 1 To nRowCount
@@ -223,7 +223,7 @@ Partial Module AppConfig
 		'--------------------------------------------------------------------------------
 		'	カーソル行にある郵便番号や住所のデータを取得する
 		'--------------------------------------------------------------------------------
-		With ScreenRouter.OptionsForm												' (DBLクリック該当入力行)
+		With ScreenRouter.CoverForm												' (DBLクリック該当入力行)
 			sKey = SheetHelper.qXta_Get(.CustomerSheet, 1, nSrcCol, 1, False)
 
 			sKey = sKey.Trim
@@ -276,7 +276,7 @@ Partial Module AppConfig
 				Exit Sub
 
 			Case 1								'** 適合ファイル１件
-				With ScreenRouter.OptionsForm
+				With ScreenRouter.CoverForm
 					Select Case nKnd
 						Case 2
 							' In address-to-postcode conversion, only the leftmost 8 characters of
@@ -303,7 +303,7 @@ Partial Module AppConfig
 					Exit Sub
 				End If
 
-				With ScreenRouter.OptionsForm
+				With ScreenRouter.CoverForm
 					Select Case nKnd
 						Case 2
 							SheetHelper.aXta_SetTxt(.CustomerSheet, 1, nDstCol, MessageDialogs.q_StrLft(Selection.SelectionText, 8, 0), 1)
@@ -330,7 +330,7 @@ Partial Module AppConfig
 		'--------------------------------------------------------------------------------
 		Select Case nGrp
 			Case o1App.nGrpNow
-				nRows = ScreenRouter.SearchForm.DataSheet.MaxRows
+				nRows = ScreenRouter.ListForm.DataSheet.MaxRows
 			Case Else
 				If (BillingLoader.ReadData("aas", nGrp, False, nRows, "") = False) Then GoTo AstEnd
 		End Select
@@ -612,7 +612,7 @@ zstEnd:
 
 		Dim sSrcFiles(2) As String
 
-		With ScreenRouter.SearchForm
+		With ScreenRouter.ListForm
 			'------------------------------------------------
 			nRow = .DataSheet.ActivePosition.Row + 1
 			sSrcFiles(1) = SheetHelper.qXta_Idz(.DataSheet, nRow)
@@ -707,7 +707,7 @@ zstEnd:
 		Select Case nDstGrp
 			Case o1App.nGrpNow
 				'------------------------------------------------------------------------------
-				With ScreenRouter.SearchForm.DataSheet
+				With ScreenRouter.ListForm.DataSheet
 					' Redraw stays off while the row is added and filled, and is turned back on
 					' after the navigation display has been updated.
 					.Redraw = False
@@ -717,7 +717,7 @@ zstEnd:
 					.MaxRows += 1
 					nNewRow = .MaxRows
 
-					SheetHelper.aXta_SetClpFlx(ScreenRouter.SearchForm.DataSheet, 3, nNewRow, 23, nNewRow, sNewFiles(1), 1, False)		' ページファイル名
+					SheetHelper.aXta_SetClpFlx(ScreenRouter.ListForm.DataSheet, 3, nNewRow, 23, nNewRow, sNewFiles(1), 1, False)		' ページファイル名
 					'------------------------------------------------------------------------------
 					aZzc_NavDsp()
 					.Redraw = True
@@ -748,7 +748,7 @@ AusEnd:
 		ReDim nDelRows(2)
 		ReDim sDelFiles(2)
 
-		With ScreenRouter.SearchForm
+		With ScreenRouter.ListForm
 			'------------------------------------
 			nRow = .DataSheet.ActivePosition.Row + 1
 			nDelRows(1) = nRow
@@ -784,7 +784,7 @@ AusEnd:
 		aZzc_Msg(False, "しばらくお待ちください…")
 
 		'------------------------------------------------------------------------------
-		If (ScreenRouter.SearchForm.DataSheet.MaxRows = 0) Then
+		If (ScreenRouter.ListForm.DataSheet.MaxRows = 0) Then
 			If (CreateEmptyDocument() = False) Then
 				MessageDialogs.q0Msg = "ファイルエラーのため処理できません。" & vbCrLf & vbCrLf & _
 								"ファイルの安全のために、一度『見積番 6.0』を強制終了します。" & vbCrLf & vbCrLf & _
@@ -824,7 +824,7 @@ AumEnd:
 
 		Dim sSrcFiles(2) As String
 
-		With ScreenRouter.SearchForm
+		With ScreenRouter.ListForm
 			'------------------------------------------------
 			nRow = .DataSheet.ActivePosition.Row + 1
 			sSrcFiles(1) = SheetHelper.qXta_Idz(.DataSheet, nRow)
@@ -929,7 +929,7 @@ AvsEnd:
 		Dim sSrcText As String = ""		'** 指定コピー元文字
 
 		'--------------------------------------------------------------------------------
-		If (ScreenRouter.SearchForm.DataSheet.MaxRows >= o1Max.nAasRowS) Then
+		If (ScreenRouter.ListForm.DataSheet.MaxRows >= o1Max.nAasRowS) Then
 			MessageDialogs.q0Msg = "１グループ保存数（" & VB.Format(o1Max.nAasRowS, "###,###,##0") & "）をこえるため、これ以上新規作成できません。"
 			MessageDialogs.q0Ttl = "■ １グループ保存数オーバー ■"
 
@@ -955,15 +955,15 @@ AvsEnd:
 		'------------------------------------
 		' 新規作成書類行を挿入する
 		'------------------------------------
-		With ScreenRouter.SearchForm.DataSheet
+		With ScreenRouter.ListForm.DataSheet
 			.Redraw = False
 			'---------------------
 			.MaxRows += 1
 			nNewRow = .MaxRows
 
-			SheetHelper.aXta_SetClpFlx(ScreenRouter.SearchForm.DataSheet, 3, nNewRow, 23, nNewRow, sNewFile, 1, False)		' ページファイル名
+			SheetHelper.aXta_SetClpFlx(ScreenRouter.ListForm.DataSheet, 3, nNewRow, 23, nNewRow, sNewFile, 1, False)		' ページファイル名
 			' Moves the cursor to the new row so it becomes the current document.
-			SheetHelper.aXta_Mve(ScreenRouter.SearchForm.DataSheet, 3, nNewRow)
+			SheetHelper.aXta_Mve(ScreenRouter.ListForm.DataSheet, 3, nNewRow)
 
 			'------------------------------------------------------------------------------
 			aZzc_NavDsp()

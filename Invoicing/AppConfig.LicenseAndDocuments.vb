@@ -131,7 +131,7 @@ Bye_1:
 Bye_1:
     End Function
     Public Function LoadGroupDocuments() As Boolean
-        'OUT: SearchForm.DataSheet
+        'OUT: ListForm.DataSheet
         LoadGroupDocuments = False
 
         aZzc_Msg(True, "しばらくお待ちください…")
@@ -139,7 +139,7 @@ Bye_1:
         If BillingLoader.LoadFile("aas", "") = False Then GoTo Bye_1
 
         ' A group must never show an empty list, so one new document is created for it.
-        If ScreenRouter.SearchForm.DataSheet.MaxRows = 0 Then
+        If ScreenRouter.ListForm.DataSheet.MaxRows = 0 Then
             If CreateEmptyDocument() = False Then GoTo Bye_1
         End If
 
@@ -287,7 +287,7 @@ Bye_1:
         End Select
 
         aZzc_Msg(True, "しばらくお待ちください…")
-        Dim XtaAas1 As GrapeCity.Win.ElTabelleSheet.Sheet = ScreenRouter.SearchForm.DataSheet
+        Dim XtaAas1 As GrapeCity.Win.ElTabelleSheet.Sheet = ScreenRouter.ListForm.DataSheet
 
         For i = 1 To nRow
             ' Column 23 of each picked row holds the key passed to CopyOrMoveFiles. Position is
@@ -306,14 +306,14 @@ Bye_1:
             ' Only a copy into the current group changes the visible list. New rows go below the
             ' old last row: 10 rows plus 3 copies fill rows 11 to 13 from iRet(1..3).
             Case o1App.nGrpNow
-                With ScreenRouter.SearchForm.DataSheet
+                With ScreenRouter.ListForm.DataSheet
                     ' Redraw stays off while rows are added and is turned back on after
                     ' aZzc_NavDsp.
                     .Redraw = False
                     nLastPre = .MaxRows 'MaxRows表示行数+非表示スキップ行数
                     .MaxRows += nRow    'MaxRows表示行数+非表示スキップ行数+選択行数
                     For i = 1 To nRow
-                        Call SheetHelper.aXta_SetClpFlx(ScreenRouter.SearchForm.DataSheet, 3, nLastPre + i, 23, nLastPre + i, iRet(i), 1, False)
+                        Call SheetHelper.aXta_SetClpFlx(ScreenRouter.ListForm.DataSheet, 3, nLastPre + i, 23, nLastPre + i, iRet(i), 1, False)
                     Next i
 
                     aZzc_NavDsp()
@@ -357,7 +357,7 @@ Bye_1:
         If MessageDialogs.n_MsgBox(2, MessageDialogs.q0Msg, MessageDialogs.q0Ttl, 30, True) <> 1 Then bZzc_FlxDel = True : GoTo Bye_1
 
         aZzc_Msg(True, "しばらくお待ちください…")
-        Dim XtaAas1 As GrapeCity.Win.ElTabelleSheet.Sheet = ScreenRouter.SearchForm.DataSheet
+        Dim XtaAas1 As GrapeCity.Win.ElTabelleSheet.Sheet = ScreenRouter.ListForm.DataSheet
 
         For i = 1 To nRow
             ' nLnkA keeps the same row order as the keys in c. aZzc_FilDel removes the sheet rows
@@ -381,7 +381,7 @@ Bye_1:
 
         ' Deleting every row would leave the group empty, so a new document is created. If that
         ' fails, StartForm is closed.
-        If ScreenRouter.SearchForm.DataSheet.MaxRows = 0 Then
+        If ScreenRouter.ListForm.DataSheet.MaxRows = 0 Then
             '一覧が空の際は処理後にCreateEmptyDocument()コール
             If CreateEmptyDocument() = False Then
                 MessageDialogs.q0Msg = "ファイルエラーのため処理できません。" & vbCrLf _
@@ -473,7 +473,7 @@ Bye_1:
 
         aZzc_Msg(True, "しばらくお待ちください…")
 
-        Dim XtaAas1 As GrapeCity.Win.ElTabelleSheet.Sheet = ScreenRouter.SearchForm.DataSheet
+        Dim XtaAas1 As GrapeCity.Win.ElTabelleSheet.Sheet = ScreenRouter.ListForm.DataSheet
 
         For i = 1 To nRow
             XtaAas1.CellPosition = New Position(23 - 1, MessageDialogs.n0LnkA(i) - 1)
@@ -629,9 +629,9 @@ Bye_1:
 
         MapPropertyCode = 0
 
-        ' Reads column 2 of row nRow in the MediaForm sheet. The first match wins, and entry 7 is
+        ' Reads column 2 of row nRow in the DetailForm sheet. The first match wins, and entry 7 is
         ' never tested, so its text and any unmatched text both map to 1.
-        Select Case SheetHelper.qXta_Get(ScreenRouter.MediaForm.DataSheet, 2, nRow, 1, False) 'Col再2
+        Select Case SheetHelper.qXta_Get(ScreenRouter.DetailForm.DataSheet, 2, nRow, 1, False) 'Col再2
             Case AppStartup.AamPropTexts(2)   'nVal再2
                 MapPropertyCode = 2 'nCol再2
             Case AppStartup.AamPropTexts(3)   'nVal再3
@@ -658,9 +658,9 @@ Bye_1:
         Dim iRowFr As Integer = 0
         Dim iRowTo As Integer = 0
 
-        Call SheetHelper.aXta_DoEvents(ScreenRouter.MediaForm.DataSheet)
+        Call SheetHelper.aXta_DoEvents(ScreenRouter.DetailForm.DataSheet)
 
-        Dim XtaAam1 As GrapeCity.Win.ElTabelleSheet.Sheet = ScreenRouter.MediaForm.DataSheet
+        Dim XtaAam1 As GrapeCity.Win.ElTabelleSheet.Sheet = ScreenRouter.DetailForm.DataSheet
 
         'データの最終行取得
         Select Case bRowLast

@@ -39,7 +39,7 @@ Partial Module AppConfig
         'クリップボードの文字列を退避
         If BillingLoader.Master.Price = 2 Then
 
-            With ScreenRouter.MediaForm
+            With ScreenRouter.DetailForm
                 ' On cancel, the current row is saved as clipboard text before ConfigureMaster
                 ' runs, so it can be put back.
                 qClpCopAll = .DataSheet.qXta_Clp(2, nRow, 16, nRow, 1)
@@ -48,7 +48,7 @@ Partial Module AppConfig
         End If
 
         'クリップボードにデータをコピー
-        With ScreenRouter.MediaForm
+        With ScreenRouter.DetailForm
             qClpPst = .DataSheet.qXta_Get(2, nRow, 1, False)
         End With
 
@@ -84,7 +84,7 @@ Partial Module AppConfig
                 ' rows instead of overwriting the rows that follow.
                 aZzc_AamRowIns2(nKnd, nRow, BillingLoader.Master.ZSelStart - 1, False)
 
-                With ScreenRouter.MediaForm
+                With ScreenRouter.DetailForm
                     .DataSheet.Redraw = False '再描画OFF
                     .DataSheet.aXta_SetClpFlx(2, nRow, 16, nRow + BillingLoader.Master.ZSelStart - 1 _
                                                    , BillingLoader.Master.qSel, 1 _
@@ -96,7 +96,7 @@ Partial Module AppConfig
             Else
 
                 '各社固有処理(共通処理)
-                With ScreenRouter.MediaForm
+                With ScreenRouter.DetailForm
 
                     .DataSheet.aXta_SetClpFlx(2, nRow, 16, nRow, BillingLoader.Master.qSel, 1, True)
                     CalculateRowAmounts(True, True, .DataSheet.ActivePosition.Row + 1, True)
@@ -140,7 +140,7 @@ aZzc_MasAam_Exit:
         '取消処理時にクリップボードの文字列を退避
         If BillingLoader.Master.Price = 2 Then
 
-            With ScreenRouter.OptionsForm
+            With ScreenRouter.CoverForm
                 nRowMax = .CustomerSheet.MaxRows
                 For nRow2 = 1 To nRowMax
                     qClpPst = qClpPst & .CustomerSheet.qXta_Get(1, nRow2, 1, False) & vbTab
@@ -162,7 +162,7 @@ aZzc_MasAam_Exit:
             '登録処理時
             MessageDialogs.a_ClpAryCol(BillingLoader.Master.qSel, nCol, qClpTxt)
 
-            With ScreenRouter.OptionsForm
+            With ScreenRouter.CoverForm
                 .CustomerSheet.Redraw = False '再描画OFF
                 nRowMax = .CustomerSheet.MaxRows
                 ' No more values are written than the sheet has rows. qClpTxt is read from index
@@ -273,7 +273,7 @@ aZzc_MasAao_Exit:
         Dim nRowMax As Integer
         Dim qNav As String = ""
 
-        With ScreenRouter.SearchForm.DataSheet
+        With ScreenRouter.ListForm.DataSheet
             nRow = .ActivePosition.Row + 1
             nRowMax = .MaxRows
         End With
@@ -307,7 +307,7 @@ aZzc_MasAao_Exit:
         '============================
         '= 移動先行位置を具体化する =
         '============================
-        With ScreenRouter.SearchForm.DataSheet
+        With ScreenRouter.ListForm.DataSheet
             nRow = .ActivePosition.Row + 1
             nCol = .ActivePosition.Column + 1
             nRowMax = .MaxRows
@@ -350,7 +350,7 @@ aZzc_MasAao_Exit:
         ' the destination below.
         b0Dmy = BillingLoader.ProcessUnique(3, "aax", 0)
 
-        With ScreenRouter.SearchForm
+        With ScreenRouter.ListForm
 
             '一覧選択画面の移動位置(No.)を更新
             .DataSheet.aXta_Mve(nCol, nRowDst)
@@ -410,7 +410,7 @@ aZzc_NavMov_End:
 
         aZzc_Msg(True, "ファイル処理中です・・・") '020
 
-        With ScreenRouter.OptionsForm
+        With ScreenRouter.CoverForm
 
             ' The number currently in the No. cell is the starting value passed to the search.
             qNbr = .CustomerSheet.qXta_Get(1, 1, 1, False)
@@ -426,7 +426,7 @@ aZzc_NavMov_End:
         ' If no number could be derived, the configured initial number is used.
         If qNbr = "" Then qNbr = BillingLoader.Local.NbxIniPath
 
-        With ScreenRouter.OptionsForm
+        With ScreenRouter.CoverForm
             .CustomerSheet.aXta_SetTxt(1, 1, qNbr, 1)
             .CustomerSheet.aXta_Mve(1, 1)
         End With
@@ -534,7 +534,7 @@ aZzc_Nbx_Exit:
                 Loop
 
                 ' The saved path goes into the attachment box so the mailer can pick it up.
-                ScreenRouter.OptionsForm.PdfAttachmentBox.Text = qDio
+                ScreenRouter.CoverForm.PdfAttachmentBox.Text = qDio
 
                 q0Msg = "処理を終了いたしました。"
                 q0Ttl = "■ ＰＤＦ出力 ■"
@@ -674,14 +674,14 @@ aZzc_Rfl_Exit:
                     Case Else
                         nRow = o1Max.nAamRowS
                 End Select
-                With ScreenRouter.MediaForm
+                With ScreenRouter.DetailForm
                     .DataSheet.aXta_Mve(3, nRow)
                 End With
             Case "aar"
 
                 nRowNow = nZzc_AarRowS()
 
-                With ScreenRouter.RouteForm
+                With ScreenRouter.RemarksForm
                     nRow = .RemarksSheet.MaxRows
                     Select Case nRowNow
                         Case Is < nRow
@@ -796,7 +796,7 @@ aZzc_SelGrp_End:
 
         Dim nHable As Integer = 0
 
-        With ScreenRouter.FilterForm
+        With ScreenRouter.FormatForm
             nHable = .DetailSheet.nXta_Cbo(4, 9) - 1                '倍率
             bCal = .DetailSheet.bXta_Get(5, 9)                      '定率計算区分
         End With
@@ -806,10 +806,10 @@ aZzc_SelGrp_End:
 
             Case 11 '通常の明細行(個別マスタの定率作業区分の単価)
 
-                With ScreenRouter.MediaForm.DataSheet
+                With ScreenRouter.DetailForm.DataSheet
                     .Redraw = False '再描画OFF
                     nRowNow = .ActivePosition.Row + 1
-                    With ScreenRouter.MediaForm
+                    With ScreenRouter.DetailForm
                         ' Kind 11 writes the entered value unchanged into column 7 of the active
                         ' row.
                         .DataSheet.aXta_SetNum(7, nRowNow, TankTable.jNum.ToString())
@@ -832,7 +832,7 @@ aZzc_SelGrp_End:
         End Select
 
         '対象行検索
-        With ScreenRouter.MediaForm.DataSheet
+        With ScreenRouter.DetailForm.DataSheet
             .Redraw = False '再描画OFF
             nRowMax = nZzc_AamRowS(False)
             For nRow = 1 To nRowMax
@@ -845,7 +845,7 @@ aZzc_SelGrp_End:
                         ' The base column value is scaled by the entered percentage. A base of
                         ' 2000 at 80 writes 1600 into column 7.
                         jTnk = jTnk * TankTable.jNum / 100
-                        With ScreenRouter.MediaForm
+                        With ScreenRouter.DetailForm
                             .DataSheet.aXta_SetNum(7, nRow, jTnk.ToString())
                         End With
                     End If

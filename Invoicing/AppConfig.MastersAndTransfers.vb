@@ -7,7 +7,7 @@ Imports Invoicing.MessageDialogs
 Partial Module AppConfig
 
     ''' <summary>
-    ''' Returns the 1-based row of the lowest row in RouteForm.RemarksSheet whose second column has
+    ''' Returns the 1-based row of the lowest row in RemarksForm.RemarksSheet whose second column has
     ''' text, or 0 when that column is empty in every row.
     ''' </summary>
     Public Function nZzc_AarRowS() As Integer
@@ -16,7 +16,7 @@ Partial Module AppConfig
         Dim n As Integer = 0
         Dim o As Integer = 0
 
-        With RouteForm
+        With RemarksForm
             aXta_DoEvents(.RemarksSheet)
             With .RemarksSheet
 
@@ -186,7 +186,7 @@ Partial Module AppConfig
         ' 1.
         Dim nColS As Integer = o1Max.nAamRowS
 
-        With MediaForm.DataSheet
+        With DetailForm.DataSheet
 
             .MaxRows = 0
             .MaxRows = nColS
@@ -259,7 +259,7 @@ Partial Module AppConfig
         Dim nRow As Integer = 0
         Dim qChr As String = ""
 
-        With FilterForm
+        With FormatForm
             nLinPge1 = nXta_Get(.GeneralSheet, 1, 14)    '一頁明細行数（最初）
             nLinPge2 = nXta_Get(.GeneralSheet, 1, 15)    '一頁明細行数（以降）
         End With
@@ -299,7 +299,7 @@ Partial Module AppConfig
 
         Next
 
-        With MediaForm
+        With DetailForm
             With .DataSheet
 
                 .CellRange = New GrapeCity.Win.ElTabelleSheet.Range(0, 0, 0, o1Max.nAamRowS - 1)
@@ -326,11 +326,11 @@ Partial Module AppConfig
             Exit Sub
         End If
 
-        With FilterForm
+        With FormatForm
             nAamTaxKbn = nXta_Cbo(.GeneralSheet, 1, 6)
         End With
 
-        With MediaForm.DataSheet
+        With DetailForm.DataSheet
             Select Case nAamTaxKbn
                 ' Kind 3 hides both tax columns, and any other kind shows them again.
                 Case 3
@@ -419,7 +419,7 @@ Partial Module AppConfig
         End If
 
         Try
-            With MediaForm.DataSheet
+            With DetailForm.DataSheet
                 For nRow = DialogData.nRowStt To DialogData.nRowEnd
                     bLinTop = True
                     qLin = ""
@@ -544,7 +544,7 @@ Partial Module AppConfig
 
         nAamRowS = nZzc_AamRowS(False)
 
-        With MediaForm.DataSheet
+        With DetailForm.DataSheet
             ' When the file has no lines the sheet is left alone, yet the completion message is
             ' still shown and Changed is still set.
             If nRowS > 0 Then
@@ -606,7 +606,7 @@ Partial Module AppConfig
 
                 ' Any exception while filling ends the loop silently. The rows written up to then
                 ' are still formatted and recalculated from nAamRowS + 1 to nRowD.
-                With MediaForm
+                With DetailForm
                     FormatPropertyRange(.DataSheet, nAamRowS + 1, nRowD)
                     CalculateRowAmounts(False, True, -1, True)
                     aXta_Mve(.DataSheet, 3, nRowD)
@@ -655,7 +655,7 @@ Partial Module AppConfig
         End If
 
         Try
-            With SearchForm.DataSheet
+            With ListForm.DataSheet
                 For nRow = DialogData.nRowStt To DialogData.nRowEnd
                     bLinTop = True
                     qLin = ""
@@ -734,7 +734,7 @@ Partial Module AppConfig
         '/ ********************************************************************************
         Dim n As Integer = 0
 
-        With SearchForm.DataSheet
+        With ListForm.DataSheet
             .Redraw = False
             ' Rows are removed from the last entry backwards so the earlier row numbers in nRowA
             ' still point at the same rows. nRowA must hold 1-based rows in ascending order from
@@ -937,7 +937,7 @@ no_mas:
 
         Dim bRet As Boolean
 
-        With MediaForm
+        With DetailForm
             ' True only for rows whose column 1 label starts with the full-width "Ｐ" that
             ' FormatPageSheet writes on the first row of each page.
             If q_StrLft(qXta_Get(.DataSheet, 1, nRow, 1, False), 1, 0) = "Ｐ" Then

@@ -19,7 +19,7 @@ Partial Module AppConfig
         DialogData.Kind = nKnd  '種類セット
         Select Case nKnd
             Case 12 '会社営業所情報
-                DialogData.nRowEnd = ScreenRouter.SearchForm.DataSheet.MaxRows
+                DialogData.nRowEnd = ScreenRouter.ListForm.DataSheet.MaxRows
             Case 21 '商品マスタ
                 DialogData.nRowEnd = nZzc_AamRowS(False)
             Case 22 '顧客マスタ
@@ -90,11 +90,11 @@ Partial Module AppConfig
                 ' untouched.
                 If MessageDialogs.n_MsgBox(2, MessageDialogs.q0Msg, MessageDialogs.q0Ttl, 30, True) <> 1 Then Exit Sub
                 '
-                With ScreenRouter.OptionsForm
+                With ScreenRouter.CoverForm
                     Call SheetHelper.aXta_Cls(.DocumentTextSheet, 1, 1, .DocumentTabs.TabCount, 1, False)
                 End With
             Case Else  '最初の行の日付で全部上書き
-                With ScreenRouter.OptionsForm
+                With ScreenRouter.CoverForm
                     ' SelectedIndex is 0-based, so 1 is added to reach the currently shown
                     ' document in the item sheet.
                     qVal = SheetHelper.qXta_Get(.DocumentTextSheet, .DocumentTabs.SelectedIndex + 1, 1, 1, False) '現在表示されている印刷シート
@@ -113,7 +113,7 @@ Partial Module AppConfig
                 MessageDialogs.q0Ttl = "■ 日付全設定 ■"
                 If MessageDialogs.n_MsgBox(2, MessageDialogs.q0Msg, MessageDialogs.q0Ttl, 30, True) <> 1 Then Exit Sub
                 '
-                With ScreenRouter.OptionsForm
+                With ScreenRouter.CoverForm
                     ' The same value is written for every tab from 1 to TabCount, including the
                     ' one it was read from.
                     For nCtl = 1 To .DocumentTabs.TabCount
@@ -142,12 +142,12 @@ Partial Module AppConfig
         End Select
         '
         Select Case qNme
-            Case "XtaAaf1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.FilterForm.GeneralSheet, qKnd)
-            Case "XtaAaf2" : Call SheetHelper.aXta_EdtCB(ScreenRouter.FilterForm.DetailSheet, qKnd)
-            Case "XtaAao1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.OptionsForm.CustomerSheet, qKnd)
-            Case "XtaAao2" : Call SheetHelper.aXta_EdtCB(ScreenRouter.OptionsForm.DocumentTextSheet, qKnd)
-            Case "XtaAam1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.MediaForm.DataSheet, qKnd)
-            Case "XtaAar1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.RouteForm.RemarksSheet, qKnd)
+            Case "XtaAaf1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.FormatForm.GeneralSheet, qKnd)
+            Case "XtaAaf2" : Call SheetHelper.aXta_EdtCB(ScreenRouter.FormatForm.DetailSheet, qKnd)
+            Case "XtaAao1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.CoverForm.CustomerSheet, qKnd)
+            Case "XtaAao2" : Call SheetHelper.aXta_EdtCB(ScreenRouter.CoverForm.DocumentTextSheet, qKnd)
+            Case "XtaAam1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.DetailForm.DataSheet, qKnd)
+            Case "XtaAar1" : Call SheetHelper.aXta_EdtCB(ScreenRouter.RemarksForm.RemarksSheet, qKnd)
         End Select
     End Sub
 #End Region
@@ -389,7 +389,7 @@ Partial Module AppConfig
         Dim qMal As String = ""
         Dim qAdr As String = ""
         '
-        With ScreenRouter.OptionsForm
+        With ScreenRouter.CoverForm
             qAdr = SheetHelper.qXta_Get(.CustomerSheet, 1, 10, 1, False)
         End With
         '

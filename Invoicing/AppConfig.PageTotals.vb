@@ -20,7 +20,7 @@ Partial Module AppConfig
         Dim jTaxRte As Decimal = 0D
         Dim jTaxRteRed As Decimal = 0D
         '経理設定
-        With ScreenRouter.FilterForm
+        With ScreenRouter.FormatForm
             nSlsPrc = SheetHelper.nXta_Cbo(.GeneralSheet, 1, 6) '売上処理方法
 
             nCalAmtFra = SheetHelper.nXta_Cbo(.GeneralSheet, 1, 7) '金額端数処理
@@ -47,7 +47,7 @@ Partial Module AppConfig
         ReDim jRetMny1(nCurPgeS) : ReDim jRetMny2(nCurPgeS) : ReDim jRetMny3(nCurPgeS) : ReDim jRetMny4(nCurPgeS) : ReDim jRetMny5(nCurPgeS) : ReDim jRetMny6(nCurPgeS) : ReDim jRetMny7(nCurPgeS) : ReDim jRetMny8(nCurPgeS) : ReDim jRetMny9(nCurPgeS) : ReDim jRetRte(nCurPgeS)
 
         '集計する
-        With ScreenRouter.MediaForm
+        With ScreenRouter.DetailForm
             For nCurClm = 1 To nAamRowE
 
                 'ページトップ
@@ -202,7 +202,7 @@ Partial Module AppConfig
         Dim jTaxRte As Decimal = 0D
         Dim jTaxRteRed As Decimal = 0D
         '経理設定
-        With ScreenRouter.FilterForm
+        With ScreenRouter.FormatForm
             nSlsPrc = SheetHelper.nXta_Cbo(.GeneralSheet, 1, 6) '売上処理方法
             nCalAmtFra = SheetHelper.nXta_Cbo(.GeneralSheet, 1, 7) '金額端数処理
             jTaxRte = (SheetHelper.jXta_Get(.GeneralSheet, 1, 8) / 100)   '消費税率
@@ -212,7 +212,7 @@ Partial Module AppConfig
         If nAamRowS = -1 Then
             nAamRowS = nZzc_AamRowS(False)
         End If
-        With ScreenRouter.MediaForm
+        With ScreenRouter.DetailForm
 
             ' Painting is off while the loop reads the sheet and is turned back on after it.
             .DataSheet.Redraw = False
@@ -329,7 +329,7 @@ Partial Module AppConfig
         ' The flag is held False while the three header cells are reformatted and set back True at
         ' the end.
         MessageDialogs.b0Evt = False
-        With ScreenRouter.OptionsForm
+        With ScreenRouter.CoverForm
             Call SheetHelper.aXta_FmtTxt(.CustomerSheet, 1, 1, BillingLoader.Header.bAaoNbrIme, 60, False) '納品書番号
             Call SheetHelper.aXta_FmtTxt(.CustomerSheet, 1, 2, BillingLoader.Header.bAaoZipIme, 60, False) '郵便番号
             Call SheetHelper.aXta_FmtTxt(.CustomerSheet, 1, 9, BillingLoader.Header.bAaoTelIme, 60, False) '電話

@@ -4,7 +4,7 @@ Partial Module AppConfig
 
     ''' <summary>
     ''' Formats rows nRowStt to nRowEnd of oXta, given as 1-based row numbers. Each row is formatted
-    ''' by its type text, and the number settings come from the detail sheet of FilterForm.
+    ''' by its type text, and the number settings come from the detail sheet of FormatForm.
     ''' </summary>
     Public Sub FormatPropertyRange(ByRef oXta As Sheet, ByVal nRowStt As Integer, ByVal nRowEnd As Integer)
         ' b0Evt stays False while the cells are rewritten.
@@ -16,7 +16,7 @@ Partial Module AppConfig
         Dim nRow As Integer
         Dim h1Key As String = ""
         Dim nKey As Integer
-        Dim o1Frm1 As FormatSettingsForm = FilterForm
+        Dim o1Frm1 As FormatSettingsForm = FormatForm
         ' Both arrays are indexed by settings row minus 2, so 21 is the highest slot. Only slots
         ' 5, 7, 8, 10 and 14 to 20 are ever filled.
         ReDim o1XkbAmc(21), nXkb(21)

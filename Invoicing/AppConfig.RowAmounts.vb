@@ -55,7 +55,7 @@ Partial Friend Module AppConfig
         Dim k As Integer = 0
 
         '消費税端数処理方法
-        With ScreenRouter.FilterForm
+        With ScreenRouter.FormatForm
             ' The flags in GeneralSheet row 1, columns 16 and 17, decide whether Case 2 rows fill
             ' cost column 17 and profit column 19 and whether they add to the cost and profit
             ' totals.
@@ -85,7 +85,7 @@ Partial Friend Module AppConfig
         '
         nIdx = nZzc_AamRowS(False)
 
-        With ScreenRouter.MediaForm
+        With ScreenRouter.DetailForm
             '
             ' → カーソル列 →カーソル行
             '

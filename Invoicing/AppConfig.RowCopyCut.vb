@@ -59,8 +59,8 @@ Partial Module AppConfig
                         .CellPosition = New Position(nCol - 1, nRow - 1)
                         Select Case nPrp
                             Case 1
-                                With ScreenRouter.FilterForm
-                                    ' Settings come from FilterForm.DetailSheet: row 4 is a combo
+                                With ScreenRouter.FormatForm
+                                    ' Settings come from FormatForm.DetailSheet: row 4 is a combo
                                     ' whose 1-based index is lowered by one, and row 5 holds the
                                     ' negative-sign flag. Each grid column reads the settings
                                     ' column two to its right, so column 5 reads column 7.
@@ -86,7 +86,7 @@ Partial Module AppConfig
                         .CellPosition = New Position(nCol - 1, nRow - 1)
                         Select Case nPrp
                             Case 1, 2, 8
-                                With ScreenRouter.FilterForm
+                                With ScreenRouter.FormatForm
                                     nFrmX = SheetHelper.nXta_Cbo(.DetailSheet, 4, 9) - 1
                                     bNeg = SheetHelper.bXta_Get(.DetailSheet, 5, 9)
                                 End With
@@ -100,7 +100,7 @@ Partial Module AppConfig
                         ' Columns 8 and 17 to 20 are formatted as numbers but locked for every row
                         ' type, shaded with the type's color.
                         .CellPosition = New Position(nCol - 1, nRow - 1)
-                        With ScreenRouter.FilterForm
+                        With ScreenRouter.FormatForm
                             nFrmX = SheetHelper.nXta_Cbo(.DetailSheet, 4, 10) - 1
                             bNeg = SheetHelper.bXta_Get(.DetailSheet, 5, 10)
                         End With
@@ -122,7 +122,7 @@ Partial Module AppConfig
                         .CellPosition = New Position(nCol - 1, nRow - 1)
                         Select Case nPrp
                             Case 1
-                                With ScreenRouter.FilterForm
+                                With ScreenRouter.FormatForm
                                     nFrmX = SheetHelper.nXta_Cbo(.DetailSheet, 4, 12) - 1
                                     bNeg = SheetHelper.bXta_Get(.DetailSheet, 5, 12)
                                 End With
@@ -171,7 +171,7 @@ Partial Module AppConfig
                         .CellPosition = New Position(nCol - 1, nRow - 1)
                         Select Case nPrp
                             Case 1
-                                With ScreenRouter.FilterForm
+                                With ScreenRouter.FormatForm
                                     nFrmX = SheetHelper.nXta_Cbo(.DetailSheet, 4, 16) - 1
                                     bNeg = SheetHelper.bXta_Get(.DetailSheet, 5, 16)
                                 End With
@@ -186,7 +186,7 @@ Partial Module AppConfig
                         .CellPosition = New Position(nCol - 1, nRow - 1)
                         Select Case nPrp
                             Case 1
-                                With ScreenRouter.FilterForm
+                                With ScreenRouter.FormatForm
                                     nFrmX = SheetHelper.nXta_Cbo(.DetailSheet, 4, 17) - 1
                                     bNeg = SheetHelper.bXta_Get(.DetailSheet, 5, 17)
                                 End With
@@ -201,7 +201,7 @@ Partial Module AppConfig
                         .CellPosition = New Position(nCol - 1, nRow - 1)
                         Select Case nPrp
                             Case 1
-                                With ScreenRouter.FilterForm
+                                With ScreenRouter.FormatForm
                                     nFrmX = SheetHelper.nXta_Cbo(.DetailSheet, 4, 18) - 1
                                     bNeg = SheetHelper.bXta_Get(.DetailSheet, 5, 18)
                                 End With
@@ -213,7 +213,7 @@ Partial Module AppConfig
                         End Select
                     Case 17
                         .CellPosition = New Position(nCol - 1, nRow - 1)
-                        With ScreenRouter.FilterForm
+                        With ScreenRouter.FormatForm
                             nFrmX = SheetHelper.nXta_Cbo(.DetailSheet, 4, 19) - 1
                             bNeg = SheetHelper.bXta_Get(.DetailSheet, 5, 19)
                         End With
@@ -223,7 +223,7 @@ Partial Module AppConfig
 
                     Case 18
                         .CellPosition = New Position(nCol - 1, nRow - 1)
-                        With ScreenRouter.FilterForm
+                        With ScreenRouter.FormatForm
                             nFrmX = SheetHelper.nXta_Cbo(.DetailSheet, 4, 20) - 1
                             bNeg = SheetHelper.bXta_Get(.DetailSheet, 5, 20)
                         End With
@@ -233,7 +233,7 @@ Partial Module AppConfig
 
                     Case 19
                         .CellPosition = New Position(nCol - 1, nRow - 1)
-                        With ScreenRouter.FilterForm
+                        With ScreenRouter.FormatForm
                             nFrmX = SheetHelper.nXta_Cbo(.DetailSheet, 4, 21) - 1
                             bNeg = SheetHelper.bXta_Get(.DetailSheet, 5, 21)
                         End With
@@ -242,7 +242,7 @@ Partial Module AppConfig
                         .CellLock = True
                     Case 20
                         .CellPosition = New Position(nCol - 1, nRow - 1)
-                        With ScreenRouter.FilterForm
+                        With ScreenRouter.FormatForm
                             nFrmX = SheetHelper.nXta_Cbo(.DetailSheet, 4, 22) - 1
                             bNeg = SheetHelper.bXta_Get(.DetailSheet, 5, 22)
                         End With
@@ -280,8 +280,8 @@ Partial Module AppConfig
         Dim nRow As Integer
         Dim nPrp As Integer
 
-        With ScreenRouter.MediaForm.DataSheet
-            Call aXta_DoEvents(ScreenRouter.MediaForm.DataSheet)
+        With ScreenRouter.DetailForm.DataSheet
+            Call aXta_DoEvents(ScreenRouter.DetailForm.DataSheet)
             ' ActivePosition is 0-based; nRow is 1-based.
             nRow = .ActivePosition.Row + 1
             '処理確認（あり時）
@@ -301,7 +301,7 @@ Partial Module AppConfig
             .InsertRow(nRow - 1)
             Call FormatLayout(False, False, True, False) '書式フロー
             ' bPrp is False, so the type name is not rewritten into column 3.
-            Call aZzc_AamPrpSet(ScreenRouter.MediaForm.DataSheet, nPrp, nRow, False, False)
+            Call aZzc_AamPrpSet(ScreenRouter.DetailForm.DataSheet, nPrp, nRow, False, False)
             Call CalculateRowAmounts(False, True, 0, True) '合計値
             .Redraw = True
         End With
@@ -324,8 +324,8 @@ Partial Module AppConfig
             q0Ttl = "■ 明細入力行クリア ■"
             If Not n_MsgBox(2, q0Msg, q0Ttl, 30, True) = 1 Then Exit Sub
         End If
-        With ScreenRouter.MediaForm.DataSheet
-            Call aXta_DoEvents(ScreenRouter.MediaForm.DataSheet)
+        With ScreenRouter.DetailForm.DataSheet
+            Call aXta_DoEvents(ScreenRouter.DetailForm.DataSheet)
             .Redraw = False
             ' Each row is removed and reinserted at its own index, so row numbers do not shift and
             ' the order of nRowA does not matter.
@@ -333,7 +333,7 @@ Partial Module AppConfig
                 nPrp = MapPropertyCode(nRowA(nRow))
                 .RemoveRow(nRowA(nRow) - 1)
                 .InsertRow(nRowA(nRow) - 1)
-                Call aZzc_AamPrpSet(ScreenRouter.MediaForm.DataSheet, nPrp, nRowA(nRow), False, False)
+                Call aZzc_AamPrpSet(ScreenRouter.DetailForm.DataSheet, nPrp, nRowA(nRow), False, False)
             Next nRow
             Call FormatLayout(False, False, True, False) '行移動行クリア処理を入れると、書式フロー処理をしないと正常動作しない
             Call CalculateRowAmounts(False, True, 0, True) '行移動行クリア処理を入れると、行移動後に正しいセル位置に合計値表示されない
@@ -350,11 +350,11 @@ Partial Module AppConfig
         '戻り値：なし
         Dim nRow As Integer
 
-        With ScreenRouter.MediaForm.DataSheet
-            Call aXta_DoEvents(ScreenRouter.MediaForm.DataSheet)
+        With ScreenRouter.DetailForm.DataSheet
+            Call aXta_DoEvents(ScreenRouter.DetailForm.DataSheet)
             nRow = .ActivePosition.Row + 1
             o1Row.nClpRowS = 1
-            o1Row.ClipText = SheetHelper.qXta_Clp(ScreenRouter.MediaForm.DataSheet, 2, nRow, 23, nRow, 1)
+            o1Row.ClipText = SheetHelper.qXta_Clp(ScreenRouter.DetailForm.DataSheet, 2, nRow, 23, nRow, 1)
         End With
     End Sub
     ''' <summary>
@@ -365,12 +365,12 @@ Partial Module AppConfig
         '概　要：明細行コピー（複数行）
         '戻り値：なし
         Dim nRow As Integer
-        Call aXta_DoEvents(ScreenRouter.MediaForm.DataSheet)
+        Call aXta_DoEvents(ScreenRouter.DetailForm.DataSheet)
         o1Row.nClpRowS = nAryS
         ' Emptied first so text from an earlier copy is not left in front of the new rows.
         o1Row.ClipText = ""
         For nRow = 1 To nAryS
-            o1Row.ClipText = o1Row.ClipText & SheetHelper.qXta_Clp(ScreenRouter.MediaForm.DataSheet, 2, nRowA(nRow), 23, nRowA(nRow), 1)
+            o1Row.ClipText = o1Row.ClipText & SheetHelper.qXta_Clp(ScreenRouter.DetailForm.DataSheet, 2, nRowA(nRow), 23, nRowA(nRow), 1)
         Next nRow
     End Sub
     ''' <summary>
@@ -381,8 +381,8 @@ Partial Module AppConfig
         '戻り値：なし
         Dim nRow As Integer
 
-        With ScreenRouter.MediaForm.DataSheet
-            Call aXta_DoEvents(ScreenRouter.MediaForm.DataSheet)
+        With ScreenRouter.DetailForm.DataSheet
+            Call aXta_DoEvents(ScreenRouter.DetailForm.DataSheet)
             nRow = .ActivePosition.Row + 1
             '処理確認（あり時）
             If ScreenRouter.StartForm.ConfirmRowDeleteCheckBox.Checked Then
@@ -395,12 +395,12 @@ Partial Module AppConfig
             o1Row.nClpRowS = 1
             ' The row must be copied before RemoveRow; afterwards the index points at the next
             ' row.
-            o1Row.ClipText = SheetHelper.qXta_Clp(ScreenRouter.MediaForm.DataSheet, 2, nRow, 23, nRow, 1)
+            o1Row.ClipText = SheetHelper.qXta_Clp(ScreenRouter.DetailForm.DataSheet, 2, nRow, 23, nRow, 1)
             .RemoveRow(nRow - 1)
             Call FormatLayout(False, False, True, False) '書式フロー
             ' The row at o1Max.nAamRowS is formatted as type 1. The cut row's type is not carried
             ' over.
-            Call aZzc_AamPrpSet(ScreenRouter.MediaForm.DataSheet, 1, o1Max.nAamRowS, False, False)
+            Call aZzc_AamPrpSet(ScreenRouter.DetailForm.DataSheet, 1, o1Max.nAamRowS, False, False)
             Call CalculateRowAmounts(False, True, 0, True) '合計値
             .Redraw = True
         End With
@@ -421,15 +421,15 @@ Partial Module AppConfig
             q0Ttl = "■ 明細入力行切り取り ■"
             If Not n_MsgBox(2, q0Msg, q0Ttl, 30, True) = 1 Then Exit Sub
         End If
-        With ScreenRouter.MediaForm.DataSheet
-            Call aXta_DoEvents(ScreenRouter.MediaForm.DataSheet)
+        With ScreenRouter.DetailForm.DataSheet
+            Call aXta_DoEvents(ScreenRouter.DetailForm.DataSheet)
             .Redraw = False
             o1Row.nClpRowS = nAryS
             o1Row.ClipText = ""
             For nRow = 1 To nAryS
                 ' All rows are copied before any removal, while every index still points at its
                 ' original row.
-                o1Row.ClipText = o1Row.ClipText & SheetHelper.qXta_Clp(ScreenRouter.MediaForm.DataSheet, 2, nRowA(nRow), 23, nRowA(nRow), 1)
+                o1Row.ClipText = o1Row.ClipText & SheetHelper.qXta_Clp(ScreenRouter.DetailForm.DataSheet, 2, nRowA(nRow), 23, nRowA(nRow), 1)
             Next nRow
             ' Rows are removed from the last to the first so that each removal leaves the lower
             ' indices still to come unchanged. Removing rows 3 and 5 in ascending order would
@@ -442,7 +442,7 @@ Partial Module AppConfig
             ' is 97, so rows 98 to 100 are formatted.
             nPt0 = .MaxRows - nAryS
             For nRow = 1 To nAryS
-                Call aZzc_AamPrpSet(ScreenRouter.MediaForm.DataSheet, 1, nPt0 + nRow, False, False)
+                Call aZzc_AamPrpSet(ScreenRouter.DetailForm.DataSheet, 1, nPt0 + nRow, False, False)
             Next nRow
             Call CalculateRowAmounts(False, True, 0, True) '合計値
             .Redraw = True

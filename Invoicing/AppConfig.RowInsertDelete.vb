@@ -16,11 +16,11 @@ Partial Module AppConfig
         Dim nRow As Integer = 0
 
         Dim o1Sht As GrapeCity.Win.ElTabelleSheet.Sheet
-        o1Sht = MediaForm.DataSheet
+        o1Sht = DetailForm.DataSheet
 
         ' Command enabled / disable control
         '   (!) This function is the exclusive control. DoEvents is executed here.
-        Call aXta_DoEvents(MediaForm.DataSheet)
+        Call aXta_DoEvents(DetailForm.DataSheet)
 
         ' ActivePosition.Row is zero-based. nRow is the one-based row shown in the message, and
         ' RemoveRow is given nRow - 1.
@@ -46,7 +46,7 @@ Partial Module AppConfig
         o1Sht.RemoveRow(nRow - 1)
         Call FormatLayout(False, False, True, False) ' Setting format / break processing
         ' Setting the property of detailed line
-        Call aZzc_AamPrpSet(MediaForm.DataSheet, 1, o1Max.nAamRowS, False, False)
+        Call aZzc_AamPrpSet(DetailForm.DataSheet, 1, o1Max.nAamRowS, False, False)
         ' Calculation of total amount in whole
         Call CalculateRowAmounts(False, True, 0, True)
 
@@ -87,11 +87,11 @@ Partial Module AppConfig
         End If
 
         Dim o1Sht As GrapeCity.Win.ElTabelleSheet.Sheet
-        o1Sht = MediaForm.DataSheet
+        o1Sht = DetailForm.DataSheet
 
         ' Command enabled / disable control
         '   (!) This function is the exclusive control. DoEvents is executed here.
-        Call aXta_DoEvents(MediaForm.DataSheet)
+        Call aXta_DoEvents(DetailForm.DataSheet)
 
         o1Sht.Redraw = False 'default is true
 
@@ -107,7 +107,7 @@ Partial Module AppConfig
         ' Setting the property of detailed line
         nMaxRow = o1Sht.MaxRows - nAryS
         For nRow = 1 To nAryS
-            Call aZzc_AamPrpSet(MediaForm.DataSheet, 1, nMaxRow + nRow, False, False)
+            Call aZzc_AamPrpSet(DetailForm.DataSheet, 1, nMaxRow + nRow, False, False)
         Next
 
         ' Calculation of total amount in whole
@@ -134,7 +134,7 @@ Partial Module AppConfig
         Dim jMny As Decimal = 0
 
         Dim o1Sht As GrapeCity.Win.ElTabelleSheet.Sheet
-        o1Sht = MediaForm.DataSheet
+        o1Sht = DetailForm.DataSheet
 
         ' Data in the last line
         If nZzc_AamRowS(True) = o1Sht.MaxRows Then
@@ -166,7 +166,7 @@ Partial Module AppConfig
                         ' The sundries amount is taken from column 8 of the total line directly
                         ' above. Example: 100,000 with a rate of 5 gives 5,000, which is written
                         ' to columns 7 and 8 of the new row.
-                        jMny = jXta_Get(MediaForm.DataSheet, 8, nRow - 1)
+                        jMny = jXta_Get(DetailForm.DataSheet, 8, nRow - 1)
                         ' Sundries amount = total amount * sundries rate
                         jMny = jMny * (j_Cmny(Ini.dRteZap) / 100)
                 End Select
@@ -191,13 +191,13 @@ Partial Module AppConfig
         o1Sht.InsertRow(nRow - 1)
         Call FormatLayout(False, False, True, False) ' Setting format / break processing
         ' Setting the property of detailed line
-        Call aZzc_AamPrpSet(MediaForm.DataSheet, nKnd, nRow, True, True)
+        Call aZzc_AamPrpSet(DetailForm.DataSheet, nKnd, nRow, True, True)
         Select Case True
             Case bBigBrkFlg
                 ' Set the sundries amount
                 If jMny <> 0 Then
-                    Call aXta_SetNum(MediaForm.DataSheet, 7, nRow, jMny.ToString)
-                    Call aXta_SetNum(MediaForm.DataSheet, 8, nRow, jMny.ToString)
+                    Call aXta_SetNum(DetailForm.DataSheet, 7, nRow, jMny.ToString)
+                    Call aXta_SetNum(DetailForm.DataSheet, 8, nRow, jMny.ToString)
                 End If
         End Select
         ' Totals are recalculated only for these line kinds.
@@ -231,7 +231,7 @@ Partial Module AppConfig
         Dim nRow As Integer = 0
 
         Dim o1Sht As GrapeCity.Win.ElTabelleSheet.Sheet
-        o1Sht = MediaForm.DataSheet
+        o1Sht = DetailForm.DataSheet
 
         o1Sht.Redraw = False 'default is true
 
@@ -242,7 +242,7 @@ Partial Module AppConfig
             If nRow <= o1Max.nAamRowS Then
                 o1Sht.InsertRow(nRow - 1)
                 ' Setting the property of detailed line
-                Call aZzc_AamPrpSet(MediaForm.DataSheet, nKnd, nRow, False, False)
+                Call aZzc_AamPrpSet(DetailForm.DataSheet, nKnd, nRow, False, False)
             Else
                 Exit For ' Exit here
             End If
@@ -270,7 +270,7 @@ Partial Module AppConfig
         Dim nR1 As Integer = 0
         Dim nR2 As Integer = 0
 
-        With MediaForm
+        With DetailForm
             Call aXta_Now(.DataSheet, nCol, nR2)
         End With
 
@@ -308,7 +308,7 @@ Partial Module AppConfig
             ' Insert blank lines up to the next page
             Call aZzc_AamRowIns2(1, nR2, nP, False)
             ' Move the cursor to the top of the next page
-            With MediaForm
+            With DetailForm
                 Call aXta_Mve(.DataSheet, nCol, nR2 + nP)
             End With
         End If
@@ -341,12 +341,12 @@ Partial Module AppConfig
 
         Dim nOvfFlg As Integer = 0
         nOvfFlg = nZzc_AamRowS(False)
-        With MediaForm.DataSheet
+        With DetailForm.DataSheet
             '
             '   Command invalid and valid set
             '       (!) This function is an exclusive control. DoEvents is executed here.
             '
-            Call aXta_DoEvents(MediaForm.DataSheet)
+            Call aXta_DoEvents(DetailForm.DataSheet)
 
             ' nOvfFlg holds the used row count, not a flag. The warning is shown when used rows
             ' plus clipboard rows exceed the detail row limit.
@@ -383,10 +383,10 @@ Partial Module AppConfig
             .InsertRow(nOpnRow - 1, nClpRowS)
 
             ' Clipboard text fills columns 2 to 23 of the inserted rows.
-            Call aXta_SetClpFlx(MediaForm.DataSheet, 2, nOpnRow, 23, nEndRow, o1Row.ClipText, 1, False)
+            Call aXta_SetClpFlx(DetailForm.DataSheet, 2, nOpnRow, 23, nEndRow, o1Row.ClipText, 1, False)
 
             ' Setting of the row property
-            Call FormatPropertyRange(MediaForm.DataSheet, nOpnRow, nEndRow)
+            Call FormatPropertyRange(DetailForm.DataSheet, nOpnRow, nEndRow)
             ' Setting format / break processing
             Call FormatLayout(False, False, True, False)
 
@@ -426,7 +426,7 @@ Partial Module AppConfig
         Dim nPrt As Integer = 0
 
         ' Acquisition of setting value
-        With FilterForm
+        With FormatForm
             ' Page number of available detailed lines
             nRow = nXta_Get(.GeneralSheet, 1, 14)
             nMaxRow = nXta_Get(.GeneralSheet, 1, 15)
@@ -449,7 +449,7 @@ Partial Module AppConfig
         ' *******************************
         ' ***     Sum up by page      ***
         ' *******************************
-        With MediaForm
+        With DetailForm
             ' nPg stays 0 until the first page top, so rows before it add into index 0. That index
             ' is not part of the overall total.
             For nRow = 1 To nMaxRow

@@ -4,7 +4,7 @@ Partial Friend Module AppConfig
     Public Sub FormatLayout(ByVal bRedRaw As Boolean, ByVal bCls As Boolean, ByVal bPge As Boolean, ByVal bTaxNon As Boolean)
         ' The flag stays False until formatting finishes and is set back to True at the end.
         MessageDialogs.b0Evt = False
-        With ScreenRouter.MediaForm.DataSheet
+        With ScreenRouter.DetailForm.DataSheet
             ' Redraw is switched off only when asked, and switched back on only in that case, so a
             ' caller that already froze drawing keeps it frozen.
             If bRedRaw Then .Redraw = False
@@ -21,7 +21,7 @@ Partial Friend Module AppConfig
     End Sub
     '******************************************************************************
     Public Sub ConfigureKeyboard()
-        With ScreenRouter.MediaForm.DataSheet
+        With ScreenRouter.DetailForm.DataSheet
             If BillingLoader.Local.bChkAamTab Then
                 .ProcessTabKey = True
             Else
@@ -43,7 +43,7 @@ Partial Friend Module AppConfig
         Dim cInp1(21) As Boolean
         Dim nKeta(21) As Integer
         Dim o As Integer = 0
-        With ScreenRouter.FilterForm
+        With ScreenRouter.FormatForm
             ' Row r of the detail sheet feeds slot r - 2, e.g. row 7 feeds column 5. Rows 8, 11
             ' and 13 to 15 are not read, and neither are rows past 22. Unread slots keep 0 and
             ' False.
@@ -77,7 +77,7 @@ Partial Friend Module AppConfig
             Next
         End With
         ' The index o is reused as the column number.
-        With ScreenRouter.MediaForm
+        With ScreenRouter.DetailForm
             ' The SheetHelper column numbers run one above the Columns indexes for the same field.
             ' For example, 5 here is the column captioned from qAamSuu1 at ColumnHeaders(4).
             o = 5 : SheetHelper.aXta_FmtNum(.DataSheet, o, -1, True, cInp1(o), AppStartup.KetaQuantity, nKeta(o), AppStartup.KetaQuantityLimit * -1, AppStartup.KetaQuantityLimit, False, True, False, 1)
@@ -99,7 +99,7 @@ Partial Friend Module AppConfig
     '******************************************************************************
     Public Sub FormatTextColumns()
         MessageDialogs.b0Evt = False
-        With ScreenRouter.MediaForm.DataSheet
+        With ScreenRouter.DetailForm.DataSheet
             .Columns(3).Hidden = Not BillingLoader.Header.bAamHin2Use
             .Columns(5).Hidden = Not BillingLoader.Header.bAamTni1Use
             .Columns(8).Hidden = Not BillingLoader.Header.bAamTekUse
@@ -119,7 +119,7 @@ Partial Friend Module AppConfig
             .Columns(19).Hidden = Not BillingLoader.Header.bAamAraRUse Or (Features.bCost = False)
 
         End With
-        With ScreenRouter.MediaForm.DataSheet
+        With ScreenRouter.DetailForm.DataSheet
             .ColumnHeaders(1).Caption = BillingLoader.Header.qAamPrp
             .ColumnHeaders(2).Caption = BillingLoader.Header.qAamHin1
             .ColumnHeaders(3).Caption = BillingLoader.Header.qAamHin2
@@ -140,7 +140,7 @@ Partial Friend Module AppConfig
             .ColumnHeaders(18).Caption = BillingLoader.Header.qAamAraK
             .ColumnHeaders(19).Caption = BillingLoader.Header.qAamAraR
         End With
-        With ScreenRouter.MediaForm
+        With ScreenRouter.DetailForm
             ' As in FormatNumbers, these column numbers are one above the Columns index for the
             ' same field. For example, 6 goes with Columns(5) and the Tni1 flags, and 12 goes with
             ' Columns(11) and the Oboe flags.

@@ -178,10 +178,10 @@ Partial Module AppConfig
             Case "aas"
             Case Else
                 '++++++++++++++++++++++++++++++++++++++++          Start
-                With ScreenRouter.FilterForm
+                With ScreenRouter.FormatForm
                     qGrpSub = SheetHelper.qXta_Get(.GeneralSheet, 1, 1, 1, False)    '見出し
                 End With
-                With ScreenRouter.OptionsForm
+                With ScreenRouter.CoverForm
                     qGrpNme = SheetHelper.qXta_Get(.CustomerSheet, 1, 6, 1, False)     '仕入先1     2017/12/04
                 End With
                 qGrpA = qGrpA & " ｜ " & qGrpNme & " ｜ " & qGrpSub '2017/12/04
@@ -250,7 +250,7 @@ Partial Module AppConfig
         Dim nRowF As Integer
         Dim nColF As Integer
         nRowMax = nZzc_AamRowS(False)                           'mAam
-        With ScreenRouter.MediaForm.DataSheet
+        With ScreenRouter.DetailForm.DataSheet
             With .ActivePosition
                 nColF = .Column + 1
                 nRowF = .Row + 1
@@ -274,7 +274,7 @@ Partial Module AppConfig
                     .CellPosition = New Position(nRow1 - 1, nRowP - 1)
                     qRetFnd1 = .CellText
                     If MessageDialogs.n_Instr(qRetFnd1, Find.FindText1, BillingLoader.Local.bFndFzy, 1) > 0 Then
-                        With ScreenRouter.MediaForm
+                        With ScreenRouter.DetailForm
                             Call SheetHelper.aXta_Mve(.DataSheet, nRow1, nRowP)
                         End With
                         FindInAamSheet = True
@@ -321,7 +321,7 @@ Partial Module AppConfig
         Dim qRetFnd1 As String
         Dim nRowF As Integer
         nRowMax = nZzc_AarRowS()                                'mAar     2016/08/09
-        With ScreenRouter.RouteForm.RemarksSheet
+        With ScreenRouter.RemarksForm.RemarksSheet
             With .ActivePosition
                 nRowF = .Row + 1
                 Select Case nRowF
@@ -341,7 +341,7 @@ Partial Module AppConfig
                 .CellPosition = New Position(1, nRow1 - 1)
                 qRetFnd1 = .CellText
                 If MessageDialogs.n_Instr(qRetFnd1, Find.FindText1, BillingLoader.Local.bFndFzy, 1) > 0 Then
-                    With ScreenRouter.RouteForm
+                    With ScreenRouter.RemarksForm
                         ' The cursor goes to column 2, the column that was searched.
                         Call SheetHelper.aXta_Mve(.RemarksSheet, 2, nRow1)
                         FindInAarSheet = True
@@ -370,7 +370,7 @@ Partial Module AppConfig
         Dim qRetFnd1 As String
         ' Despite its name, 22 is passed opposite the starting column 3 and is not a row limit.
         nRowEnd = 22
-        With ScreenRouter.SearchForm
+        With ScreenRouter.ListForm
             With .DataSheet
                 nRowMax = .MaxRows
                 With .ActivePosition
@@ -428,7 +428,7 @@ Partial Module AppConfig
     ''' cell as a side effect.
     ''' </summary>
     Private Function jZzc_Get(ByVal nCol As Integer, ByVal nRow As Integer) As Decimal
-        With ScreenRouter.MediaForm.DataSheet
+        With ScreenRouter.DetailForm.DataSheet
             .CellPosition = New Position(nCol - 1, nRow - 1)
             Try
                 ' A value that CDec cannot convert leaves the result at the Decimal default of 0.

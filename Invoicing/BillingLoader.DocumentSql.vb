@@ -59,10 +59,10 @@ Partial Friend Module BillingLoader
         Dim a_qClpAam_Cel(24) As String
 
 
-        qRetIdz = SheetHelper.qXta_Idz(ScreenRouter.SearchForm.DataSheet, 0)
+        qRetIdz = SheetHelper.qXta_Idz(ScreenRouter.ListForm.DataSheet, 0)
 
         '------------------------------ ケース01 ------------ 案件情報
-        With ScreenRouter.FilterForm
+        With ScreenRouter.FormatForm
             ReDim sAry(.GeneralSheet.MaxRows + 1)
             For nCboItemIdx = 1 To .GeneralSheet.MaxRows
 
@@ -88,7 +88,7 @@ Partial Friend Module BillingLoader
         End With
 
         '------------------------------ ケース02 ------------ 納品明細クリップ
-        With ScreenRouter.OptionsForm
+        With ScreenRouter.CoverForm
             ReDim sAam_Aao1(.CustomerSheet.MaxRows + 1)
 
             For nCboItemIdx = 1 To .CustomerSheet.MaxRows
@@ -105,7 +105,7 @@ Partial Friend Module BillingLoader
             sClpAao2 = MessageDialogs.q_RplApo(SheetHelper.qXta_Clp(.DocumentTextSheet, 1, 1, 9, .DocumentTextSheet.MaxRows, 1))
         End With
 
-        With ScreenRouter.MediaForm
+        With ScreenRouter.DetailForm
             nAamRowS = AppConfig.nZzc_AamRowS(False)
 
             nAnkPrfIdx = 2
@@ -175,7 +175,7 @@ Partial Friend Module BillingLoader
             a_qClpAam_Cel(23) = SheetHelper.qXta_Clp(.DataSheet, nAnkPrfIdx, 1, nAnkPrfIdx, nAamRowS, 1)
         End With
 
-        With ScreenRouter.RouteForm
+        With ScreenRouter.RemarksForm
             nAarRowS = AppConfig.nZzc_AarRowS()
             sClpAar = MessageDialogs.q_RplApo(SheetHelper.qXta_Clp(.RemarksSheet, 2, 1, 2, nAarRowS, 1))
         End With
@@ -184,7 +184,7 @@ Partial Friend Module BillingLoader
 
         AppConfig.aZzc_AamSumTtl(nAamRowS, jSumInc, jSumNon, jSumTax)
 
-        With ScreenRouter.FilterForm
+        With ScreenRouter.FormatForm
             nCboFraKnd = SheetHelper.nXta_Cbo(.GeneralSheet, 1, 6)
             dFraUnt = SheetHelper.dXta_Get(.GeneralSheet, 1, 8)
             nCboFraMny = SheetHelper.nXta_Cbo(.GeneralSheet, 1, 9)

@@ -757,7 +757,7 @@ bFilDel_Exit:
                 .CommandType = CommandType.Text
                 nAas = n_Cchg(.ExecuteScalar.ToString)
                 '
-                With SearchForm.ProgressBar
+                With ListForm.ProgressBar
                     ' The bar counts two passes: one step per record read and one per sheet row
                     ' filled. So 50 records give a maximum of 100. The guards below keep Value
                     ' within Maximum if more rows come back than were counted.
@@ -774,7 +774,7 @@ bFilDel_Exit:
                 With o_Rdr
                     While .Read
                         '
-                        With SearchForm.ProgressBar
+                        With ListForm.ProgressBar
                             If .Value < nRowE Then .Value += 1
                             .Refresh()
                         End With
@@ -791,23 +791,23 @@ bFilDel_Exit:
             End With
             o_Conn.Close()
             o_Conn.Dispose()
-            With SearchForm.DataSheet
+            With ListForm.DataSheet
                 ' Redraw stays off while rows are filled, so the sheet repaints once at the end.
                 .Redraw = False
                 ' Setting MaxRows to 0 first clears every existing row before the sheet is sized
                 ' to the new count.
                 .MaxRows = 0
                 .MaxRows = nRow
-                With SearchForm
+                With ListForm
                     For nRow_X = 1 To nRow
-                        With SearchForm.ProgressBar
+                        With ListForm.ProgressBar
                             If .Value < nRowE Then .Value += 1
                             .Refresh()
                         End With
                         ' Each record's clip text is spread over columns 3 to 23 of its own row.
                         Call SheetHelper.aXta_SetClpFlx(.DataSheet, 3, nRow_X, 23, nRow_X, q_Tmp(nRow_X), 1, False)
                     Next nRow_X
-                    With SearchForm.ProgressBar
+                    With ListForm.ProgressBar
                         .Value = .Maximum
                         ' The half-second pause keeps the full bar visible before it is reset to 0
                         ' on exit.
@@ -837,7 +837,7 @@ bFilDel_Exit:
 
 bLodAas_Exit:
         ' This runs on success and on failure, so the bar is always left empty.
-        With SearchForm.ProgressBar
+        With ListForm.ProgressBar
             .Value = 0
             .Refresh()
         End With

@@ -32,12 +32,12 @@ Partial Module BillingLoader
         ' Stays True across calls until the first load succeeds, so the combo setup and the
         ' shipping-slip row count run once, and a failed load runs them again next time.
         Static IsLoaded As Boolean = True
-        With SearchForm
+        With ListForm
             qIdzAax = SheetHelper.qXta_Idz(.DataSheet, 0)
         End With
         ' Slots 1 to MaxRows match the sheet row numbers and slot 0 is unused. Line-item slots 2
         ' to 23 match the DataSheet columns filled below.
-        ReDim qSwkAaf1(FilterForm.GeneralSheet.MaxRows + 1), qSwkAao1(OptionsForm.CustomerSheet.MaxRows + 1), qSwkAam1(24)
+        ReDim qSwkAaf1(FormatForm.GeneralSheet.MaxRows + 1), qSwkAao1(CoverForm.CustomerSheet.MaxRows + 1), qSwkAam1(24)
         qSQL = "SELECT * FROM TblAax WHERE [qIdz]=?;"
         Try
             oCon = New OleDb.OleDbConnection
@@ -134,7 +134,7 @@ Partial Module BillingLoader
                 GoTo RtnNow
             End If
             '
-            With FilterForm
+            With FormatForm
                 .GeneralSheet.Redraw = False
                 If IsLoaded Then
                     SheetHelper.aXta_SetCboA(.GeneralSheet, 1, 18, 1, 19, MarkTexts, 0, False)
@@ -180,12 +180,12 @@ Partial Module BillingLoader
 
                 .GeneralSheet.Redraw = True
                 SheetHelper.aXta_SetClpFlx(.DetailSheet, 1, 1, .DetailSheet.MaxColumns - 1, .DetailSheet.MaxRows, qClpAaf2, 1, False)
-            End With 'End FilterForm
+            End With 'End FormatForm
             '------------------------------------------------------------
 
             '
             'テーブル：Aao1：芯　レイアウト：Xta=Xta　印字
-            With OptionsForm
+            With CoverForm
                 .CustomerSheet.Redraw = False
                 For nSwk1 = 1 To .CustomerSheet.MaxRows
                     SheetHelper.aXta_SetTxt(.CustomerSheet, 1, nSwk1, qSwkAao1(nSwk1).TrimEnd, 1)
@@ -193,12 +193,12 @@ Partial Module BillingLoader
                 .CustomerSheet.Redraw = True
                 SheetHelper.aXta_SetClpFlx(.DocumentTextSheet, 1, 1, 9, .DocumentTextSheet.MaxRows, qClpAao2, 1, False)
                 .PdfAttachmentBox.Text = ""
-            End With 'End OptionsForm
+            End With 'End CoverForm
             '------------------------------------------------------------
 
             '
             'テーブル：Aam1：明細　レイアウト：Xta=Xta　印字
-            With MediaForm
+            With DetailForm
                 .DataSheet.Redraw = False
                 'Aam磨き
                 If nRowMax > o1Max.nAamRowS Then
@@ -218,7 +218,7 @@ Partial Module BillingLoader
 
                 AppConfig.FormatNumbers()
 
-                AppConfig.FormatPropertyRange(MediaForm.DataSheet, 1, nRowMax)
+                AppConfig.FormatPropertyRange(DetailForm.DataSheet, 1, nRowMax)
 
                 ' The active row is the first empty row, capped at the edition maximum. For
                 ' example, 10 rows with a maximum of 50 gives 11, and 50 rows gives 50.
@@ -227,11 +227,11 @@ Partial Module BillingLoader
                     Case Else : n1ActRowAam = nRowMax + 1
                 End Select
                 .DataSheet.Redraw = True
-            End With 'End MediaForm
+            End With 'End DetailForm
             '------------------------------------------------------------
 
             'テーブル：Aar1：飛伝　レイアウト：Xta=Xta　印字
-            With RouteForm
+            With RemarksForm
                 .RemarksSheet.Redraw = False
                 If IsLoaded = True Then
                     ' Integer division truncates. For example, with nAamRowS 100, nAamMin 20 and
@@ -252,7 +252,7 @@ Partial Module BillingLoader
                     Case Else : n1ActRowAar = nRowMaxAar + 1
                 End Select
                 .RemarksSheet.Redraw = True
-            End With 'End RouteForm
+            End With 'End RemarksForm
             '------------------------------------------------------------
         Catch oEx As Exception
             ' Inside the Catch, Err() carries the number and description of the caught exception.

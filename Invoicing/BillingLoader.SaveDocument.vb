@@ -144,7 +144,7 @@ Partial Module BillingLoader
 			' クリップボード
 			qRetClp = ""
 
-			With ScreenRouter.SearchForm.DataSheet
+			With ScreenRouter.ListForm.DataSheet
 				For nFig = 3 To 23
 					Select Case nFig
 						Case 7
@@ -432,7 +432,7 @@ Bye01:
 			GoTo Bye01
 		End Try
 
-		With ScreenRouter.SearchForm
+		With ScreenRouter.ListForm
 			With .DataSheet.ActivePosition
 				nRow = .Row + 1
 			End With

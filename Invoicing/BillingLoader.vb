@@ -416,7 +416,7 @@ Pr_Exit:
 
         Select Case qKnd
             Case "aax"
-                With ScreenRouter.SearchForm
+                With ScreenRouter.ListForm
 
                     ' qDta is read only for "aax", from column 23 of the row one past the sheet's
                     ' ActivePosition.Row. For every other kind, qDta is passed on as "".

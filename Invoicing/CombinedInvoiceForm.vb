@@ -573,7 +573,7 @@ Public Class CombinedInvoiceForm
                         '-- マスター選択情報設定
                         BillingLoader.Master.Price = nRow - 5
                         If BillingLoader.Master.Price = 2 Then
-                            With ScreenRouter.OptionsForm
+                            With ScreenRouter.CoverForm
                                 ' For nPrc 2, column 1 of every detail row is joined with tabs.
                                 ' TrimEnd then drops the trailing tab, along with any trailing
                                 ' spaces of the last value. For example, "A", "B" give "A<tab>B".
@@ -825,7 +825,7 @@ Public Class CombinedInvoiceForm
         SelectionSheet.MaxRows = nSelMax                                        '-- 選択されている行数にする。
         aXta_SetClpFlx(SelectionSheet, 1, 1, SelectionSheet.MaxColumns, nSelMax, BillingLoader.CurrentBill.qClpSel, 1, False)     '-- 選択されているデータを貼り付け
 
-        With ScreenRouter.SearchForm.DataSheet
+        With ScreenRouter.ListForm.DataSheet
             .Redraw = False
 
             nRow2 = .MaxRows                                                        '-- 行数
@@ -904,7 +904,7 @@ Public Class CombinedInvoiceForm
         Dim qClp As String = ""                                 '-- クリップボード
 
         '-- 書類シートのレイアウトを記憶し、クリップボードに書き込み
-        With ScreenRouter.SearchForm.DataSheet
+        With ScreenRouter.ListForm.DataSheet
             ' Columns 2 to 23 take their widths and captions from the search sheet. Column 1 keeps
             ' its own check box layout.
             For nCol = 2 To 23                                  '-- 列幅と列見出しを記憶
@@ -913,7 +913,7 @@ Public Class CombinedInvoiceForm
             Next nCol
 
             nRowS = .MaxRows
-            qClp = qXta_Clp(ScreenRouter.SearchForm.DataSheet, 1, 1, 23, nRowS, 1)
+            qClp = qXta_Clp(ScreenRouter.ListForm.DataSheet, 1, 1, 23, nRowS, 1)
         End With
 
         '-- 選択シートにデータを表示
@@ -1111,7 +1111,7 @@ Public Class CombinedInvoiceForm
         Dim bOut As Boolean = False                                 '-- 印刷出力されたときTrue
 
         '-- 書類を選択
-        With ScreenRouter.SearchForm
+        With ScreenRouter.ListForm
             ' The document to print is chosen by moving the search sheet's cursor to its row
             ' before the list is loaded.
             aXta_Mve(.DataSheet, 3, nRowAas)
@@ -1126,7 +1126,7 @@ Public Class CombinedInvoiceForm
         PrintComposer.Settings.nKndDoc = 4
 
         '-- 書類の種類で書式を選択
-        With ScreenRouter.FilterForm
+        With ScreenRouter.FormatForm
             ' The document type tag in row 11 of the filter form's sheet picks the print template.
             ' Types 2 to 20 have their own template, and any other value uses qClp01.
             Select Case nXta_Tag(.GeneralSheet, 1, 11)
@@ -1315,7 +1315,7 @@ Public Class CombinedInvoiceForm
                 .nBdrSty = 5
                 ' The selection sheet is sized to every row of the search sheet, because
                 ' aBil_SetCon1 pastes them all before removing the ones from other bills.
-                .nRowS = ScreenRouter.SearchForm.DataSheet.MaxRows
+                .nRowS = ScreenRouter.ListForm.DataSheet.MaxRows
             End With
 
             Call aXta_Ini(SelectionSheet)                       '-- 初期設定

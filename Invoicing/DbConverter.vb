@@ -264,8 +264,8 @@ Friend Module DbConverter
 
                     '==== デフォルト値
                     Dim nDteV(10) As Int32
-                    Dim qAafV(ScreenRouter.FilterForm.GeneralSheet.MaxRows + 1) As String
-                    Dim qAaoV(ScreenRouter.OptionsForm.CustomerSheet.MaxRows + 1) As String
+                    Dim qAafV(ScreenRouter.FormatForm.GeneralSheet.MaxRows + 1) As String
+                    Dim qAaoV(ScreenRouter.CoverForm.CustomerSheet.MaxRows + 1) As String
                     Dim qAamV(24) As String
                     Dim qClpV(6) As String
                     Dim qInfV(22) As String
@@ -1088,8 +1088,8 @@ exitProc:
 
                     '==== デフォルト値
                     Dim nDteV(10) As Int32
-                    Dim qAafV(ScreenRouter.FilterForm.GeneralSheet.MaxRows + 1) As String
-                    Dim qAaoV(ScreenRouter.OptionsForm.CustomerSheet.MaxRows + 1) As String
+                    Dim qAafV(ScreenRouter.FormatForm.GeneralSheet.MaxRows + 1) As String
+                    Dim qAaoV(ScreenRouter.CoverForm.CustomerSheet.MaxRows + 1) As String
                     Dim qAamV(24) As String
                     Dim qClpV(6) As String
                     Dim qInfV(22) As String

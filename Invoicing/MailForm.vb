@@ -34,7 +34,7 @@ Public Partial Class MailForm
         MessageSheet.Visible = False
 
         ' Read at load time; aMlx_SetCon writes it into sheet row 7 later, in Shown.
-        q2Pdf = ScreenRouter.OptionsForm.PdfAttachmentBox.Text
+        q2Pdf = ScreenRouter.CoverForm.PdfAttachmentBox.Text
 
         'ボタン 非表示
         MessageDialogs.a_FrmHid(Me)
@@ -248,14 +248,14 @@ Public Partial Class MailForm
         Dim q2Bcc As String = ""
         Dim q2Prn As String = ""
 
-        With ScreenRouter.OptionsForm
+        With ScreenRouter.CoverForm
 
-            Dim FilterFrm As FormatSettingsForm = ScreenRouter.FilterForm
+            Dim FilterFrm As FormatSettingsForm = ScreenRouter.FormatForm
 
             b2Sch1 = SheetHelper.bXta_Get(FilterFrm.GeneralSheet, 1, 12)
 
         End With
-        With ScreenRouter.OptionsForm
+        With ScreenRouter.CoverForm
 
             Call SheetHelper.aXta_SetTxt(MessageSheet, 1, 1, SheetHelper.qXta_Get(.CustomerSheet, 1, 10, 1, False), 1)
 
@@ -278,7 +278,7 @@ Public Partial Class MailForm
             'マスターから転記
             If BillingLoader.Local.MailNameEnabled Then
 
-                With ScreenRouter.OptionsForm
+                With ScreenRouter.CoverForm
                     For n2Row = 6 To 8
                         q2Prn = SheetHelper.qXta_Get(.CustomerSheet, 1, n2Row, 1, False)
                         ' Rows whose text is only trailing spaces are skipped, but kept text is

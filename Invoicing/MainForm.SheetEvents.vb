@@ -291,7 +291,7 @@ Partial Public Class MainForm
         x1UpmAay = 0
         ' Static, so the value lasts for the life of the form. Only the first switch to "aao"
         ' focuses CustomerSheet. Later switches give focus back to the control that was active in
-        ' OptionsForm.
+        ' CoverForm.
         Static o0OpnOnce1 As Boolean = True
         Select Case qKnd
             ' Only an explicit request for the list calls ProcessUnique(3). A fallback to "aas"
@@ -518,26 +518,26 @@ Partial Public Class MainForm
         Select Case qKnd
             Case "aas"
                 Me.Text = AppStartup.q1TtlBar & "－「一覧選択」"
-                If ScreenRouter.FilterForm.Visible = True Then ScreenRouter.FilterForm.Visible = False
-                If ScreenRouter.OptionsForm.Visible = True Then ScreenRouter.OptionsForm.Visible = False
-                If ScreenRouter.MediaForm.Visible = True Then ScreenRouter.MediaForm.Visible = False
-                If ScreenRouter.RouteForm.Visible = True Then ScreenRouter.RouteForm.Visible = False
-                ScreenRouter.SearchForm.Visible = True
+                If ScreenRouter.FormatForm.Visible = True Then ScreenRouter.FormatForm.Visible = False
+                If ScreenRouter.CoverForm.Visible = True Then ScreenRouter.CoverForm.Visible = False
+                If ScreenRouter.DetailForm.Visible = True Then ScreenRouter.DetailForm.Visible = False
+                If ScreenRouter.RemarksForm.Visible = True Then ScreenRouter.RemarksForm.Visible = False
+                ScreenRouter.ListForm.Visible = True
             Case "aaf"
                 Me.Text = AppStartup.q1TtlBar & "－「書式入力」"
-                If ScreenRouter.SearchForm.Visible = True Then ScreenRouter.SearchForm.Visible = False
-                If ScreenRouter.OptionsForm.Visible = True Then ScreenRouter.OptionsForm.Visible = False
-                If ScreenRouter.MediaForm.Visible = True Then ScreenRouter.MediaForm.Visible = False
-                If ScreenRouter.RouteForm.Visible = True Then ScreenRouter.RouteForm.Visible = False
-                ScreenRouter.FilterForm.Visible = True
+                If ScreenRouter.ListForm.Visible = True Then ScreenRouter.ListForm.Visible = False
+                If ScreenRouter.CoverForm.Visible = True Then ScreenRouter.CoverForm.Visible = False
+                If ScreenRouter.DetailForm.Visible = True Then ScreenRouter.DetailForm.Visible = False
+                If ScreenRouter.RemarksForm.Visible = True Then ScreenRouter.RemarksForm.Visible = False
+                ScreenRouter.FormatForm.Visible = True
 
             Case "aao"
                 Me.Text = AppStartup.q1TtlBar & "－「表書入力」"
-                If ScreenRouter.SearchForm.Visible = True Then ScreenRouter.SearchForm.Visible = False
-                If ScreenRouter.FilterForm.Visible = True Then ScreenRouter.FilterForm.Visible = False
-                If ScreenRouter.MediaForm.Visible = True Then ScreenRouter.MediaForm.Visible = False
-                If ScreenRouter.RouteForm.Visible = True Then ScreenRouter.RouteForm.Visible = False
-                With ScreenRouter.OptionsForm
+                If ScreenRouter.ListForm.Visible = True Then ScreenRouter.ListForm.Visible = False
+                If ScreenRouter.FormatForm.Visible = True Then ScreenRouter.FormatForm.Visible = False
+                If ScreenRouter.DetailForm.Visible = True Then ScreenRouter.DetailForm.Visible = False
+                If ScreenRouter.RemarksForm.Visible = True Then ScreenRouter.RemarksForm.Visible = False
+                With ScreenRouter.CoverForm
                     .CustomerSheet.Visible = False
                     .Visible = True
                     .CustomerSheet.Visible = True
@@ -551,11 +551,11 @@ Partial Public Class MainForm
 
             Case "aam"
                 Me.Text = AppStartup.q1TtlBar & "－「明細入力」"
-                If ScreenRouter.SearchForm.Visible = True Then ScreenRouter.SearchForm.Visible = False
-                If ScreenRouter.FilterForm.Visible = True Then ScreenRouter.FilterForm.Visible = False
-                If ScreenRouter.OptionsForm.Visible = True Then ScreenRouter.OptionsForm.Visible = False
-                If ScreenRouter.RouteForm.Visible = True Then ScreenRouter.RouteForm.Visible = False
-                With ScreenRouter.MediaForm
+                If ScreenRouter.ListForm.Visible = True Then ScreenRouter.ListForm.Visible = False
+                If ScreenRouter.FormatForm.Visible = True Then ScreenRouter.FormatForm.Visible = False
+                If ScreenRouter.CoverForm.Visible = True Then ScreenRouter.CoverForm.Visible = False
+                If ScreenRouter.RemarksForm.Visible = True Then ScreenRouter.RemarksForm.Visible = False
+                With ScreenRouter.DetailForm
                     .DataSheet.Visible = False
                     .Visible = True
                     .DataSheet.Visible = True
@@ -563,11 +563,11 @@ Partial Public Class MainForm
                 End With
             Case "aar"
                 Me.Text = AppStartup.q1TtlBar & "－「備考入力」"
-                If ScreenRouter.SearchForm.Visible = True Then ScreenRouter.SearchForm.Visible = False
-                If ScreenRouter.FilterForm.Visible = True Then ScreenRouter.FilterForm.Visible = False
-                If ScreenRouter.OptionsForm.Visible = True Then ScreenRouter.OptionsForm.Visible = False
-                If ScreenRouter.MediaForm.Visible = True Then ScreenRouter.MediaForm.Visible = False
-                With ScreenRouter.RouteForm
+                If ScreenRouter.ListForm.Visible = True Then ScreenRouter.ListForm.Visible = False
+                If ScreenRouter.FormatForm.Visible = True Then ScreenRouter.FormatForm.Visible = False
+                If ScreenRouter.CoverForm.Visible = True Then ScreenRouter.CoverForm.Visible = False
+                If ScreenRouter.DetailForm.Visible = True Then ScreenRouter.DetailForm.Visible = False
+                With ScreenRouter.RemarksForm
                     .RemarksSheet.Visible = False
                     .Visible = True
                     .RemarksSheet.Visible = True
@@ -598,31 +598,31 @@ Partial Public Class MainForm
     ''' container. This must run before the first SwitchEditMode.
     ''' </summary>
     Private Sub InitializeChildForms()
-        With ScreenRouter.SearchForm
+        With ScreenRouter.ListForm
             .MdiParent = Me
             .Visible = False
             .BackColor = Color.Lavender
             .Dock = DockStyle.Fill
         End With
-        With ScreenRouter.FilterForm
+        With ScreenRouter.FormatForm
             .MdiParent = Me
             .Visible = False
             .BackColor = Color.Lavender
             .Dock = DockStyle.Fill
         End With
-        With ScreenRouter.OptionsForm
+        With ScreenRouter.CoverForm
             .MdiParent = Me
             .Visible = False
             .BackColor = Color.Lavender
             .Dock = DockStyle.Fill
         End With
-        With ScreenRouter.MediaForm
+        With ScreenRouter.DetailForm
             .MdiParent = Me
             .Visible = False
             .BackColor = Color.Lavender
             .Dock = DockStyle.Fill
         End With
-        With ScreenRouter.RouteForm
+        With ScreenRouter.RemarksForm
             .MdiParent = Me
             .Visible = False
             .BackColor = Color.Lavender

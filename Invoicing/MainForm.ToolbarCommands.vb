@@ -155,7 +155,7 @@ Partial Public Class MainForm
         Master.Price = nPrc
         Select Case AaaKind
             Case "aaf"
-                With FilterForm
+                With FormatForm
                     ' Only the named sheets support the lookup. Any other active control leaves
                     ' bMas False and shows the message below.
                     Select Case .ActiveControl.Name
@@ -173,7 +173,7 @@ Partial Public Class MainForm
                     End Select
                 End With
             Case "aao"
-                With OptionsForm
+                With CoverForm
                     Select Case .ActiveControl.Name
                         Case "XtaAao1"
                             Call aXta_DoEvents(.CustomerSheet)
@@ -198,7 +198,7 @@ Partial Public Class MainForm
                     End Select
                 End With
             Case "aam"
-                With MediaForm
+                With DetailForm
                     Select Case .ActiveControl.Name
                         Case "XtaAam1"
                             Call aXta_DoEvents(.DataSheet)
@@ -211,7 +211,7 @@ Partial Public Class MainForm
                     End Select
                 End With
             Case "aar"
-                With RouteForm
+                With RemarksForm
                     Select Case .ActiveControl.Name
                         Case "XtaAar1"
                             Call aXta_DoEvents(.RemarksSheet)
@@ -526,7 +526,7 @@ Partial Public Class MainForm
         Dim nRowC As Integer = 0 '対象行
         Dim nRowW As Integer = 0 'ワークrow
         Dim dPrcC As Decimal = 0
-        With MediaForm.DataSheet
+        With DetailForm.DataSheet
             ' When nZzc_AamRowS returns MaxRows, the last row holds data and the insert would push
             ' it off the sheet. The user must answer 1 to continue; any other answer leaves the
             ' sheet unchanged.
@@ -545,7 +545,7 @@ Partial Public Class MainForm
             nRowW = nRowC - 1 '前行ｗ
             ' The first row has no row above it, so bWrn stays False and the insert is refused.
             If nRowC > 1 Then
-                With MediaForm
+                With DetailForm
                     ' Only property codes 3, 4 and 5 count as a total the fee can be priced from.
                     Select Case MapPropertyCode(nRowW)
                         Case 3, 4, 5 '合計、小計２、小計
@@ -576,7 +576,7 @@ Partial Public Class MainForm
             .InsertRow(nRowC - 1)
             Call FormatLayout(False, False, True, False)
             'プロパティ設定
-            With MediaForm
+            With DetailForm
                 ' The new row gets property code 8 and the label from UnknownProperty in column 3. This
                 ' has to happen after FormatLayout has run for the inserted row.
                 Call aZzc_AamPrpSet(.DataSheet, 8, nRowC, False, True)
@@ -587,7 +587,7 @@ Partial Public Class MainForm
                 ' A zero fee leaves columns 7 and 8 of the new row unset. Otherwise both columns
                 ' receive the same amount.
                 If dPrcC <> 0 Then
-                    With MediaForm
+                    With DetailForm
                         Call aXta_SetNum(.DataSheet, 7, nRowC, dPrcC.ToString)
                         Call aXta_SetNum(.DataSheet, 8, nRowC, dPrcC.ToString)
                     End With

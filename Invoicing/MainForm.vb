@@ -68,13 +68,13 @@ Partial Public Class MainForm
 
     Private Sub MainForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         'スターターの表示
-        SwitchEditMode("aas") : MediaForm.Visible = True : MediaForm.Visible = False : SearchForm.DataSheet.Visible = False
+        SwitchEditMode("aas") : DetailForm.Visible = True : DetailForm.Visible = False : ListForm.DataSheet.Visible = False
 
         'connect設定
         aAaa_SetCon()
 
         ' Sheet and navigator become visible only after aAaa_SetCon has run. The starter screen
-        ' and the MediaForm toggle above happen while they are still hidden.
+        ' and the DetailForm toggle above happen while they are still hidden.
         XtaNav1.Visible = True : ScreenBarSheet.Visible = True
 
         'マスターの先頭表示
@@ -98,10 +98,10 @@ Partial Public Class MainForm
         ' still raises FormClosing, which can cancel the close. Exit Sub skips the cursor reset
         ' and the tax-rate check.
         If LoadGroupDocuments() Then
-            With SearchForm.DataSheet
+            With ListForm.DataSheet
                 ' The list is focused before aXta_Mve is called with MaxRows, and this runs only
                 ' after the group documents have loaded.
-                .Visible = True : .Focus() : aXta_Mve(SearchForm.DataSheet, 3, .MaxRows)
+                .Visible = True : .Focus() : aXta_Mve(ListForm.DataSheet, 3, .MaxRows)
             End With
         Else : FlowState = "abt" : Me.Close() : Exit Sub
         End If

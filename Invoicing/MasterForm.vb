@@ -1050,10 +1050,10 @@ Public Class MasterForm
         Dim nWork As Integer = 0                    '作業用変数
         Dim qTtl As String = ""
         ' Slip-line sheet width. Columns 2 to 16 take their captions from
-        ' ScreenRouter.MediaForm.DataSheet, which aMas_SetCon reads again for hidden states. Columns
+        ' ScreenRouter.DetailForm.DataSheet, which aMas_SetCon reads again for hidden states. Columns
         ' 1 and 17 keep their own captions.
         n2ColS = 17                                 '列数初期設定
-        Dim XtaTmp As Sheet = ScreenRouter.MediaForm.DataSheet
+        Dim XtaTmp As Sheet = ScreenRouter.DetailForm.DataSheet
 
         '見出し名称を明細フォームから取得
         For nWork = 2 To n2ColS - 1
@@ -1610,7 +1610,7 @@ Public Class MasterForm
                         ' even if the slip screen shows it.
                         If (nColS >= 3) AndAlso (nColS <= n2ColS - 1) Then      '指定範囲内の列
                             If Not .Columns(nColS - 1).Hidden Then              '非表示列でない場合
-                                .Columns(nColS - 1).Hidden = ScreenRouter.MediaForm.DataSheet.Columns(nColS - 1).Hidden  '明細フォームの状態を設定
+                                .Columns(nColS - 1).Hidden = ScreenRouter.DetailForm.DataSheet.Columns(nColS - 1).Hidden  '明細フォームの状態を設定
                             End If
                         End If
                         ' Only visible columns become combo entries, so a hidden column cannot be

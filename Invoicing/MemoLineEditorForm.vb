@@ -137,9 +137,9 @@ Public Class MemoLineEditorForm
             n2RowUni As Integer = 0, _
             q2RemA1 As String = ""
 
-        SheetHelper.aXta_DoEvents(ScreenRouter.MediaForm.DataSheet)
+        SheetHelper.aXta_DoEvents(ScreenRouter.DetailForm.DataSheet)
 
-        With ScreenRouter.MediaForm.DataSheet
+        With ScreenRouter.DetailForm.DataSheet
 
             ' The active row is zero-based, while the row counters here are 1-based.
             n2RowCur = .ActivePosition.Row + 1
@@ -353,7 +353,7 @@ Public Class MemoLineEditorForm
             End If
 
             'カーソル
-            nRowCur = ScreenRouter.MediaForm.DataSheet.ActivePosition.Row + 1
+            nRowCur = ScreenRouter.DetailForm.DataSheet.ActivePosition.Row + 1
 
             '行追加
             n2RowIns = n2RowRem - _
@@ -375,7 +375,7 @@ Public Class MemoLineEditorForm
                            qRmxA1)
 
             'カーソルを元の行へ
-            SheetHelper.aXta_Mve(ScreenRouter.MediaForm.DataSheet, 3, nRowCur)
+            SheetHelper.aXta_Mve(ScreenRouter.DetailForm.DataSheet, 3, nRowCur)
 
         End If
 
@@ -394,7 +394,7 @@ Public Class MemoLineEditorForm
         Dim n2CelRow As Integer = 0, _
             n2RowRem As Integer = 0
 
-        With ScreenRouter.MediaForm.DataSheet
+        With ScreenRouter.DetailForm.DataSheet
 
             '再描画ＯＦＦ
             .Redraw = False
@@ -408,7 +408,7 @@ Public Class MemoLineEditorForm
 
                 .CellPosition = New Position(1, n2CelRow - 1)
                 If .CellText <> AppStartup.AamPropTexts(6) Then
-                    AppConfig.aZzc_AamPrpSet(ScreenRouter.MediaForm.DataSheet, _
+                    AppConfig.aZzc_AamPrpSet(ScreenRouter.DetailForm.DataSheet, _
                                              6, n2CelRow, _
                                              False, False)
                 End If

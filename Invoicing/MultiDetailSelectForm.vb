@@ -235,7 +235,7 @@ Public Class MultiDetailSelectForm
         Dim vCpy As String = ""
         Dim nWidA(24) As Integer
         Dim vHedA(24) As String
-        With ScreenRouter.MediaForm.DataSheet
+        With ScreenRouter.DetailForm.DataSheet
             '//列情報をクリップボードにセット
             For nCol = 1 To 23
                 nWidA(nCol) = .Columns(nCol - 1).Width
@@ -243,7 +243,7 @@ Public Class MultiDetailSelectForm
             Next
             ' The number of rows copied from the source sheet is this sheet's MaxRows, as sized by
             ' aXta_Ini, not the source sheet's own row count.
-            vCpy = SheetHelper.qXta_Clp(ScreenRouter.MediaForm.DataSheet, 1, 1, 23, DetailSheet.MaxRows, 1)
+            vCpy = SheetHelper.qXta_Clp(ScreenRouter.DetailForm.DataSheet, 1, 1, 23, DetailSheet.MaxRows, 1)
         End With
         '//コピーした複数行を列情報を含めて貼付
         With DetailSheet

@@ -178,7 +178,7 @@ Public Class MultiFileSelectForm
       .nBdrSty = 2
       ' The row count comes from the search sheet and must be set before aXta_Ini. It has to match
       ' the i1Row rows pasted in aFlx_SetCon.
-      .nRowS = ScreenRouter.SearchForm.DataSheet.MaxRows  '初期表示時行数
+      .nRowS = ScreenRouter.ListForm.DataSheet.MaxRows  '初期表示時行数
     End With
     SheetHelper.aXta_Ini(FileSheet)           '一覧初期設定
     SheetHelper.aXta_RowClr(FileSheet, AppStartup.SelectColorGhost, AppStartup.SelectColorAlice)
@@ -219,7 +219,7 @@ Public Class MultiFileSelectForm
     Dim q1Clp As String = ""
 
     ' コピー
-    With ScreenRouter.SearchForm.DataSheet
+    With ScreenRouter.ListForm.DataSheet
       ' Columns 1 to 23 map to sheet columns 0 to 22. Slot 0 of i1WidA and q1HedA is unused, so
       ' the arrays need 24 slots.
       For i1Col = 1 To 23
@@ -228,7 +228,7 @@ Public Class MultiFileSelectForm
       Next
       i1Row = .MaxRows
     End With
-    With ScreenRouter.SearchForm
+    With ScreenRouter.ListForm
       ' Copies rows 1 to i1Row and columns 1 to 23 of the search sheet. The paste below must use
       ' the same range.
       q1Clp = SheetHelper.qXta_Clp(.DataSheet, 1, 1, 23, i1Row, 1)

@@ -96,7 +96,7 @@ Module PrintComposer
     '案件明細行ページ数等
     Private Sub aZzp_AamRowPges(ByRef nRetAamRowS As Integer, ByRef nRetAamAddS As Integer, ByRef nRetAllRowS As Integer, ByRef nRetAllPgeS As Integer)
 
-        With FilterForm
+        With FormatForm
 
             ' Rows on the first page come from general-sheet cell (1,14), and extra rows on each
             ' later page from (1,15). CalcPageCount turns them into the page count. aZzp_PrfAam
@@ -638,7 +638,7 @@ Module PrintComposer
 
         ReDim nBakClr(3)
 
-        With SearchForm.DataSheet
+        With ListForm.DataSheet
 
             nClmS = .MaxColumns
 
@@ -867,7 +867,7 @@ Module PrintComposer
         If bXta_PrfGet("データ") Then
             For nDsp = nDsp1 To nDsp2
 
-                With SearchForm.DataSheet
+                With ListForm.DataSheet
 
                     ' The text is rebuilt for each row from grid columns 3 to 19 (Position takes
                     ' 0-based column and row) and prints as three lines of six cells. The cell
@@ -1269,7 +1269,7 @@ TTL_RTN:
                     Dim nZ(4) As Decimal
 
                     ' dRteTax arrives here as a percentage and is divided by 100, e.g. 8 → 0.08.
-                    Call CalculateTaxFigures(nTaxKnd, nXta_Cbo(FilterForm.GeneralSheet, 1, 7), j_Cchg((dRteTax / 100).ToString()), nZ)        '消費税計算
+                    Call CalculateTaxFigures(nTaxKnd, nXta_Cbo(FormatForm.GeneralSheet, 1, 7), j_Cchg((dRteTax / 100).ToString()), nZ)        '消費税計算
 
                     jSumInc += nZ(1)
                     jSumNon += nZ(2)
@@ -2072,11 +2072,11 @@ TXT_RTN:
                             ' repeated on detail pages.
                             If Settings.nKndDoc = 1 Then
                                 If bXta_PrfGet("No.") Then
-                                    Call aZzp_OutTxt(oXpd, bFmt2, True, , , qXta_Get(OptionsForm.CustomerSheet, 1, 1, 1, False))
+                                    Call aZzp_OutTxt(oXpd, bFmt2, True, , , qXta_Get(CoverForm.CustomerSheet, 1, 1, 1, False))
                                 End If
 
                                 If bXta_PrfGet("印刷書類文６") Then
-                                    Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , qXta_Get(OptionsForm.DocumentTextSheet, 1, 8, 1, False))
+                                    Call aZzp_OutTxt(oXpd, bFmt2, True, nPge, , qXta_Get(CoverForm.DocumentTextSheet, 1, 8, 1, False))
                                 End If
 
                             End If
@@ -2363,7 +2363,7 @@ TXT_RTN:
                                nBakClrA(0), nClrLin, s2LinInn, _
                                0, "")
 
-        With MediaForm.DataSheet
+        With DetailForm.DataSheet
 
             ' sCoY is absolute and already includes s2SttTop; sCoT is an offset.
             sCoY = s2SttTop + sCoT + sHedHei
@@ -2709,7 +2709,7 @@ TXT_RTN:
         Dim qFlw99(11) As String                                                '書類文
         Dim qDte As String = ""                                                 '日付
 
-        With FilterForm
+        With FormatForm
             ' Loops stop at UBound − 1: general-sheet rows 1 to 3 fill qFlw(1..3), detail-sheet
             ' rows 1 to 12 fill qFlw13, and item-sheet column nKndDoc rows 1 to 10 fill qFlw99.
             For nInt = 1 To UBound(qFlw) - 1
@@ -2730,7 +2730,7 @@ TXT_RTN:
             End Select
         End With
 
-        With OptionsForm
+        With CoverForm
             For nInt = 1 To UBound(qFlw13) - 1
                 qFlw13(nInt) = qXta_Get(.CustomerSheet, 1, nInt, 1, False)
             Next
@@ -2758,7 +2758,7 @@ TXT_RTN:
             ' General-sheet row 12 picks the honorific: True appends the company suffixes, False
             ' the personal ones. This happens only with the Features.bSir option and only on name
             ' lines that are not blank.
-            If bXta_Get(FilterForm.GeneralSheet, 1, 12) Then
+            If bXta_Get(FormatForm.GeneralSheet, 1, 12) Then
                 If qFlw13(6).TrimEnd() <> "" Then qFlw13(6) += LocalWorkState.PrintCopy1       '御中その１
                 If qFlw13(7).TrimEnd() <> "" Then qFlw13(7) += LocalWorkState.PrintCopy2       '御中その２
                 If qFlw13(8).TrimEnd() <> "" Then qFlw13(8) += LocalWorkState.PrintCopy3       '御中その３
@@ -2842,7 +2842,7 @@ TXT_RTN:
         nRowS = (nPge - 1) * o1Max.nAarOneRowS + 1                              '開始行
         nRowE = nRowS + o1Max.nAarOneRowS - 1                                   '終了行
 
-        With RouteForm.RemarksSheet
+        With RemarksForm.RemarksSheet
             For nRow = nRowS To nRowE
                 ' Remarks are read from grid column 2 (0-based 1).
                 .CellPosition = New GrapeCity.Win.ElTabelleSheet.Position(1, nRow - 1)
@@ -2953,7 +2953,7 @@ TXT_RTN:
         ReDim jSum10(0)
         ReDim qFlw13(4)
 
-        With SearchForm.DataSheet
+        With ListForm.DataSheet
 
             nClmS = .MaxColumns
 
@@ -3304,7 +3304,7 @@ TXT_RTN:
                 Select Case nRow
                     Case Is <= nAllRowS
 
-                        With MediaForm.DataSheet
+                        With DetailForm.DataSheet
                             For nCol = 1 To 20
                                 .CellPosition = New GrapeCity.Win.ElTabelleSheet.Position(nCol - 1, nRow - 1)
                                 qCell(nCol) = .CellText
@@ -3629,22 +3629,22 @@ AAO_RTN:
                 nKna = Header.nAamKinKta
                 bChg = Header.bAamKinCma
             Case "書類単価"
-                With FilterForm
+                With FormatForm
                     nKna = nXta_Cbo(.DetailSheet, 4, 9)       '単価_書式
                     bChg = bXta_Get(.DetailSheet, 5, 9)       '単価_カンマ表示
                 End With
             Case "書類金額"
-                With FilterForm
+                With FormatForm
                     nKna = nXta_Cbo(.DetailSheet, 4, 10)      '金額_書式
                     bChg = bXta_Get(.DetailSheet, 5, 10)      '金額_カンマ表示
                 End With
             Case "原価金額"
-                With FilterForm
+                With FormatForm
                     nKna = nXta_Cbo(.DetailSheet, 4, 19)      '原価金額_書式
                     bChg = bXta_Get(.DetailSheet, 5, 19)      '原価金額_カンマ表示
                 End With
             Case "粗利金額"
-                With FilterForm
+                With FormatForm
                     nKna = nXta_Cbo(.DetailSheet, 4, 21)      '粗利金額_書式
                     bChg = bXta_Get(.DetailSheet, 5, 21)      '粗利金額_カンマ表示
                 End With
@@ -3655,7 +3655,7 @@ AAO_RTN:
             Case "カスタマイズ開発"
                 Select Case CustomerName
                     Case "zallatro"
-                        With FilterForm
+                        With FormatForm
                             nKna = 1
                             bChg = bXta_Get(.DetailSheet, 5, 10)       '金額_カンマ表示
                         End With

@@ -164,7 +164,7 @@ Public Class PrintOptionsForm
         End Select
 
         ''2)納品書の種類
-        nKndPrn = SheetHelper.nXta_Tag(ScreenRouter.FilterForm.GeneralSheet, 1, 11)
+        nKndPrn = SheetHelper.nXta_Tag(ScreenRouter.FormatForm.GeneralSheet, 1, 11)
 
         '2.初期設定
         AppConfig.ResetPrint() : PrintComposer.Settings.IsExecuted = True : PrintComposer.Settings.nKndFlw = nKndFlw
@@ -306,7 +306,7 @@ Public Class PrintOptionsForm
         Dim nRow1 As Integer = 0
 
         '1行目の情報
-        nRow1 = ScreenRouter.OptionsForm.DocumentTabs.SelectedIndex + 1
+        nRow1 = ScreenRouter.CoverForm.DocumentTabs.SelectedIndex + 1
 
         '1.種類
         SheetHelper.aXta_Mve(KindSheet, 1, nRow1)

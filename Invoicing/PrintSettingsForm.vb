@@ -837,19 +837,19 @@ Public Class PrintSettingsForm
                     If Not AppConfig.LoadDocumentList() Then Exit Sub
                 End If
                 Call AppConfig.ResetPrint()
-                PrintComposer.Settings.nKndFlw = 21 : PrintComposer.Settings.nKndDoc = ScreenRouter.OptionsForm.DocumentTabs.SelectedIndex + 1
+                PrintComposer.Settings.nKndFlw = 21 : PrintComposer.Settings.nKndDoc = ScreenRouter.CoverForm.DocumentTabs.SelectedIndex + 1
                 ' The preview prints the sheet text as it stands, not the saved format, so unsaved
                 ' edits are visible.
                 PrintComposer.Settings.qClp = qXta_Clp(FormatSheet, 1, 1, FormatSheet.MaxColumns, FormatSheet.MaxRows, 1)
             Case 3
                 Call AppConfig.ResetPrint()
-                ' nKndDoc is the OptionsForm selection on tab 2, and -1, -2 and -3 on tabs 3, 4
+                ' nKndDoc is the CoverForm selection on tab 2, and -1, -2 and -3 on tabs 3, 4
                 ' and 5.
                 PrintComposer.Settings.nKndFlw = 21 : PrintComposer.Settings.nKndDoc = -1
-                ' The list preview starts at the SearchForm row that is active (0-based row plus
+                ' The list preview starts at the ListForm row that is active (0-based row plus
                 ' 1) and runs to its last row.
-                PrintComposer.Settings.StartPage = ScreenRouter.SearchForm.DataSheet.ActivePosition.Row + 1
-                PrintComposer.Settings.nEnd = ScreenRouter.SearchForm.DataSheet.MaxRows
+                PrintComposer.Settings.StartPage = ScreenRouter.ListForm.DataSheet.ActivePosition.Row + 1
+                PrintComposer.Settings.nEnd = ScreenRouter.ListForm.DataSheet.MaxRows
                 PrintComposer.Settings.qClp = qXta_Clp(ListSheet, 1, 1, ListSheet.MaxColumns, ListSheet.MaxRows, 1)
             Case 4
                 If AppStartup.AaaKind = "aas" Then

@@ -1,10 +1,10 @@
 Module ScreenRouter
     Public StartForm As New MainForm
-    Public SearchForm As New GroupChangeForm
-    Public FilterForm As New FormatSettingsForm
-    Public OptionsForm As New DocumentForm
-    Public MediaForm As New EstimateForm
-    Public RouteForm As New SheetReportForm
+    Public ListForm As New GroupChangeForm
+    Public FormatForm As New FormatSettingsForm
+    Public CoverForm As New DocumentForm
+    Public DetailForm As New EstimateForm
+    Public RemarksForm As New SheetReportForm
 
     ''' <summary>
     ''' Dispatches on the screen code. A code with no matching Case does nothing. qSub is passed
@@ -67,11 +67,11 @@ Module ScreenRouter
     ''' </summary>
     Private Sub aZzb_Aaa1()
         Call StartForm.ShowDialog()
-        Call RouteForm.Dispose()
-        Call MediaForm.Dispose()
-        Call OptionsForm.Dispose()
-        Call FilterForm.Dispose()
-        Call SearchForm.Dispose()
+        Call RemarksForm.Dispose()
+        Call DetailForm.Dispose()
+        Call CoverForm.Dispose()
+        Call FormatForm.Dispose()
+        Call ListForm.Dispose()
         Call StartForm.Dispose()
     End Sub
     Private Sub aZzb_Amx1(ByVal qKnd As String)

@@ -23,7 +23,7 @@ Public Class SortForm
     End Sub
 
     Private Sub srt1_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
-        ' The combos are filled from ScreenRouter.SearchForm's sheet columns before the sheet is
+        ' The combos are filled from ScreenRouter.ListForm's sheet columns before the sheet is
         ' made visible and focused.
         aSrt_SetCon()
         With SortSheet
@@ -333,7 +333,7 @@ Public Class SortForm
         '------------------------------------
         ' 見出し配列取得
         '------------------------------------
-        With ScreenRouter.SearchForm.DataSheet
+        With ScreenRouter.ListForm.DataSheet
             ' Room for the two fixed entries plus every column, even if none is hidden. For
             ' example, MaxColumns 5 gives 8.
             nMaxCol = 2 + .MaxColumns + 1

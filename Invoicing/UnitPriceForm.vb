@@ -353,9 +353,9 @@ Public Class UnitPriceForm
         Dim nPnt(19) As Integer
         Dim iRow As Integer = 0
 
-        ' This needs ScreenRouter.FilterForm and its DetailSheet to exist before the dialog loads,
+        ' This needs ScreenRouter.FormatForm and its DetailSheet to exist before the dialog loads,
         ' because the sign and decimal settings come from there.
-        With ScreenRouter.FilterForm
+        With ScreenRouter.FormatForm
 
             iRow = 9
             Do
@@ -407,8 +407,8 @@ Public Class UnitPriceForm
     '-------------------------------------------------------------------------------
     Private Sub aTnk_SetCon()
         Dim Gyo As Integer = 0
-        With ScreenRouter.MediaForm
-            ' The values shown are taken from whichever row is active on MediaForm at the moment
+        With ScreenRouter.DetailForm
+            ' The values shown are taken from whichever row is active on DetailForm at the moment
             ' this dialog is shown, not when it was created.
             Gyo = .DataSheet.ActivePosition.Row + 1
             '***現在行タブ

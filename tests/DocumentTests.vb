@@ -25,7 +25,7 @@ Public Class DocumentTests
 
     Private Shared ReadOnly Property List As Sheet
         Get
-            Return ScreenRouter.SearchForm.DataSheet
+            Return ScreenRouter.ListForm.DataSheet
         End Get
     End Property
 
@@ -81,9 +81,9 @@ Public Class DocumentTests
         Dim qIdz = CurrentId()
         Dim qCase = "件名" & (Now.Ticks Mod 1000000).ToString()
         oMf.ScreenFormatMenuItem.PerformClick()
-        SheetHelper.aXta_SetTxt(ScreenRouter.FilterForm.GeneralSheet, 1, 1, qCase, 1)
+        SheetHelper.aXta_SetTxt(ScreenRouter.FormatForm.GeneralSheet, 1, 1, qCase, 1)
         oMf.ScreenDetailMenuItem.PerformClick()
-        SheetHelper.aXta_SetTxt(ScreenRouter.MediaForm.DataSheet, 3, 1, "六角ボルト", 1)
+        SheetHelper.aXta_SetTxt(ScreenRouter.DetailForm.DataSheet, 3, 1, "六角ボルト", 1)
         AppStartup.Changed = True
 
         oMf.FileSaveMenuItem.PerformClick()
@@ -94,12 +94,12 @@ Public Class DocumentTests
         Assert.StartsWith(qCase, SheetHelper.qXta_Get(List, 3, List.ActivePosition.Row + 1, 1, False))
 
         ' Back to the list and in again: the screens are filled from the row just written.
-        SheetHelper.aXta_SetTxt(ScreenRouter.FilterForm.GeneralSheet, 1, 1, "", 1)
-        SheetHelper.aXta_SetTxt(ScreenRouter.MediaForm.DataSheet, 3, 1, "", 1)
+        SheetHelper.aXta_SetTxt(ScreenRouter.FormatForm.GeneralSheet, 1, 1, "", 1)
+        SheetHelper.aXta_SetTxt(ScreenRouter.DetailForm.DataSheet, 3, 1, "", 1)
         oMf.ScreenListMenuItem.PerformClick()
         oMf.ScreenFormatMenuItem.PerformClick()
-        Assert.Equal(qCase, SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, 1, 1, False))
-        Assert.Equal("六角ボルト", SheetHelper.qXta_Get(ScreenRouter.MediaForm.DataSheet, 3, 1, 1, False))
+        Assert.Equal(qCase, SheetHelper.qXta_Get(ScreenRouter.FormatForm.GeneralSheet, 1, 1, 1, False))
+        Assert.Equal("六角ボルト", SheetHelper.qXta_Get(ScreenRouter.DetailForm.DataSheet, 3, 1, 1, False))
         oMf.ScreenListMenuItem.PerformClick()
     End Sub
 
@@ -129,11 +129,11 @@ Public Class DocumentTests
     <Fact>
     Public Sub ScreenMenuSwitchesBetweenTheFiveScreens()
         Dim oMf = OnList()
-        Dim oScr = {(oMf.ScreenFormatMenuItem, "aaf", CType(ScreenRouter.FilterForm, Form)),
-                    (oMf.ScreenCoverMenuItem, "aao", CType(ScreenRouter.OptionsForm, Form)),
-                    (oMf.ScreenDetailMenuItem, "aam", CType(ScreenRouter.MediaForm, Form)),
-                    (oMf.ScreenRemarksMenuItem, "aar", CType(ScreenRouter.RouteForm, Form)),
-                    (oMf.ScreenListMenuItem, "aas", CType(ScreenRouter.SearchForm, Form))}
+        Dim oScr = {(oMf.ScreenFormatMenuItem, "aaf", CType(ScreenRouter.FormatForm, Form)),
+                    (oMf.ScreenCoverMenuItem, "aao", CType(ScreenRouter.CoverForm, Form)),
+                    (oMf.ScreenDetailMenuItem, "aam", CType(ScreenRouter.DetailForm, Form)),
+                    (oMf.ScreenRemarksMenuItem, "aar", CType(ScreenRouter.RemarksForm, Form)),
+                    (oMf.ScreenListMenuItem, "aas", CType(ScreenRouter.ListForm, Form))}
         For Each s In oScr
             s.Item1.PerformClick()
             Assert.Equal(s.Item2, AppStartup.AaaKind)
@@ -161,10 +161,10 @@ Public Class DocumentTests
         BillingLoader.Local.StartAaxIndex = nOld
 
         Assert.Equal("aam", AppStartup.AaaKind)
-        Assert.True(ScreenRouter.MediaForm.Visible)
+        Assert.True(ScreenRouter.DetailForm.Visible)
         Assert.Equal(qIdz, CurrentId())
         Assert.Equal(CStr(Db(1, "SELECT qAnken FROM TblAax WHERE qIdz=?", qIdz)),
-                     SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, 1, 1, False))
+                     SheetHelper.qXta_Get(ScreenRouter.FormatForm.GeneralSheet, 1, 1, 1, False))
         oMf.ScreenListMenuItem.PerformClick()
     End Sub
 
@@ -184,7 +184,7 @@ Public Class DocumentTests
         Dim m = Message.Create(List.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)  'WM_KEYDOWN
         List.PreProcessMessage(m)
         Assert.Equal("aaf", AppStartup.AaaKind)
-        Assert.Equal("一番目", SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, 1, 1, False))
+        Assert.Equal("一番目", SheetHelper.qXta_Get(ScreenRouter.FormatForm.GeneralSheet, 1, 1, 1, False))
         Assert.Equal("1/" & List.MaxRows, Nav())
         oMf.ScreenListMenuItem.PerformClick()
         Assert.Equal(qIdz, CurrentId())
@@ -201,7 +201,7 @@ Public Class DocumentTests
         SheetHelper.aXta_Mve(List, 3, 1)
         oMf.ScreenFormatMenuItem.PerformClick()
         Dim Nav = Function() SheetHelper.qXta_Get(oMf.XtaNav1, 4, 1, 1, False)
-        Dim Shown = Function() SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, 1, 1, False)
+        Dim Shown = Function() SheetHelper.qXta_Get(ScreenRouter.FormatForm.GeneralSheet, 1, 1, 1, False)
 
         ' A document of its own name on row 2, to see it loaded.
         Db(1, "UPDATE TblAax SET qAnken=? WHERE qIdz=?", "二番目", SheetHelper.qXta_Idz(List, 2))
@@ -309,7 +309,7 @@ Public Class DocumentTests
         Dim qOld = CStr(Db(1, "SELECT qAnken FROM TblAax WHERE qIdz=?", qIdz))
         oMf.ScreenFormatMenuItem.PerformClick()
         Dim Edit = Sub(q As String)
-                       SheetHelper.aXta_SetTxt(ScreenRouter.FilterForm.GeneralSheet, 1, 1, q, 1)
+                       SheetHelper.aXta_SetTxt(ScreenRouter.FormatForm.GeneralSheet, 1, 1, q, 1)
                        AppStartup.Changed = True
                    End Sub
 
@@ -363,10 +363,10 @@ Public Class DocumentTests
     <Fact>
     Public Sub EditMenuWorksOnEachScreensSheet()
         Dim oMf = OnList()
-        For Each s In {(oMf.ScreenFormatMenuItem, CType(ScreenRouter.FilterForm, Form), ScreenRouter.FilterForm.GeneralSheet, 1),
-                       (oMf.ScreenCoverMenuItem, CType(ScreenRouter.OptionsForm, Form), ScreenRouter.OptionsForm.CustomerSheet, 1),
-                       (oMf.ScreenDetailMenuItem, CType(ScreenRouter.MediaForm, Form), ScreenRouter.MediaForm.DataSheet, 3),
-                       (oMf.ScreenRemarksMenuItem, CType(ScreenRouter.RouteForm, Form), ScreenRouter.RouteForm.RemarksSheet, 2)}
+        For Each s In {(oMf.ScreenFormatMenuItem, CType(ScreenRouter.FormatForm, Form), ScreenRouter.FormatForm.GeneralSheet, 1),
+                       (oMf.ScreenCoverMenuItem, CType(ScreenRouter.CoverForm, Form), ScreenRouter.CoverForm.CustomerSheet, 1),
+                       (oMf.ScreenDetailMenuItem, CType(ScreenRouter.DetailForm, Form), ScreenRouter.DetailForm.DataSheet, 3),
+                       (oMf.ScreenRemarksMenuItem, CType(ScreenRouter.RemarksForm, Form), ScreenRouter.RemarksForm.RemarksSheet, 2)}
             Dim oXta = s.Item3, c = s.Item4
             Dim Cell = Function(r As Integer) SheetHelper.qXta_Get(oXta, c, r, 1, False)
             s.Item1.PerformClick()
@@ -397,7 +397,7 @@ Public Class DocumentTests
     Public Sub PageTotalsShowTheDetailAmounts()
         Dim oMf = OnList()
         oMf.ScreenDetailMenuItem.PerformClick()
-        Dim oAam = ScreenRouter.MediaForm.DataSheet
+        Dim oAam = ScreenRouter.DetailForm.DataSheet
         SheetHelper.aXta_SetTxt(oAam, 3, 1, "ねじ", 1)
         SheetHelper.aXta_SetNum(oAam, 5, 1, "3")
         SheetHelper.aXta_SetNum(oAam, 7, 1, "100")
@@ -495,7 +495,7 @@ Public Class DocumentTests
         List.Columns(1).Width = 123
         oMf.Close()
         ' As ScreenRouter.aZzb_Aaa1 does after the main window has closed.
-        ScreenRouter.SearchForm.Dispose()
+        ScreenRouter.ListForm.Dispose()
         Assert.Equal("123", BillingLoader.Local.qClpAasCW.Split(ControlChars.Tab)(1))
     End Sub
 
@@ -506,7 +506,7 @@ Public Class DocumentTests
         For Each nRow In {6, 2, 6}
             ProgramFixture.Press(oMf.ScreenBarSheet, 1, nRow)
         Next
-        Assert.True(ScreenRouter.OptionsForm.Visible)
+        Assert.True(ScreenRouter.CoverForm.Visible)
         Assert.Equal("aao", AppStartup.AaaKind)
     End Sub
 

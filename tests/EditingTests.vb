@@ -24,7 +24,7 @@ Public Class EditingTests
 
     Private Shared ReadOnly Property Aam As Sheet
         Get
-            Return ScreenRouter.MediaForm.DataSheet
+            Return ScreenRouter.DetailForm.DataSheet
         End Get
     End Property
 
@@ -58,7 +58,7 @@ Public Class EditingTests
         Assert.Equal(AppStartup.AamPropTexts(3), Cel(2, 3))
         Assert.Equal("1005", Cel(8, 3))
 
-        Dim oAaf = ScreenRouter.FilterForm.GeneralSheet
+        Dim oAaf = ScreenRouter.FormatForm.GeneralSheet
         SheetHelper.aXta_SetNum(oAaf, 1, 8, "10")                              '消費税率
         Dim jInc, jNon, jTax As Decimal
         For Each o In {New With {.Sls = 2, .Fra = 1, .Tax = 101D}, New With {.Sls = 2, .Fra = 2, .Tax = 101D},
@@ -97,7 +97,7 @@ Public Class EditingTests
         Assert.Equal({"1000", "1200", "1250", "30"}, Tot())
         Typ(5, 1, "20")
         Assert.Equal({"2000", "2200", "2250", "30"}, Tot())
-        SheetHelper.aXta_SetCbo(ScreenRouter.FilterForm.GeneralSheet, 1, 6, 1)  '内税
+        SheetHelper.aXta_SetCbo(ScreenRouter.FormatForm.GeneralSheet, 1, 6, 1)  '内税
         Dim jInc, jNon, jTax As Decimal
         AppConfig.aZzc_AamSumTtl(-1, jInc, jNon, jTax)
         Assert.Equal(30D, jInc)
@@ -185,7 +185,7 @@ Public Class EditingTests
     Public Sub PageBreakAndPastTheLastRow()
         Dim oMf = OpenDetail()
         Typ(3, 1, "Ａ") : Typ(3, 2, "Ｂ") : Typ(3, 3, "Ｃ")
-        Dim nPge = MessageDialogs.n_Cchg(SheetHelper.qXta_Get(ScreenRouter.FilterForm.GeneralSheet, 1, 14, 1, True))  '縦行数
+        Dim nPge = MessageDialogs.n_Cchg(SheetHelper.qXta_Get(ScreenRouter.FormatForm.GeneralSheet, 1, 14, 1, True))  '縦行数
         DialogAnswerer.Reset()
         DialogAnswerer.Answer("ＯＫ")
         RowAt(2) : oMf.RowPageBreakMenuItem.PerformClick()
@@ -203,7 +203,7 @@ Public Class EditingTests
         Dim oMf = OpenDetail()
         oMf.ScreenRemarksMenuItem.PerformClick()                                  '備考入力
         Application.DoEvents()
-        Dim oAar = ScreenRouter.RouteForm.RemarksSheet
+        Dim oAar = ScreenRouter.RemarksForm.RemarksSheet
         Dim nRowS = AppConfig.o1Max.nAarOneRowS
         SheetHelper.aXta_SetTxt(oAar, 2, 1, "備考１", 1) : SheetHelper.aXta_SetTxt(oAar, 2, 2, "備考２", 1)
         SheetHelper.aXta_SetTxt(oAar, 2, nRowS + 1, "", 1) : SheetHelper.aXta_SetTxt(oAar, 2, nRowS + 2, "古い", 1)
@@ -224,7 +224,7 @@ Public Class EditingTests
         Dim oMf = OpenDetail()
         oMf.ScreenCoverMenuItem.PerformClick()                                  '表書入力
         Application.DoEvents()
-        Dim oAao = ScreenRouter.OptionsForm
+        Dim oAao = ScreenRouter.CoverForm
         Dim nTab = oAao.DocumentTabs.SelectedIndex + 1
         Dim Dts = Function() Enumerable.Range(1, oAao.DocumentTabs.TabCount).Select(Function(c) SheetHelper.qXta_Get(oAao.DocumentTextSheet, c, 1, 1, True)).ToArray()
         DialogAnswerer.Reset()
@@ -250,7 +250,7 @@ Public Class EditingTests
         Dim oMf = OpenDetail()
         oMf.ScreenCoverMenuItem.PerformClick()                                  '表書入力
         Application.DoEvents()
-        Dim oAao = ScreenRouter.OptionsForm.CustomerSheet
+        Dim oAao = ScreenRouter.CoverForm.CustomerSheet
         SheetHelper.aXta_SetTxt(oAao, 1, 1, "ｚｚ-0099", 1)
         Assert.True(BillingLoader.SaveFile("aax", ""))
         SheetHelper.aXta_SetTxt(oAao, 1, 1, "", 1)
@@ -385,8 +385,8 @@ Public Class EditingTests
             Assert.True(AppConfig.LoadDocumentList())
             Assert.Equal({"油圧ショベル", "オイル交換", "3000"}, Z14())
 
-            SheetHelper.aXta_SetCbo(ScreenRouter.FilterForm.GeneralSheet, 1, 6, 1)  '内税
-            SheetHelper.aXta_SetNum(ScreenRouter.FilterForm.GeneralSheet, 1, 8, "10")
+            SheetHelper.aXta_SetCbo(ScreenRouter.FormatForm.GeneralSheet, 1, 6, 1)  '内税
+            SheetHelper.aXta_SetNum(ScreenRouter.FormatForm.GeneralSheet, 1, 8, "10")
             Dim qDir = Path.Combine(Path.GetTempPath(), "z14-" & Guid.NewGuid().ToString("N"))
             Directory.CreateDirectory(qDir)
             BillingLoader.Local.FolderPath = qDir
@@ -411,7 +411,7 @@ Public Class EditingTests
     <Fact>
     Public Sub AssemblyFeeRecalculation()
         Dim oMf = OpenDetail()
-        Dim oAam = ScreenRouter.MediaForm
+        Dim oAam = ScreenRouter.DetailForm
         AppStartup.CustomerName = "obmetec"
         Try
             ' The buttons are laid out for the customer when the detail screen loads.
@@ -445,12 +445,12 @@ Public Class EditingTests
         Dim oMf = OpenDetail()
         oMf.ScreenCoverMenuItem.PerformClick()                                  '表書入力
         Application.DoEvents()
-        Dim qAdr = SheetHelper.qXta_Get(ScreenRouter.OptionsForm.CustomerSheet, 1, 3, 1, False)
+        Dim qAdr = SheetHelper.qXta_Get(ScreenRouter.CoverForm.CustomerSheet, 1, 3, 1, False)
         DialogAnswerer.Reset()
         DialogAnswerer.Answer("ＯＫ")
         oMf.UtilityZipToAddressMenuItem.PerformClick()
         Assert.Contains("郵便番号辞書ファイルがないか", String.Join("", DialogAnswerer.Seen))
-        Assert.Equal(qAdr, SheetHelper.qXta_Get(ScreenRouter.OptionsForm.CustomerSheet, 1, 3, 1, False))
+        Assert.Equal(qAdr, SheetHelper.qXta_Get(ScreenRouter.CoverForm.CustomerSheet, 1, 3, 1, False))
     End Sub
 
     ' With the margin rate from the gross profit: a row whose amount is zero but whose cost

@@ -137,9 +137,9 @@ Public Class MailTests
         Dim oMf = ProgramFixture.ShowMainWindow()
         oMf.ScreenCoverMenuItem.PerformClick()
         Application.DoEvents()
-        SheetHelper.aXta_SetTxt(ScreenRouter.OptionsForm.CustomerSheet, 1, 6, "見本一郎", 1)
-        SheetHelper.aXta_SetTxt(ScreenRouter.OptionsForm.CustomerSheet, 1, 10, qTo, 1)
-        SheetHelper.aXta_SetBol(ScreenRouter.FilterForm.GeneralSheet, 1, 12, False)
+        SheetHelper.aXta_SetTxt(ScreenRouter.CoverForm.CustomerSheet, 1, 6, "見本一郎", 1)
+        SheetHelper.aXta_SetTxt(ScreenRouter.CoverForm.CustomerSheet, 1, 10, qTo, 1)
+        SheetHelper.aXta_SetBol(ScreenRouter.FormatForm.GeneralSheet, 1, 12, False)
         BillingLoader.Local.FolderPath = Path.Combine(Path.GetTempPath(), "mlx-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(BillingLoader.Local.FolderPath)
         Return oMf
@@ -263,7 +263,7 @@ Public Class MailTests
     <Fact>
     Public Sub MailProgramAndBrowserHandOverFailCleanly()
         Dim oMf = OpenDocument("to@example.test")
-        SheetHelper.aXta_SetTxt(ScreenRouter.OptionsForm.CustomerSheet, 1, 11, "www.example.test", 1)
+        SheetHelper.aXta_SetTxt(ScreenRouter.CoverForm.CustomerSheet, 1, 11, "www.example.test", 1)
         Dim qPth = Environment.GetEnvironmentVariable("PATH")
         Try
             Environment.SetEnvironmentVariable("PATH", BillingLoader.Local.FolderPath)
@@ -277,7 +277,7 @@ Public Class MailTests
             Assert.Contains("ＵＲＬ： www.example.test", DialogAnswerer.Seen(2))
             Assert.StartsWith("■ ブラウザ起動エラー ■", DialogAnswerer.Seen(3))
             ' No address: asked whether to start the mail program all the same; キャンセル starts none.
-            SheetHelper.aXta_SetTxt(ScreenRouter.OptionsForm.CustomerSheet, 1, 10, "", 1)
+            SheetHelper.aXta_SetTxt(ScreenRouter.CoverForm.CustomerSheet, 1, 10, "", 1)
             DialogAnswerer.Reset()
             DialogAnswerer.Answer("キャンセル")
             oMf.UtilityMailMenuItem.PerformClick()

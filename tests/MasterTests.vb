@@ -62,10 +62,10 @@ Public Class MasterTests
     <Fact>
     Public Sub RegisteredMasterIsSavedEncodedAndReadBackAfterRestart()
         Dim oMf = Open("aaf")
-        Dim oGen = ScreenRouter.FilterForm.GeneralSheet
+        Dim oGen = ScreenRouter.FormatForm.GeneralSheet
         Dim qMsx = Msx(1000)
         File.Delete(qMsx)
-        ScreenRouter.FilterForm.ActiveControl = oGen
+        ScreenRouter.FormatForm.ActiveControl = oGen
         For Each q In {"案件Ａ", "案件Ｂ"}
             SheetHelper.aXta_SetTxt(oGen, 1, 1, q, 1)
             SheetHelper.aXta_Mve(oGen, 1, 1)
@@ -132,10 +132,10 @@ Public Class MasterTests
     <Fact>
     Public Sub CallPicksTheChosenRowIntoTheCallingCell()
         Dim oMf = Open("aaf")
-        Dim oGen = ScreenRouter.FilterForm.GeneralSheet
+        Dim oGen = ScreenRouter.FormatForm.GeneralSheet
         File.Delete(Msx(1001))
         SaveGeneral(1000, "甲", "乙", "丙")
-        ScreenRouter.FilterForm.ActiveControl = oGen
+        ScreenRouter.FormatForm.ActiveControl = oGen
 
         SheetHelper.aXta_Mve(oGen, 1, 1)
         OnMaster(Sub(f)
@@ -179,9 +179,9 @@ Public Class MasterTests
     <Fact>
     Public Sub EditScreenButtonsChangeAndSaveTheMaster()
         Dim oMf = Open("aaf")
-        Dim oGen = ScreenRouter.FilterForm.GeneralSheet
+        Dim oGen = ScreenRouter.FormatForm.GeneralSheet
         SaveGeneral(1001, "b", "a", "", "a", "c")
-        ScreenRouter.FilterForm.ActiveControl = oGen
+        ScreenRouter.FormatForm.ActiveControl = oGen
         SheetHelper.aXta_Mve(oGen, 1, 2)
         OnMaster(Sub(f)
                      Dim oXta = f.XtaGen1
@@ -217,12 +217,12 @@ Public Class MasterTests
     <Fact>
     Public Sub ExportAndImportAMasterAsShiftJisText()
         Dim oMf = Open("aaf")
-        Dim oGen = ScreenRouter.FilterForm.GeneralSheet
+        Dim oGen = ScreenRouter.FormatForm.GeneralSheet
         Dim qTxt = Path.Combine(MessageDialogs.q_AppPth(True), "mastest.txt")
         File.Delete(qTxt)
         SaveGeneral(1003, "請求甲", "請求乙")
         BillingLoader.Local.bExpHed = False
-        ScreenRouter.FilterForm.ActiveControl = oGen
+        ScreenRouter.FormatForm.ActiveControl = oGen
         SheetHelper.aXta_Mve(oGen, 1, 4)
         OnMaster(Sub(f)
                      OnDataIo(qTxt)
@@ -269,14 +269,14 @@ Public Class MasterTests
 
     ' The detail screen of oMf without rows, category 2 chosen and its master of kind nKnd gone.
     Private Shared Function EmptyDetail(oMf As MainForm, nKnd As Integer) As Sheet
-        Dim oAam = ScreenRouter.MediaForm.DataSheet
+        Dim oAam = ScreenRouter.DetailForm.DataSheet
         oMf.ConfirmRowDeleteCheckBox.Checked = False
         For i = 1 To AppConfig.nZzc_AamRowS(False)
             SheetHelper.aXta_Mve(oAam, 3, 1) : AppConfig.aZzc_AamRowDel1()
         Next
         BillingLoader.Local.Category = 2
         File.Delete(Msx(nKnd, 2))
-        ScreenRouter.MediaForm.ActiveControl = oAam
+        ScreenRouter.DetailForm.ActiveControl = oAam
         Return oAam
     End Function
 
@@ -314,7 +314,7 @@ Public Class MasterTests
         Dim oMf = Open("aam")
         oMf.ScreenCoverMenuItem.PerformClick()                                   '表書入力
         Application.DoEvents()
-        Dim oAao = ScreenRouter.OptionsForm.CustomerSheet
+        Dim oAao = ScreenRouter.CoverForm.CustomerSheet
         File.Delete(Msx(2000))
         Dim qVal = Enumerable.Range(1, 12).Select(Function(n) "顧客" & n).ToArray
         For n = 1 To 12
@@ -336,7 +336,7 @@ Public Class MasterTests
     <Fact>
     Public Sub MasterEditOpensAfterASave()
         Dim oMf = Open("aam")
-        SheetHelper.aXta_SetTxt(ScreenRouter.MediaForm.DataSheet, 3, 1, "Widget", 1)  '品名１
+        SheetHelper.aXta_SetTxt(ScreenRouter.DetailForm.DataSheet, 3, 1, "Widget", 1)  '品名１
         oMf.FileSaveMenuItem.PerformClick()                                     'Ctrl+S
         Dim bOpn = False
         DialogAnswerer.Answer("決定")                                           'category
@@ -357,7 +357,7 @@ Public Class MasterTests
     Public Sub EachEntryPointPutsThePickedRowIntoItsCell()
         Dim oMf = Open("aam")
         oMf.ScreenCoverMenuItem.PerformClick() : Application.DoEvents()          '表書入力
-        Dim oAao = ScreenRouter.OptionsForm
+        Dim oAao = ScreenRouter.CoverForm
         Picks(2004, oAao.CustomerSheet, 1, 3, Sub() Press(oAao.CustomerSheet, 2, 3))
         Picks(2000, oAao.CustomerSheet, 1, 1, Sub() Press(oAao.CustomerSheet, 6, 6))
         Picks(2111, oAao.DocumentTextSheet, 1, 3, Sub() Press(oAao.DocumentTextSheet, 10, 3))
@@ -365,9 +365,9 @@ Public Class MasterTests
         SheetHelper.aXta_Mve(oAao.DocumentTextSheet, 1, 4)
         Picks(2112, oAao.DocumentTextSheet, 1, 4, Sub() oMf.MasterCallToolButton.PerformClick())  'マ呼
         oMf.ScreenRemarksMenuItem.PerformClick() : Application.DoEvents()          '備考入力
-        Dim oAar = ScreenRouter.RouteForm.RemarksSheet
+        Dim oAar = ScreenRouter.RemarksForm.RemarksSheet
         Picks(4002, oAar, 2, 2, Sub() Press(oAar, 3, 2))
-        ScreenRouter.RouteForm.ActiveControl = oAar
+        ScreenRouter.RemarksForm.ActiveControl = oAar
         SheetHelper.aXta_Mve(oAar, 2, 3)
         Picks(4003, oAar, 2, 3, Sub() oMf.MasterCallToolButton.PerformClick())
         InDialog(Of InitialValuesForm)(Function(f) f.LocalSheet.Visible,

@@ -12,14 +12,14 @@ Public Class PrintTests
         Dim oMf = ProgramFixture.ShowMainWindow()
         oMf.ScreenDetailMenuItem.PerformClick()
         Application.DoEvents()
-        Dim oAam = ScreenRouter.MediaForm.DataSheet
+        Dim oAam = ScreenRouter.DetailForm.DataSheet
         SheetHelper.aXta_SetTxt(oAam, 3, 1, "六角ボルト", 1)
         SheetHelper.aXta_SetNum(oAam, 5, 1, "3")
         SheetHelper.aXta_SetNum(oAam, 7, 1, "120")
         SheetHelper.aXta_SetTxt(oAam, 3, 2, "平座金", 1)
         SheetHelper.aXta_SetNum(oAam, 5, 2, "10")
         SheetHelper.aXta_SetNum(oAam, 7, 2, "15")
-        SheetHelper.aXta_SetTxt(ScreenRouter.OptionsForm.CustomerSheet, 1, 6, "見本商事株式会社", 1)
+        SheetHelper.aXta_SetTxt(ScreenRouter.CoverForm.CustomerSheet, 1, 6, "見本商事株式会社", 1)
         Return oMf
     End Function
 
@@ -61,7 +61,7 @@ Public Class PrintTests
         Dim qPdf = Path.Combine(qDir, "書類.pdf")
         Assert.True(File.Exists(qPdf), String.Join(" // ", DialogAnswerer.Seen))
         AssertDocumentText(PdfText(qPdf))
-        Assert.Equal(qPdf, ScreenRouter.OptionsForm.PdfAttachmentBox.Text)
+        Assert.Equal(qPdf, ScreenRouter.CoverForm.PdfAttachmentBox.Text)
     End Sub
 
     <Fact>
@@ -252,7 +252,7 @@ Public Class PrintTests
     ' back on the list, where 合計請求書 is offered.
     Private Shared Function OpenBilledDocument(qBil As String) As MainForm
         Dim oMf = OpenDocument()
-        SheetHelper.aXta_SetTxt(ScreenRouter.FilterForm.GeneralSheet, 1, 4, qBil, 1)
+        SheetHelper.aXta_SetTxt(ScreenRouter.FormatForm.GeneralSheet, 1, 4, qBil, 1)
         oMf.FileSaveMenuItem.PerformClick()
         oMf.ScreenListMenuItem.PerformClick()
         Application.DoEvents()
@@ -394,7 +394,7 @@ Public Class PrintTests
 
     ' Runs fAct with one detail row on each page: OpenDocument's two rows make two pages.
     Private Shared Sub OnTwoPages(fAct As Action)
-        Dim oAaf = ScreenRouter.FilterForm.GeneralSheet
+        Dim oAaf = ScreenRouter.FormatForm.GeneralSheet
         Dim q14 = SheetHelper.qXta_Get(oAaf, 1, 14, 1, False), q15 = SheetHelper.qXta_Get(oAaf, 1, 15, 1, False)
         SheetHelper.aXta_SetNum(oAaf, 1, 14, "1")
         SheetHelper.aXta_SetNum(oAaf, 1, 15, "1")

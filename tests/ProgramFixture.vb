@@ -43,9 +43,9 @@ Public Module ProgramFixture
         If ScreenRouter.StartForm.IsDisposed OrElse ScreenRouter.StartForm.IsHandleCreated Then
             ' A closed main window can't be shown again: build the six resident forms anew as
             ' ScreenRouter's fields do.
-            ScreenRouter.StartForm = New MainForm : ScreenRouter.SearchForm = New GroupChangeForm
-            ScreenRouter.FilterForm = New FormatSettingsForm : ScreenRouter.OptionsForm = New DocumentForm
-            ScreenRouter.MediaForm = New EstimateForm : ScreenRouter.RouteForm = New SheetReportForm
+            ScreenRouter.StartForm = New MainForm : ScreenRouter.ListForm = New GroupChangeForm
+            ScreenRouter.FormatForm = New FormatSettingsForm : ScreenRouter.CoverForm = New DocumentForm
+            ScreenRouter.DetailForm = New EstimateForm : ScreenRouter.RemarksForm = New SheetReportForm
         End If
         Dim oFrm = ScreenRouter.StartForm
         Dim bShown = False

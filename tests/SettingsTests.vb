@@ -190,16 +190,16 @@ Public Class SettingsTests
             Assert.Equal("", AppConfig.CompanyStyles(1).CopyValue01)
             oMf = ProgramFixture.ShowMainWindow()
             Assert.Equal("営業一課", oMf.GroupLabel.Text)
-            Assert.True(ScreenRouter.MediaForm.DataSheet.ProcessTabKey)
+            Assert.True(ScreenRouter.DetailForm.DataSheet.ProcessTabKey)
             ' A new document takes the chosen print format and company information, and its
             ' detail rows are taxed outside (外税) at the new rate.
             oMf.FileNewMenuItem.PerformClick() : Application.DoEvents()
             oMf.ScreenFormatMenuItem.PerformClick() : Application.DoEvents()
-            Assert.Equal(2, SheetHelper.nXta_Tag(ScreenRouter.FilterForm.GeneralSheet, 1, 11))
-            Assert.Equal(2, SheetHelper.nXta_Tag(ScreenRouter.FilterForm.GeneralSheet, 1, 13))
+            Assert.Equal(2, SheetHelper.nXta_Tag(ScreenRouter.FormatForm.GeneralSheet, 1, 11))
+            Assert.Equal(2, SheetHelper.nXta_Tag(ScreenRouter.FormatForm.GeneralSheet, 1, 13))
             oMf.ScreenDetailMenuItem.PerformClick() : Application.DoEvents()
-            SheetHelper.aXta_SetNum(ScreenRouter.MediaForm.DataSheet, 5, 1, "1")
-            SheetHelper.aXta_SetNum(ScreenRouter.MediaForm.DataSheet, 7, 1, "1000")
+            SheetHelper.aXta_SetNum(ScreenRouter.DetailForm.DataSheet, 5, 1, "1")
+            SheetHelper.aXta_SetNum(ScreenRouter.DetailForm.DataSheet, 7, 1, "1000")
             Dim jInc, jNon, jTax As Decimal
             AppConfig.aZzc_AamSumTtl(-1, jInc, jNon, jTax)
             Assert.Equal(100D, jTax)
@@ -232,7 +232,7 @@ Public Class SettingsTests
                 End Sub)
             oMf.SettingsHeaderMenu.PerformClick()
             Said("保存しました")
-            Dim oAam = ScreenRouter.MediaForm.DataSheet
+            Dim oAam = ScreenRouter.DetailForm.DataSheet
             Assert.Equal("商品名", oAam.ColumnHeaders(2).Caption)
             Assert.Equal("個数", oAam.ColumnHeaders(4).Caption)
             ' TblHed holds them for the next start.
@@ -319,7 +319,7 @@ Public Class SettingsTests
         Dim oMf = MainWindow("hyp")
         oMf.FileNewMenuItem.PerformClick() : Application.DoEvents()
         oMf.ScreenFormatMenuItem.PerformClick() : Application.DoEvents()
-        Dim oAaf = ScreenRouter.FilterForm.GeneralSheet
+        Dim oAaf = ScreenRouter.FormatForm.GeneralSheet
         ' 印刷書式 (row 11) and 自社情報 (row 13): the second of each.
         Dim qPrf = Choose(oAaf, 11, 2)
         Dim qCop = Choose(oAaf, 13, 2)

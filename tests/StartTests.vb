@@ -145,7 +145,7 @@ Public Class StartTests
             DialogAnswerer.Reset()
             Dim oFrm = ProgramFixture.ShowMainWindow()
             Assert.Contains("書類ファイルを一つ新規作成します", DialogAnswerer.Seen.Single())
-            Assert.Equal(1, ScreenRouter.SearchForm.DataSheet.MaxRows)
+            Assert.Equal(1, ScreenRouter.ListForm.DataSheet.MaxRows)
             Assert.Equal(AppStartup.GroupNames(1), oFrm.GroupLabel.Text)
             Assert.True(Screen.PrimaryScreen.Bounds.Contains(oFrm.Bounds), oFrm.Bounds.ToString())
             Using oCon As New SqliteConnection("Data Source=" & Path.Combine(qDir, "mib6x001.mdb"))

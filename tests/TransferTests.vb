@@ -12,7 +12,7 @@ Public Class TransferTests
 
     Private Shared ReadOnly Property Aam As Sheet
         Get
-            Return ScreenRouter.MediaForm.DataSheet
+            Return ScreenRouter.DetailForm.DataSheet
         End Get
     End Property
 
@@ -102,7 +102,7 @@ Public Class TransferTests
         AppStartup.Changed = False                          ' what an earlier test left unsaved
         oMf.FileNewMenuItem.PerformClick() : Application.DoEvents()
         oMf.ScreenFormatMenuItem.PerformClick() : Application.DoEvents()
-        SheetHelper.aXta_SetTxt(ScreenRouter.FilterForm.GeneralSheet, 1, 1, qCase, 1)
+        SheetHelper.aXta_SetTxt(ScreenRouter.FormatForm.GeneralSheet, 1, 1, qCase, 1)
         oMf.ScreenDetailMenuItem.PerformClick() : Application.DoEvents()
         Assert.Equal("aam", AppStartup.AaaKind)
         SheetHelper.aXta_SetTxt(Aam, 3, 1, "ねじ", 1) : SheetHelper.aXta_SetTxt(Aam, 5, 1, "10", 1)
@@ -145,7 +145,7 @@ Public Class TransferTests
     Public Sub ListExportWritesTheListAsShown()
         Dim oMf = OpenDetailWithTwoRows("一覧案件")
         oMf.ScreenListMenuItem.PerformClick() : Application.DoEvents()
-        Dim oAas = ScreenRouter.SearchForm.DataSheet
+        Dim oAas = ScreenRouter.ListForm.DataSheet
         Assert.True(oAas.MaxRows >= 2)
         Dim nOur = Enumerable.Range(1, oAas.MaxRows).First(Function(r) Cel(oAas, 3, r) = "一覧案件")
         Dim qInc = Cel(oAas, 16, nOur)                                          '税込合計, e.g. 3,450
