@@ -22,7 +22,7 @@ Public Class DocumentForm
     End Sub
 
     ''    【　シート共通処理　】
-    Private Sub DetailSheet_CellNotify(sender As Object, e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles CustomerSheet.CellNotify
+    Private Sub CustomerSheet_CellNotify(sender As Object, e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles CustomerSheet.CellNotify
         Dim bBtn As Boolean = False             'ボタン
         Dim bPnt As Boolean = False             'パンタグラフ
         '
@@ -32,7 +32,7 @@ Public Class DocumentForm
             Call aAao_Btn("aao1", e)
         End If
     End Sub
-    Private Sub ItemSheet_CellNotify(sender As Object, e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles DocumentTextSheet.CellNotify
+    Private Sub DocumentTextSheet_CellNotify(sender As Object, e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles DocumentTextSheet.CellNotify
         Dim bBtn As Boolean = False             'ボタン
         Dim bPnt As Boolean = False             'パンタグラフ
         '
@@ -43,54 +43,54 @@ Public Class DocumentForm
         End If
     End Sub
 
-    Private Sub DetailSheet_ColumnWidthChanged(sender As Object, e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles CustomerSheet.ColumnWidthChanged
+    Private Sub CustomerSheet_ColumnWidthChanged(sender As Object, e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles CustomerSheet.ColumnWidthChanged
         Call aXta_ColWid(CustomerSheet)
     End Sub
-    Private Sub DetailSheet_LeaveCell(sender As Object, e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles CustomerSheet.LeaveCell
+    Private Sub CustomerSheet_LeaveCell(sender As Object, e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles CustomerSheet.LeaveCell
         Call aXta_LeaveCel(CustomerSheet)
     End Sub
-    Private Sub DetailSheet_LostFocus(sender As Object, e As EventArgs) Handles CustomerSheet.LostFocus
+    Private Sub CustomerSheet_LostFocus(sender As Object, e As EventArgs) Handles CustomerSheet.LostFocus
         Select Case CustomerName
             Case "miteno"
                 Call UpdateGroupLabel("aao")
         End Select
     End Sub
-    Private Sub ItemSheet_ColumnWidthChanged(sender As Object, e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles DocumentTextSheet.ColumnWidthChanged
+    Private Sub DocumentTextSheet_ColumnWidthChanged(sender As Object, e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles DocumentTextSheet.ColumnWidthChanged
         Call aXta_ColWid(DocumentTextSheet)
     End Sub
-    Private Sub ItemSheet_LeaveCell(sender As Object, e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles DocumentTextSheet.LeaveCell
+    Private Sub DocumentTextSheet_LeaveCell(sender As Object, e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles DocumentTextSheet.LeaveCell
         Call aXta_LeaveCel(DocumentTextSheet)
     End Sub
 
     ''   【　ENTER       】
-    Private Sub DetailSheet_KeyUp(sender As Object, e As KeyEventArgs) Handles CustomerSheet.KeyUp
+    Private Sub CustomerSheet_KeyUp(sender As Object, e As KeyEventArgs) Handles CustomerSheet.KeyUp
         Call aXta_KeyUpp(CustomerSheet, e)        'ENTER
     End Sub
-    Private Sub DetailSheet_GotFocus(sender As Object, e As EventArgs) Handles CustomerSheet.GotFocus
+    Private Sub CustomerSheet_GotFocus(sender As Object, e As EventArgs) Handles CustomerSheet.GotFocus
         Call aXta_GotFoc(CustomerSheet)           'ｶｰｿﾙ表示制御
     End Sub
-    Private Sub DetailSheet_KeyDown(sender As Object, e As KeyEventArgs) Handles CustomerSheet.KeyDown
+    Private Sub CustomerSheet_KeyDown(sender As Object, e As KeyEventArgs) Handles CustomerSheet.KeyDown
         Dim bChg As Boolean = False
         Dim bRet As Boolean = False
         '
         Call aXta_KeyDwn(CustomerSheet, e, 11, bChg, bRet)    '閉じる
     End Sub
-    Private Sub DetailSheet_KeyPress(sender As Object, e As KeyPressEventArgs) Handles CustomerSheet.KeyPress
+    Private Sub CustomerSheet_KeyPress(sender As Object, e As KeyPressEventArgs) Handles CustomerSheet.KeyPress
         Call aXta_KeyPrs(e, Changed)             '変更ﾌﾗｸﾞ
     End Sub
-    Private Sub ItemSheet_KeyUp(sender As Object, e As KeyEventArgs) Handles DocumentTextSheet.KeyUp
+    Private Sub DocumentTextSheet_KeyUp(sender As Object, e As KeyEventArgs) Handles DocumentTextSheet.KeyUp
         Call aXta_KeyUpp(DocumentTextSheet, e)           'ENTER
     End Sub
-    Private Sub ItemSheet_GotFocus(sender As Object, e As EventArgs) Handles DocumentTextSheet.GotFocus
+    Private Sub DocumentTextSheet_GotFocus(sender As Object, e As EventArgs) Handles DocumentTextSheet.GotFocus
         Call aXta_GotFoc(DocumentTextSheet)
     End Sub
-    Private Sub ItemSheet_KeyDown(sender As Object, e As KeyEventArgs) Handles DocumentTextSheet.KeyDown
+    Private Sub DocumentTextSheet_KeyDown(sender As Object, e As KeyEventArgs) Handles DocumentTextSheet.KeyDown
         Dim bChg As Boolean = False
         Dim bRet As Boolean = False
         '
         Call aXta_KeyDwn(DocumentTextSheet, e, 11, bChg, bRet)    '閉じる
     End Sub
-    Private Sub ItemSheet_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DocumentTextSheet.KeyPress
+    Private Sub DocumentTextSheet_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DocumentTextSheet.KeyPress
         Call aXta_KeyPrs(e, Changed)             '変更ﾌﾗｸﾞ
     End Sub
 

@@ -182,7 +182,7 @@ Partial Public Class MainForm
         SheetHelper.aXta_KeyPrs(e, o1DlgClk)
     End Sub
 
-    Private Sub MainSheetKeyUp(sender As Object, e As KeyEventArgs) Handles ScreenBarSheet.KeyUp
+    Private Sub ScreenBarSheet_KeyUp(sender As Object, e As KeyEventArgs) Handles ScreenBarSheet.KeyUp
         SheetHelper.aXta_KeyUpp(ScreenBarSheet, e)
     End Sub
 

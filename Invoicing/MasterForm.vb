@@ -159,14 +159,14 @@ Public Class MasterForm
     ''' Double click chooses the row only in reference mode; in update mode it is left to the sheet
     ''' for editing.
     ''' </summary>
-    Private Sub AamSheet_CellDoubleClick(ByVal sender As Object, ByVal e As ClickEventArgs) Handles DetailMasterSheet.CellDoubleClick
+    Private Sub DetailMasterSheet_CellDoubleClick(ByVal sender As Object, ByVal e As ClickEventArgs) Handles DetailMasterSheet.CellDoubleClick
         Select Case BillingLoader.Master.Price
             Case 1                                  '参照の場合
                 Call aMas_Ent()                     '決定処理
         End Select
     End Sub
 
-    Private Sub AamSheet_CellNotify(ByVal sender As Object, ByVal e As CellNotifyEventArgs) Handles DetailMasterSheet.CellNotify
+    Private Sub DetailMasterSheet_CellNotify(ByVal sender As Object, ByVal e As CellNotifyEventArgs) Handles DetailMasterSheet.CellNotify
 
         Dim bRet As Boolean = False                 '（戻り）制御キー時True
         Dim bKeyChg As Boolean = False              '（戻り）データ変更時True
@@ -178,19 +178,19 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub AamSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As ResizedEventArgs) Handles DetailMasterSheet.ColumnWidthChanged
+    Private Sub DetailMasterSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As ResizedEventArgs) Handles DetailMasterSheet.ColumnWidthChanged
 
         Call SheetHelper.aXta_ColWid(DetailMasterSheet)
 
     End Sub
 
-    Private Sub AamSheet_GotFocus(sender As System.Object, e As System.EventArgs) Handles DetailMasterSheet.GotFocus
+    Private Sub DetailMasterSheet_GotFocus(sender As System.Object, e As System.EventArgs) Handles DetailMasterSheet.GotFocus
 
         Call SheetHelper.aXta_GotFoc(DetailMasterSheet)
 
     End Sub
 
-    Private Sub AamSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DetailMasterSheet.KeyDown
+    Private Sub DetailMasterSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DetailMasterSheet.KeyDown
 
         Dim bRet As Boolean = False
         Dim bReEnd As Boolean = False
@@ -211,7 +211,7 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub AamSheet_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles DetailMasterSheet.KeyPress
+    Private Sub DetailMasterSheet_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles DetailMasterSheet.KeyPress
 
         Dim bRet As Boolean = False
 
@@ -219,12 +219,12 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub AamSheet_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles DetailMasterSheet.KeyUp
+    Private Sub DetailMasterSheet_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles DetailMasterSheet.KeyUp
 
         Call SheetHelper.aXta_KeyUpp(DetailMasterSheet, e)
     End Sub
 
-    Private Sub AamSheet_LeaveCell(ByVal sender As Object, ByVal e As LeaveCellEventArgs) Handles DetailMasterSheet.LeaveCell
+    Private Sub DetailMasterSheet_LeaveCell(ByVal sender As Object, ByVal e As LeaveCellEventArgs) Handles DetailMasterSheet.LeaveCell
 
         Call SheetHelper.aXta_LeaveCel(DetailMasterSheet)
 
@@ -234,7 +234,7 @@ Public Class MasterForm
     ''' Runs only for DetailMasterSheet. It is skipped while MessageDialogs.b0Evt is False, which
     ''' bMas_UtlImpAam sets for the length of an import, so imported values are not sign-adjusted.
     ''' </summary>
-    Private Sub AamSheet_ValueChanged(ByVal sender As Object, ByVal e As ValueChangedEventArgs) Handles DetailMasterSheet.ValueChanged
+    Private Sub DetailMasterSheet_ValueChanged(ByVal sender As Object, ByVal e As ValueChangedEventArgs) Handles DetailMasterSheet.ValueChanged
         '----------------------------------------------------------------------------------------------------------
         '　機能：数値列の符号調整（ゼロは未入力扱い）
         '----------------------------------------------------------------------------------------------------------
@@ -295,7 +295,7 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub AaoSheet_CellDoubleClick(ByVal sender As Object, ByVal e As ClickEventArgs) Handles CustomerMasterSheet.CellDoubleClick
+    Private Sub CustomerMasterSheet_CellDoubleClick(ByVal sender As Object, ByVal e As ClickEventArgs) Handles CustomerMasterSheet.CellDoubleClick
 
         Select Case BillingLoader.Master.Price
             Case 1                                  '参照の場合
@@ -304,7 +304,7 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub AaoSheet_CellNotify(ByVal sender As Object, ByVal e As CellNotifyEventArgs) Handles CustomerMasterSheet.CellNotify
+    Private Sub CustomerMasterSheet_CellNotify(ByVal sender As Object, ByVal e As CellNotifyEventArgs) Handles CustomerMasterSheet.CellNotify
 
         Dim bRet As Boolean = False                 '（戻り）制御キー時True
         Dim bKeyChg As Boolean = False              '（戻り）データ変更時True
@@ -314,19 +314,19 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub AaoSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As ResizedEventArgs) Handles CustomerMasterSheet.ColumnWidthChanged
+    Private Sub CustomerMasterSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As ResizedEventArgs) Handles CustomerMasterSheet.ColumnWidthChanged
 
         Call SheetHelper.aXta_ColWid(CustomerMasterSheet)
 
     End Sub
 
-    Private Sub AaoSheet_GotFocus(sender As System.Object, e As System.EventArgs) Handles CustomerMasterSheet.GotFocus
+    Private Sub CustomerMasterSheet_GotFocus(sender As System.Object, e As System.EventArgs) Handles CustomerMasterSheet.GotFocus
 
         Call SheetHelper.aXta_GotFoc(CustomerMasterSheet)
 
     End Sub
 
-    Private Sub AaoSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CustomerMasterSheet.KeyDown
+    Private Sub CustomerMasterSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CustomerMasterSheet.KeyDown
 
         Dim bRet As Boolean = False
         Dim bReEnd As Boolean = False
@@ -341,7 +341,7 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub AaoSheet_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles CustomerMasterSheet.KeyPress
+    Private Sub CustomerMasterSheet_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles CustomerMasterSheet.KeyPress
 
         Dim bRet As Boolean = False
 
@@ -349,12 +349,12 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub AaoSheet_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles CustomerMasterSheet.KeyUp
+    Private Sub CustomerMasterSheet_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles CustomerMasterSheet.KeyUp
 
         Call SheetHelper.aXta_KeyUpp(CustomerMasterSheet, e)
     End Sub
 
-    Private Sub AaoSheet_LeaveCell(ByVal sender As Object, ByVal e As LeaveCellEventArgs) Handles CustomerMasterSheet.LeaveCell
+    Private Sub CustomerMasterSheet_LeaveCell(ByVal sender As Object, ByVal e As LeaveCellEventArgs) Handles CustomerMasterSheet.LeaveCell
 
         Call SheetHelper.aXta_LeaveCel(CustomerMasterSheet)
 
@@ -428,7 +428,7 @@ Public Class MasterForm
     ''' <summary>
     ''' Only a control-key notification on a MasterControlSheet cell reaches aMas_Btn.
     ''' </summary>
-    Private Sub MasterSheet_CellNotify(ByVal sender As Object, ByVal e As CellNotifyEventArgs) Handles MasterControlSheet.CellNotify
+    Private Sub MasterControlSheet_CellNotify(ByVal sender As Object, ByVal e As CellNotifyEventArgs) Handles MasterControlSheet.CellNotify
 
         Dim bRet As Boolean = False                 '（戻り）制御キー時True
         Dim bKeyChg As Boolean = False              '（戻り）データ変更時True
@@ -442,19 +442,19 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub MasterSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As ResizedEventArgs) Handles MasterControlSheet.ColumnWidthChanged
+    Private Sub MasterControlSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As ResizedEventArgs) Handles MasterControlSheet.ColumnWidthChanged
 
         Call SheetHelper.aXta_ColWid(MasterControlSheet)
 
     End Sub
 
-    Private Sub MasterSheet_GotFocus(sender As System.Object, e As System.EventArgs) Handles MasterControlSheet.GotFocus
+    Private Sub MasterControlSheet_GotFocus(sender As System.Object, e As System.EventArgs) Handles MasterControlSheet.GotFocus
 
         Call SheetHelper.aXta_GotFoc(MasterControlSheet)
 
     End Sub
 
-    Private Sub MasterSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MasterControlSheet.KeyDown
+    Private Sub MasterControlSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MasterControlSheet.KeyDown
 
         Dim bRet As Boolean = False
         Dim bReEnd As Boolean = False
@@ -463,7 +463,7 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub MasterSheet_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles MasterControlSheet.KeyPress
+    Private Sub MasterControlSheet_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles MasterControlSheet.KeyPress
 
         Dim bRet As Boolean = False
 
@@ -473,12 +473,12 @@ Public Class MasterForm
 
     End Sub
 
-    Private Sub MasterSheet_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles MasterControlSheet.KeyUp
+    Private Sub MasterControlSheet_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles MasterControlSheet.KeyUp
 
         Call SheetHelper.aXta_KeyUpp(MasterControlSheet, e)
     End Sub
 
-    Private Sub MasterSheet_LeaveCell(ByVal sender As Object, ByVal e As LeaveCellEventArgs) Handles MasterControlSheet.LeaveCell
+    Private Sub MasterControlSheet_LeaveCell(ByVal sender As Object, ByVal e As LeaveCellEventArgs) Handles MasterControlSheet.LeaveCell
 
         Call SheetHelper.aXta_LeaveCel(MasterControlSheet)
 
@@ -1070,7 +1070,7 @@ Public Class MasterForm
             If BillingLoader.Master.Price = 1 Then
                 Call SheetHelper.aXta_RowClr(DetailMasterSheet, AppStartup.SelectColorGhost, AppStartup.SelectColorAlice)   '行背景色の設定（参照時）
             End If
-            ' These property numbers are the same nKnd - 3000 values that AamSheet_ValueChanged
+            ' These property numbers are the same nKnd - 3000 values that DetailMasterSheet_ValueChanged
             ' uses; 2 and 8 get their own sign handling there.
             Select Case BillingLoader.Master.nKnd - 3000    '伝票明細行の区分
                 Case 2 : qTtl = "値引行"

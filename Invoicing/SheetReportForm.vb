@@ -10,7 +10,7 @@ Public Class SheetReportForm
         End With
     End Sub
 
-    Private Sub ReportSheet_CellNotify(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles RemarksSheet.CellNotify
+    Private Sub RemarksSheet_CellNotify(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs) Handles RemarksSheet.CellNotify
         Dim wCD2, wBtnSw, wPrtRsv As Boolean
 
         SheetHelper.aXta_CelNtf(RemarksSheet, e, 1, Changed, wCD2, wPrtRsv)
@@ -19,11 +19,11 @@ Public Class SheetReportForm
         End If
 
     End Sub
-    Private Sub ReportSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles RemarksSheet.ColumnWidthChanged
+    Private Sub RemarksSheet_ColumnWidthChanged(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelleSheet.ResizedEventArgs) Handles RemarksSheet.ColumnWidthChanged
         SheetHelper.aXta_ColWid(RemarksSheet)
     End Sub
 
-    Private Sub ReportSheet_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles RemarksSheet.GotFocus
+    Private Sub RemarksSheet_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles RemarksSheet.GotFocus
         SheetHelper.aXta_GotFoc(RemarksSheet)
 
         If n1ActRowAar > 0 Then
@@ -39,24 +39,24 @@ Public Class SheetReportForm
 
     End Sub
 
-    Private Sub ReportSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles RemarksSheet.KeyDown
+    Private Sub RemarksSheet_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles RemarksSheet.KeyDown
         Dim wInvalid As Boolean = False
         Dim wBtnSw As Boolean
 
         SheetHelper.aXta_KeyDwn(RemarksSheet, e, 11, wInvalid, wBtnSw)
     End Sub
-    Private Sub ReportSheet_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles RemarksSheet.KeyPress
+    Private Sub RemarksSheet_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles RemarksSheet.KeyPress
 
         Dim wPrtRsv As Boolean = False
 
         SheetHelper.aXta_KeyPrs(e, Changed)
     End Sub
 
-    Private Sub ReportSheet_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles RemarksSheet.KeyUp
+    Private Sub RemarksSheet_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles RemarksSheet.KeyUp
         SheetHelper.aXta_KeyUpp(RemarksSheet, e)
     End Sub
 
-    Private Sub ReportSheet_LeaveCell(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles RemarksSheet.LeaveCell
+    Private Sub RemarksSheet_LeaveCell(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelleSheet.LeaveCellEventArgs) Handles RemarksSheet.LeaveCell
         SheetHelper.aXta_LeaveCel(RemarksSheet)
     End Sub
 
