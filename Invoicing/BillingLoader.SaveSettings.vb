@@ -301,13 +301,7 @@ Partial Module BillingLoader
             End Try
         End If
 
-        If Not bRtn AndAlso cKnnMib6pwd IsNot Nothing Then
-            Try
-                cKnnMib6pwd.Dispose()
-            Catch
-                'なにもしない
-            End Try
-        End If
+        If Not bRtn AndAlso cKnnMib6pwd IsNot Nothing Then b0Dmy = bMdb_Close(cKnnMib6pwd, n0Dmy, q0Dmy)
 
         SavePrintSettings = bRtn
     End Function
@@ -362,13 +356,7 @@ Partial Module BillingLoader
             End Try
         End If
 
-        If Not bRtn AndAlso cKnnMib6pwd IsNot Nothing Then
-            Try
-                cKnnMib6pwd.Dispose()
-            Catch
-                'なにもしない
-            End Try
-        End If
+        If Not bRtn AndAlso cKnnMib6pwd IsNot Nothing Then b0Dmy = bMdb_Close(cKnnMib6pwd, n0Dmy, q0Dmy)
 
         SavePasswords = bRtn
     End Function
@@ -502,13 +490,7 @@ Partial Module BillingLoader
             End Try
         End If
 
-        If Not bRtn AndAlso cKnn IsNot Nothing Then
-            Try
-                cKnn.Dispose()
-            Catch
-                'なにもしない
-            End Try
-        End If
+        If Not bRtn AndAlso cKnn IsNot Nothing Then b0Dmy = bMdb_Close(cKnn, n0Dmy, q0Dmy)
 
         bZzf_UniDel = bRtn
     End Function
@@ -686,13 +668,7 @@ Partial Module BillingLoader
             End Try
         End If
 
-        If Not bRtn AndAlso cKnn IsNot Nothing Then
-            Try
-                cKnn.Dispose()
-            Catch
-                'なにもしない
-            End Try
-        End If
+        If Not bRtn AndAlso cKnn IsNot Nothing Then b0Dmy = bMdb_Close(cKnn, n0Dmy, q0Dmy)
 
         SaveExclusiveWarning = bRtn
     End Function
