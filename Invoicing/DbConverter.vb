@@ -358,7 +358,7 @@ ExitSub:
             End Select
             n = CInt(oRdr.Item("lTaxKnd"))
             Select Case n
-                Case 1, 2, 3
+                Case 4, 5, 6
                     qRetAafA(6) = CStr(2) '＝＝＝＝ 切捨て
                 Case 7
                     qRetAafA(6) = CStr(3) '＝＝＝＝ 四捨五入

@@ -308,17 +308,17 @@ Module PrintComposer
         If bXta_PrfGet("住所２") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , qAao1(4))           '住所２
         If bXta_PrfGet("住所３") Then Call aZzp_OutTxt(oXpd, bFmt2, True, 0, , qAao1(5))           '住所３
 
-        If bSirCop Then
+        If Features.bSir Then
             If bSirCop Then
                 ' Honorific suffixes are appended only to name lines that are not blank, so empty
                 ' lines stay empty on paper.
-                If qAao1(6).TrimEnd() <> "" Then qAao1(6) += LocalWorkState.PrintCopy1                 '御中その１
-                If qAao1(7).TrimEnd() <> "" Then qAao1(7) += LocalWorkState.PrintCopy2                 '御中その２
-                If qAao1(8).TrimEnd() <> "" Then qAao1(8) += LocalWorkState.PrintCopy3                 '御中その３
+                If RTrim(qAao1(6)) <> "" Then qAao1(6) += LocalWorkState.PrintCopy1                 '御中その１
+                If RTrim(qAao1(7)) <> "" Then qAao1(7) += LocalWorkState.PrintCopy2                 '御中その２
+                If RTrim(qAao1(8)) <> "" Then qAao1(8) += LocalWorkState.PrintCopy3                 '御中その３
             Else
-                If qAao1(6).TrimEnd() <> "" Then qAao1(6) += LocalWorkState.PrintPerson1                 '殿その１
-                If qAao1(7).TrimEnd() <> "" Then qAao1(7) += LocalWorkState.PrintPerson2                 '殿その２
-                If qAao1(8).TrimEnd() <> "" Then qAao1(8) += LocalWorkState.PrintPerson3                 '殿その３
+                If RTrim(qAao1(6)) <> "" Then qAao1(6) += LocalWorkState.PrintPerson1                 '殿その１
+                If RTrim(qAao1(7)) <> "" Then qAao1(7) += LocalWorkState.PrintPerson2                 '殿その２
+                If RTrim(qAao1(8)) <> "" Then qAao1(8) += LocalWorkState.PrintPerson3                 '殿その３
             End If
         End If
 
@@ -2710,9 +2710,9 @@ TXT_RTN:
         Dim qDte As String = ""                                                 '日付
 
         With FormatForm
-            ' Loops stop at UBound − 1: general-sheet rows 1 to 3 fill qFlw(1..3), detail-sheet
-            ' rows 1 to 12 fill qFlw13, and item-sheet column nKndDoc rows 1 to 10 fill qFlw99.
-            For nInt = 1 To UBound(qFlw) - 1
+            ' General-sheet rows 1 to 4 fill qFlw(1..4), detail-sheet rows 1 to 12 fill qFlw13,
+            ' and item-sheet column nKndDoc rows 1 to 10 fill qFlw99.
+            For nInt = 1 To UBound(qFlw)
                 qFlw(nInt) = qXta_Get(.GeneralSheet, 1, nInt, 1, False)
             Next
 

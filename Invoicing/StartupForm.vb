@@ -472,8 +472,8 @@ Public Class StartupForm
         End With
 
         Me.Cursor = Cursors.WaitCursor
-        ' This is the argument line for dbx1.exe: the network folder, a space, then mib6pwd.
-        qRun = AppConfig.o1App.DbNotice & " mib6pwd"
+        ' This is the argument line for dbx1.exe: the network folder in quotes, a space, then mib6pwd.
+        qRun = """" & AppConfig.o1App.DbNotice & """ mib6pwd"
 
         objPac = System.Diagnostics.Process.Start(MessageDialogs.q_AppPth(True) & "dbx1.exe", qRun)
         With objPac

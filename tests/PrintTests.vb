@@ -287,6 +287,8 @@ Public Class PrintTests
         Dim oMf = OpenBilledDocument(qBil)
         Dim qPdf = Path.Combine(BillingLoader.Local.FolderPath, "書類.pdf")
         Dim bPdfUnsaved = True, qPrv = ""
+        ' 会社名「御中」 off: the name gets the personal honorific.
+        BillingLoader.Local.SirCopyEnabled = False
         NewCombinedInvoice(oMf, qBil,
             Sub(f)
                 ' An adjustment row: the total follows it.
@@ -314,7 +316,7 @@ Public Class PrintTests
             End Sub)
         Assert.False(bPdfUnsaved, "PDF written before the save")
         Dim qTxt = PdfText(qPdf)
-        For Each q In {"御請求書", "合計商事株式会社", "別紙請求書", "端数調整", "500円", "体験版 印字サンプル"}
+        For Each q In {"御請求書", "合計商事株式会社様", "別紙請求書", "端数調整", "500円", "体験版 印字サンプル"}
             Assert.True(qTxt.Contains(q), "missing """ & q & """ in:" & vbLf & qTxt)
         Next
         Assert.Contains("合計商事株式会社", qPrv)
@@ -390,6 +392,17 @@ Public Class PrintTests
         For Each q In {"見本商事株式会社", "510", "体験版 印字サンプル"}
             Assert.True(qIti.Contains(q), "list: missing """ & q & """ in:" & vbLf & qIti)
         Next
+    End Sub
+
+    ' The document's 合計請求書ＩＤ prints where the layout places it.
+    <Fact>
+    Public Sub CombinedInvoiceIdIsPrintedOnTheDocument()
+        Dim oMf = OpenDocument()
+        SheetHelper.aXta_SetTxt(ScreenRouter.FormatForm.GeneralSheet, 1, 4, "ID4711", 1)
+        Dim qLin = BillingLoader.PersonState.qClp01.Split({vbCrLf}, StringSplitOptions.None)
+        qLin(28) = "1" & vbTab & vbTab & vbTab & "10.0" & vbTab & "10.0" & vbTab & vbTab & vbTab & vbTab & "000000000" & vbTab & vbTab & "10"
+        BillingLoader.PersonState.qClp01 = String.Join(vbCrLf, qLin)
+        Assert.Contains("ID4711", PdfOf(oMf, 1, 0, 99999))
     End Sub
 
     ' Runs fAct with one detail row on each page: OpenDocument's two rows make two pages.

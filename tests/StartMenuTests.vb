@@ -222,7 +222,7 @@ Public Class StartMenuTests
                  "lDteEra lTaxKnd cTaxRat lPx3 lCop lAamLin lNebGen lNebAra lRsl lSuuKta lTnkKta lKinKta lRitKta qNbr qZip qAdr1 qAdr2 " &
                  "qNme1 qNme2 qNme3 qClpAaoMit qClpAaoUke qClpAaoNou qClpAaoSei qClpAaoRyo qClpAaoTyu qClpAaoZyu qClpAaoSon qClpAamPrp " &
                  "qClpAamHin1 qClpAamHin2 qClpAamSuu qClpAamTni qClpAamTnk qClpAamKin qClpAamTek qClpAamHyo qClpAamGenTnk " &
-                 "qClpAamGenKin qClpAamAraTnk qClpAamAraKin qClpAamAraRit qClpAab", qIdu, "旧案件", 10800)
+                 "qClpAamGenKin qClpAamAraTnk qClpAamAraKin qClpAamAraRit qClpAab", qIdu, "旧案件", 10800, 0, 0, 0, 0, "", "", 0, 2)
         Dim oFrm = OpenMenu(qDb)
         Try
             PickPath(qOld, "ＯＫ", "ＯＫ")
@@ -232,6 +232,8 @@ Public Class StartMenuTests
             Assert.StartsWith("旧グループ", BillingLoader.Ini.qClpGrp)
             Assert.Contains("旧品名", CStr(Sql(Path.Combine(qDb, "mib6x000.mdb"), "SELECT qClpDiv FROM TblMas WHERE nKnd=@p0 AND nCtg=@p1 AND nMasDivSs=@p2", CInt(AppConfig.MasKnd.aNor), 1, 1)))
             Assert.Equal(10800D, Sql(Path.Combine(qDb, "mib6x001.mdb"), "SELECT jSumInc FROM TblAax WHERE qAnken=@p0", "旧案件"))
+            ' Old tax kind 2 (one of 1 to 3) becomes 消費税種類 1, as in the 5.0 conversion.
+            Assert.Equal(1, CInt(Sql(Path.Combine(qDb, "mib6x001.mdb"), "SELECT nCboTaxKnd FROM TblAax WHERE qAnken=@p0", "旧案件")))
             ' The old files are closed again: this process holds none of them open.
             Dim oLs As New ProcessStartInfo("ls", "-l /proc/" & Process.GetCurrentProcess().Id & "/fd") With {.UseShellExecute = False, .RedirectStandardOutput = True}
             Using oPrc = Process.Start(oLs)
@@ -274,12 +276,12 @@ Public Class StartMenuTests
         End Try
     End Sub
 
-    ' 5. DB optimisation: キャンセル does nothing; ＯＫ hands the database folder to dbx1.exe beside
-    ' the program, which compacts the databases there: the one whose print layout row was deleted
-    ' gets smaller and still opens.
+    ' 5. DB optimisation: キャンセル does nothing; ＯＫ hands the database folder (its name holds a
+    ' space) to dbx1.exe beside the program, which compacts the databases there: the one whose
+    ' print layout row was deleted gets smaller and still opens.
     <Fact>
     Public Sub DbOptimisationCompactsTheDatabases()
-        Dim qDb = NewFolder()
+        Dim qDb = Directory.CreateDirectory(Path.Combine(NewFolder(), "db folder")).FullName
         Dim oFrm = OpenMenu(qDb)
         Dim qMdb = Path.Combine(qDb, "mib6x000.mdb")
         Try

@@ -6,8 +6,7 @@ Imports Mono.Data.Sqlite
 
 Module Dbx1
     Function Main(qArg() As String) As Integer
-        ' The last word is the password; the folder before it may hold spaces.
-        Dim qFol = String.Join(" ", qArg.Take(qArg.Length - 1))
+        Dim qFol = qArg(0)
         If Not Directory.Exists(qFol) Then
             Console.Error.WriteLine("dbx1: no folder """ & qFol & """")
             Return 1
